@@ -1,0 +1,52 @@
+Partial Class frmTestModule
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents lblVersion As Label
+    Friend WithEvents cmdExit As Button
+    Friend WithEvents lblcopyright As Label
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents FileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FlowChartToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ViewHelpToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckForUpdatesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents PropertiesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents StaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents cmdLogin As Button
+    Friend WithEvents ToolStripMenuItem7 As ToolStripMenuItem
+    Friend WithEvents AddCustomLogoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ResetToDefaultLogoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LoginAsAuthorToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
+    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents TestModuleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AddTestModuleLocalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AddTestModuleUrlToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RemoveTestModuleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LessonsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AddLessonUrlToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AddLessonLocalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RemoveLessonToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents ChangeLogoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetToToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SyncResultsWithServerToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Label3 As Label
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents StartJitsiMeetToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents cmdFullscreen As Button
+    Friend WithEvents FullSceenModeToolStripMenuItem As ToolStripMenuItem
+End Class

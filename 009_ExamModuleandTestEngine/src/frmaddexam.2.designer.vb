@@ -1,0 +1,57 @@
+Partial Class frmaddexam
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents butaddexam As System.Windows.Forms.Button
+    Friend WithEvents buteditexam As System.Windows.Forms.Button
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents buteditdeleteexam As System.Windows.Forms.Button
+    Friend WithEvents butcanddetails As System.Windows.Forms.Button
+    Friend WithEvents buteditcanddetails As System.Windows.Forms.Button
+    Friend WithEvents buteditgroup As System.Windows.Forms.Button
+    Friend WithEvents butaddgroup As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnucontents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuabout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuexit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents butlinkcandtogroup As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents mnucheckforupdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnudisclaimer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuflowchart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents CandidateOptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuaddcandidate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnueditdeletecandidate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupOptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuaddgroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnueditdelgroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuexamtogroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents mnucheckhistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents butaddauthor As System.Windows.Forms.Button
+    Friend WithEvents butassignexamtoauthor As System.Windows.Forms.Button
+    Friend WithEvents AuthorOptionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuaddauthor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuexamtoauthor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents butcandidatelog As System.Windows.Forms.Button
+    Friend WithEvents butcreatetestmod As System.Windows.Forms.Button
+    Friend WithEvents buteditdeltestmod As System.Windows.Forms.Button
+    Friend WithEvents lblcandexcelfile As System.Windows.Forms.LinkLabel
+    Friend WithEvents butimportcandidate As System.Windows.Forms.Button
+    Friend WithEvents butbackup As System.Windows.Forms.Button
+    Friend WithEvents butrestore As System.Windows.Forms.Button
+    Friend WithEvents butexport As System.Windows.Forms.Button
+    Friend WithEvents butexit As System.Windows.Forms.Button
+    Friend WithEvents mnubackup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnurestore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuimportcandidate As System.Windows.Forms.ToolStripMenuItem
+End Class
