@@ -164,7 +164,7 @@ Partial Public Class frmmcsahtmleditor
         ' The function name is reused as a flag here. It becomes True only if a tick is found, so
         ' the True earned by passing the text checks is discarded.
         validatedata = False
-        For i = 0 To UBound(chkans) - 1
+        For i = 0 To UBound(chkans)
             If chkans(i).CheckState = CheckState.Checked Then
                 validatedata = True
                 Exit For
@@ -178,7 +178,7 @@ Partial Public Class frmmcsahtmleditor
                 Dim chk As Integer = 0
 
 
-                For i = 0 To UBound(chkans) - 1
+                For i = 0 To UBound(chkans)
                     If chkans(i).CheckState = CheckState.Checked Then chk = chk + 1
                 Next i
 
@@ -193,7 +193,7 @@ Partial Public Class frmmcsahtmleditor
                 ' VB starts chk at 0. Zero ticks was already rejected above, so exactly one tick
                 ' is the only remaining failure for a multiple-answer question.
                 Dim chk As Integer
-                For i = 0 To UBound(chkans) - 1
+                For i = 0 To UBound(chkans)
                     If chkans(i).CheckState = CheckState.Checked Then chk = chk + 1
                 Next i
                 If chk = 1 Then
@@ -237,7 +237,7 @@ Partial Public Class frmmcsahtmleditor
         Dim lngnewqid As Integer = 0
         strexmessage = ""
         Select Case Modcon.gstrevent
-            Case "a"
+            Case "a", "I"
                 strdiff = fetchdifflevel()
                 strdifflevel = strdiff
 
@@ -280,23 +280,19 @@ Partial Public Class frmmcsahtmleditor
                 strans2 = replace_doublequotes(strans2)
 
 
-                strans3 = IIf(Trim(txtans(2).Text) = "", "NA", txtans(2).Text)
-                strans3 = IIf(Trim(txtans(2).Text) = "Click here to add choice3", "NA", txtans(2).Text)
+                strans3 = IIf(Trim(txtans(2).Text) = "" Or Trim(txtans(2).Text) = "Click here to add choice3", "NA", txtans(2).Text)
                 strans3 = Replace(strans3, "'", "''")
                 strans3 = replace_doublequotes(strans3)
 
-                strans4 = IIf(Trim(txtans(3).Text) = "", "NA", txtans(3).Text)
-                strans4 = IIf(Trim(txtans(3).Text) = "Click here to add choice4", "NA", txtans(3).Text)
+                strans4 = IIf(Trim(txtans(3).Text) = "" Or Trim(txtans(3).Text) = "Click here to add choice4", "NA", txtans(3).Text)
                 strans4 = Replace(strans4, "'", "''")
                 strans4 = replace_doublequotes(strans4)
 
-                strans5 = IIf(Trim(txtans(4).Text) = "", "NA", txtans(4).Text)
-                strans5 = IIf(Trim(txtans(4).Text) = "Click here to add choice5", "NA", txtans(4).Text)
+                strans5 = IIf(Trim(txtans(4).Text) = "" Or Trim(txtans(4).Text) = "Click here to add choice5", "NA", txtans(4).Text)
                 strans5 = Replace(strans5, "'", "''")
                 strans5 = replace_doublequotes(strans5)
 
-                strans6 = IIf(Trim(txtans(5).Text) = "", "NA", txtans(5).Text)
-                strans6 = IIf(Trim(txtans(5).Text) = "Click here to add choice6", "NA", txtans(5).Text)
+                strans6 = IIf(Trim(txtans(5).Text) = "" Or Trim(txtans(5).Text) = "Click here to add choice6", "NA", txtans(5).Text)
                 strans6 = Replace(strans6, "'", "''")
                 strans6 = replace_doublequotes(strans6)
 
@@ -358,7 +354,7 @@ Partial Public Class frmmcsahtmleditor
                 ' server returned text that is not a number.
                 lngnewqid = lblqid.Text
 
-                If lngnewqid > 1000 Then
+                If lngnewqid > 10 Then
                     MsgBox("Demo version allows to add upto 10 questions only", MsgBoxStyle.Information, "Add question")
                     Me.Close()
                     Exit Sub
@@ -421,20 +417,16 @@ Partial Public Class frmmcsahtmleditor
         stropt2 = IIf(Trim(txtans(1).Text) = "", "NA", txtans(1).Text)
         stropt2 = Replace(stropt2, "'", "''")
 
-        stropt3 = IIf(Trim(txtans(2).Text) = "", "NA", txtans(2).Text)
-        stropt3 = IIf(Trim(txtans(2).Text) = "Click here to add choice3", "NA", txtans(2).Text)
+        stropt3 = IIf(Trim(txtans(2).Text) = "" Or Trim(txtans(2).Text) = "Click here to add choice3", "NA", txtans(2).Text)
         stropt3 = Replace(stropt3, "'", "''")
 
-        stropt4 = IIf(Trim(txtans(3).Text) = "", "NA", txtans(3).Text)
-        stropt4 = IIf(Trim(txtans(3).Text) = "Click here to add choice4", "NA", txtans(3).Text)
+        stropt4 = IIf(Trim(txtans(3).Text) = "" Or Trim(txtans(3).Text) = "Click here to add choice4", "NA", txtans(3).Text)
         stropt4 = Replace(stropt4, "'", "''")
 
-        stropt5 = IIf(Trim(txtans(4).Text) = "", "NA", txtans(4).Text)
-        stropt5 = IIf(Trim(txtans(4).Text) = "Click here to add choice5", "NA", txtans(4).Text)
+        stropt5 = IIf(Trim(txtans(4).Text) = "" Or Trim(txtans(4).Text) = "Click here to add choice5", "NA", txtans(4).Text)
         stropt5 = Replace(stropt5, "'", "''")
 
-        stropt6 = IIf(Trim(txtans(5).Text) = "", "NA", txtans(5).Text)
-        stropt6 = IIf(Trim(txtans(5).Text) = "Click here to add choice6", "NA", txtans(5).Text)
+        stropt6 = IIf(Trim(txtans(5).Text) = "" Or Trim(txtans(5).Text) = "Click here to add choice6", "NA", txtans(5).Text)
         stropt6 = Replace(stropt6, "'", "''")
 
         ' Double quotes are handled after the single quotes have been doubled, for all six

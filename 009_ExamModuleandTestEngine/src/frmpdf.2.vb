@@ -326,7 +326,7 @@ Partial Public Class frmpdf
                 ' SystemDefault lets the operating system choose the TLS version for this and
                 ' later requests.
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
-                strhosturl = gserverurl & "/AuthorExamOperations.php"
+                strhosturl = gserverurl & "/" & strexamscript
                 Dim uri As New Uri(strhosturl)
                 objrequest = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 strpostvar = ""
@@ -427,7 +427,7 @@ Partial Public Class frmpdf
                 ' SystemDefault lets the operating system choose the TLS version.
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
 
-                strhosturl = gserverurl & "/AuthorExamOperations.php"
+                strhosturl = gserverurl & "/" & strexamscript
                 Dim uri As New Uri(strhosturl)
                 objrequest = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 strpostvar = ""
@@ -661,7 +661,7 @@ Partial Public Class frmpdf
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
                 System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
-                strhosturl = gserverurl & "/AuthorExamOperations.php"
+                strhosturl = gserverurl & "/" & strexamscript
                 Dim uri As New Uri(strhosturl)
                 objrequest = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 strpostvar = ""

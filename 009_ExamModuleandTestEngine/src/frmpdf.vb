@@ -125,7 +125,7 @@ Partial Public Class frmpdf
                 Dim sr As System.IO.StreamReader
                 Dim uri As Uri
                 remoteStream = Nothing
-                uri = New Uri(Modcon.gserverurl & "/" & "AuthorExamOperations.php")
+                uri = New Uri(Modcon.gserverurl & "/" & strexamscript)
                 hwrqst = CType(System.Net.HttpWebRequest.Create(uri), HttpWebRequest)
                 strempmsg = ""
                 strempmsg = "&op=" & strsendval & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Modcon.gfoldername & "&startqid=" & Modcon.gintqid & "&as=" & Modcon.gstrmode
@@ -388,7 +388,7 @@ Partial Public Class frmpdf
         End If
 
         blnret = False
-        For i = 0 To UBound(chkans) - 1
+        For i = 0 To UBound(chkans)
             If chkans(i).CheckState = CheckState.Checked Then
                 blnret = True
                 Exit For
@@ -401,7 +401,7 @@ Partial Public Class frmpdf
 
         ' A question of type "S" may have at most one correct answer ticked.
         If strqtype = "S" Then
-            For i = 0 To UBound(chkans) - 1
+            For i = 0 To UBound(chkans)
                 If chkans(i).CheckState = CheckState.Checked Then
                     intnoofcorrectanswer = intnoofcorrectanswer + 1
                 End If
@@ -461,7 +461,7 @@ Partial Public Class frmpdf
         ' A question of type "M" needs more than one correct answer. intnoofcorrectanswer starts
         ' at 0 here, because the "S" branch did not run.
         If strqtype = "M" Then
-            For i = 0 To UBound(chkans) - 1
+            For i = 0 To UBound(chkans)
                 If chkans(i).CheckState = CheckState.Checked Then
                     intnoofcorrectanswer = intnoofcorrectanswer + 1
                 End If
@@ -519,7 +519,7 @@ Partial Public Class frmpdf
                 Dim sr As System.IO.StreamReader
                 Dim uri As Uri
                 remoteStream = Nothing
-                uri = New Uri(Modcon.gserverurl & "/" & "AuthorExamOperations.php")
+                uri = New Uri(Modcon.gserverurl & "/" & strexamscript)
                 hwrqst = CType(System.Net.HttpWebRequest.Create(uri), HttpWebRequest)
                 strempmsg = ""
                 strempmsg = "&op=" & strsendval & "&candidateid=" & Modcon.gstrcandid & "&startqid=" & Modcon.gintqid & "&examname=" & Modcon.gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & Modcon.gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&ans1=" & strans1 & "&ans2=" & strans2 & "&ans3=" & strans3 & "&ans4=" & strans4 & "&ans5=" & strans5 & "&ans6=" & strans6 & "&c1=" & strcor1 & "&c2=" & strcor2 & "&c3=" & strcor3 & "&c4=" & strcor4 & "&c5=" & strcor5 & "&c6=" & strcor6 & "&as=" & Modcon.gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strqtype
