@@ -1,0 +1,47 @@
+#!/bin/bash
+# Starts the stand-in of the suite's web and FTP server (server.py) on 127.0.0.1: HTTP 80, HTTPS 443, FTP 21,
+# in the foreground (end it with Ctrl+C, or run it with & in the background). Set-up first, idempotent (run as root):
+#  - hosts entries that point the fixed hosts the programs name (FTP roots, update and registration sites, the
+#    www.google.com connectivity probe) at this machine;
+#  - the settings files (settings/*.inc, *.enc) in CommonApplicationData (/usr/share under Mono), where the programs
+#    read them;
+#  - a local certificate authority, trusted by the system and Mono's store, for the https hosts.
+# Data: $SUITE_SERVER_DATA (default stubs/server/data): server.db, outbox.txt (mail), files/ (HTTP and FTP root).
+set -e
+HERE=$(cd "$(dirname "$0")" && pwd)
+DATA=${SUITE_SERVER_DATA:-$HERE/data}
+export SUITE_SERVER_DATA=$DATA
+mkdir -p "$DATA/files/Laasdemo" "$DATA/tls"
+PY=/usr/bin/python3   # Debian's python3, which has python3-pyftpdlib
+
+HOSTS="ellerix.example exam-files.example ftp.example updates.vendor.example updates.example
+ www.registration.example www.productregistration.example www.regservice.example www.recovery.example
+ www.examportal.example demo.examvendor.example www.google.com www.dalnofen.com www.tornevan.com"
+for h in $HOSTS; do
+  grep -Eq "^127\.0\.0\.1[[:space:]]+$h([[:space:]]|\$)" /etc/hosts || echo "127.0.0.1 $h" >> /etc/hosts
+done
+
+for d in BravavioEnterprise DaldaRex ExamEngineEnt; do
+  mkdir -p "/usr/share/$d"
+  cp "$HERE"/settings/*.inc "$HERE"/settings/*.enc "/usr/share/$d/"
+done
+
+T=$DATA/tls
+if [ ! -s "$T/server.pem" ]; then
+  openssl req -x509 -newkey rsa:2048 -nodes -keyout "$T/ca.key" -out "$T/ca.pem" -days 3650 \
+    -subj "/CN=Suite server stand-in CA" -addext "basicConstraints=critical,CA:TRUE" \
+    -addext "keyUsage=critical,keyCertSign,cRLSign" >/dev/null 2>&1
+  openssl req -newkey rsa:2048 -nodes -keyout "$T/server.key" -out "$T/server.csr" -subj "/CN=suite-standin" >/dev/null 2>&1
+  { printf 'subjectAltName=IP:127.0.0.1,DNS:localhost'; for h in $HOSTS; do printf ',DNS:%s' "$h"; done
+    printf '\nbasicConstraints=CA:FALSE\nextendedKeyUsage=serverAuth\n'; } > "$T/ext.cnf"
+  openssl x509 -req -in "$T/server.csr" -CA "$T/ca.pem" -CAkey "$T/ca.key" -CAcreateserial -out "$T/server.pem" \
+    -days 3650 -extfile "$T/ext.cnf" >/dev/null 2>&1
+fi
+if ! cmp -s "$T/ca.pem" /usr/local/share/ca-certificates/suite-server-standin.crt; then
+  cp "$T/ca.pem" /usr/local/share/ca-certificates/suite-server-standin.crt
+  update-ca-certificates >/dev/null 2>&1 || true
+  command -v cert-sync >/dev/null && cert-sync --quiet /etc/ssl/certs/ca-certificates.crt >/dev/null 2>&1 || true
+fi
+
+exec "$PY" "$HERE/server.py" serve --http "${SUITE_HTTP_PORT:-80}" --https "${SUITE_HTTPS_PORT:-443}" \
+  --ftp "${SUITE_FTP_PORT:-21}" --tls "$T"
