@@ -219,4 +219,86 @@ Partial Module modexportexam
             Return strname
         End Using
     End Function
+    ''' <summary>
+    ''' Common fields of the account requests (AuthorCandOperations, AuthorOpScript, AuthorOperations).
+    ''' </summary>
+    Public Function functoret_candbody(ByVal strop As String) As String
+        Return "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&adminid=" & gstradminid
+    End Function
+
+    ''' <summary>
+    ''' The URL-encoded pairs "&amp;name=value" of a list name, value, name, value...
+    ''' </summary>
+    Public Function functoret_fields(ByVal ParamArray strpairs() As String) As String
+        Dim strbody As String = ""
+        For i As Integer = 0 To UBound(strpairs) - 1 Step 2
+            strbody &= "&" & strpairs(i) & "=" & WebUtility.UrlEncode(strpairs(i + 1))
+        Next
+        Return strbody
+    End Function
+
+    Public Function functoret_classes() As List(Of String)
+        Return functoret_splitlist(functo_posttoserver("AuthorCandOperations.php", functoret_candbody("10")))
+    End Function
+
+    Public Function functoret_sections(ByVal strclass As String) As List(Of String)
+        Return functoret_splitlist(functo_posttoserver("AuthorOpScript.php", functoret_candbody("3") & functoret_fields("groupname", strclass)))
+    End Function
+
+    Public Function functoret_groups(ByVal strclass As String, ByVal strsection As String) As List(Of String)
+        Return functoret_splitlist(functo_posttoserver("AuthorOpScript.php", functoret_candbody("4") & functoret_fields("groupname", strclass, "sectionname", strsection)))
+    End Function
+
+    ''' <summary>
+    ''' The names of the account's exams of one type ("Online" or "PPE"): the first "*" part of
+    ''' the AuthorCreatedb op 2 reply.
+    ''' </summary>
+    Public Function functoret_examnames(ByVal strexamtype As String) As List(Of String)
+        Return functoret_splitlist(Split(functo_posttoserver("AuthorCreatedb.php", "&op=2&candidateid=" & gstrcandid & "&examtype=" & strexamtype & "&as=" & gstrmode), "*")(0))
+    End Function
+
+    ''' <summary>
+    ''' Rows of an XML list the server publishes under gserverurl (e.g. User1/AuthorDetails.xml):
+    ''' each row is the inner texts of one node's children.
+    ''' </summary>
+    Public Function functoret_xmlrows(ByVal strremote As String, ByVal strxpath As String) As List(Of String())
+        Dim rows As New List(Of String())
+        Dim strlocal As String = App_path() & "\" & Path.GetFileName(strremote)
+        If Not functo_downloadfile(strremote, strlocal) Then Return rows
+        Try
+            Dim xmldoc As New XmlDocument
+            xmldoc.Load(strlocal)
+            For Each nd As XmlNode In xmldoc.SelectNodes(strxpath)
+                Dim cells As New List(Of String)
+                For Each ch As XmlNode In nd.ChildNodes
+                    cells.Add(ch.InnerText)
+                Next
+                rows.Add(cells.ToArray())
+            Next
+        Catch ex As Exception
+        End Try
+        Return rows
+    End Function
+
+    ''' <summary>
+    ''' The account's authors from AuthorDetails.xml (AuthorOperations op 2 publishes it): id, first
+    ''' name, last name, e-mail, password, examiner.
+    ''' </summary>
+    Public Function functoret_authors() As List(Of String())
+        functo_posttoserver("AuthorOperations.php", functoret_candbody("2"))
+        Return functoret_xmlrows("User" & gstrcandid & "/AuthorDetails.xml", "Authors/AuthorDetails")
+    End Function
+
+    ''' <summary>
+    ''' Back to the dashboard of the mode: frmaddexam for the admin, frmauthoraddeditques for an author.
+    ''' </summary>
+    Public Sub procto_showdashboard()
+        If gstrmode = "2" Then
+            Dim objauth As New frmauthoraddeditques
+            objauth.Show()
+        Else
+            Dim objadd As New frmaddexam
+            objadd.Show()
+        End If
+    End Sub
 End Module
