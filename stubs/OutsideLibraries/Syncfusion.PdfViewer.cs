@@ -1,0 +1,215 @@
+// Stand-in for Syncfusion's WinForms PDF viewer (Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl and the
+// settings types and enums the form designers set; a paid library, not served). A plain control: it keeps the
+// file Load was given and shows it plainly (file name, page count and the text drawn on each page).
+using System;
+using System.Drawing;
+using System.IO;
+using System.Text;
+using System.Windows.Forms;
+
+namespace Syncfusion.Windows.PdfViewer
+{
+    public enum PdfViewerPrintOrientation { Auto, Landscape, Portrait }
+    public enum PdfViewerPrintSize { ActualSize, Fit, CustomScale }
+
+    public class PdfViewerPrinterSettings
+    {
+        public PdfViewerPrintOrientation PageOrientation { get; set; }
+        public PdfViewerPrintSize PageSize { get; set; }
+        public PointF PrintLocation { get; set; }
+        public bool ShowPrintStatusDialog { get; set; }
+    }
+}
+
+namespace Syncfusion.Windows.Forms.PdfViewer
+{
+    public enum PdfViewerCursorMode { SelectTool, HandTool, MarqueeZoom }
+    public enum VisualStyle { Default, Metro, Office2016Colorful, Office2016White, Office2016Black, Office2016DarkGray }
+    public enum ZoomMode { Default, FitPage, FitWidth }
+
+    public class MessageBoxSettings
+    {
+        public bool EnableNotification { get; set; } = true;
+    }
+
+    public class TextSearchSettings
+    {
+        public Color CurrentInstanceColor { get; set; }
+        public bool HighlightAllInstance { get; set; }
+        public Color OtherInstanceColor { get; set; }
+    }
+
+    public class ToolbarItem
+    {
+        public bool IsEnabled { get; set; } = true;
+        public bool IsVisible { get; set; } = true;
+    }
+
+    public class DocumentToolbarSettings
+    {
+        public ToolbarItem SaveButton = new ToolbarItem();
+        public ToolbarItem OpenButton = new ToolbarItem();
+        public ToolbarItem PrintButton = new ToolbarItem();
+    }
+
+    public class PdfViewerControl : Control
+    {
+        private readonly Label header = new Label { Dock = DockStyle.Top, Height = 22, TextAlign = ContentAlignment.MiddleLeft };
+        private readonly TextBox body = new TextBox { Dock = DockStyle.Fill, Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, BackColor = Color.White };
+
+        public PdfViewerControl()
+        {
+            Controls.Add(body);
+            Controls.Add(header);
+        }
+
+        /// <summary>The file the last Load was given; Nothing after Unload.</summary>
+        public string LoadedDocumentPath { get; private set; }
+        /// <summary>The number of pages of the loaded file.</summary>
+        public int PageCount { get; private set; }
+
+        public PdfViewerCursorMode CursorMode { get; set; }
+        public bool EnableContextMenu { get; set; }
+        public bool EnableNotificationBar { get; set; }
+        public int HorizontalScrollOffset { get; set; }
+        public bool IsBookmarkEnabled { get; set; }
+        public bool IsTextSearchEnabled { get; set; }
+        public bool IsTextSelectionEnabled { get; set; }
+        public MessageBoxSettings MessageBoxSettings { get; set; } = new MessageBoxSettings();
+        public int MinimumZoomPercentage { get; set; }
+        public int PageBorderThickness { get; set; }
+        public Syncfusion.Windows.PdfViewer.PdfViewerPrinterSettings PrinterSettings { get; set; } = new Syncfusion.Windows.PdfViewer.PdfViewerPrinterSettings();
+        public string ReferencePath { get; set; }
+        public int ScrollDisplacementValue { get; set; }
+        public bool ShowHorizontalScrollBar { get; set; }
+        public bool ShowVerticalScrollBar { get; set; }
+        public int SpaceBetweenPages { get; set; }
+        public TextSearchSettings TextSearchSettings { get; set; } = new TextSearchSettings();
+        public string ThemeName { get; set; }
+        public int VerticalScrollOffset { get; set; }
+        public VisualStyle VisualStyle { get; set; }
+        public ZoomMode ZoomMode { get; set; }
+        public DocumentToolbarSettings ToolbarSettings { get; } = new DocumentToolbarSettings();
+
+        /// <summary>The toolbar is the header line with the file name.</summary>
+        public bool ShowToolBar
+        {
+            get { return header.Visible; }
+            set { header.Visible = value; }
+        }
+
+        /// <summary>Opens the PDF file and shows its name, page count and text.</summary>
+        public void Load(string filePath)
+        {
+            string path = File.Exists(filePath) ? filePath : filePath.Replace('\\', '/');
+            var reader = new iTextSharp.text.pdf.PdfReader(File.ReadAllBytes(path));
+            var text = new StringBuilder();
+            try
+            {
+                PageCount = reader.NumberOfPages;
+                for (int i = 1; i <= PageCount; i++)
+                {
+                    text.Append("--- Page ").Append(i).Append(" ---\r\n");
+                    text.Append(PdfText.FromContent(reader.GetPageContent(i))).Append("\r\n");
+                }
+            }
+            finally
+            {
+                reader.Close();
+            }
+            LoadedDocumentPath = filePath;
+            header.Text = Path.GetFileName(path) + "  (" + PageCount + (PageCount == 1 ? " page)" : " pages)");
+            body.Text = text.ToString();
+            body.Select(0, 0);
+        }
+
+        /// <summary>Closes the shown file.</summary>
+        public void Unload()
+        {
+            LoadedDocumentPath = null;
+            PageCount = 0;
+            header.Text = "";
+            body.Text = "";
+        }
+    }
+
+    /// <summary>Reads the text that a page's content stream shows with Tj, TJ, ' and ".</summary>
+    internal static class PdfText
+    {
+        public static string FromContent(byte[] content)
+        {
+            var page = new StringBuilder();
+            var pending = new StringBuilder();
+            int i = 0;
+            while (i < content.Length)
+            {
+                byte c = content[i];
+                if (c == '(')
+                {
+                    pending.Append(ReadLiteral(content, ref i));
+                    continue;
+                }
+                if (c == '<' && i + 1 < content.Length && content[i + 1] != '<')
+                {
+                    int end = Array.IndexOf(content, (byte)'>', i);
+                    if (end < 0) break;
+                    i = end + 1;
+                    continue;
+                }
+                if (char.IsLetter((char)c) || c == '\'' || c == '"' || c == '*')
+                {
+                    int start = i;
+                    while (i < content.Length && (char.IsLetter((char)content[i]) || content[i] == '*' || content[i] == '\'' || content[i] == '"')) i++;
+                    string op = Encoding.ASCII.GetString(content, start, i - start);
+                    if (op == "Tj" || op == "TJ") { page.Append(pending); pending.Clear(); }
+                    else if (op == "'" || op == "\"") { page.Append("\r\n").Append(pending); pending.Clear(); }
+                    else if (op == "Td" || op == "TD" || op == "Tm" || op == "T*" || op == "ET") { AppendBreak(page); pending.Clear(); }
+                    else pending.Clear();
+                    continue;
+                }
+                i++;
+            }
+            return page.ToString().Trim();
+        }
+
+        private static void AppendBreak(StringBuilder page)
+        {
+            if (page.Length > 0 && page[page.Length - 1] != '\n') page.Append("\r\n");
+        }
+
+        private static string ReadLiteral(byte[] s, ref int i)
+        {
+            var sb = new StringBuilder();
+            int depth = 0;
+            for (; i < s.Length; i++)
+            {
+                byte c = s[i];
+                if (c == '(') { if (depth++ == 0) continue; }
+                else if (c == ')') { if (--depth == 0) { i++; break; } }
+                else if (c == '\\' && i + 1 < s.Length)
+                {
+                    byte n = s[++i];
+                    if (n >= '0' && n <= '7')
+                    {
+                        int v = 0, k = 0;
+                        while (k < 3 && i < s.Length && s[i] >= '0' && s[i] <= '7') { v = v * 8 + (s[i] - '0'); i++; k++; }
+                        i--;
+                        sb.Append((char)v);
+                        continue;
+                    }
+                    switch (n)
+                    {
+                        case (byte)'n': sb.Append('\n'); break;
+                        case (byte)'r': sb.Append('\r'); break;
+                        case (byte)'t': sb.Append('\t'); break;
+                        case (byte)'\r': case (byte)'\n': break;
+                        default: sb.Append((char)n); break;
+                    }
+                    continue;
+                }
+                sb.Append(Encoding.GetEncoding(1252).GetString(new[] { c }));
+            }
+            return sb.ToString();
+        }
+    }
+}
