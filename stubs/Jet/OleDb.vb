@@ -585,6 +585,27 @@ Namespace Global.System.Data.OleDb
         End Property
     End Class
 
+    ''' <summary>Makes a new, empty database file from a schema file of Jet SQL statements ended by ";" (lines starting
+    ''' with "--" are comments). Stands in for the empty template .mdb that Access would have shipped.</summary>
+    Public NotInheritable Class JetDatabase
+        Public Shared Sub Create(mdbPath As String, schemaSqlPath As String)
+            Dim target As String = JetSql.LocalPath(mdbPath)
+            Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+            File.WriteAllBytes(target, New Byte() {})
+            Dim lines = File.ReadAllLines(JetSql.LocalPath(schemaSqlPath)).Where(Function(l) Not l.TrimStart().StartsWith("--"))
+            Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & target)
+                con.Open()
+                For Each statement As String In String.Join(vbLf, lines).Split(";"c)
+                    If statement.Trim() <> "" Then
+                        Using cmd As New OleDbCommand(statement, con)
+                            cmd.ExecuteNonQuery()
+                        End Using
+                    End If
+                Next
+            End Using
+        End Sub
+    End Class
+
     ''' <summary>Jet SQL to SQLite SQL, values both ways, and the path of a database file.</summary>
     Friend Module JetSql
 
@@ -675,9 +696,9 @@ Namespace Global.System.Data.OleDb
         ''' <summary>s text, x binary, b yes/no, d date, i whole number, f double, m currency, "" none (an expression).</summary>
         Private Function KindOf(kind As String) As String
             If kind = "" Then Return ""
-            If Has(kind, "BLOB", "BINARY", "OLE", "IMAGE") Then Return "x"
-            If Has(kind, "CHAR", "TEXT", "MEMO", "CLOB", "STRING", "GUID", "NOTE") Then Return "s"
             If Has(kind, "BOOL", "BIT", "YESNO", "LOGICAL") Then Return "b"
+            If Has(kind, "BLOB", "BINARY", "OLEOBJECT", "IMAGE") Then Return "x"
+            If Has(kind, "CHAR", "TEXT", "MEMO", "CLOB", "STRING", "GUID", "NOTE") Then Return "s"
             If Has(kind, "DATE", "TIME") Then Return "d"
             If Has(kind, "INT", "COUNTER", "LONG", "BYTE", "SHORT", "AUTOINC") Then Return "i"
             If Has(kind, "DOUBLE", "FLOAT", "REAL", "NUMBER", "SINGLE") Then Return "f"
@@ -797,7 +818,7 @@ Namespace Global.System.Data.OleDb
                     Return If(inAlter, "INTEGER", "INTEGER PRIMARY KEY AUTOINCREMENT")
                 Case "TEXT", "MEMO", "LONGTEXT", "VARCHAR", "CHAR", "STRING", "NOTE", "LONGCHAR", "ALPHANUMERIC", "CHARACTER", "NVARCHAR", "NCHAR", "NTEXT"
                     Return "TEXT"
-                Case "YESNO", "BIT", "LOGICAL", "LOGICAL1", "BOOLEAN" : Return "BOOLEAN"
+                Case "YESNO", "BIT", "LOGICAL", "LOGICAL1", "BOOLEAN" : Return "BOOLEAN NOT NULL ON CONFLICT REPLACE DEFAULT 0"
                 Case "LONG", "INT", "INTEGER", "SHORT", "SMALLINT", "BYTE", "TINYINT", "INTEGER1", "INTEGER2", "INTEGER4" : Return "INTEGER"
                 Case "NUMBER", "DOUBLE", "FLOAT", "SINGLE", "REAL", "FLOAT4", "FLOAT8", "IEEEDOUBLE", "IEEESINGLE" : Return "DOUBLE"
                 Case "CURRENCY", "MONEY", "DECIMAL", "NUMERIC", "DEC" : Return "CURRENCY"
