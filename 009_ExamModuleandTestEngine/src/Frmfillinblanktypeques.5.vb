@@ -42,9 +42,8 @@ Partial Public Class Frmfillinblanktypeques
                 Dim parameters As String = ""
 
                 ' This operation sends only six answers and no c1..c12 flags, unlike operations 29
-                ' and 30. The subcategory is appended with no key of its own, so it runs on
-                ' directly from the ans6 value.
-                parameters = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&ans1=" & strans1 & "&ans2=" & strans2 & "&ans3=" & strans3 & "&ans4=" & strans4 & "&ans5=" & strans5 & "&ans6=" & strans6 & strsubcategory & "&subqtype=" & strqtype
+                ' and 30.
+                parameters = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&ans1=" & strans1 & "&ans2=" & strans2 & "&ans3=" & strans3 & "&ans4=" & strans4 & "&ans5=" & strans5 & "&ans6=" & strans6 & "&subcatid=" & strsubcategory & "&as=" & gstrmode & "&subqtype=" & strqtype
                 Dim postByte() As Byte = System.Text.Encoding.UTF8.GetBytes(parameters)
                 req.Method = "POST"
                 req.ContentType = "application/x-www-form-urlencoded"

@@ -463,7 +463,6 @@ Partial Public Class Frmfillinblanktypeques
         strexpln = replace_doublequotes(strexpln)
         strquest = Replace(rtxtquest.Text, "'", "''") 'place double apostrophy
         strquest = replace_doublequotes(strquest)
-        strquest = Replace(strquest, "**", "********")
         strquest = Replace(strquest, "**", " ********")
         strcatg = cboCategory.Text 'category
         Dim strsubcat, stransopt1, stransopt2, stransopt3, stransopt4, stransopt5, stransopt6 As String

@@ -29,6 +29,7 @@ Partial Public Class frmdragndropmatchtype1
                 txtquestion.Tag = gintqid
                 strqtype = dr("QType")
                 strexhibit = dr("Exhibit")
+                cboLevel.SelectedIndex = Math.Max(0, InStr("BIE", Strings.Left(dr("Difflevel"), 1)) - 1)
                 txtScore.Text = dr("Grade")
                 strcatname = dr("CatName")
                 strdiff = dr("Difflevel")

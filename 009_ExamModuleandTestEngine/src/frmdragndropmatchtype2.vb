@@ -390,6 +390,7 @@ Partial Public Class frmdragndropmatchtype2
             txtquestion.Text = replace_doublequotes1(txtquestion.Text)
             txtquestion.Tag = gintqid
             strdifflev = strtmpques(2)
+            cboLevel.SelectedIndex = Math.Max(0, InStr("BIE", Strings.Left(strdifflev, 1)) - 1)
             strtmpstr1 = strtmpques(3)
             txtScore.Text = strtmpques(4)
             strcatname = strtmpques(5)

@@ -112,6 +112,7 @@ Public Class frmeditdeletecandetails
                     'display the details on dgeditreuseract
 
                     display_canddet_ongrid(k, strcandname, strcandemailid, intcandid, strpass, struserid, strtmpprofpic)
+                    dgeditreuseract.Rows(k).Tag = strclass & "#" & strsec
                     k = k + 1
 
                 Next node
@@ -302,7 +303,7 @@ Public Class frmeditdeletecandetails
         If (UBound(strcandprofpicarr) > 0) Then
             struserprofpic = strcandprofpicarr(ix)
         End If
-        strcandinfo = intcandid & "#" & struname & "#" & strpass & "#" & strtmpemailid & "#" & struserid & "#" & struserprofpic & "#" & strclass & "#" & strsec
+        strcandinfo = intcandid & "#" & struname & "#" & strpass & "#" & strtmpemailid & "#" & struserid & "#" & struserprofpic & "#" & dgeditreuseract.Rows(ix).Tag
         Dim OBJ As New frmcandidatedetails("e", strcandinfo)
         OBJ.Show()
         Dispose()
@@ -332,7 +333,7 @@ Public Class frmeditdeletecandetails
                         selrw = ix
                         strdelemblid = dgeditreuseract.Rows(ix).Cells(2).Value
                         intcandid = dgeditreuseract.Rows(ix).Cells(0).Tag
-                        dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
+                        dgeditreuseract.Rows.RemoveAt(ix)
                        
                         delete_userprofile(strdelemblid, intcandid)
 

@@ -298,6 +298,7 @@ Public Class frmeditdeleteexamdet
                     intselectedexam = dgeditreuseract.CurrentRow.Index
                     intseldeleterow = intcnt
                     strexamname = dgeditreuseract.Rows(intcnt).Cells(1).Value
+                    dgeditreuseract.CurrentCell = dgeditreuseract.Rows(intcnt).Cells(1)
                     ' The radio button decides the endpoint: online exams go to AuthorCreatedb.php
                     ' with op 3, paper exams to PaperExamScripts.php with op 2.
                     If rdoonline.Checked = True Then

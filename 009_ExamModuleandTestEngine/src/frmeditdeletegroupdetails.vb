@@ -290,7 +290,7 @@ Public Class frmeditdeletegroupdetails
                         End If
 
                         'deleting row from datagrid
-                        dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
+                        dgeditreuseract.Rows.RemoveAt(intdg)
 
                         'Delete a row from db
                         delete_groupdetails(strgrpname)

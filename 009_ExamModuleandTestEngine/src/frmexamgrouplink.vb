@@ -640,7 +640,7 @@ Public Class frmexamgrouplink
         Else
             subtestname = "NA"
         End If
-        Dim strexamtypeid As String = "eg"
+        Dim strexamtypeid As String = IIf(rdooffline.Checked, "pg", "eg")
         Dim strclassname As String = cboclassname.Text
         Dim strsectionname As String = cbosectioname.Text
         Dim strop As String = "17"
@@ -1066,13 +1066,14 @@ Public Class frmexamgrouplink
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
 
         Dim request As FtpWebRequest = WebRequest.Create(fileUri)
-        request.Credentials = New NetworkCredential("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER")
+        checkfor_ftploginfile()
+        request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
         request.Method = WebRequestMethods.Ftp.GetFileSize
         Try
             Dim response As FtpWebResponse = request.GetResponse
         Catch ex As WebException
             Dim ftpResponse As FtpWebResponse = ex.Response
-            If FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
+            If ftpResponse Is Nothing OrElse FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
                 Return False
             End If
         End Try

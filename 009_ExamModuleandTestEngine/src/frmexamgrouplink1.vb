@@ -569,7 +569,7 @@ Public Class frmexamgrouplink1
 
         Dim strsectionname As String
         strsectionname = cbosectioname.Text
-        Dim typeid As String = "eg"
+        Dim typeid As String = strtype
         Dim stropcode As String
         stropcode = "17"
 
@@ -756,7 +756,7 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&adminid=" & gstradminid
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
 
@@ -854,7 +854,7 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&sectionname=" & strsecname
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&sectionname=" & strsecname & "&adminid=" & gstradminid
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
 

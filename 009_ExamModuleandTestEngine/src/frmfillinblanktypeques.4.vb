@@ -646,9 +646,10 @@ Partial Public Class Frmfillinblanktypeques
             rtxtquest.Text = replace_doublequotes1(rtxtquest.Text)
             ' Runs of eight asterisks are collapsed to the two-asterisk blank marker that
             ' cmdAnswer_Click counts.
-            rtxtquest.Text = Replace(rtxtquest.Text, "********", "**")
+            rtxtquest.Text = Replace(Replace(rtxtquest.Text, " ********", "**"), "********", "**")
             rtxtquest.Tag = gintqid
             strdiffandans = strtmpques(2)
+            cboLevel.SelectedIndex = Math.Max(0, InStr("BIE", Strings.Left(strdiffandans, 1)) - 1)
             strexhandaud = strtmpques(3)
             txtScore.Text = strtmpques(4)
             strcategory = strtmpques(5)

@@ -236,6 +236,7 @@ Public Class frmhotspot
             txtquestion.Tag = gintqid
 
             strlevel = strtmpques(2)
+            cboLevel.SelectedIndex = Math.Max(0, InStr("BIE", Strings.Left(strlevel, 1)) - 1)
             strscore = strtmpques(3)
 
             txtScore.Text = strtmpques(4)
@@ -277,7 +278,7 @@ Public Class frmhotspot
     End Sub
 
     Private Sub proctodisp_hotspottypequestion()
-        Dim cmd As New OleDbCommand("select * from HSImgCoord where Qid=" & gintqid & "and CtlType='PictureBox'", con)
+        Dim cmd As New OleDbCommand("select * from HSImgCoord where Qid=" & gintqid & " and CtlType='PictureBox'", con)
         Dim rs As OleDbDataReader = cmd.ExecuteReader
         If rs.HasRows Then
             rs.Read()
@@ -909,10 +910,10 @@ Public Class frmhotspot
             Exit Sub
         End If
 
-        curqind = curqind - 1
+        curqind = curqind + 1
         Do
-            If butnext.Enabled = False Then
-                butnext.Enabled = True
+            If butprev.Enabled = False Then
+                butprev.Enabled = True
             End If
             If gstrevent = "a" Then
                 butsave.Visible = False
@@ -949,11 +950,11 @@ Public Class frmhotspot
                 Exit Do
             Else
                 IntPrevQuestionId = curqind
-                butprev.Enabled = False
-                MsgBox("You are at the First Question", MsgBoxStyle.Information, "Exam Questions")
+                butnext.Enabled = False
+                MsgBox("You are at the Last Question", MsgBoxStyle.Information, "Exam Questions")
 
             End If
-            curqind = curqind + 1
+            curqind = curqind - 1
         Loop
 
 

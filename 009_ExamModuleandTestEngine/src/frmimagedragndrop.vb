@@ -490,6 +490,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
             txtquestion.Text = replace_doublequotes1(txtquestion.Text)
             txtquestion.Tag = gintqid
             strtmpansopt = strtmpques(2)
+            cboLevel.SelectedIndex = Math.Max(0, InStr("BIE", Strings.Left(strtmpansopt, 1)) - 1)
             strexhibitpath = strtmpques(3)
             txtScore.Text = strtmpques(4)
             cat = strtmpques(5)

@@ -43,7 +43,7 @@ Public Class frminsert
         ElseIf (rdohotspot.Checked = True) Then
             gstrqtype = "HS"
             Dim objfrm As New frmhotspot
-            frmhotspot.Show()
+            objfrm.Show()
             Me.Dispose(False)
         ElseIf (rdofillinblanktype1.Checked = True) Then
             gstrqtype = "FB1"

@@ -476,6 +476,18 @@ Public Class frmreview
                 Dim frmdragndrop1 As New frmdragndropmatchtype1
                 frmdragndrop1.Show()
                 Me.Dispose()
+            ElseIf strqtype = "DT3" Then
+                Dim frmdragndrop2 As New frmdragndropmatchtype2
+                frmdragndrop2.Show()
+                Me.Dispose()
+            ElseIf strqtype = "DT1" Then
+                Dim frmimgdnd As New frmimagedragndrop
+                frmimgdnd.Show()
+                Me.Dispose()
+            ElseIf strqtype = "HS" Then
+                Dim frmhs As New frmhotspot
+                frmhs.Show()
+                Me.Dispose()
             End If
         ElseIf strexamtype = "PPE" Then
             ' Paper exams only open editors for S, HT and PDF.

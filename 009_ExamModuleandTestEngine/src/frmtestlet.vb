@@ -77,7 +77,7 @@ Public Class frmtestlet
     End Sub
     'get max question number from a specified table
     Private Function Getmaxno(ByRef boolquestiontbl As Boolean, ByRef tmpintqid As Int16) As Integer
-        ' With boolquestiontbl False, no query runs and the function returns 0.
+        ' With boolquestiontbl False, the next answer id of question tmpintqid is returned.
         Dim scom As OleDbCommand
         Dim sdr As OleDbDataReader
         If boolquestiontbl = True Then
@@ -91,6 +91,13 @@ Public Class frmtestlet
             Else
                 Getmaxno = 1
             End If
+            sdr.Close()
+        Else
+            scom = New OleDbCommand("select max(AnsId) from Testlet_ScAns where Qid=?", con)
+            scom.Parameters.AddWithValue("?", tmpintqid)
+            sdr = scom.ExecuteReader()
+            sdr.Read()
+            Getmaxno = IIf(IsDBNull(sdr(0)), 0, sdr(0)) + 1
             sdr.Close()
         End If
     End Function
@@ -642,7 +649,7 @@ Public Class frmtestlet
             Else
                 ' If the deleted question was the last one, no row has this Index and the screen
                 ' stays cleared.
-                scom = New OleDbCommand("select * from QuestIds where Index = " & curqind & " ORDER BY Index ", con)
+                scom = New OleDbCommand("select * from QuestIds where [Index] = " & curqind & " ORDER BY [Index] ", con)
                 sdr = scom.ExecuteReader
                 If sdr.HasRows Then
                     sdr.Read()
@@ -1081,8 +1088,6 @@ Public Class frmtestlet
                         If intchoiceid = 0 Then                     'when answer id denotes the new answer is typed in this case answer is inserted as new record
                             'Generating the answer id for new answer option. 
                             Const strreco As Boolean = False
-                            ' Getmaxno skips its query when the flag is False and returns 0, so
-                            ' intans is 0 here.
                             intans = Getmaxno(strreco, intqid)
                             scom = New OleDbCommand("Insert into Testlet_ScAns(AnsId,Answer,CorrectAns,SubQid,Qid)values(" & intans & ",?," & bolcorans & "," & intsubqid & "," & intqid & ")", con)
                             scom.Parameters.AddWithValue("?", txtans(tinint).Text)
@@ -1201,7 +1206,7 @@ Public Class frmtestlet
             IntPrevQuestionId = curqind         'Holds currentQuestion id in IntPrevQuestionId variable
             ' The reader opens before the zero check below, so that branch closes it before
             ' leaving.
-            scom = New OleDbCommand("SELECT QId,Index FROM QuestIds where Index > " & curqind & " ORDER BY Index ", con)
+            scom = New OleDbCommand("SELECT QId,[Index] FROM QuestIds where [Index] > " & curqind & " ORDER BY [Index] ", con)
             sdr = scom.ExecuteReader
             'if given criteria the QuestionId is also returned as Zero
             If curqind = 0 Then
@@ -1254,7 +1259,7 @@ Public Class frmtestlet
                 MsgBox("No Records")
                 Exit Sub
             End If
-            scom = New OleDbCommand("SELECT QId,Index  FROM QuestIds where Index < " & curqind & " ORDER BY Index desc", con)
+            scom = New OleDbCommand("SELECT QId,[Index]  FROM QuestIds where [Index] < " & curqind & " ORDER BY [Index] desc", con)
             sdr = scom.ExecuteReader
             If sdr.HasRows Then
                 sdr.Read()
