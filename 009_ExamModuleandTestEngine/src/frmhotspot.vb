@@ -43,6 +43,7 @@ Public Class frmhotspot
     End Sub
 
     Private Sub frmhotspot_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        procto_openexamdb()
         Dim mypickbox As New PickBoxTest.PickBox()
         mypickbox.WireControl(panelimgcoord)
         ReDim gstrqids(0)
@@ -282,7 +283,7 @@ Public Class frmhotspot
         Dim rs As OleDbDataReader = cmd.ExecuteReader
         If rs.HasRows Then
             rs.Read()
-            picmainimage.Image = Image.FromFile(App_path() & "\" & gfoldername & "\" & rs("CtlPath"))
+            picmainimage.Image = Image.FromFile(App_path() & "\" & rs("CtlPath"))
             strmainimgpath = rs("CtlPath")
 
             picmainimage.Width = rs("CtlWidth")
@@ -569,7 +570,7 @@ Public Class frmhotspot
         strdifflevel = fetchdifflevel()
         Dim strtmplevel As String
         strtmplevel = strdifflevel
-        strexhibitpath = "NA"
+        strexhibitpath = IIf(strmainimgpath = "", "NA", strmainimgpath)
 
         If txtexpln.Text = "" Then
             strexpln = "NA"
@@ -589,6 +590,8 @@ Public Class frmhotspot
         strsubcategory = IIf(cbosubcategory.Text = "", "NA", cbosubcategory.Text)
 
         save_question_detailsto_server(strQuestion, strdifflevel, strexhibitpath, strexpln, strcategory, strsubcategory)
+        procto_insert_hstable(Val(lblqid.Text))
+        If strmainimgpath <> "" Then strexmessage = functo_uploadfile(strmainimgpath, functoret_examfolder())
 
         clearcontrols()
 
@@ -626,7 +629,7 @@ Public Class frmhotspot
         strdifflevel = fetchdifflevel()
         Dim strtmplevel As String
         strtmplevel = strdifflevel
-        strexhibitpath = "NA"
+        strexhibitpath = IIf(strmainimgpath = "", "NA", strmainimgpath)
 
         If txtexpln.Text = "" Then
             strexpln = "NA"
@@ -644,6 +647,8 @@ Public Class frmhotspot
 
 
         update_quesdettoserver(strQuestion, strdifflevel, strexhibitpath, strexpln, strcategory, strsubcategory)
+        update_imagecoordinates()
+        If strmainimgpath <> "" Then strexmessage = functo_uploadfile(strmainimgpath, functoret_examfolder())
 
 
     End Sub

@@ -46,8 +46,8 @@ Public Class frmimagedragndrop
     End Sub
 
     Private Sub copy_thefiles(ByVal strfilename As String, ByVal strfilename1 As String)
-        Dim tost As String = App_path() & "\" + gfoldername & "\" & strfilename1
-        If System.IO.File.Exists(App_path() & "\" + gfoldername + "\" & strfilename1) = False Then
+        Dim tost As String = App_path() & "\" & strfilename1
+        If System.IO.File.Exists(tost) = False Then
             File.Copy(strfilename, tost)
         End If
 
@@ -264,6 +264,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
     End Sub
 
     Private Sub frmimagedragndrop_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        procto_openexamdb()
         Dim strcurserv As String
 
         create_ansopttextbox()
@@ -552,7 +553,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
         dtrdragdroptype1 = cmddragdroptype1.ExecuteReader()
         If dtrdragdroptype1.HasRows = True Then
             dtrdragdroptype1.Read()
-            picmainimage.Load(App_path() & "\" & gfoldername & "\" & dtrdragdroptype1.Item(0))
+            picmainimage.Load(App_path() & "\" & dtrdragdroptype1.Item(0))
             strmainimgpath = dtrdragdroptype1.Item(0)
             strtmppath = strmainimgpath
             txtExhibitPath.Text = strtmppath
@@ -572,7 +573,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
         Dim dtrrdragdroptype1 As OleDbDataReader
         Dim coordtmpcmdtit As OleDbCommand
         Dim intpos As Integer = 0
-        coordtmpcmdtit = New OleDbCommand("select * from Coordinates where Qid=" & gintqid & " and CtlType='" & "Label " & "' And CtlVisible = Yes", con)
+        coordtmpcmdtit = New OleDbCommand("select * from Coordinates where Qid=" & gintqid & " and CtlType='" & "Label" & "' And CtlVisible = Yes", con)
         dtrrdragdroptype1 = coordtmpcmdtit.ExecuteReader()
         Do While dtrrdragdroptype1.Read
 
@@ -1048,7 +1049,10 @@ loop1:
 
         subcat = IIf(cbosubcategory.Text = "", "NA", cbosubcategory.Text)
 
+        gintqid = Val(lblqid.Text)
         save_question_detailsto_server(strques, difflvl, strexhibitpath, strexplnfilepath, cat, subcat)
+        procto_insertanstable()
+        procto_insertcoordtable()
 
         clearcontrols()
         cboLevel.Items.Clear()
@@ -1099,6 +1103,8 @@ loop1:
         subcat = IIf(cbosubcategory.Text = "", "NA", cbosubcategory.Text)
 
         update_quesdettoserver(strques, difflvl, strexhibitpath, strexplnfilepath, cat, subcat)
+        procto_updateanstable()
+        procto_updatecoordtable()
 
     End Sub
 
@@ -2144,6 +2150,8 @@ loop1:
         subcat = IIf(cbosubcategory.Text = "", "NA", cbosubcategory.Text)
 
         Insert_question_detailsto_server(strques, difflvl, strexhibitpath, strexplnfilepath, cat, subcat)
+        procto_insertanstable()
+        procto_insertcoordtable()
     End Sub
 
     Private Sub Insert_question_detailsto_server(ByVal strques As String, ByVal strdifflvl As String, ByVal strexhibitpath As String, ByVal strexpln As String, ByVal strcat As String, ByVal strsubcategory As String)

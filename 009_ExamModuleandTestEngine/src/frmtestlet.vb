@@ -42,6 +42,7 @@ Public Class frmtestlet
     ''' before PopulatequestionandAnswer sets their Text.
     ''' </summary>
     Private Sub frmtestlet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        procto_openexamdb()
         mqus = "Answer the following Testlets"
         create_ansopttextbox()              'creating the dynamic text box for putting answers for sub questions
         fillcombo()         'filling the category combo box

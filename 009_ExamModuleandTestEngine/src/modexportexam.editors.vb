@@ -1,3 +1,4 @@
+Imports System.Data.OleDb
 Imports System.IO
 Imports System.Net
 Imports System.Xml
@@ -300,5 +301,16 @@ Partial Module modexportexam
             Dim objadd As New frmaddexam
             objadd.Show()
         End If
+    End Sub
+    ''' <summary>
+    ''' Opens Modcon.con on the exam's own database (App_path\(exam)\author_db.mdb), which the
+    ''' testlet, image drag-and-drop and hotspot editors keep their details in; a missing database
+    ''' is made from the exam schema first.
+    ''' </summary>
+    Public Sub procto_openexamdb()
+        Dim strdb As String = App_path() & "\" & gfoldername & "\author_db.mdb"
+        If Not File.Exists(strdb) Then JetDatabase.Create(strdb, App_path() & "\Schema\exam_author_db.sql")
+        If con IsNot Nothing AndAlso con.State = ConnectionState.Open Then con.Close()
+        procto_accdatabase()
     End Sub
 End Module
