@@ -849,10 +849,9 @@ namespace dllConvertDB
             dr = cmd.ExecuteReader();
             while (dr.Read())
             {
-                // The parent id is shifted down by one to match the zero-based category EIndex.
-                // Example: maincatid 1 becomes 0. This lines up only when the source category ids
-                // run 1, 2, 3 and so on in read order.
-                int mainid = dr.GetInt32(2) - 1;
+                // The parent id becomes the new zero-based category EIndex through the mapping
+                // built while copying categories.
+                int mainid = Array.IndexOf(catids, dr.GetInt32(2), 0, srno);
                 string strSQLCon;
                 strSQLCon = "data source=" + fpathmac;
                 SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
@@ -896,7 +895,7 @@ namespace dllConvertDB
                     // the schema order, with examid first.
                     mycomm.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
 
-                    mycomm.Parameters.AddWithValue("@num", s);
+                    mycomm.Parameters.AddWithValue("@num", s++);
                     mycomm.Parameters.AddWithValue("@ename", dr[0]);
                     mycomm.Parameters.AddWithValue("@enum", dr[1]);
                     mycomm.Parameters.AddWithValue("@comp", dr[2]);
@@ -1075,8 +1074,8 @@ namespace dllConvertDB
                     mycomm.Parameters.AddWithValue("@catid", crsid);
                     mycomm.Parameters.AddWithValue("@expln", dr[7]);
                     mycomm.Parameters.AddWithValue("@subcatid", dr[8]);
-                    mycomm.Parameters.AddWithValue("@qsno", i);
-                    mycomm.Parameters.AddWithValue("@bk", i);
+                    mycomm.Parameters.AddWithValue("@qsno", ++i);
+                    mycomm.Parameters.AddWithValue("@bk", 0);
                     mycomm.Parameters.AddWithValue("@subqtype", dr[10]);
 
 
@@ -2501,8 +2500,8 @@ PRIMARY KEY(EIndex)
             dr = cmd.ExecuteReader();
             while (dr.Read())
             {
-                // This subtracts one to match the zero-based category EIndex, as in the mac copy.
-                int mainid = dr.GetInt32(2) - 1;
+                // The parent id is mapped to the new category EIndex, as in the mac copy.
+                int mainid = Array.IndexOf(catids, dr.GetInt32(2), 0, srno);
                 string strSQLCon;
                 strSQLCon = "data source=" + fpathios;
                 SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
@@ -2694,7 +2693,7 @@ PRIMARY KEY(EIndex)
                     myconn.Open();
                     mycomm.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
 
-                    mycomm.Parameters.AddWithValue("@num", s);
+                    mycomm.Parameters.AddWithValue("@num", s++);
                     mycomm.Parameters.AddWithValue("@ename", dr[0]);
                     mycomm.Parameters.AddWithValue("@enum", dr[1]);
                     mycomm.Parameters.AddWithValue("@comp", dr[2]);
@@ -2766,8 +2765,8 @@ PRIMARY KEY(EIndex)
                     mycomm.Parameters.AddWithValue("@catid", crsid);
                     mycomm.Parameters.AddWithValue("@expln", dr[7]);
                     mycomm.Parameters.AddWithValue("@subcatid", dr[8]);
-                    mycomm.Parameters.AddWithValue("@qsno", i);
-                    mycomm.Parameters.AddWithValue("@bk", i);
+                    mycomm.Parameters.AddWithValue("@qsno", ++i);
+                    mycomm.Parameters.AddWithValue("@bk", 0);
                     mycomm.Parameters.AddWithValue("@subqtype", dr[10]);
 
 
@@ -3348,7 +3347,7 @@ PRIMARY KEY(EIndex)
             dr = cmd.ExecuteReader();
             while (dr.Read())
             {
-                int mainid = dr.GetInt32(2) - 1;
+                int mainid = Array.IndexOf(catids, dr.GetInt32(2), 0, srno);
                 string strSQLCon;
                 strSQLCon = "data source=" + fpath;
                 SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
@@ -3563,7 +3562,7 @@ PRIMARY KEY(EIndex)
                     myconn.Open();
                     mycomm.CommandText = "Insert Into examinfo Values(@num,@ename,@enum,@comp,@auth,@folder,@file)";
 
-                    mycomm.Parameters.AddWithValue("@num", s);
+                    mycomm.Parameters.AddWithValue("@num", s++);
                     mycomm.Parameters.AddWithValue("@ename", dr[0]);
                     mycomm.Parameters.AddWithValue("@enum", dr[1]);
                     mycomm.Parameters.AddWithValue("@comp", dr[2]);
@@ -3637,8 +3636,8 @@ PRIMARY KEY(EIndex)
                     mycomm.Parameters.AddWithValue("@catid", crsid);
                     mycomm.Parameters.AddWithValue("@expln", dr[7]);
                     mycomm.Parameters.AddWithValue("@subcatid", dr[8]);
-                    mycomm.Parameters.AddWithValue("@qsno", i);
-                    mycomm.Parameters.AddWithValue("@bk", i);
+                    mycomm.Parameters.AddWithValue("@qsno", ++i);
+                    mycomm.Parameters.AddWithValue("@bk", 0);
                     mycomm.Parameters.AddWithValue("@subtype", dr[10]);
 
 
