@@ -55,11 +55,13 @@ namespace Syncfusion.Windows.Forms.PdfViewer
     public class PdfViewerControl : Control
     {
         private readonly Label header = new Label { Dock = DockStyle.Top, Height = 22, TextAlign = ContentAlignment.MiddleLeft };
-        private readonly TextBox body = new TextBox { Dock = DockStyle.Fill, Multiline = true, ReadOnly = true, ScrollBars = ScrollBars.Both, WordWrap = false, BackColor = Color.White };
+        private readonly Panel pages = new Panel { AutoScroll = true, BackColor = Color.White, Dock = DockStyle.Fill };
+        private readonly Label body = new Label { AutoSize = true, Location = new Point(8, 8), UseMnemonic = false };
 
         public PdfViewerControl()
         {
-            Controls.Add(body);
+            pages.Controls.Add(body);
+            Controls.Add(pages);
             Controls.Add(header);
         }
 
@@ -120,7 +122,6 @@ namespace Syncfusion.Windows.Forms.PdfViewer
             LoadedDocumentPath = filePath;
             header.Text = Path.GetFileName(path) + "  (" + PageCount + (PageCount == 1 ? " page)" : " pages)");
             body.Text = text.ToString();
-            body.Select(0, 0);
         }
 
         /// <summary>Closes the shown file.</summary>

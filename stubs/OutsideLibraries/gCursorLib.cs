@@ -7,6 +7,7 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Drawing.Text;
 using System.IO;
+using System.Runtime.InteropServices;
 using System.Windows.Forms;
 
 namespace gCursorLib
@@ -250,19 +251,81 @@ namespace gCursorLib
             int v = (int)gHotSpot;
             int x = (v & 0x111) != 0 ? 0 : (v & 0x444) != 0 ? bmp.Width - 1 : bmp.Width / 2;
             int y = (v & 0x007) != 0 ? 0 : (v & 0x700) != 0 ? bmp.Height - 1 : bmp.Height / 2;
-            var old = made;
             made = CursorFile.Make(bmp, x, y);
             bmp.Dispose();
-            old?.Dispose();
         }
     }
 
-    /// <summary>Writes a picture as a .cur file (32-bit colour with its mask) and loads it as a Cursor.</summary>
+    /// <summary>Turns a picture into a Cursor: on X11 a full colour Xcursor, elsewhere a .cur file (32-bit colour with its mask).</summary>
     internal static class CursorFile
     {
-        public static Cursor Make(Bitmap bmp, int hotX, int hotY)
+        [DllImport("libX11.so.6")] private static extern IntPtr XOpenDisplay(IntPtr name);
+        [DllImport("libX11.so.6")] private static extern int XFlush(IntPtr display);
+        [DllImport("libXcursor.so.1")] private static extern IntPtr XcursorImageCreate(int width, int height);
+        [DllImport("libXcursor.so.1")] private static extern IntPtr XcursorImageLoadCursor(IntPtr display, IntPtr image);
+        [DllImport("libXcursor.so.1")] private static extern void XcursorImageDestroy(IntPtr image);
+
+        private static IntPtr display;
+        private static bool noXcursor = Environment.OSVersion.Platform != PlatformID.Unix;
+
+        public static Cursor Make(Bitmap picture, int hotX, int hotY)
         {
-            int w = Math.Min(bmp.Width, 256), h = Math.Min(bmp.Height, 256);
+            if (!noXcursor)
+            {
+                try
+                {
+                    return MakeXcursor(picture, hotX, hotY);
+                }
+                catch (Exception ex) when (ex is DllNotFoundException || ex is EntryPointNotFoundException || ex is InvalidOperationException)
+                {
+                    noXcursor = true;
+                }
+            }
+            return MakeCurFile(picture, hotX, hotY);
+        }
+
+        // Mono draws a cursor from a .cur file in two colours on X11; the Xcursor library takes ARGB pixels. The cursor is
+        // made on a connection of its own to the same X server and kept open, so its id stays valid for the program's windows.
+        private static Cursor MakeXcursor(Bitmap picture, int hotX, int hotY)
+        {
+            if (display == IntPtr.Zero) display = XOpenDisplay(IntPtr.Zero);
+            if (display == IntPtr.Zero) throw new InvalidOperationException("No X display.");
+            int w = picture.Width, h = picture.Height;
+            IntPtr image = XcursorImageCreate(w, h);
+            if (image == IntPtr.Zero) throw new InvalidOperationException("No Xcursor image.");
+            try
+            {
+                // XcursorImage: version, size, width, height, xhot, yhot, delay (32-bit each), then the pixel pointer.
+                Marshal.WriteInt32(image, 16, hotX);
+                Marshal.WriteInt32(image, 20, hotY);
+                IntPtr pixels = Marshal.ReadIntPtr(image, IntPtr.Size == 8 ? 32 : 28);
+                var argb = new int[w * h];
+                for (int y = 0; y < h; y++)
+                    for (int x = 0; x < w; x++)
+                    {
+                        var c = picture.GetPixel(x, y);
+                        // Premultiplied alpha.
+                        argb[y * w + x] = (c.A << 24) | (c.R * c.A / 255 << 16) | (c.G * c.A / 255 << 8) | (c.B * c.A / 255);
+                    }
+                Marshal.Copy(argb, 0, pixels, argb.Length);
+                IntPtr cursor = XcursorImageLoadCursor(display, image);
+                XFlush(display);
+                if (cursor == IntPtr.Zero) throw new InvalidOperationException("No cursor.");
+                return new Cursor(cursor);
+            }
+            finally
+            {
+                XcursorImageDestroy(image);
+            }
+        }
+
+        private static Cursor MakeCurFile(Bitmap picture, int hotX, int hotY)
+        {
+            // A square whose side is a multiple of 32, as cursor makers (Mono's on X11 among them) expect.
+            int w = Math.Min((Math.Max(picture.Width, picture.Height) + 31) / 32 * 32, 256), h = w;
+            var bmp = new Bitmap(w, h);
+            using (var g = Graphics.FromImage(bmp))
+                g.DrawImageUnscaled(picture, 0, 0);
             int maskStride = ((w + 31) / 32) * 4;
             int imageSize = 40 + w * h * 4 + maskStride * h;
             using (var ms = new MemoryStream())
@@ -287,6 +350,7 @@ namespace gCursorLib
                 o.Write(mask);
                 o.Flush();
                 ms.Position = 0;
+                bmp.Dispose();
                 return new Cursor(ms);
             }
         }
