@@ -424,6 +424,7 @@ Partial Public Class frmdragndropmatchtype2
 
 
         End If
+        populate_matchboxes()
         displayques_enterandeditedby()
     End Sub
     Private Function replace_doublequotes1(ByVal strtmpstring As String)
@@ -1615,7 +1616,7 @@ TryPreviousQuestion:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & functoret_matchboxes()
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)
                 objhttprequest.Method = "POST"
@@ -1840,7 +1841,7 @@ TryUploadFtp:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & functoret_matchboxes()
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)
                 objhttprequest.Method = "POST"
@@ -1905,7 +1906,7 @@ TryUploadFtp:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & functoret_matchboxes()
 
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)

@@ -265,7 +265,7 @@ Partial Public Class frmmcsahtmleditor
         For i As Integer = 0 To 5
             Dim strans As String = functoret_field(dr, "Answer" & (i + 1))
             txtans(i).Text = IIf(strans = "NA", "", functo_unquote(strans))
-            chkans(i).Checked = (functoret_field(dr, "AnsCor" & (i + 1)) = "1")
+            chkans(i).Checked = (functoret_field(dr, "AnsCor" & (i + 1)) = "1" Or functoret_field(dr, "Correct" & (i + 1)) = "1")
         Next
         lblenteredby.Text = "Entered by: " & functoret_field(dr, "EnteredBy")
         lbleditedby.Text = "Last edited by: " & functoret_field(dr, "LastEditedBy")

@@ -197,7 +197,7 @@ Partial Public Class frmpdf
         For i As Integer = 0 To 5
             Dim strans As String = functoret_field(dr, "Answer" & (i + 1))
             If strans <> "" And strans <> "NA" Then intopts = i + 1
-            chkans(i).Checked = (functoret_field(dr, "AnsCor" & (i + 1)) = "1")
+            chkans(i).Checked = (functoret_field(dr, "AnsCor" & (i + 1)) = "1" Or functoret_field(dr, "Correct" & (i + 1)) = "1")
         Next
         If intopts >= 2 Then cboselnoofansoption.Text = intopts
         ' The question and explanation PDFs are fetched so the author can open them.
