@@ -990,7 +990,9 @@ Namespace Global.System.Data.OleDb
                         Dim rows As New List(Of Object())
                         While reader.Read()
                             Dim values(reader.FieldCount - 1) As Object
-                            reader.GetValues(values)
+                            For i As Integer = 0 To values.Length - 1
+                                values(i) = reader.GetValue(i)
+                            Next
                             rows.Add(values)
                         End While
                         AddTable(con, reader.Name & "$", rows, header)
