@@ -76,8 +76,6 @@ namespace gCursorLib
         public enum eTextAutoFit { None, Width, Height, All }
         public enum eTextFade { Solid, Linear, Path }
 
-        private Color textColor = Color.Blue, textShadowColor = Color.Black, textBoxColor = Color.Blue, textBorderColor = Color.Red;
-        private Color imageBoxColor = Color.White, imageBorderColor = Color.Black;
         private eEffect effect = eEffect.No;
         private Bitmap picture;
 
@@ -114,13 +112,12 @@ namespace gCursorLib
         public int gTBTransp { get; set; }
         public int gIBTransp { get; set; }
 
-        // A colour set to Color.Empty leaves the colour as it was.
-        public Color gTextColor { get { return textColor; } set { if (!value.IsEmpty) textColor = value; } }
-        public Color gTextShadowColor { get { return textShadowColor; } set { if (!value.IsEmpty) textShadowColor = value; } }
-        public Color gTextBoxColor { get { return textBoxColor; } set { if (!value.IsEmpty) textBoxColor = value; } }
-        public Color gTextBorderColor { get { return textBorderColor; } set { if (!value.IsEmpty) textBorderColor = value; } }
-        public Color gImageBoxColor { get { return imageBoxColor; } set { if (!value.IsEmpty) imageBoxColor = value; } }
-        public Color gImageBorderColor { get { return imageBorderColor; } set { if (!value.IsEmpty) imageBorderColor = value; } }
+        public Color gTextColor { get; set; } = Color.Blue;
+        public Color gTextShadowColor { get; set; } = Color.Black;
+        public Color gTextBoxColor { get; set; } = Color.Blue;
+        public Color gTextBorderColor { get; set; } = Color.Red;
+        public Color gImageBoxColor { get; set; } = Color.White;
+        public Color gImageBorderColor { get; set; } = Color.Black;
 
         /// <summary>The drag effect shown on the cursor; changing it remakes the cursor from the last picture.</summary>
         public eEffect gEffect
@@ -179,7 +176,7 @@ namespace gCursorLib
                 if (image)
                 {
                     var box = new Rectangle((width - imageSize.Width) / 2, 0, imageSize.Width, imageSize.Height);
-                    Box(g, box, gShowImageBox, imageBoxColor, imageBorderColor, Alpha(gIBTransp), shadow);
+                    Box(g, box, gShowImageBox, gImageBoxColor, gImageBorderColor, Alpha(gIBTransp), shadow);
                     var attributes = new System.Drawing.Imaging.ImageAttributes();
                     var matrix = new System.Drawing.Imaging.ColorMatrix { Matrix33 = Alpha(gITransp) / 255f };
                     attributes.SetColorMatrix(matrix);
@@ -189,14 +186,14 @@ namespace gCursorLib
                 if (text)
                 {
                     var box = new Rectangle((width - textSize.Width) / 2, y, textSize.Width, textSize.Height);
-                    Box(g, box, gShowTextBox, textBoxColor, textBorderColor, Alpha(gTBTransp), shadow);
+                    Box(g, box, gShowTextBox, gTextBoxColor, gTextBorderColor, Alpha(gTBTransp), shadow);
                     var format = Format(gTextAlignment);
                     if (!gTextMultiline) format.FormatFlags |= StringFormatFlags.NoWrap;
                     var inner = Rectangle.Inflate(box, -2, -2);
                     if (gTextShadow)
-                        gTextShadower.Draw(g, gText, gFont, textColor, textShadowColor, inner, format, Alpha(gTTransp));
+                        gTextShadower.Draw(g, gText, gFont, gTextColor, gTextShadowColor, inner, format, Alpha(gTTransp));
                     else
-                        using (var brush = new SolidBrush(Color.FromArgb(Alpha(gTTransp), textColor)))
+                        using (var brush = new SolidBrush(Color.FromArgb(Alpha(gTTransp), gTextColor)))
                             g.DrawString(gText, gFont, brush, inner, format);
                 }
             }
