@@ -111,7 +111,7 @@ Namespace Global.System.Data.OleDb
                 If extended.Contains("excel") Then JetFiles.LoadWorkbook(Inner, source, header) Else JetFiles.LoadCsvFolder(Inner, source, header)
             Else
                 If Not File.Exists(source) Then Throw New FileNotFoundException("Could not find file '" & source & "'.", source)
-                Inner = New SQLiteConnection("Data Source=" & source & ";Default Timeout=30;Flags=NoVerifyTypeAffinity, NoVerifyTextAffinity")
+                Inner = New SQLiteConnection("Data Source=" & source & ";FailIfMissing=True;Default Timeout=30;Flags=NoVerifyTypeAffinity, NoVerifyTextAffinity")
                 Inner.Open()
             End If
             mState = ConnectionState.Open
@@ -616,17 +616,17 @@ Namespace Global.System.Data.OleDb
             path = path.Replace("\"c, "/"c)
             If path.Length >= 2 AndAlso path(1) = ":"c Then path = path.Substring(2)
             Dim full As String = IO.Path.GetFullPath(If(path = "", ".", path))
-            If File.Exists(full) OrElse Directory.Exists(full) Then Return full
-            Dim parts() As String = full.Split("/"c)
+            ' Each part of the path is matched exactly, else without regard to case (as on Windows); the native
+            ' library sees the real name even where MONO_IOMAP would let a wrong-case name pass File.Exists.
             Dim result As String = ""
-            For i As Integer = 1 To parts.Length - 1
-                Dim nextPath As String = result & "/" & parts(i)
-                If parts(i) <> "" AndAlso Not File.Exists(nextPath) AndAlso Not Directory.Exists(nextPath) AndAlso Directory.Exists(If(result = "", "/", result)) Then
-                    For Each entry As String In Directory.GetFileSystemEntries(If(result = "", "/", result))
-                        If String.Equals(IO.Path.GetFileName(entry), parts(i), StringComparison.OrdinalIgnoreCase) Then nextPath = entry : Exit For
-                    Next
+            For Each part As String In full.Split("/"c).Skip(1)
+                Dim parent As String = If(result = "", "/", result)
+                Dim name As String = part
+                If part <> "" AndAlso Directory.Exists(parent) Then
+                    Dim names = Directory.GetFileSystemEntries(parent).Select(Function(e) IO.Path.GetFileName(e)).ToList()
+                    If Not names.Contains(part) Then name = If(names.FirstOrDefault(Function(n) String.Equals(n, part, StringComparison.OrdinalIgnoreCase)), part)
                 End If
-                result = nextPath
+                result = result & "/" & name
             Next
             Return result
         End Function
