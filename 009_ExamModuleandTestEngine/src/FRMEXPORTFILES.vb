@@ -962,7 +962,7 @@ Public Class frmexportfiles
 
         ' This local con hides the shared connection of the same name for the rest of this method.
         ' procto_delete_folder, a separate method, still works on the shared one.
-        Dim con As New dllConvertDB.Class1
+        Dim con As New dllConvertDB.DatabaseConverter
         ' Runs on the package folder under App_path before it is copied, so whatever
         ' ConvertDatabase leaves there is what goes into the zip.
         con.ConvertDatabase(tmppath)
@@ -2149,7 +2149,7 @@ Public Class frmexportfiles
         Me.Cursor = Cursors.WaitCursor
         ' This local con hides the shared connection for the rest of the method, as in
         ' proctozipfilesandfolders.
-        Dim con As New dllConvertDB.Class1
+        Dim con As New dllConvertDB.DatabaseConverter
         con.ConvertDatabase(tmppath)
 
 

@@ -178,7 +178,7 @@ Partial Public Class Frmauthor
 
         'This part of sub routine will create the back up files for the current exam
         'using the dll convert database file
-        Dim objDBConversionModule As New dllConvertDB.Class1
+        Dim objDBConversionModule As New dllConvertDB.DatabaseConverter
         'Calling the method to preapre the backup data
         objDBConversionModule.ConvertDatabase(stroldfolderpath)
 

@@ -502,7 +502,7 @@ Partial Public Class frmaddexam
         Me.Close()
     End Sub
 
-    Private Sub frmaddexam_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmaddexam_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Select Case e.CloseReason
             Case CloseReason.UserClosing
                 If gblnpreview = True Then

@@ -71,7 +71,7 @@ Partial Public Class frmaddexam
     End Function
 
 #End Region
-    Private Sub frmaddexam_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmaddexam_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim strservername As String
         ProgressBar1.Visible = False
@@ -159,16 +159,12 @@ Partial Public Class frmaddexam
                     If System.IO.File.Exists(filename) = True Then
                         System.IO.File.Delete(filename)
                     End If
+                Else
+                    Return False
                 End If
 
-                Dim cur_no As String = ""
-                Dim lat_no As String = ""
-                Dim currDate() As String = Split(Trim(latest), ".")
-                Dim LatDate() As String = Split(Trim(cur), ".")
-                cur_no = Trim(currDate(0)) & Trim(currDate(1)) & Trim(currDate(2)) & Trim(currDate(3))
-                lat_no = Trim(LatDate(0)) & Trim(LatDate(1)) & Trim(LatDate(2)) & Trim(LatDate(3))
-
-                If CStr(cur_no) > CStr(lat_no) Then
+                ' Versions are compared part by part as numbers (1.10 is newer than 1.9).
+                If New Version(Trim(latest)) > New Version(Trim(cur)) Then
                     CheckExamEngineUpdates = True
                 Else
                     CheckExamEngineUpdates = False
@@ -233,6 +229,7 @@ Partial Public Class frmaddexam
             If res = MsgBoxResult.Yes Then
                 frmDownload.url = Trim(DwLink)
                 frmDownload.ShowDialog()
+                DownloadedFileLink = frmDownload.DownloadedFileLink
                 Me.Hide()
 
                 If frmDownload.DwCancel = True Then

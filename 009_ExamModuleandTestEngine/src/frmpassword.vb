@@ -491,7 +491,7 @@ Public Class frmpassword
 
         create_textfile()
 
-        Dim objdb As New dllConvertDB.Class1
+        Dim objdb As New dllConvertDB.DatabaseConverter
         objdb.ConvertDatabase(strexamfolderpath)
         My.Computer.FileSystem.CopyDirectory(App_path() & "\" & gfoldername, "C:\" & gfoldername, True)
 

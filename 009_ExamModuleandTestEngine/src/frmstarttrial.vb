@@ -4,12 +4,15 @@ Public Class frmstarttrial
     Dim strtxtemailid As String
     Dim strtxtpasswd As String
     Dim strtxtuname As String
+    Dim blnregistered As Boolean
 
 
     Private Sub butok_Click(sender As System.Object, e As System.EventArgs) Handles butok.Click
         If (validate_data() = False) Then Exit Sub
 
         procto_insert_record()
+        ' The login opens only once the registration has been recorded.
+        If blnregistered = False Then Exit Sub
 
         Dim objfrmuserlogin As New frmuserlogin
         objfrmuserlogin.Show()
@@ -390,7 +393,7 @@ Public Class frmstarttrial
         Dim oread As System.IO.StreamWriter
 
         strfilename = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise\user\demouser.txt"
-
+        System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(strfilename))
 
         If System.IO.File.Exists(strfilename) = False Then
             System.IO.File.Create(strfilename).Dispose()
@@ -409,5 +412,6 @@ Public Class frmstarttrial
         End If
 
         oread.Close()
+        blnregistered = True
     End Sub
 End Class

@@ -605,11 +605,11 @@ Public Class frmuserlogin
 
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\custombanner.png"))
+            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "/custombanner.png"))
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
 
         Else
-            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "\banner.png"))
+            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "/banner.png"))
             PictureBox1.SizeMode = PictureBoxSizeMode.Normal
         End If
     End Sub
@@ -632,7 +632,7 @@ Public Class frmuserlogin
                 Dim mainurl As New Uri(gserverurl + "/resend-activation.php")
                 Dim rdrequestdata As HttpWebRequest = WebRequest.Create(mainurl)
                 Dim strpostdata As String = ""
-                strpostdata = "&uemail=" + strtxtemailid + "&dlink=" + gserverurl
+                strpostdata = "&uemail=" + txtemailid.Text + "&dlink=" + gserverurl
                 Dim byte1 As Byte() = Encoding.UTF8.GetBytes(strpostdata)
                 rdrequestdata.Method = "POST"
                 rdrequestdata.ContentType = "application/x-www-form-urlencoded"
@@ -746,11 +746,11 @@ Public Class frmuserlogin
         If txtpassword.Text <> "" Then ''if password textbox is not blank
             If picshowpass.Tag = App_path() & "\img_hidepass.jpg" Then
                 picshowpass.Tag = App_path() & "\img_showpass.jpg"
-                picshowpass.Load(App_path() & "\img_showpass.jpg")
+                picshowpass.Load(App_path() & "/img_showpass.jpg")
                 txtpassword.PasswordChar = ""
             ElseIf picshowpass.Tag = App_path() & "\img_showpass.jpg" Then
                 picshowpass.Tag = App_path() & "\img_hidepass.jpg"
-                picshowpass.Load(App_path() & "\img_hidepass.jpg")
+                picshowpass.Load(App_path() & "/img_hidepass.jpg")
                 txtpassword.PasswordChar = "*"
             End If
         End If
@@ -759,7 +759,7 @@ Public Class frmuserlogin
     Private Sub picshowpass_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picshowpass.MouseUp
         If picshowpass.Tag = App_path() & "\img_showpass.jpg" Then
             picshowpass.Tag = App_path() & "\img_hidepass.jpg"
-            picshowpass.Load(App_path() & "\img_hidepass.jpg")
+            picshowpass.Load(App_path() & "/img_hidepass.jpg")
             txtpassword.PasswordChar = "*"
         End If
     End Sub
@@ -970,6 +970,7 @@ Public Class frmuserlogin
         If File.Exists(strexpfullpath) Then
             File.Delete(strexpfullpath)
         End If
+        Directory.CreateDirectory(App_programdatapath() & "\user")
         Dim strsw As New StreamWriter(strexpfullpath)
         strattusername1 = base64Encode(strattusername1)
         strsw.WriteLine(strattusername1)
