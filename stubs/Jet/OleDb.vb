@@ -761,6 +761,11 @@ Namespace Global.System.Data.OleDb
             Sym
         End Enum
 
+        Private Function IsJetDate(text As String) As Boolean
+            Dim d As Date
+            Return Date.TryParse(text, CultureInfo.InvariantCulture, DateTimeStyles.None, d)
+        End Function
+
         Private Function Tokens(sql As String) As List(Of KeyValuePair(Of Tok, String))
             Dim list As New List(Of KeyValuePair(Of Tok, String))
             Dim i As Integer = 0
@@ -784,7 +789,7 @@ Namespace Global.System.Data.OleDb
                     j = sql.IndexOf("]"c, i) + 1
                     If j = 0 Then j = sql.Length
                     kind = Tok.Name
-                ElseIf c = "#"c AndAlso sql.IndexOf("#"c, i + 1) > 0 Then
+                ElseIf c = "#"c AndAlso sql.IndexOf("#"c, i + 1) > 0 AndAlso IsJetDate(sql.Substring(i + 1, sql.IndexOf("#"c, i + 1) - i - 1)) Then
                     j = sql.IndexOf("#"c, i + 1) + 1
                     kind = Tok.Str
                     Dim d As Date = Date.Parse(sql.Substring(i + 1, j - i - 2), CultureInfo.InvariantCulture)
