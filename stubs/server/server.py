@@ -49,6 +49,8 @@ create table if not exists session(id integer primary key, adminid text, student
 create table if not exists login(adminid text, email text, host text, ip text, at text);
 create table if not exists supervisor(owner integer, supid integer, exam text);
 create table if not exists authorexam(owner integer, authid integer, exam text);
+create table if not exists notes(id integer primary key, owner integer, subject text, title text, content text);
+create table if not exists noteclass(owner integer, title text, klass text);
 create table if not exists subtest(id integer primary key, owner integer, exam text, name text, noofques text);
 """
 
@@ -1037,7 +1039,7 @@ def co_admindef(f):
 def co_forgot(f):
     c = q1("select * from candidate where owner=? and lower(email)=lower(?)", owner(f, "adminid"), f.get("uemail", ""))
     if not c:
-        return "0"
+        return "2"
     mail(c["email"], "Your password", "Password: %s" % c["pwd"])
     return "1"
 
@@ -1463,8 +1465,62 @@ def notes_tables(f):
 
 @op("AuthorCreatedbNotes.php", 6)
 def notes_subjects(f):
-    """Levels/subjects of the account's lessons: none are kept by any program of the suite."""
-    return "0"
+    """Subjects (level 1) of the account's contents, a#b#; 0 = none."""
+    rows = q("select distinct subject from notes where owner=? order by subject", owner(f, "adminid"))
+    return hash_list(r["subject"] for r in rows) if rows else "0"
+
+
+@op("AuthorCreatedbNotes.php", 2)
+def notes_add(f):
+    own = owner(f, "adminid")
+    title = (f.get("title") or "").strip()
+    if own is None or not title:
+        return "2"
+    if q("select 1 from notes where owner=? and title=?", own, title):
+        return "1"
+    q("insert into notes(owner,subject,title,content) values(?,?,?,?)", own, f.get("subject", ""), title,
+      f.get("content", ""))
+    return "3"
+
+
+@op("AuthorCreatedbNotes.php", 3)
+def notes_list(f):
+    rows = q("select title from notes where owner=? order by id", owner(f, "adminid"))
+    return hash_list(r["title"] for r in rows) if rows else "0"
+
+
+@op("AuthorCreatedbNotes.php", 4)
+def notes_export(f):
+    """Packs a content into User<id>/<title>.zip (the content as HTML, and its subject/title) and replies the
+    file name; 0 = no such content."""
+    own = owner(f, "adminid")
+    n = q1("select * from notes where owner=? and title=?", own, f.get("title", ""))
+    if n is None:
+        return "0"
+    name = re.sub(r"[^\w.-]+", "_", n["title"]) + ".zip"
+    with zipfile.ZipFile(os.path.join(user_dir(own), name), "w") as z:
+        z.writestr(re.sub(r"[^\w.-]+", "_", n["title"]) + ".html", "<html><head><title>%s</title></head><body>%s</body>"
+                   "</html>" % (html.escape(n["title"]), n["content"]))
+        z.writestr("notes.json", json.dumps(dict(subject=n["subject"], title=n["title"])))
+    return name
+
+
+@op("AuthorCreatedbNotes.php", 5, 7)
+def notes_assign(f):
+    own = owner(f, "adminid")
+    if own is None or not q("select 1 from notes where owner=? and title=?", own, f.get("title", "")):
+        return "2"
+    q("delete from noteclass where owner=? and title=? and klass=?", own, f.get("title", ""), f.get("groupname", ""))
+    if f.get("op") == "5":
+        q("insert into noteclass(owner,title,klass) values(?,?,?)", own, f.get("title", ""), f.get("groupname", ""))
+    return "3"
+
+
+@op("AuthorCreatedbNotes.php", 8)
+def notes_classes(f):
+    rows = q("select klass from noteclass where owner=? and title=? order by klass", owner(f, "adminid"),
+             f.get("title", ""))
+    return hash_list(r["klass"] for r in rows) if rows else "1"
 
 
 @op("autoconfig.php", 2)
@@ -1527,6 +1583,23 @@ def ppe_results_exist(f):
         d = json.loads(r["fields"])
         if main_name(d.get("exam") or d.get("ExamName")) == main_name(f.get("examname")) and \
                 d.get("SubTestName", "") == f.get("subtest", d.get("SubTestName", "")):
+            publish_results(f.get("adminid", ""), f.get("examname"))
+            return "1"
+    return "0"
+
+
+@op("PaperExamEngineScripts.php", 3)
+def ppe_correction(f):
+    """An examiner's correction of a paper exam: score, percentage and result of the result whose answer sheet
+    is `filename`. 1 = saved."""
+    fn = os.path.basename(f.get("filename", ""))
+    for r in q("select id, fields from result where adminid=?", f.get("adminid", "")):
+        d = json.loads(r["fields"])
+        if os.path.basename(d.get("FileName", "")) == fn and \
+                main_name(d.get("exam") or d.get("ExamName")) == main_name(f.get("examname")):
+            d.update(Score=f.get("score", d.get("Score")), Percentage=f.get("percentage", d.get("Percentage")),
+                     Result=f.get("result", d.get("Result")), Corrected="1")
+            q("update result set fields=? where id=?", json.dumps(d), r["id"])
             publish_results(f.get("adminid", ""), f.get("examname"))
             return "1"
     return "0"
@@ -1802,6 +1875,8 @@ class Handler(BaseHTTPRequestHandler):
             if body:
                 form.update(parse_form(body))
             fn = HANDLERS.get((script, form.get("op", ""))) or HANDLERS.get((script, ""))
+            if fn is None and script == "paperexamscripts.php":  # a paper exam's questions and categories
+                fn = HANDLERS.get(("authorexamoperations.php", form.get("op", "")))
             if fn is None:
                 return self.send(404, "no such script/op: %s op=%s" % (script, form.get("op")))
             try:

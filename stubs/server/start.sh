@@ -26,8 +26,14 @@ for d in BravavioEnterprise DaldaRex ExamEngineEnt; do
   cp "$HERE"/settings/*.inc "$HERE"/settings/*.enc "/usr/share/$d/"
 done
 
+HTTP=${SUITE_HTTP_PORT:-80}
+if [ "$("$PY" -c "import urllib.request as u; print(u.urlopen('http://127.0.0.1:$HTTP/Laasdemo/desktop_login.php', b'&op=14', 3).read().decode())" 2>/dev/null)" = "1" ]; then
+  echo "server stand-in already running on 127.0.0.1:$HTTP"; exit 0
+fi
+
+set +e   # https is optional: without openssl the programs' https hosts stay unanswered
 T=$DATA/tls
-if [ ! -s "$T/server.pem" ]; then
+if [ ! -s "$T/server.pem" ] && command -v openssl >/dev/null; then
   openssl req -x509 -newkey rsa:2048 -nodes -keyout "$T/ca.key" -out "$T/ca.pem" -days 3650 \
     -subj "/CN=Suite server stand-in CA" -addext "basicConstraints=critical,CA:TRUE" \
     -addext "keyUsage=critical,keyCertSign,cRLSign" >/dev/null 2>&1
@@ -37,11 +43,11 @@ if [ ! -s "$T/server.pem" ]; then
   openssl x509 -req -in "$T/server.csr" -CA "$T/ca.pem" -CAkey "$T/ca.key" -CAcreateserial -out "$T/server.pem" \
     -days 3650 -extfile "$T/ext.cnf" >/dev/null 2>&1
 fi
-if ! cmp -s "$T/ca.pem" /usr/local/share/ca-certificates/suite-server-standin.crt; then
+if [ -s "$T/ca.pem" ] && ! cmp -s "$T/ca.pem" /usr/local/share/ca-certificates/suite-server-standin.crt; then
   cp "$T/ca.pem" /usr/local/share/ca-certificates/suite-server-standin.crt
   update-ca-certificates >/dev/null 2>&1 || true
   command -v cert-sync >/dev/null && cert-sync --quiet /etc/ssl/certs/ca-certificates.crt >/dev/null 2>&1 || true
 fi
 
-exec "$PY" "$HERE/server.py" serve --http "${SUITE_HTTP_PORT:-80}" --https "${SUITE_HTTPS_PORT:-443}" \
+exec "$PY" "$HERE/server.py" serve --http "$HTTP" --https "${SUITE_HTTPS_PORT:-443}" \
   --ftp "${SUITE_FTP_PORT:-21}" --tls "$T"
