@@ -260,7 +260,7 @@ def create_exam(f, etype):
         return "1"
     q("insert into exam(owner,name,number,authname,type) values(?,?,?,?,?)", own, name,
       f.get("examnumber") or "0", f.get("authname", ""), etype)
-    user_dir(own, name)
+    write_adminconfig(own, name)
     return "2"
 
 
@@ -279,6 +279,8 @@ def rename_exam(f, etype):
         src, dst = os.path.join(FILES, ROOT, "User%s_%s" % (own, old)), os.path.join(FILES, ROOT, "User%s_%s" % (own, new))
         if os.path.isdir(src) and not os.path.exists(dst):
             os.rename(src, dst)
+    write_adminconfig(own, new)
+    write_review(own, new)
     return "4"
 
 
@@ -1878,6 +1880,7 @@ class Handler(BaseHTTPRequestHandler):
             if fn is None and script == "paperexamscripts.php":  # a paper exam's questions and categories
                 fn = HANDLERS.get(("authorexamoperations.php", form.get("op", "")))
             if fn is None:
+                sys.stderr.write("no handler: %s op=%s %s\n" % (script, form.get("op"), sorted(form)))
                 return self.send(404, "no such script/op: %s op=%s" % (script, form.get("op")))
             try:
                 reply = fn(form)
