@@ -43,7 +43,7 @@ Partial Public Class frmcontent
     Private Sub procto_setdefscreenlayout()
         ' The Tag keeps the path of the image now shown in the picture box.
         picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-        picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+        picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
         ToolTip1.SetToolTip(picfullscreen, "Full Screen Mode")
         Call proctosetdefvalues()
     End Sub
@@ -76,10 +76,10 @@ Partial Public Class frmcontent
         ' Image.FromFile keeps the image file open for as long as the image is in use, and throws
         ' if banner.png is missing.
         If IO.File.Exists(strappdir & "\custombanner.png") Then
-            piclogo.Image = Image.FromFile(strappdir & "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(strappdir & "\custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Image.FromFile(strappdir & "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(strappdir & "\banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.AutoSize
         End If
 

@@ -531,7 +531,7 @@ Partial Public Class frmcontent
         ' the click do nothing.
         If picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
 
             'DEFAULT VALUES
 
@@ -541,7 +541,7 @@ Partial Public Class frmcontent
             ToolTip1.SetToolTip(picfullscreen, "Full Screen Mode")
         ElseIf picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\normalscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\normalscreen.jpg"))
 
             Call proctosetscreenforfullmode()
             ToolTip1.SetToolTip(picfullscreen, "Normal Screen Mode")
@@ -654,7 +654,7 @@ Partial Public Class frmcontent
             If picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg" Then
 
                 picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-                picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+                picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
 
                 'DEFAULT VALUES
 

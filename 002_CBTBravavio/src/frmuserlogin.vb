@@ -2,7 +2,8 @@ Imports System.Data.OleDb
 
 ''' <summary>
 ''' The content engine's login. A lesson whose Cand_Details lists candidates asks for the e-mail id
-''' (or user id) and password; a lesson without candidates is opened as default_user. The login
+''' (or user id) and password; a lesson without candidates is opened as default_user when its
+''' AdminConfig allows it. The login
 ''' sets gstrsuser and gstremailid, which name the progress files, and opens frmcontent.
 ''' </summary>
 Public Class frmuserlogin
@@ -68,14 +69,25 @@ Public Class frmuserlogin
         gstrsuser = ""
         gstremailid = ""
         If check_candidates_exist() = False Then
-            txtusername.Text = "default_user"
-            txtusername.ReadOnly = True
-            lblusername.Text = "UserName:"
             lblpassword.Visible = False
             txtpassword.Visible = False
             lblforgotpass.Visible = False
+            If check_defaultuserenabled() Then
+                txtusername.Text = "default_user"
+                txtusername.ReadOnly = True
+                lblusername.Text = "UserName:"
+            Else
+                butenter.Enabled = False
+                MsgBox("Login details not found, add candidates to the lesson or enable default_user", MsgBoxStyle.Information, "Login details")
+            End If
         End If
     End Sub
+    Private Function check_defaultuserenabled() As Boolean
+        Dim com As New OleDbCommand("select default_user from AdminConfig", con)
+        Dim rec As OleDbDataReader = com.ExecuteReader
+        If rec.Read() Then check_defaultuserenabled = Not IsDBNull(rec.Item(0)) AndAlso CBool(rec.Item(0))
+        rec.Close()
+    End Function
     Private Function check_candidates_exist() As Boolean
         Dim com As New OleDbCommand("select * from Cand_Details", con)
         Dim rec As OleDbDataReader = com.ExecuteReader

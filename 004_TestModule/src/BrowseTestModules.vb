@@ -134,7 +134,7 @@ Public Class BrowseTestModules
         ImageList(Pcount) = New PictureBox
         ImageList(Pcount).Size = New System.Drawing.Size(15, 15)
         ImageList(Pcount).AutoSize = False
-        ImageList(Pcount).Image = System.Drawing.Image.FromFile(My.Application.Info.DirectoryPath & "\bullet-Point.png")
+        ImageList(Pcount).Image = System.Drawing.Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\bullet-Point.png"))
         dynamicTable.Controls.Add(ImageList(Pcount), columnnum, rownum)
     End Sub
     Private Sub CreateStatusLabel(ByVal str As String, ByVal rownum As Integer, ByVal columnnum As Integer)
@@ -371,11 +371,10 @@ Public Class BrowseTestModules
                         If (Directory.Exists(pathname)) Then
                             Dim msg As MsgBoxResult = MsgBox("Exam already exists. Do you want to replace the exam? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                             If msg = MsgBoxResult.Ok Then
-                                ' These non-recursive deletes throw if either subfolder is missing
-                                ' or not empty. The inner Catch then cleans up Temp and shows the
-                                ' locked-files message.
-                                Directory.Delete(pathname & "\Reports")
-                                Directory.Delete(pathname & "\results")
+                                ' These deletes throw if either subfolder is missing or locked. The inner Catch
+                                ' then cleans up Temp and shows the locked-files message.
+                                Directory.Delete(pathname & "\Reports", True)
+                                Directory.Delete(pathname & "\results", True)
                                 Directory.Delete(pathname, True)
                                 Directory.CreateDirectory(pathname)
 
@@ -464,7 +463,7 @@ Public Class BrowseTestModules
 
         ' Shared by all users. ExamDetails.mdb, Temp and the installed exam folders all live under
         ' this path.
-        Return System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\ExamEngineEnt"
+        Return System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise"
     End Function
 
     Private Function IsWithinFolder(ByVal baseFolder As String, ByVal candidate As String) As Boolean

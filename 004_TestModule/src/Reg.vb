@@ -704,9 +704,9 @@ Public Class Reg
     Private Sub Reg_Load(sender As Object, e As EventArgs) Handles Me.Load
         'banner file existance code
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\custombanner.png"
+            PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
         Else
-            PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\banner.png"
+            PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
         End If
         'end of banner file existance code
 

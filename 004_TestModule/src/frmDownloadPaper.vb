@@ -29,9 +29,9 @@ Public Class frmDownloadPaper
     End Function
 
     Private Function ModuleFolderPath(ByVal name As String) As String
-        Dim basePath As String = Path.GetFullPath(CStr(ProgramData_Path())).TrimEnd("\"c)
+        Dim basePath As String = Path.GetFullPath(CStr(ProgramData_Path())).TrimEnd(Path.DirectorySeparatorChar)
         Dim fullPath As String = Path.GetFullPath(Path.Combine(basePath, name))
-        If Not fullPath.StartsWith(basePath & "\", StringComparison.OrdinalIgnoreCase) Then
+        If Not fullPath.StartsWith(basePath & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
             Throw New InvalidDataException("The test module name in the package is not valid.")
         End If
         Return ProgramData_Path() & "\" & name
@@ -207,8 +207,8 @@ Public Class frmDownloadPaper
                                                     Dim vresppe As MsgBoxResult
                                                     vresppe = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                     If vresppe = MsgBoxResult.Ok Then
-                                                        Directory.Delete(ppath & "\Reports")
-                                                        Directory.Delete(ppath & "\results")
+                                                        Directory.Delete(ppath & "\Reports", True)
+                                                        Directory.Delete(ppath & "\results", True)
                                                         Directory.Delete(ppath, True)
                                                         Directory.CreateDirectory(ppath)
                                                         Dim dir284 As New DirectoryInfo(filextract)
@@ -235,8 +235,8 @@ Public Class frmDownloadPaper
                                                     Dim vresppe As MsgBoxResult
                                                     vresppe = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                     If vresppe = MsgBoxResult.Ok Then
-                                                        Directory.Delete(ppath & "\Reports")
-                                                        Directory.Delete(ppath & "\results")
+                                                        Directory.Delete(ppath & "\Reports", True)
+                                                        Directory.Delete(ppath & "\results", True)
                                                         Directory.Delete(ppath, True)
                                                         Directory.CreateDirectory(ppath)
                                                         Dim dir284 As New DirectoryInfo(filextract)
@@ -264,8 +264,8 @@ Public Class frmDownloadPaper
                                                     Dim vresppe As MsgBoxResult
                                                     vresppe = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                     If vresppe = MsgBoxResult.Ok Then
-                                                        Directory.Delete(ppath & "\Reports")
-                                                        Directory.Delete(ppath & "\results")
+                                                        Directory.Delete(ppath & "\Reports", True)
+                                                        Directory.Delete(ppath & "\results", True)
                                                         Directory.Delete(ppath, True)
                                                         Directory.CreateDirectory(ppath)
                                                         Dim dir284 As New DirectoryInfo(filextract)
@@ -431,8 +431,8 @@ Public Class frmDownloadPaper
                                                             Dim vresppe As MsgBoxResult
                                                             vresppe = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                             If vresppe = MsgBoxResult.Ok Then
-                                                                Directory.Delete(ppath & "\Reports")
-                                                                Directory.Delete(ppath & "\results")
+                                                                Directory.Delete(ppath & "\Reports", True)
+                                                                Directory.Delete(ppath & "\results", True)
                                                                 Directory.Delete(ppath, True)
                                                                 Directory.CreateDirectory(ppath)
                                                                 Dim dir284 As New DirectoryInfo(filextract33)
@@ -459,8 +459,8 @@ Public Class frmDownloadPaper
                                                             Dim vresppe As MsgBoxResult
                                                             vresppe = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                             If vresppe = MsgBoxResult.Ok Then
-                                                                Directory.Delete(ppath & "\Reports")
-                                                                Directory.Delete(ppath & "\results")
+                                                                Directory.Delete(ppath & "\Reports", True)
+                                                                Directory.Delete(ppath & "\results", True)
                                                                 Directory.Delete(ppath, True)
                                                                 Directory.CreateDirectory(ppath)
                                                                 Dim dir284 As New DirectoryInfo(filextract33)
@@ -488,8 +488,8 @@ Public Class frmDownloadPaper
                                                             Dim vresppe As MsgBoxResult
                                                             vresppe = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                             If vresppe = MsgBoxResult.Ok Then
-                                                                Directory.Delete(ppath & "\Reports")
-                                                                Directory.Delete(ppath & "\results")
+                                                                Directory.Delete(ppath & "\Reports", True)
+                                                                Directory.Delete(ppath & "\results", True)
                                                                 Directory.Delete(ppath, True)
                                                                 Directory.CreateDirectory(ppath)
                                                                 Dim dir284 As New DirectoryInfo(filextract33)
@@ -665,8 +665,8 @@ Public Class frmDownloadPaper
                                                                 Dim vresppe As MsgBoxResult
                                                                 vresppe = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                                 If vresppe = MsgBoxResult.Ok Then
-                                                                    Directory.Delete(ppath & "\Reports")
-                                                                    Directory.Delete(ppath & "\results")
+                                                                    Directory.Delete(ppath & "\Reports", True)
+                                                                    Directory.Delete(ppath & "\results", True)
                                                                     Directory.Delete(ppath, True)
                                                                     Directory.CreateDirectory(ppath)
                                                                     Dim dir284 As New DirectoryInfo(filextract33)
@@ -693,8 +693,8 @@ Public Class frmDownloadPaper
                                                                 Dim vresppe As MsgBoxResult
                                                                 vresppe = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                                 If vresppe = MsgBoxResult.Ok Then
-                                                                    Directory.Delete(ppath & "\Reports")
-                                                                    Directory.Delete(ppath & "\results")
+                                                                    Directory.Delete(ppath & "\Reports", True)
+                                                                    Directory.Delete(ppath & "\results", True)
                                                                     Directory.Delete(ppath, True)
                                                                     Directory.CreateDirectory(ppath)
                                                                     Dim dir284 As New DirectoryInfo(filextract33)
@@ -722,8 +722,8 @@ Public Class frmDownloadPaper
                                                                 Dim vresppe As MsgBoxResult
                                                                 vresppe = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                                                 If vresppe = MsgBoxResult.Ok Then
-                                                                    Directory.Delete(ppath & "\Reports")
-                                                                    Directory.Delete(ppath & "\results")
+                                                                    Directory.Delete(ppath & "\Reports", True)
+                                                                    Directory.Delete(ppath & "\results", True)
                                                                     Directory.Delete(ppath, True)
                                                                     Directory.CreateDirectory(ppath)
                                                                     Dim dir284 As New DirectoryInfo(filextract33)

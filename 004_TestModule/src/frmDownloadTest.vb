@@ -34,8 +34,8 @@ Public Class frmDownloadTest
     End Function
 
     Private Sub EnsureUnderProgramData(ByVal targetPath As String)
-        Dim basePath As String = Path.GetFullPath(CStr(ProgramData_Path())).TrimEnd("\"c) & "\"
-        Dim fullPath As String = Path.GetFullPath(targetPath).TrimEnd("\"c)
+        Dim basePath As String = Path.GetFullPath(CStr(ProgramData_Path())).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+        Dim fullPath As String = Path.GetFullPath(targetPath).TrimEnd(Path.DirectorySeparatorChar)
         If Not fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase) Then
             Throw New IOException("The test module name is not valid.")
         End If
@@ -223,8 +223,8 @@ Public Class frmDownloadTest
                                                 If (cur_ver > new_ver) Then
                                                     Dim answer As MsgBoxResult = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                     If (answer = vbOK) Then
-                                                        Directory.Delete(destexampath & "\Reports")
-                                                        Directory.Delete(destexampath & "\results")
+                                                        Directory.Delete(destexampath & "\Reports", True)
+                                                        Directory.Delete(destexampath & "\results", True)
                                                         Directory.Delete(destexampath, True)
                                                         Directory.CreateDirectory(destexampath)
                                                         Dim dir As New DirectoryInfo(zipdir)
@@ -249,8 +249,8 @@ Public Class frmDownloadTest
                                                 ElseIf (cur_ver < new_ver) Then
                                                     Dim answer As MsgBoxResult = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                     If (answer = vbOK) Then
-                                                        Directory.Delete(destexampath & "\Reports")
-                                                        Directory.Delete(destexampath & "\results")
+                                                        Directory.Delete(destexampath & "\Reports", True)
+                                                        Directory.Delete(destexampath & "\results", True)
                                                         Directory.Delete(destexampath, True)
                                                         Directory.CreateDirectory(destexampath)
                                                         Dim dir As New DirectoryInfo(zipdir)
@@ -277,8 +277,8 @@ Public Class frmDownloadTest
 
                                                     Dim answer As MsgBoxResult = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                     If (answer = vbOK) Then
-                                                        Directory.Delete(destexampath & "\Reports")
-                                                        Directory.Delete(destexampath & "\results")
+                                                        Directory.Delete(destexampath & "\Reports", True)
+                                                        Directory.Delete(destexampath & "\results", True)
                                                         Directory.Delete(destexampath, True)
                                                         Directory.CreateDirectory(destexampath)
                                                         Dim dir As New DirectoryInfo(zipdir)
@@ -437,8 +437,8 @@ Public Class frmDownloadTest
                                                     If (cur_ver > new_ver) Then
                                                         Dim answer As MsgBoxResult = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                         If (answer = vbOK) Then
-                                                            Directory.Delete(destexampath & "\Reports")
-                                                            Directory.Delete(destexampath & "\results")
+                                                            Directory.Delete(destexampath & "\Reports", True)
+                                                            Directory.Delete(destexampath & "\results", True)
                                                             Directory.Delete(destexampath, True)
                                                             Directory.CreateDirectory(destexampath)
                                                             Dim dir As New DirectoryInfo(zipdir)
@@ -463,8 +463,8 @@ Public Class frmDownloadTest
                                                     ElseIf (cur_ver < new_ver) Then
                                                         Dim answer As MsgBoxResult = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                         If (answer = vbOK) Then
-                                                            Directory.Delete(destexampath & "\Reports")
-                                                            Directory.Delete(destexampath & "\results")
+                                                            Directory.Delete(destexampath & "\Reports", True)
+                                                            Directory.Delete(destexampath & "\results", True)
                                                             Directory.Delete(destexampath, True)
                                                             Directory.CreateDirectory(destexampath)
                                                             Dim dir As New DirectoryInfo(zipdir)
@@ -491,8 +491,8 @@ Public Class frmDownloadTest
 
                                                         Dim answer As MsgBoxResult = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                         If (answer = vbOK) Then
-                                                            Directory.Delete(destexampath & "\Reports")
-                                                            Directory.Delete(destexampath & "\results")
+                                                            Directory.Delete(destexampath & "\Reports", True)
+                                                            Directory.Delete(destexampath & "\results", True)
                                                             Directory.Delete(destexampath, True)
                                                             Directory.CreateDirectory(destexampath)
                                                             Dim dir As New DirectoryInfo(zipdir)
@@ -664,8 +664,8 @@ Public Class frmDownloadTest
                                                     If (cur_ver > new_ver) Then
                                                         Dim answer As MsgBoxResult = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                         If (answer = vbOK) Then
-                                                            Directory.Delete(destexampath & "\Reports")
-                                                            Directory.Delete(destexampath & "\results")
+                                                            Directory.Delete(destexampath & "\Reports", True)
+                                                            Directory.Delete(destexampath & "\results", True)
                                                             Directory.Delete(destexampath, True)
                                                             Directory.CreateDirectory(destexampath)
                                                             Dim dir As New DirectoryInfo(zipdir)
@@ -690,8 +690,8 @@ Public Class frmDownloadTest
                                                     ElseIf (cur_ver < new_ver) Then
                                                         Dim answer As MsgBoxResult = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                         If (answer = vbOK) Then
-                                                            Directory.Delete(destexampath & "\Reports")
-                                                            Directory.Delete(destexampath & "\results")
+                                                            Directory.Delete(destexampath & "\Reports", True)
+                                                            Directory.Delete(destexampath & "\results", True)
                                                             Directory.Delete(destexampath, True)
                                                             Directory.CreateDirectory(destexampath)
                                                             Dim dir As New DirectoryInfo(zipdir)
@@ -718,8 +718,8 @@ Public Class frmDownloadTest
 
                                                         Dim answer As MsgBoxResult = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", vbOKCancel, "Replace Exam")
                                                         If (answer = vbOK) Then
-                                                            Directory.Delete(destexampath & "\Reports")
-                                                            Directory.Delete(destexampath & "\results")
+                                                            Directory.Delete(destexampath & "\Reports", True)
+                                                            Directory.Delete(destexampath & "\results", True)
                                                             Directory.Delete(destexampath, True)
                                                             Directory.CreateDirectory(destexampath)
                                                             Dim dir As New DirectoryInfo(zipdir)

@@ -30,26 +30,11 @@ Public Class frmStartup
         Reg.Show()
     End Sub
 
-    ''' <summary>
-    ''' An empty .mdb file is an empty database to the database layer; the tables are then made
-    ''' by the statements of the schema.
-    ''' </summary>
     Public Shared Sub CreateDataFolder()
         Dim PD As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise"
         Directory.CreateDirectory(PD)
-        If File.Exists(PD & "\ExamDetails.mdb") Then Exit Sub
-        File.Create(PD & "\ExamDetails.mdb").Close()
-        Dim DB As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PD & "\ExamDetails.mdb;Persist Security Info=True;Jet OLEDB:Database Password=ExamPassword")
-        DB.Open()
-        Dim Schema As String = File.ReadAllText(My.Application.Info.DirectoryPath & "\Schema\ExamDetails.sql")
-        For Each Statement As String In Schema.Split(";"c)
-            Dim Lines = Statement.Split(ChrW(10)).Where(Function(l) Not l.Trim().StartsWith("--"))
-            Dim SqlText As String = String.Join(vbLf, Lines).Trim()
-            If SqlText <> "" Then
-                Dim dbcmd As New OleDbCommand(SqlText, DB)
-                dbcmd.ExecuteNonQuery()
-            End If
-        Next
-        DB.Close()
+        If Not File.Exists(PD & "\ExamDetails.mdb") Then
+            JetDatabase.Create(PD & "\ExamDetails.mdb", My.Application.Info.DirectoryPath & "\Schema\ExamDetails.sql")
+        End If
     End Sub
 End Class

@@ -50,6 +50,8 @@ Partial Public Class frmTestModule
             myProcess.StartInfo.UseShellExecute = False
             myProcess.StartInfo.WorkingDirectory = My.Application.Info.DirectoryPath
             myProcess.Start()
+            ' Lets the window finish hiding before this thread waits.
+            Application.DoEvents()
             myProcess.WaitForExit()
             myProcess.Close()
         Catch

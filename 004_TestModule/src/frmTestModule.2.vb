@@ -40,7 +40,7 @@ Partial Public Class frmTestModule
     ''' type, so it returns Object.
     ''' </summary>
     Private Function ProgramData_Path()
-        Return System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\DaldaRex"
+        Return System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise"
     End Function
 
     Private Sub PictureBox1_MouseDown(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseDown
@@ -166,7 +166,7 @@ Partial Public Class frmTestModule
 
         For Each di In dirInfo
             Dim strFilePath = ""
-            strFilePath = di.FullName & "\Notes.enc"
+            strFilePath = di.FullName & "\notes.enc"
             If File.Exists(strFilePath) Then
                 TotalCount = TotalCount + 1
                 Try
@@ -184,7 +184,7 @@ Partial Public Class frmTestModule
                     End If
                     srcStrm.WriteLine("Path# " & di.FullName)
                     ' Unlike exams, lesson name, author and date come from the folder name split
-                    ' on underscores, and only the version comes from Notes.enc. The Path# line is
+                    ' on underscores, and only the version comes from notes.enc. The Path# line is
                     ' written only after parsing succeeds, so a failed lesson writes no lines.
                     Dim strFilestring() = di.Name.Split("_")
                     srcStrm.WriteLine("Name# " & strFilestring(0))
@@ -343,6 +343,7 @@ Partial Public Class frmTestModule
             Index = strReaderIndex(0)
         End While
         DB.Close()
+        If cnt = 0 Then Exit Sub
 
         If addName = "" Then
             radioSelectExam = 0

@@ -20,7 +20,7 @@ Partial Public Class frmTestModule
         rdoLesson(CInt(channelnoString)).Checked = True 'THis will generate radio button selected changed event
         ' SrNo starts at 1 while table rows start at 0, so row index 2 maps to SrNo 3.
         Rowno = CDbl(channelnoString) + 1
-        radioSelectLesson = CInt(Rowno)
+        radioSelectLesson = CInt(channelnoString)
         ' Highlights the "In." button of the chosen row and resets every other button in the
         ' table.
         For Each c As Control In dynamicTableLesson.Controls
@@ -542,7 +542,7 @@ Partial Public Class frmTestModule
             SrCount = Srreader(0)
         End While
         Connc1.Close()
-        ' rdoExamPPE(0) must exist here, so ExamInfoPPE needs at least one row.
+        If Sr = 0 Then Exit Sub
         If (addNameppe = "") Then
             radioSelectExamppe = 0
             rdoExamPPE(radioSelectExamppe).Checked = True

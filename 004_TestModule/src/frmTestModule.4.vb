@@ -249,9 +249,9 @@ Partial Public Class frmTestModule
     Private Sub frmTestModule_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A custombanner.png next to the executable takes precedence over the default banner.
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\custombanner.png"
+            PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
         Else
-            PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\banner.png"
+            PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
         End If
         lblVersion.Text = "Version : " & "2.0.0"
         lblcopyright.Text = "Copyright © 2023 Ellerix.com"

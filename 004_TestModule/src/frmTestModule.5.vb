@@ -32,8 +32,8 @@ Partial Public Class frmTestModule
 
                     Directory.CreateDirectory(Temp)
                     Dim TempFolderPath As String = ProgramData_Path() & "\Temp"
-                    Dim LastIndex = fdQ.FileName.Trim().LastIndexOf("\")
-                    ' Keeps only the part after the last backslash, e.g.
+                    Dim LastIndex = fdQ.FileName.Trim().LastIndexOfAny({"\"c, "/"c})
+                    ' Keeps only the part after the last backslash or slash, e.g.
                     ' "C:\Packs\Algebra.v2.auth" gives "Algebra.v2.auth".
                     Dim AuthFileName = fdQ.FileName.Substring(LastIndex + 1, fdQ.FileName.Length - LastIndex - 1)
                     Dim ar_AuthFileName = AuthFileName.Split(".")
@@ -294,7 +294,7 @@ Partial Public Class frmTestModule
     ''' too.
     ''' </summary>
     Private Shared Function IsInsideFolder(baseFolder As String, candidate As String) As Boolean
-        Dim baseFull As String = System.IO.Path.GetFullPath(baseFolder).TrimEnd("\"c, "/"c) & "\"
+        Dim baseFull As String = System.IO.Path.GetFullPath(baseFolder).TrimEnd("\"c, "/"c) & System.IO.Path.DirectorySeparatorChar
         Dim candidateFull As String = System.IO.Path.GetFullPath(candidate).TrimEnd("\"c, "/"c)
         Return candidateFull.StartsWith(baseFull, StringComparison.OrdinalIgnoreCase)
     End Function

@@ -33,7 +33,7 @@ Partial Public Class frmTestModule
 
                     Dim tempPath = ProgramData_Path() & "\Temp"
 
-                    Dim lastindx As Integer = oFD.FileName.Trim().LastIndexOf("\")
+                    Dim lastindx As Integer = oFD.FileName.Trim().LastIndexOfAny({"\"c, "/"c})
                     Dim strFName As String = oFD.FileName.Substring(lastindx + 1, oFD.FileName.Length - lastindx - 1)
 
                     Dim strExName() As String = strFName.Split(".")
@@ -92,8 +92,8 @@ Partial Public Class frmTestModule
                                 Dim msgresult As MsgBoxResult = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                 If msgresult = MsgBoxResult.Ok Then
                                     Try
-                                        Directory.Delete(strexampath & "\" & "Reports")
-                                        Directory.Delete(strexampath & "\" & "results")
+                                        Directory.Delete(strexampath & "\" & "Reports", True)
+                                        Directory.Delete(strexampath & "\" & "results", True)
                                         Directory.Delete(strexampath, True)
                                         Directory.CreateDirectory(strexampath)
                                         Dim diSourceDir As New DirectoryInfo(sdestinationPath)
@@ -123,8 +123,8 @@ Partial Public Class frmTestModule
                                 Dim msgresult As MsgBoxResult = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                 If msgresult = MsgBoxResult.Ok Then
                                     Try
-                                        Directory.Delete(strexampath & "\" & "Reports")
-                                        Directory.Delete(strexampath & "\" & "results")
+                                        Directory.Delete(strexampath & "\" & "Reports", True)
+                                        Directory.Delete(strexampath & "\" & "results", True)
                                         Directory.Delete(strexampath, True)
                                         Directory.CreateDirectory(strexampath)
                                         Dim diSourceDir As New DirectoryInfo(sdestinationPath)
@@ -155,8 +155,8 @@ Partial Public Class frmTestModule
                                 Dim msgresult As MsgBoxResult = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                 If msgresult = MsgBoxResult.Ok Then
                                     Try
-                                        Directory.Delete(strexampath & "\" & "Reports")
-                                        Directory.Delete(strexampath & "\" & "results")
+                                        Directory.Delete(strexampath & "\" & "Reports", True)
+                                        Directory.Delete(strexampath & "\" & "results", True)
                                         Directory.Delete(strexampath, True)
                                         Directory.CreateDirectory(strexampath)
                                         Dim diSourceDir As New DirectoryInfo(sdestinationPath)
@@ -371,15 +371,9 @@ Partial Public Class frmTestModule
                     End If
                 End If
 
-                Dim strServerVer As String = ""
-                Dim strAppVer As String = ""
-                Dim strServerVerArry() As String = Split(Trim(dbver), ".")
-                Dim strAppVerArry() As String = Split(Trim(fullStrExamEngineVer), ".")
-
-                strServerVer = Trim(strServerVerArry(0)) + Trim(strServerVerArry(1)) + Trim(strServerVerArry(2)) + Trim(strServerVerArry(3))
-                strAppVer = Trim(strAppVerArry(0)) + Trim(strAppVerArry(1)) + Trim(strAppVerArry(2)) + Trim(strAppVerArry(3))
-
-                If strServerVer > strAppVer Then
+                ' Versions compare part by part as numbers, so 2.0.10.0 is newer than 2.0.9.0. No
+                ' version information from the server means no update.
+                If dbver <> "" AndAlso New Version(Trim(dbver)) > New Version(fullStrExamEngineVer) Then
                     Return True
                 Else
                     Return False

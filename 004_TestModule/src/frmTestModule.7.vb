@@ -31,7 +31,7 @@ Partial Public Class frmTestModule
                 bmp2.Dispose()
                 bmp3.Save(My.Application.Info.DirectoryPath & "\custombanner.png")
                 bmp3.Dispose()
-                PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\custombanner.png"
+                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
                 PictureBox1.SizeMode = PictureBoxSizeMode.Normal
             End If
         Else
@@ -45,7 +45,7 @@ Partial Public Class frmTestModule
     ''' File.Delete does not throw when the file is already absent.
     ''' </summary>
     Private Sub ResetTToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\banner.png"
+        PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
         PictureBox1.SizeMode = PictureBoxSizeMode.Normal
         File.Delete(My.Application.Info.DirectoryPath & "\custombanner.png")
     End Sub
@@ -107,9 +107,9 @@ Partial Public Class frmTestModule
             f2.ShowDialog()
             ' A custom banner takes precedence over banner.png whenever it exists.
             If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-                PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\custombanner.png"
+                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
             Else
-                PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\banner.png"
+                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
             End If
             RemoveControls()
             LoadFormControls()
@@ -117,6 +117,8 @@ Partial Public Class frmTestModule
             LoadFormControlsPPE()
             RemoveControlsLesson()
             LoadFormControlsLesson()
+            ' The dialog is closed: closing this window exits (or returns to Reg) again.
+            Browse = False
         Else
             MsgBox("Please check your Internet connection", MsgBoxStyle.Information, "Internet Connection Unavailable")
         End If
@@ -206,7 +208,7 @@ Partial Public Class frmTestModule
                 bmp2.Dispose()
                 bmp3.Save(My.Application.Info.DirectoryPath & "\custombanner.png")
                 bmp3.Dispose()
-                PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\custombanner.png"
+                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
                 PictureBox1.SizeMode = PictureBoxSizeMode.Normal
             End If
         Else
@@ -221,7 +223,7 @@ Partial Public Class frmTestModule
     ''' </summary>
     Private Sub ResetToDefaultLogoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetToDefaultLogoToolStripMenuItem.Click
         BackToNormal()
-        PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\banner.png"
+        PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
         PictureBox1.SizeMode = PictureBoxSizeMode.Normal
         File.Delete(My.Application.Info.DirectoryPath & "\custombanner.png")
     End Sub
@@ -287,7 +289,7 @@ Partial Public Class frmTestModule
                     Dim TempZip As String
                     Dim TempZip1 As String
                     Dim TempDir1 As String
-                    LastSlash = AddLesson.FileName.Trim.LastIndexOf("\")
+                    LastSlash = AddLesson.FileName.Trim.LastIndexOfAny({"\"c, "/"c})
                     filen = AddLesson.FileName.Substring(LastSlash + 1, AddLesson.FileName.Length - LastSlash - 1)
                     filename = filen
                     result1 = ""
@@ -519,9 +521,9 @@ Partial Public Class frmTestModule
     ''' empty name or "." resolves to the base itself and fails the length test.
     ''' </summary>
     Private Function IsInsideProgramData(name As String) As Boolean
-        ' The trailing backslash is forced so that "C:\DataX" cannot pass as a prefix match for
+        ' The trailing separator is forced so that "C:\DataX" cannot pass as a prefix match for
         ' "C:\Data".
-        Dim baseDir As String = Path.GetFullPath(ProgramData_Path()).TrimEnd("\"c) & "\"
+        Dim baseDir As String = Path.GetFullPath(ProgramData_Path()).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
         Dim target As String = Path.GetFullPath(baseDir & name)
         Return target.Length > baseDir.Length AndAlso target.StartsWith(baseDir, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -541,6 +543,8 @@ Partial Public Class frmTestModule
             LoadFormControlsPPE()
             RemoveControlsLesson()
             LoadFormControlsLesson()
+            ' The dialog is closed: closing this window exits (or returns to Reg) again.
+            Browse = False
         Else
             MsgBox("Please check your Internet connection", MsgBoxStyle.Information, "Internet Connection Unavailable")
         End If
@@ -552,18 +556,12 @@ Partial Public Class frmTestModule
     End Sub
 
     ''' <summary>
-    ''' The download form is shown modeless and this form is disposed. Nothing after Show may touch
-    ''' this form's controls.
+    ''' Same as the "Import Test Module (URL)" button: the download form is modal and the lists are
+    ''' rebuilt afterwards.
     ''' </summary>
     Private Sub AddTestModuleUrlToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddTestModuleUrlToolStripMenuItem.Click
         BackToNormal()
-        If NetworkInterface.GetIsNetworkAvailable() Then
-            Dim f2 As New frmDownloadTest
-            f2.Show()
-            Me.Dispose()
-        Else
-            MsgBox("Please check your Internet connection", MsgBoxStyle.Information, "Internet Connection Unavailable")
-        End If
+        cmdImportTestUrl_Click(sender, e)
     End Sub
 
     ''' <summary>
@@ -608,19 +606,11 @@ Partial Public Class frmTestModule
     End Sub
 
     ''' <summary>
-    ''' Like AddTestModuleUrlToolStripMenuItem_Click: this form is disposed once the download form
-    ''' is shown.
+    ''' Like AddTestModuleUrlToolStripMenuItem_Click, through the "Import Lesson (URL)" button.
     ''' </summary>
     Private Sub AddLessonUrlToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddLessonUrlToolStripMenuItem.Click
         BackToNormal()
-        Browse = True
-        If NetworkInterface.GetIsNetworkAvailable() Then
-            Dim f2 As New frmDownloadLesson
-            f2.Show()
-            Me.Dispose()
-        Else
-            MsgBox("Please check your Internet connection", MsgBoxStyle.Information, "Internet Connection Unavailable")
-        End If
+        cmdAddLessonUrl_Click(sender, e)
     End Sub
 
     Private Sub AddLessonLocalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddLessonLocalToolStripMenuItem.Click

@@ -51,7 +51,7 @@ Partial Public Class frmTestModule
                 ' item deletes that file to fall back to banner.png.
                 saveImage.Save(My.Application.Info.DirectoryPath & "\custombanner.png")
                 saveImage.Dispose()
-                PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\custombanner.png"
+                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
                 PictureBox1.SizeMode = PictureBoxSizeMode.Normal
             End If
         Else
@@ -61,7 +61,7 @@ Partial Public Class frmTestModule
 
     End Sub
     Private Sub SetToToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetToToolStripMenuItem.Click
-        PictureBox1.ImageLocation = My.Application.Info.DirectoryPath & "\banner.png"
+        PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
         PictureBox1.SizeMode = PictureBoxSizeMode.Normal
         ' File.Delete does not throw when custombanner.png is already gone, so resetting twice is
         ' harmless.
@@ -255,6 +255,8 @@ Partial Public Class frmTestModule
         LoadFormControlsPPE()
         RemoveControlsLesson()
         LoadFormControlsLesson()
+        ' The dialog is closed: closing this window exits (or returns to Reg) again.
+        Browse = False
 
     End Sub
 
@@ -269,17 +271,7 @@ Partial Public Class frmTestModule
 
     Private Sub ImportPaperLocalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportPaperLocalToolStripMenuItem.Click
         BackToNormal()
-        Browse = True
-        If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = False Then
-            MsgBox("Please check your Internet connection", MsgBoxStyle.Information, "Internet Connection Unavailable")
-            Exit Sub
-        End If
-        OnlineExam = False
-        Dim dl As frmDownloadPaper = New frmDownloadPaper
-        ' This path opens the download form modelessly and disposes this form, so no list refresh
-        ' happens here.
-        dl.Show()
-        Me.Dispose()
+        cmdPPEURL_Click(sender, e)
     End Sub
 
     Private Sub RemovePaperToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RemovePaperToolStripMenuItem.Click
@@ -291,12 +283,13 @@ Partial Public Class frmTestModule
         Dim idex As String = ""
         Dim idexsplit() As String
 
-        ' Menu sender names have the form "<prefix>.<index>", and the part after the dot is the
-        ' zero-based slot. For example, "In.2" selects rdoExamPPE(2) and SrNo 3.
+        ' A row button's name has the form "<prefix>.<index>", and the part after the dot is the
+        ' zero-based slot. For example, "Del.2" selects rdoExamPPE(2) and SrNo 3. The menu item's
+        ' name has no dot, so it takes the selected row.
         senderID = sender.name
         idex = senderID
         idexsplit = Split(Trim(idex), ".")
-        selectedExam = (idexsplit(1))
+        selectedExam = If(idexsplit.Length > 1, idexsplit(1), CStr(radioSelectExamppe))
 
         rdoExamPPE(selectedExam).Checked = True
 
@@ -304,7 +297,7 @@ Partial Public Class frmTestModule
         ' which is the 1-based SrNo of the ExamInfoPPE row.
         selExamnew = selectedExam + 1
 
-        radioSelectExamppe = selExamnew
+        radioSelectExamppe = selectedExam
 
         ' Only the button named "In.<index>" is shown orange. All other buttons return to the
         ' default colour so that one selection is visible.
@@ -451,14 +444,7 @@ Partial Public Class frmTestModule
 
     Private Sub ImportLessonURLToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportLessonURLToolStripMenuItem.Click
         BackToNormal()
-        Browse = True
-        If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = False Then
-            MsgBox("Please check your Internet connection", MsgBoxStyle.Information, "Internet Connection Unavailable")
-            Exit Sub
-        End If
-        Dim dl As frmDownloadLesson = New frmDownloadLesson
-        ' The lesson download runs modally. The lists are not reloaded afterwards.
-        dl.ShowDialog()
+        cmdAddLessonUrl_Click(sender, e)
 
     End Sub
 
