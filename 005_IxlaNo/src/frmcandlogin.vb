@@ -404,10 +404,10 @@ Public Class frmcandlogin
     Private Sub procto_addlogo()
         'to supply image as logo selected. First the custom logo is seen.If not found,then the default logo is fetched
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") = True Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.Normal
         End If
 

@@ -36,7 +36,7 @@ Public Class frmforgotpass
 
         If dbread.HasRows = True Then
             dbread.Read()
-            candpassword = dbread.Item("candpassword")
+            candpassword = base64Decode(dbread.Item("candpassword"))
         End If
         dbread.Close()
 

@@ -117,6 +117,9 @@ Public Class frmpaperconf
         ' Val reads the leading number of the text, so an empty minimum time is saved as 0.
         Dim maxtime As Integer = Val(txtmaxtime.Text)
         Dim mintime As Integer = Val(txtmintime.Text)
+        For Each strcol As String In {"geoloc", "otp", "imagecasting", "screenrec", "mintime"}
+            If Not dtexamconf.Columns.Contains(strcol) Then dtexamconf.Columns.Add(strcol)
+        Next
         For Each dr As DataRow In dtexamconf.Rows
             ' Only rows whose examname matches the one read at load time are changed.
             If dr("examname") = strexamname Then

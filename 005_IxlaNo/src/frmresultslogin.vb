@@ -217,10 +217,10 @@ Public Class frmresultslogin
     End Function
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.Normal
         End If
     End Sub

@@ -64,7 +64,7 @@ Public Class frmscoresheet
                         lblresult.ForeColor = Color.Green
                     End If
                     mintPerObt = dtrow("Percentage")
-                    mintpassperc = dtrow("PassScore")
+                    mintpassperc = dtrow("PassScore") * 100 / dtrow("MaxScore")
                     display_percentagescale()
                 End If
             Next dtrow
@@ -73,10 +73,10 @@ Public Class frmscoresheet
 
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") = True Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath + "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath + "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.Combine(My.Application.Info.DirectoryPath, "banner.png"))
         End If
     End Sub
 

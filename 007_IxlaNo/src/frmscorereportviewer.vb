@@ -82,7 +82,7 @@ Public Class frmscorereportviewer
             RichTextBox1.SelectionStart = Len(RichTextBox1.Text)
             RichTextBox1.SelectionLength = 0
             Dim fromImage As Image
-            fromImage = Image.FromFile(app_path() & "\percscale.png")
+            fromImage = Image.FromFile(IO.Path.Combine(app_path(), "percscale.png"))
             ' The picture reaches the rich text box through the clipboard, replacing whatever the
             ' clipboard held.
             Clipboard.SetImage(fromImage)
@@ -197,7 +197,7 @@ Public Class frmscorereportviewer
         RichTextBox1.Select(RichTextBox1.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
         RichTextBox1.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Exam Name:"), "Exam Name:".Length)
+        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Exam Number:"), "Exam Number:".Length)
         RichTextBox1.SelectionFont = newFont
 
         RichTextBox1.Select(RichTextBox1.Text.IndexOf("Time:"), "Time:".Length)
@@ -221,7 +221,7 @@ Public Class frmscorereportviewer
             ' captured together.
             Using Bmp As New Drawing.Bitmap(Panel1.Width, Panel1.Height)
                 Panel1.DrawToBitmap(Bmp, New Rectangle(0, 0, Bmp.Width, Bmp.Height))
-                Bmp.Save(app_path() & "\percscale.png")
+                Bmp.Save(IO.Path.Combine(app_path(), "percscale.png"))
             End Using
         Catch
             MessageBox.Show("Error.....")

@@ -1,0 +1,117 @@
+Imports System.IO
+Imports System.Reflection
+Imports IxlaNo
+
+''' <summary>The smallest paper-exam folder (seed/) in CommonApplicationData\BravavioEnterprise, opened by the launcher.</summary>
+Module Seed
+    Public Const ExamFolder As String = "IxlaNoSeed"
+
+    Public ReadOnly Property ExamPath As String
+        Get
+            Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "BravavioEnterprise", ExamFolder)
+        End Get
+    End Property
+
+    ''' <summary>Makes the folder anew (extra SQL after seed.sql; exampaperconf.xml with the values given) and returns the
+    ''' form the launcher opens for the keyword.</summary>
+    Public Function Start(Optional keyword As String = "", Optional extrasql As String = "", Optional conf As String = "") As Form
+        Dim here As String = Path.Combine(AppContext.BaseDirectory, "seed")
+        If modcon.con IsNot Nothing Then modcon.con.Close()
+        If Directory.Exists(ExamPath) Then Directory.Delete(ExamPath, True)
+        Directory.CreateDirectory(ExamPath)
+        Directory.CreateDirectory(Path.Combine(AppContext.BaseDirectory, "imagefiles"))
+        System.Data.OleDb.JetDatabase.Create(Path.Combine(ExamPath, "author_db.mdb"), Path.Combine(here, "exam_author_db.sql"))
+        Dim xml As String = File.ReadAllText(Path.Combine(here, "exampaperconf.xml"))
+        For Each pair As String In conf.Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
+            Dim kv() As String = pair.Split("="c)
+            xml = Text.RegularExpressions.Regex.Replace(xml, "<" & kv(0) & ">[^<]*</" & kv(0) & ">", "<" & kv(0) & ">" & kv(1) & "</" & kv(0) & ">")
+        Next
+        File.WriteAllText(Path.Combine(ExamPath, "exampaperconf.xml"), xml)
+        modcon.gstrexampath = ExamFolder
+        modcon.procto_accdatabase()
+        Dim sql As String = String.Join(vbLf, File.ReadAllLines(Path.Combine(here, "seed.sql")).Where(Function(l) Not l.StartsWith("--"))) & extrasql
+        For Each statement As String In sql.Split({";" & vbLf, ";"}, StringSplitOptions.RemoveEmptyEntries)
+            If statement.Trim() <> "" Then Exec(statement)
+        Next
+        modcon.con.Close()
+        Return modstart.functo_startform(ExamFolder & If(keyword = "", "", " " & keyword))
+    End Function
+
+    Public Sub Exec(sql As String)
+        Dim cmd As Object = modcon.con.CreateCommand()
+        cmd.CommandText = sql
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    Public Function Scalar(sql As String) As Object
+        Dim cmd As Object = modcon.con.CreateCommand()
+        cmd.CommandText = sql
+        Return cmd.ExecuteScalar()
+    End Function
+
+    ''' <summary>Runs a form's own (private) member, as its event would.</summary>
+    Public Function Run(target As Object, member As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType().GetMethod(member, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+        If args.Length = 0 AndAlso m.GetParameters().Length = 2 Then args = {Nothing, EventArgs.Empty}
+        Try
+            Return m.Invoke(target, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Public Function Field(target As Object, name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target)
+    End Function
+
+    Public Function Ctl(Of T As Control)(frm As Form, name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    Public Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) Not f.IsDisposed)
+    End Function
+
+    Public Sub CloseAll()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+    End Sub
+End Module
+
+''' <summary>Answers every message box shown while it lives (Yes/OK, or the answer given) and keeps their captions and texts.</summary>
+Class MsgBoxes
+    Implements IDisposable
+    Public ReadOnly Shown As New List(Of String)
+    Private ReadOnly answer As DialogResult
+    Private WithEvents tmr As New Timer With {.Interval = 50}
+
+    Public Sub New(Optional answer As DialogResult = DialogResult.Yes)
+        Me.answer = answer
+        tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                Dim t As String = f.Text
+                Dim fi = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                If fi IsNot Nothing Then t = t & ": " & CStr(fi.GetValue(f))
+                Shown.Add(t)
+                Dim res As DialogResult = answer
+                Dim hasyes = f.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes)
+                If Not hasyes AndAlso res = DialogResult.Yes Then res = DialogResult.OK
+                f.DialogResult = res
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Public Overrides Function ToString() As String
+        Return String.Join(" | ", Shown)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        tmr.Stop()
+    End Sub
+End Class
