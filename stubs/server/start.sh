@@ -18,12 +18,13 @@ HOSTS="ellerix.example exam-files.example ftp.example updates.vendor.example upd
  www.registration.example www.productregistration.example www.regservice.example www.recovery.example
  www.examportal.example demo.examvendor.example www.google.com www.dalnofen.com www.tornevan.com"
 for h in $HOSTS; do
-  grep -Eq "^127\.0\.0\.1[[:space:]]+$h([[:space:]]|\$)" /etc/hosts || echo "127.0.0.1 $h" >> /etc/hosts
+  grep -Eq "^127\.0\.0\.1[[:space:]]+$h([[:space:]]|\$)" /etc/hosts || echo "127.0.0.1 $h" >> /etc/hosts \
+    || echo "start.sh: cannot add $h to /etc/hosts (run as root)" >&2
 done
 
 for d in BravavioEnterprise DaldaRex ExamEngineEnt; do
-  mkdir -p "/usr/share/$d"
-  cp "$HERE"/settings/*.inc "$HERE"/settings/*.enc "/usr/share/$d/"
+  mkdir -p "/usr/share/$d" && cp "$HERE"/settings/*.inc "$HERE"/settings/*.enc "/usr/share/$d/" \
+    || echo "start.sh: cannot write /usr/share/$d (run as root)" >&2
 done
 
 HTTP=${SUITE_HTTP_PORT:-80}
