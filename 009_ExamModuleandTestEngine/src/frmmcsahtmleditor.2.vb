@@ -115,6 +115,7 @@ Partial Public Class frmmcsahtmleditor
             butaddnew.Visible = False
             butinsert.Visible = False
             butins.Visible = True
+            butdelete.Enabled = False
         ElseIf res = MsgBoxResult.No Then
             gstrevent = "I"
             Dim fi As New frminsert()
@@ -274,7 +275,7 @@ Partial Public Class frmmcsahtmleditor
     Private Sub save_question_detailsto_server(ByVal strques As String, ByVal strdifflvl As String, ByVal strexhibitpath As String, ByVal strexpln As String, ByVal strcat As String, ByVal strans1 As String, ByVal strans2 As String, ByVal strans3 As String, ByVal strans4 As String, ByVal strans5 As String, ByVal strans6 As String, ByVal strcor1 As String, ByVal strcor2 As String, ByVal strcor3 As String, ByVal strcor4 As String, ByVal strcor5 As String, ByVal strcor6 As String, ByVal strsubcat As String)
         ' A question typed in insert mode goes in at gintqid (op 14); otherwise it is added (op 5).
         Dim strop As String = IIf(gstrevent = "I", "14&startqid=" & gintqid, "5")
-        post_question(strop, "added", strques, strdifflvl, strexhibitpath, strexpln, strcat, New String() {strans1, strans2, strans3, strans4, strans5, strans6}, New String() {strcor1, strcor2, strcor3, strcor4, strcor5, strcor6}, strsubcat)
+        post_question(strop, IIf(gstrevent = "I", "inserted", "added"), strques, strdifflvl, strexhibitpath, strexpln, strcat, New String() {strans1, strans2, strans3, strans4, strans5, strans6}, New String() {strcor1, strcor2, strcor3, strcor4, strcor5, strcor6}, strsubcat)
         If gstrevent = "I" Then
             gstrevent = "a"
             butins.Visible = False

@@ -3,6 +3,8 @@ Imports System.IO
 Imports System.Net
 Imports System.Xml
 
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("ExamModule.Tests")>
+
 ''' <summary>
 ''' Members of modexportexam that only the question editors and the admin forms call.
 ''' </summary>
