@@ -637,12 +637,12 @@ Partial Public Class frmaddexam
         For Each dw As DataRow In dt.Rows
             strprofpic = IIf(IsDBNull(dw.Item("ProfilePic")), "", dw.Item("ProfilePic"))
             If strprofpic = "" Then
-            ElseIf IsPathInsideFolder(strfilepath, strprofpic) = False OrElse IsPathInsideFolder(App_path() & "\import_questions", strprofpic) = False Then
+            ElseIf IsPathInsideFolder(strfilepath, strprofpic) = False OrElse IsPathInsideFolder(App_path() & "\import_candidates", strprofpic) = False Then
             Else
                 If File.Exists((strfilepath + "\" + strprofpic)) = True Then
-                    ' An existing picture in import_questions is kept, never overwritten.
-                    If File.Exists((App_path() & "\import_questions\" & strprofpic)) = False Then
-                        System.IO.File.Copy(strfilepath + "\" + strprofpic, App_path() & "\import_questions\" & strprofpic)
+                    ' An existing picture in import_candidates is kept, never overwritten.
+                    If File.Exists((App_path() & "\import_candidates\" & strprofpic)) = False Then
+                        System.IO.File.Copy(strfilepath + "\" + strprofpic, App_path() & "\import_candidates\" & strprofpic)
                     End If
                 End If
             End If
