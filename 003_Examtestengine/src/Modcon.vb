@@ -144,6 +144,10 @@ Module modcon
                 intmaxrand = IIf(IsDBNull(dr(1)), 0, dr(1))
                 dr.Close()
             End If
+            'a set with fewer questions than asked for gives what it holds
+            cmd = New OleDbCommand("SELECT count(*) FROM " & strTblName & " where QSno between " & intStartInd & " and " & intStartInd + intMaxQuests - 1, con)
+            If CInt(cmd.ExecuteScalar()) < intMaxQuests Then intMaxQuests = CInt(cmd.ExecuteScalar())
+            If intMaxQuests = 0 Then Exit Sub
             Do
                 Randomize()
                 irand = Int((intmaxrand - intminrand + 1) * Rnd() + intminrand) ' Introduces new random number
@@ -314,7 +318,7 @@ Module modcon
                     ''current Qid
                     cmd = New OleDbCommand("SELECT Count (*) FROM Answers where [Index] = " & irand & " and QId = " & irow, con)
                     dr2 = cmd.ExecuteReader()
-                    If dr2.HasRows Then
+                    If dr2.Read() AndAlso dr2(0) > 0 Then
                         ''to know whether current answer is already choosen
                         cmd = New OleDbCommand("SELECT * FROM AnsIds where AnsId = " & irand & " and QId = " & irow, con)
                         dr3 = cmd.ExecuteReader()

@@ -91,9 +91,9 @@ Public Class frmcandresults
    
     Private Sub disp_suserdet()
         Dim suser As String = gstrsuser
-        ' OleDb binds ? parameters by position, not by name. Only the current user's demo-mode
-        ' rows are listed, ordered by Index.
-        Dim da As New OleDbDataAdapter("SELECT Index,CandidateName FROM ResultsBrief where UserName=? and Exammode='demo' order by Index ", con)
+        ' OleDb binds ? parameters by position, not by name. The current user's rows are listed,
+        ' ordered by Index.
+        Dim da As New OleDbDataAdapter("SELECT Index,CandidateName FROM ResultsBrief where UserName=? order by Index ", con)
         da.SelectCommand.Parameters.AddWithValue("@UserName", gstrsuser)
         Dim ds As New DataSet
         da.Fill(ds, "ResultsBrief")

@@ -296,6 +296,7 @@ Partial Public Class frmexam
     ''' form. The notes and review screens are closed through their own close handlers first.
     ''' </summary>
     Private Sub proctoclose_openedform()
+        If Not gblnrevbutclk And Not gblnResOpen Then procto_saveonexamend()
         If mblnExhClk = True Then
             mblnExhClk = False
             Dim exhscreen As New frmgrade

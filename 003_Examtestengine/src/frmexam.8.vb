@@ -4,7 +4,6 @@ Partial Public Class frmexam
     Inherits System.Windows.Forms.Form
 
     ''***dragndrop_Type2 variables declaration
-    Public Const SWP_HIDEWINDOW As Integer = 128
 
     ''' <summary>
     ''' Order matters here. The shuffle also creates the question labels. The answer labels must

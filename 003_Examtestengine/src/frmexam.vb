@@ -118,7 +118,6 @@ Partial Public Class frmexam
     Private mintrevquessno As Integer
     Private scsubqid As Integer
     Private intansopt As Integer
-    Public gblnExamMode As Boolean
 
     ''' <summary>
     ''' Each time part is an Int16, so hours, minutes and seconds can each hold at most 32767.

@@ -8,6 +8,8 @@ Partial Public Class frmgrade
     Private Sub frmgrade_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'This event is used to initialize all the variables, set the grid properties and store category wise scores
         ReDim strgridcolarr(0)
+        'the mode this result belongs to, for every save (the Save results button runs before Close)
+        If Not gblnResOpen Then strexammode = IIf(gblnExamMode, "Exam Mode", "Learn Mode")
         'Make the saveresults button as disabled.When the exam is opened from saved  results, make the save button as enabled
         butsaveres.Enabled = False
         gstrwatermarktext = ""
@@ -34,7 +36,7 @@ Partial Public Class frmgrade
             dgcatwisescore1.Visible = True
             dgcatwisescore1.Dock = DockStyle.Fill
             'This procedure will display the subcategory score details 
-            procto_display_catsubcatscore()
+            display_catsubcatscore()
         Else
             lblresanalysis.Visible = False
             dgcatwisescore1.Visible = False
@@ -356,8 +358,8 @@ Partial Public Class frmgrade
         dtr.Close()
         If flag = True Then
             'If flag is true then answer selected is correct and update the incorrect flag to no
-            CatCorAns = CatCorAns + 1
-            CorAnswers = CorAnswers + 1
+            CatCorAns = CatCorAns + functo_ret_grade(shqid)
+            CorAnswers = CorAnswers + functo_ret_grade(shqid)
             cmd = New OleDb.OleDbCommand("update QuestIds set Incorrect=No where Qid=" & shqid, con)
             cmd.ExecuteNonQuery()
             update_incorrectquestbl(shqid, "d")

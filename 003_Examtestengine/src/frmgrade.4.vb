@@ -495,10 +495,10 @@ Partial Public Class frmgrade
         Dim rstcmd As OleDbCommand
         Dim stype As String
         Dim strsubtype As String = ""
-        shttmpdate = DateTime.Now.ToString("MMdd")
+        shttmpdate = DateTime.Now.ToString("yyyyMMdd")
         shttmpdate = Replace(shttmpdate, "/", "")
-        shtmptime = DateTime.Now.ToString("hhmmss")
-        ' The file name is candidate_MMdd_hhmmss.txt, with hh on the 12-hour clock.
+        shtmptime = DateTime.Now.ToString("HHmmss")
+        ' The file name is candidate_yyyyMMdd_HHmmss.txt, on the 24-hour clock.
         strfilename = gstrcname & "_" & shttmpdate & "_" & shtmptime & ".txt"
         'Checks For The Existence Of Same File Name
         rstcmd = New OleDbCommand("SELECT count(*) FROM ResultsBrief where FileName = ? ", con)

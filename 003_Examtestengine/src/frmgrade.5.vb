@@ -10,7 +10,6 @@ Partial Public Class frmgrade
         Dim objcmd As OleDb.OleDbCommand
         Dim objdr As OleDb.OleDbDataReader
         Dim strtdate, strttime As String
-        Dim strexammode As String = "demo"
         If gblnmuser = True Then
             objcmd = New OleDb.OleDbCommand("select max([Index]) FROM Muser_ResultsBrief ", con)
         Else

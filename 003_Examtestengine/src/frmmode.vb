@@ -466,8 +466,7 @@ Public Class frmmode
         ' four-digit year.
         Dim strdate As String = DateTime.Now.ToString("d-MMM-yyyy")
         gstrExamDate = strdate
-        ' "hh" is a 12-hour clock with no AM/PM marker, so 1 AM and 1 PM are both stored as "01".
-        gstrExamTime = DateTime.Now.ToString("hh:mm:ss")
+        gstrExamTime = DateTime.Now.ToString("HH:mm:ss")
 
         cmd = New OleDbCommand("SELECT ExamName,NofQues,MaxTime,BeginScore,IntScore,ExpScore,ExamNum FROM AdminConfig ", con)
         cmdread = cmd.ExecuteReader()

@@ -57,9 +57,9 @@ Public Class frmrevqusreport
         ' A4 with margins in points: left 10, right 10, top 10, bottom 0.
         Dim doc As New Document(PageSize.A4, 10, 10, 10, 0)
         Dim strexampath As String = App_path() & "\results"
-        ' The name holds only the time of day with a 12-hour "hh", for example
-        ' "<name>_allques_021530.pdf". FileMode.Create replaces any file already of that name.
-        strtmpdocpath = gstrcname & "_allques_" & DateTime.Now.ToString("hhmmss") & ".pdf"
+        ' The name holds only the time of day on the 24-hour clock, for example
+        ' "<name>_allques_141530.pdf". FileMode.Create replaces any file already of that name.
+        strtmpdocpath = gstrcname & "_allques_" & DateTime.Now.ToString("HHmmss") & ".pdf"
         ' The results folder must already exist, or the FileStream constructor throws before any
         ' page is written.
         Dim writer As PdfWriter = PdfWriter.GetInstance(doc, New FileStream(strexampath & "\" & strtmpdocpath, FileMode.Create))
@@ -651,7 +651,7 @@ Public Class frmrevqusreport
         Dim intqid, shvalue As Integer
         Dim strtmpdocpath As String
         Dim strexampath As String = App_path() & "\results"
-        strtmpdocpath = gstrcname & "_coransques_" & DateTime.Now.ToString("hhmmss") & ".pdf"
+        strtmpdocpath = gstrcname & "_coransques_" & DateTime.Now.ToString("HHmmss") & ".pdf"
         Dim doc As New Document(PageSize.A4, 10, 10, 10, 0)
         Dim writer As PdfWriter = PdfWriter.GetInstance(doc, New FileStream(strexampath & "\" & strtmpdocpath, FileMode.Create))
         doc.Open()
@@ -860,7 +860,7 @@ Public Class frmrevqusreport
         Dim intqid, shvalue As Integer
         Dim strtmpdocpath As String
         Dim strexampath As String = App_path() & "\results"
-        strtmpdocpath = gstrcname & "_incoransques_" & DateTime.Now.ToString("hhmmss") & ".pdf"
+        strtmpdocpath = gstrcname & "_incoransques_" & DateTime.Now.ToString("HHmmss") & ".pdf"
         Dim doc As New Document(PageSize.A4, 10, 10, 10, 0)
         Dim writer As PdfWriter = PdfWriter.GetInstance(doc, New FileStream(strexampath & "\" & strtmpdocpath, FileMode.Create))
         doc.Open()
@@ -1066,7 +1066,7 @@ Public Class frmrevqusreport
         Dim intqid, shvalue As Integer
         Dim strtmpdocpath As String
         Dim strexampath As String = App_path() & "\results"
-        strtmpdocpath = gstrcname & "_unansques_" & DateTime.Now.ToString("hhmmss") & ".pdf"
+        strtmpdocpath = gstrcname & "_unansques_" & DateTime.Now.ToString("HHmmss") & ".pdf"
         Dim doc As New Document(PageSize.A4, 10, 10, 10, 0)
         Dim writer As PdfWriter = PdfWriter.GetInstance(doc, New FileStream(strexampath & "\" & strtmpdocpath, FileMode.Create))
         doc.Open()

@@ -260,7 +260,7 @@ Public Class frmscorereport
 
             Next
         Next
-        For Each rows As PdfGridRow In pdfGrid.Headers
+        For Each rows As PdfGridRow In pdfGrid.Rows
 
             For Each cells As PdfGridCell In rows.Cells
 

@@ -87,10 +87,9 @@ Public Class frmscorereportviewer
 
     End Sub
     Private Sub saveto_rtffile()
-        Dim strtemp As String = Date.Now.ToString("MMdd")
+        Dim strtemp As String = Date.Now.ToString("yyyyMMdd")
         strtemp = Replace(strtemp, "/", "")
-        ' "hh" is a 12-hour clock, so morning and evening saves can produce the same name.
-        Dim strtime As String = Date.Now.ToString("hhmmss")
+        Dim strtime As String = Date.Now.ToString("HHmmss")
         Dim sfd As New SaveFileDialog
         sfd.Title = "Save As"
         sfd.Filter = "RTF File(*.rtf)|*.rtf"

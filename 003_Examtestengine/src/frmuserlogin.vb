@@ -919,7 +919,7 @@ Public Class frmuserlogin
 
         Dim tdate = Date.Now.ToString("d-MMM-yyyy")
         gstrExamDate = tdate
-        gstrExamTime = Date.Now.ToString("hh:mm:ss")
+        gstrExamTime = Date.Now.ToString("HH:mm:ss")
 
         com2 = New OleDbCommand("SELECT ExamName,NofQues,MaxTime,ExamNum FROM AdminConfig ", con)
         rec2 = com2.ExecuteReader
