@@ -1892,6 +1892,8 @@ class Handler(BaseHTTPRequestHandler):
         host = (self.headers.get("Host") or "").split(":")[0].lower()
         if host == "www.google.com":  # the programs' connectivity probe
             return self.send(200, "<html><body>ok</body></html>", "text/html")
+        if re.match(r"^/(KeysNew|EmailFiles)/", path, re.I):  # activation keys and profiles: never issued
+            return self.send(404, "Not Found")
         if path.lower().endswith("/library/libinfo.xml"):
             return self.send(200, libinfo(), "text/xml")
         full = os.path.normpath(os.path.join(FILES, path.lstrip("/")))
