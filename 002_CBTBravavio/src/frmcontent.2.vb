@@ -338,7 +338,6 @@ Partial Public Class frmcontent
             Case CloseReason.UserClosing
                 ' Saves the viewed state of the node shown last before the candidate is logged
                 ' out.
-                previousparentnodevalue = strparentnode & "#" & strchildnode
                 'Update the notes viewed status
                 Call update_notesviewed(previousparentnodevalue)
                 'update bookmark status
@@ -412,7 +411,7 @@ Partial Public Class frmcontent
                         "src= 'https://www.youtube.com/embed/{0}' width='100%' height='100%' " + _
                         "frameborder='0' allowfullscreen></iframe>" + _
                         "</body></html>"
-        WebBrowser1.DocumentText = String.Format(strhtml, videoid.Split("=")(1))
+        WebBrowser1.DocumentText = String.Format(strhtml, videoid.Split("=")(1).Split("&")(0))
     End Sub
 
 

@@ -445,8 +445,8 @@ Partial Public Class frmcontent
     End Sub
 
     ''' <summary>
-    ''' Expands the branches that hold bookmarked notes. Every root is expanded whether or not
-    ''' anything under it is bookmarked.
+    ''' Shows the bookmarked notes: the tree is collapsed, then only the branches that hold
+    ''' bookmarked notes are expanded.
     ''' </summary>
     Private Sub mnuviewbookmerkednotes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuviewbookmerkednotes.Click
 
@@ -455,6 +455,7 @@ Partial Public Class frmcontent
         Dim childvalue As String = ""
         Dim countsubnodes As Integer = 0
 
+        tvwdevices.CollapseAll()
         For Each parentNode In tvwdevices.Nodes
 
             parentvalue = parentNode.Tag             'READ THE PARENT NODE'S VALUE
@@ -470,10 +471,9 @@ Partial Public Class frmcontent
                     ' Sets the root font to regular when any direct child is bookmarked; the
                     ' child's own font is not changed here.
                     parentNode.NodeFont = New Font(tvwdevices.Font, FontStyle.Regular)
+                    parentNode.Expand()
 
                 End If
-
-                parentNode.Expand()
 
                 For Each schildnode As TreeNode In childnode.Nodes
 

@@ -75,6 +75,7 @@ Partial Public Class frmcontent
                 cmd_l2.Parameters.AddWithValue("@l1id", nodeind_l1)
                 cmd_l2.Parameters.AddWithValue("@selected", blnsel)
                 da_l2 = New OleDbDataAdapter(cmd_l2)
+                dtnotes.Rows.Clear()
                 da_l2.Fill(dtnotes)
                 For Each rownotes As DataRow In dtnotes.Rows
                     strl2id = rownotes("l2id")

@@ -39,6 +39,7 @@ Public Class frmmain
                 MsgBox("Please install 32 bit Adobe Acrobat reader DC, Application is compatible with 32 bit Adobe Acrobat reader")
                 wincode = Shell("explorer.exe http://get.adobe.com/reader/", AppWinStyle.NormalFocus, False)
                 System.Windows.Forms.Application.Exit()
+                Exit Sub
 
             Else
                 Me.Dispose(False)
