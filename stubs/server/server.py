@@ -661,7 +661,7 @@ def eo_question_xml(f):
     row = [("QName", d.get("qname", "")), ("catInd", d.get("catid", "")), ("Difflevel", d.get("difflevel", "")),
            ("Exhibit", d.get("exhibit", "NA")), ("Grade", d.get("grade", "")), ("CatName", d.get("catid", "")),
            ("Expln", d.get("expln", "")), ("SubCatName", d.get("subcatid", "")), ("QType", d.get("qtype", ""))]
-    if "c1" in d:  # fill-in-blank: answer and its flag in pairs, as many as are filled (at least 4)
+    if d.get("qtype", "").upper().startswith("FB"):  # fill-in-blank: answer and flag in pairs, as many as filled (>= 4)
         n = max([4] + [i for i in range(1, 13) if d.get("ans%d" % i, "") not in ("", "NA")])
         for i in range(1, n + 1):
             row += [("Answer%d" % i, d.get("ans%d" % i, "")), ("Correct%d" % i, d.get("c%d" % i, ""))]
@@ -669,10 +669,11 @@ def eo_question_xml(f):
         row += [("Qid", qid), ("SubQType", d.get("subqtype", "")), ("ExhibitPath", d.get("exhibit", ""))]
         for i in range(1, 7):
             row += [("Question%d" % i, d.get("ques%d" % i, "")), ("Answer%d" % i, d.get("ans%d" % i, "")),
-                    ("AnsCor%d" % i, d.get("cor%d" % i, "")), ("Quesctlvisible%d" % i, d.get("qv%d" % i, "")),
+                    ("AnsCor%d" % i, d.get("cor%d" % i, d.get("c%d" % i, ""))),
+                    ("Quesctlvisible%d" % i, d.get("qv%d" % i, "")),
                     ("Ansctlvisible%d" % i, d.get("av%d" % i, ""))]
         row += [(k, v) for k, v in d.items() if k not in QFIELDS and not re.match(
-            r"^(ques|ans|cor|qv|av)\d+$|^(EnteredBy|LastEditedBy)$", k)]
+            r"^(ques|ans|cor|c|qv|av)\d+$|^(EnteredBy|LastEditedBy)$", k)]
     row += [("EnteredBy", d.get("EnteredBy", "NA")), ("LastEditedBy", d.get("LastEditedBy", "NA"))]
     body = "".join("<%s>%s</%s>" % (k, html.escape(str(v), False), k) for k, v in row)
     write_file(os.path.join(user_dir(own, exam), "Question.xml"),
