@@ -7,7 +7,9 @@ Imports System.Text.RegularExpressions
 ''' (the Questions of the exam database) one question at a time and counts down the exam time of
 ''' exampaperconf.xml; the candidate writes the answers on paper. Finish is allowed after the minimum
 ''' time; at the end of the time the exam closes by itself. The exam session is registered with the
-''' server at the start (with the location taken at login) and the candidate is logged out at the end.
+''' server at the start (with the location taken at login). At the end the attempt goes to the server's results
+''' (op 6) as "Pending", under the answer-sheet file name that the examiner's correction uploads and scores, and
+''' the candidate is logged out.
 ''' </summary>
 Public Class frmstartexam
     Dim strquestions() As String 'question texts, in QId order
@@ -132,9 +134,53 @@ Public Class frmstartexam
     Private Sub procto_endexam(strmessage As String)
         Timer1.Stop()
         blnfinished = True
+        save_examrecord_toserver()
         MsgBox(strmessage, vbOKOnly + vbInformation, "Exam over")
         update_candidate_loggedout()
         Application.Exit()
+    End Sub
+
+    'the attempt, as the result list holds it; score and result come with the examiner's correction
+    Private Sub save_examrecord_toserver()
+        Dim strexamname As String = functo_ret_examname()
+        Dim strsubtest As String = "NA"
+        Dim arrname() As String = Split(strexamname, "#")
+        If UBound(arrname) > 0 Then
+            strexamname = arrname(0)
+            strsubtest = arrname(1)
+        End If
+        Dim intmaxscore As Integer = 0
+        Dim intpassperc As Integer = 0
+        Dim strexamnum As String = ""
+        Dim cmd As New OleDbCommand("select MaxScore, PassPercentage, ExamNum from AdminConfig", con)
+        Dim dr As OleDbDataReader = cmd.ExecuteReader
+        If dr.Read() Then
+            intmaxscore = Val(dr(0) & "")
+            intpassperc = Val(dr(1) & "")
+            strexamnum = dr(2) & ""
+        End If
+        dr.Close()
+        Dim fields(,) As String = {{"adminid", functo_ret_adminid()}, {"exam", strexamname}, {"CandidateName", gstrcname},
+            {"UserName", gstremailid}, {"ExamName", strexamname}, {"ExDate", Date.Now.ToString("yyyy/MM/dd")},
+            {"ExTime", Date.Now.ToString("hh:mm:ss tt")}, {"Score", "0"}, {"PassScore", CStr(intmaxscore * intpassperc \ 100)},
+            {"MaxScore", CStr(intmaxscore)}, {"Percentage", "0"}, {"Result", "Pending"}, {"FileName", gstruservidfoldename & ".pdf"},
+            {"ExamNum", strexamnum}, {"Exammode", "PPE"}, {"SubTestName", strsubtest}}
+        Dim strpost As String = "&op=6"
+        For i As Integer = 0 To fields.GetUpperBound(0)
+            strpost = strpost & "&" & fields(i, 0) & "=" & Uri.EscapeDataString(fields(i, 1))
+        Next
+        Try
+            Dim request As Net.HttpWebRequest = CType(Net.WebRequest.Create(New Uri(gserverurl & "/desktop_login.php")), Net.HttpWebRequest)
+            Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(strpost)
+            request.Method = "POST"
+            request.ContentType = "application/x-www-form-urlencoded"
+            Using stream As Stream = request.GetRequestStream()
+                stream.Write(data, 0, data.Length)
+            End Using
+            request.GetResponse().Close()
+        Catch ex As Exception
+            MsgBox("The attempt could not be sent to the server: " & ex.Message, vbOKOnly + vbExclamation, "Exam")
+        End Try
     End Sub
 
     Private Sub frmstartexam_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
