@@ -63,8 +63,8 @@ Partial Public Class frmmcsahtmleditor
         ReDim txtans(5)
         ReDim chkans(5)
         For i As Integer = 0 To 5
-            chkans(i) = New CheckBox With {.Text = "Choice " & (i + 1), .Left = 10, .Top = 180 + i * 32, .Width = 80}
-            txtans(i) = New TextBox With {.Left = 95, .Top = 178 + i * 32, .Width = 775}
+            chkans(i) = New CheckBox With {.Name = "chkans" & (i + 1), .Text = "Choice " & (i + 1), .Left = 10, .Top = 180 + i * 32, .Width = 80}
+            txtans(i) = New TextBox With {.Name = "txtans" & (i + 1), .Left = 95, .Top = 178 + i * 32, .Width = 775}
             Me.Controls.Add(chkans(i))
             Me.Controls.Add(txtans(i))
         Next

@@ -1,0 +1,89 @@
+Imports ExamModuleandTestEngine
+Imports Xunit
+
+''' <summary>The admin forms for sections, groups, authors and test modules, through their buttons.</summary>
+<Collection("ui")>
+Public Class AdminTests
+
+    Public Sub New()
+        EditorSeed.Start()
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=ClassA")
+    End Sub
+
+    <Fact>
+    Public Sub Section_is_added_renamed_listed_and_deleted()
+        Use(New frmaddsection("cr", "cr"), Sub(f)
+                                               f.cboclass.Text = "ClassA"
+                                               f.txtsection.Text = "Morning"
+                                               f.butok.PerformClick()
+                                           End Sub)
+        Use(New frmaddsection("e", "ClassA#Morning"), Sub(f)
+                                                          f.txtsection.Text = "Evening"
+                                                          f.butok.PerformClick()
+                                                      End Sub)
+        Use(New frmeditdeletesections, Sub(f)
+                                           f.cboclass.Text = "ClassA"
+                                           Assert.Equal({"Evening"}, f.lstsections.Items.Cast(Of String)().ToArray())
+                                           f.lstsections.SelectedIndex = 0
+                                           f.butdelete.PerformClick()
+                                           Assert.Equal(0, f.lstsections.Items.Count)
+                                       End Sub)
+        Assert.Empty(functoret_sections("ClassA"))
+    End Sub
+
+    <Fact>
+    Public Sub Group_is_added_to_a_section_and_deleted()
+        Post("AuthorOpScript.php", "&op=1&candidateid=1&as=1&adminid=0&groupname=ClassA&sectionname=Day")
+        Use(New frmaddsubgroup("cr", "cr"), Sub(f)
+                                                f.cboclass.Text = "ClassA"
+                                                f.cbosection.Text = "Day"
+                                                f.txtgroup.Text = "Team1"
+                                                f.butok.PerformClick()
+                                            End Sub)
+        Use(New frmeditdeletesubgroup, Sub(f)
+                                           f.cboclass.Text = "ClassA"
+                                           f.cbosection.Text = "Day"
+                                           Assert.Equal({"Team1"}, f.lstgroups.Items.Cast(Of String)().ToArray())
+                                           f.lstgroups.SelectedIndex = 0
+                                           f.butdelete.PerformClick()
+                                       End Sub)
+        Assert.Empty(functoret_groups("ClassA", "Day"))
+    End Sub
+
+    <Fact>
+    Public Sub Author_is_added_edited_and_given_an_exam()
+        Use(New frmaddauthor("cr", "cr"), Sub(f)
+                                              f.txtfname.Text = "Ann"
+                                              f.txtlname.Text = "Lee"
+                                              f.txtemail.Text = "ann@test.example"
+                                              f.txtpassword.Text = "secret1"
+                                              f.butok.PerformClick()
+                                          End Sub)
+        Dim author As String() = functoret_authors().Single()
+        Assert.Equal("ann@test.example", author(3))
+        Use(New frmaddauthor("e", Join(author, "#")), Sub(f)
+                                                          f.txtlname.Text = "Long"
+                                                          f.butok.PerformClick()
+                                                      End Sub)
+        Assert.Equal("Long", functoret_authors().Single()(2))
+        Use(New frmassignexamtoauthor, Sub(f)
+                                           f.chklstexams.SetItemChecked(f.chklstexams.Items.IndexOf(Exam), True)
+                                           f.butok.PerformClick()
+                                       End Sub)
+        Assert.StartsWith(Exam & "#", Post("AuthorOperations.php", "&op=5&adminid=1&authid=" & author(0) & "&examtype=Online"))
+    End Sub
+
+    <Fact>
+    Public Sub Test_module_is_created_and_listed_for_its_exam()
+        Use(New frmcreatesubtest("cr", "cr"), Sub(f)
+                                                  f.cboexam.Text = Exam
+                                                  f.txtsubtest.Text = "Week1"
+                                                  f.txtnoofques.Text = "5"
+                                                  f.butok.PerformClick()
+                                              End Sub)
+        Use(New frmeditdeletesubtest, Sub(f)
+                                          f.cboexam.Text = Exam
+                                          Assert.Contains("Week1", f.lstsubtests.Items.Cast(Of String)())
+                                      End Sub)
+    End Sub
+End Class

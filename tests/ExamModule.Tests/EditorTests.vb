@@ -1,0 +1,131 @@
+Imports ExamModuleandTestEngine
+Imports Xunit
+
+''' <summary>The question editors, driven through their own buttons against the server stand-in.</summary>
+<Collection("ui")>
+Public Class EditorTests
+
+    Public Sub New()
+        EditorSeed.Start()
+        Post("AuthorExamOperations.php", "&op=13&candidateid=1&as=1&examname=" & Exam)
+    End Sub
+
+    Private Shared Function Box(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function Count() As Integer
+        Return CInt(Post("AuthorExamPreview.php", "&op=2&candidateid=1&examname=" & Exam))
+    End Function
+
+    Private Shared Sub Editor(ByVal qtype As String, ByVal ev As String, ByVal act As Action(Of frmmcsa))
+        gstrqtype = qtype : gstrevent = ev
+        Use(New frmmcsa, act)
+    End Sub
+
+    Private Shared Sub Fill(ByVal f As frmmcsa, ByVal question As String, ByVal correct As Integer)
+        f.txtquestion.Text = question
+        For i As Integer = 1 To 4
+            Box(Of TextBox)(f, "txtans" & i).Text = "choice " & i
+        Next
+        Box(Of CheckBox)(f, "chkans" & correct).Checked = True
+        f.cbocategory.Text = "Algebra"
+    End Sub
+
+    <Fact>
+    Public Sub Choice_question_is_added_and_loaded_back_for_editing()
+        Const text As String = "Is 2+3 ""five""? It's 5 & more = 100%"
+        Editor("S", "a", Sub(f)
+                             Fill(f, text, 2)
+                             f.cbolevel.SelectedIndex = 2
+                             f.butsave.PerformClick()
+                         End Sub)
+        Assert.Equal(1, Count())
+        Editor("S", "e", Sub(f)
+                             Assert.Equal(text, f.txtquestion.Text)
+                             Assert.Equal("choice 4", Box(Of TextBox)(f, "txtans4").Text)
+                             Assert.True(Box(Of CheckBox)(f, "chkans2").Checked)
+                             Assert.False(Box(Of CheckBox)(f, "chkans1").Checked)
+                             Assert.Equal("Algebra", f.cbocategory.Text)
+                             Assert.Equal("Expert", f.cbolevel.Text)
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Question_inserted_before_the_current_one_takes_its_place()
+        Editor("M", "a", Sub(f)
+                             Fill(f, "first", 1)
+                             Box(Of CheckBox)(f, "chkans3").Checked = True
+                             f.butsave.PerformClick()
+                         End Sub)
+        Editor("M", "e", Sub(f)
+                             f.butinsert.PerformClick()
+                             Assert.True(f.butins.Visible)
+                             Fill(f, "inserted", 2)
+                             Box(Of CheckBox)(f, "chkans4").Checked = True
+                             f.butins.PerformClick()
+                         End Sub)
+        Editor("M", "e", Sub(f)
+                             Assert.Equal("inserted", f.txtquestion.Text)
+                             f.butnext.PerformClick()
+                             Assert.Equal("first", f.txtquestion.Text)
+                             Assert.Equal("2", f.lblqid.Text)
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Deleting_a_question_shows_the_next_one_in_its_place()
+        For Each q As String In {"one", "two"}
+            Editor("S", "a", Sub(f)
+                                 Fill(f, q, 1)
+                                 f.butsave.PerformClick()
+                             End Sub)
+        Next
+        Editor("S", "e", Sub(f)
+                             f.butdelete.PerformClick()
+                             Assert.Equal("two", f.txtquestion.Text)
+                         End Sub)
+        Assert.Equal(1, Count())
+    End Sub
+
+    <Fact>
+    Public Sub Hotspot_next_moves_forward()
+        For Each q As String In {"spot one", "spot two"}
+            Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=" & q & "&difflevel=B&qtype=HS&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA")
+        Next
+        gstrqtype = "HS" : gstrevent = "e"
+        Use(New frmhotspot, Sub(f)
+                                Assert.Equal("1", f.lblqid.Text)
+                                f.butnext.PerformClick()
+                                Assert.Equal("2", f.lblqid.Text)
+                                Assert.Equal("spot two", f.txtquestion.Text)
+                            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Fill_in_blank_edit_keeps_its_level_and_its_blanks()
+        Post("AuthorExamOperations.php", "&op=29&candidateid=1&as=1&examname=" & Exam & "&qname=Water boils at  ******** degrees&difflevel=E&qtype=FB1&exhibit=NA&grade=3&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ans1=100&c1=1")
+        gstrqtype = "FB1" : gstrevent = "e"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            Assert.Equal("Water boils at ** degrees", f.rtxtquest.Text)
+                                            Assert.Equal("Expert", f.cboLevel.Text)
+                                            Assert.Equal("3", f.txtScore.Text)
+                                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Review_lists_every_question_and_opens_a_match_question_for_editing()
+        Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=Match them&difflevel=B&qtype=DT3&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ques1=cat&ans1=meow&ques2=dog&ans2=woof")
+        Post("AuthorExamOperations.php", "&op=12&candidateid=1&as=1&examname=" & Exam)
+        Use(New frmreview("online"), Sub(f)
+                                         Assert.Equal(1, f.dgreview.Rows.Count)
+                                         f.dgreview.CurrentCell = f.dgreview.Rows(0).Cells(0)
+                                         GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                                             .Invoke(f.dgreview, {New DataGridViewCellEventArgs(0, 0)})
+                                         Dim dnd As frmdragndropmatchtype2 = Application.OpenForms.OfType(Of frmdragndropmatchtype2)().Single()
+                                         Assert.Equal("Match them", dnd.txtquestion.Text)
+                                         Assert.Contains(dnd.Controls.Find("txtans1", True), Function(c) c.Text = "meow" Or c.Text = "cat")
+                                         dnd.Dispose()
+                                     End Sub)
+    End Sub
+End Class
