@@ -12,23 +12,24 @@ Public Class AdminTests
 
     <Fact>
     Public Sub Section_is_added_renamed_listed_and_deleted()
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=ClassS")
         Use(New frmaddsection("cr", "cr"), Sub(f)
-                                               f.cboclass.Text = "ClassA"
+                                               f.cboclass.Text = "ClassS"
                                                f.txtsection.Text = "Morning"
                                                f.butok.PerformClick()
                                            End Sub)
-        Use(New frmaddsection("e", "ClassA#Morning"), Sub(f)
+        Use(New frmaddsection("e", "ClassS#Morning"), Sub(f)
                                                           f.txtsection.Text = "Evening"
                                                           f.butok.PerformClick()
                                                       End Sub)
         Use(New frmeditdeletesections, Sub(f)
-                                           f.cboclass.Text = "ClassA"
+                                           f.cboclass.Text = "ClassS"
                                            Assert.Equal({"Evening"}, f.lstsections.Items.Cast(Of String)().ToArray())
                                            f.lstsections.SelectedIndex = 0
                                            f.butdelete.PerformClick()
                                            Assert.Equal(0, f.lstsections.Items.Count)
                                        End Sub)
-        Assert.Empty(functoret_sections("ClassA"))
+        Assert.Empty(functoret_sections("ClassS"))
     End Sub
 
     <Fact>
@@ -85,5 +86,32 @@ Public Class AdminTests
                                           f.cboexam.Text = Exam
                                           Assert.Contains("Week1", f.lstsubtests.Items.Cast(Of String)())
                                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Content_is_created_and_assigned_to_a_class()
+        Use(New frmcreatenotescontent, Sub(f)
+                                           f.txttitle.Text = "Fractions"
+                                           f.cbosubject.Text = "Maths"
+                                           f.txtcontent.Text = "A half is 1/2 & a quarter is 1/4."
+                                           f.butok.PerformClick()
+                                       End Sub)
+        Use(New frmassignlessonstoclass("cr", "cr"), Sub(f)
+                                                         f.cbolesson.Text = "Fractions"
+                                                         f.chklstclasses.SetItemChecked(f.chklstclasses.Items.IndexOf("ClassA"), True)
+                                                         f.butok.PerformClick()
+                                                     End Sub)
+        Assert.Equal("ClassA#", Post("AuthorCreatedbNotes.php", "&op=8&adminid=1&as=1&title=Fractions"))
+    End Sub
+
+    <Fact>
+    Public Sub Supervisor_is_created()
+        Use(New frmsuperviserpassword, Sub(f)
+                                           f.txtfname.Text = "Sam"
+                                           f.txtemail.Text = "sam@test.example"
+                                           f.txtpassword.Text = "secret1"
+                                           f.butok.PerformClick()
+                                       End Sub)
+        Assert.Equal("2", Post("AuthorOperations.php", "&op=13&candidateid=1&as=1&adminid=0"))
     End Sub
 End Class
