@@ -41,8 +41,10 @@ Partial Public Class frmTestModule
             If Not File.Exists(ProcessPath) Then Throw New FileNotFoundException(ProcessPath)
             Dim myProcess As New Process()
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                ' The runtime finds the program's folder, its .config and its libraries only from
+                ' a path in the local form.
                 myProcess.StartInfo.FileName = "mono"
-                myProcess.StartInfo.Arguments = """" & ProcessPath & """ " & Arguments
+                myProcess.StartInfo.Arguments = """" & Path.GetFullPath(ProcessPath) & """ " & Arguments
             Else
                 myProcess.StartInfo.FileName = ProcessPath
                 myProcess.StartInfo.Arguments = Arguments

@@ -337,7 +337,7 @@ Partial Public Class frmTestModule
         strSelectIndex = "Select SrNo From ExamInfo where ExamPath = ?"
         Dim Index As Integer
         Dim dbcmdIndex As New OleDbCommand(strSelectIndex, DB)
-        dbcmdIndex.Parameters.AddWithValue("@ExamPath", addName.Trim)
+        dbcmdIndex.Parameters.AddWithValue("@ExamPath", addName.Trim.Replace("\", Path.DirectorySeparatorChar))
         Dim strReaderIndex As OleDbDataReader = dbcmdIndex.ExecuteReader()
         While strReaderIndex.Read
             Index = strReaderIndex(0)

@@ -159,7 +159,7 @@ Partial Public Class frmTestModule
         Dim SelectQuery1 As String = "Select SrNo From NotesInfo where NotesPath = ?"
         Dim SrCount As Integer
         Dim SelectCommand1 As New OleDbCommand(SelectQuery1, Connc1)
-        SelectCommand1.Parameters.AddWithValue("@NotesPath", addNameLesson.Trim)
+        SelectCommand1.Parameters.AddWithValue("@NotesPath", addNameLesson.Trim.Replace("\", Path.DirectorySeparatorChar))
         Dim Srreader As OleDbDataReader
         Srreader = SelectCommand1.ExecuteReader()
         While (Srreader.Read())
@@ -535,7 +535,7 @@ Partial Public Class frmTestModule
         Dim SelectQuery1 As String = "Select SrNo From ExamInfoPPE where ExamPath = ?"
         Dim SrCount As Integer
         Dim SelectCommand1 As New OleDbCommand(SelectQuery1, Connc1)
-        SelectCommand1.Parameters.AddWithValue("@ExamPath", addNameppe.Trim)
+        SelectCommand1.Parameters.AddWithValue("@ExamPath", addNameppe.Trim.Replace("\", Path.DirectorySeparatorChar))
         Dim Srreader As OleDbDataReader
         Srreader = SelectCommand1.ExecuteReader()
         While (Srreader.Read())
