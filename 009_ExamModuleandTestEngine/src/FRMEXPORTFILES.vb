@@ -849,7 +849,7 @@ Public Class frmexportfiles
     End Sub
     ''' <summary>
     ''' Builds, zips and uploads an online exam package. strfoldername is the save name (file name
-    ''' plus time). It names the folder under App_path, the staging copy at C:\, the .zip and .auth
+    ''' plus time). It names the folder under App_path, the staging copy in the temp folder, the .zip and .auth
     ''' in the chosen folder, and the uploaded file. The package contents must be complete before
     ''' ConvertDatabase, the copy and the zip run.
     ''' </summary>
@@ -913,9 +913,9 @@ Public Class frmexportfiles
             Me.Close()
             Exit Sub
         End If
-        ' The package is zipped from a staging copy at C:\<name>, and the zip lands in the chosen
+        ' The package is zipped from a staging copy in the temp folder, and the zip lands in the chosen
         ' folder under the same name.
-        Dim StartPath As String = "C:\" + strfoldername
+        Dim StartPath As String = IO.Path.GetTempPath() + strfoldername
         Dim ZipPath As String = pathorgfolder & "\" + strfoldername + ".zip"
 
         ' ZipFile.CreateFromDirectory throws IOException when the destination file already exists,
@@ -969,7 +969,7 @@ Public Class frmexportfiles
 
 
         ' here copying is commited  formoving files to zip folder
-        My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strfoldername, "C:\" + strfoldername, True)
+        My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strfoldername, IO.Path.GetTempPath() + strfoldername, True)
         If System.IO.Directory.Exists(StartPath) Then
             ZipFile.CreateFromDirectory(StartPath, tmpstrzipfilename)
         Else
@@ -978,7 +978,7 @@ Public Class frmexportfiles
             Exit Sub
         End If
         ' Here the created directory in C: has to be deleted.
-        Dim dir As New DirectoryInfo("C:\" + strfoldername)
+        Dim dir As New DirectoryInfo(IO.Path.GetTempPath() + strfoldername)
         If dir.Exists Then
             dir.Delete(True)
         End If
@@ -1003,7 +1003,11 @@ Public Class frmexportfiles
         ' above.
         upload_exportfileto_ftp(batchFile, strfoldername)
 
-        MsgBox("Auth file is exported to selected location and also uploaded to following FTP path" & vbCrLf & struploadedpath & " and for your reference FTP path for auth file is copied to clipboard", MsgBoxStyle.Information, "Export exam-QB")
+        If struploadedpath = "" Then
+            MsgBox("Auth file is exported to selected location", MsgBoxStyle.Information, "Export exam-QB")
+        Else
+            MsgBox("Auth file is exported to selected location and also uploaded to following FTP path" & vbCrLf & struploadedpath & " and for your reference FTP path for auth file is copied to clipboard", MsgBoxStyle.Information, "Export exam-QB")
+        End If
         '  here i write a code to delete the folder which is being done as a part of export. I need it in even if i export here. 
 
         Call procto_delete_folder(strfoldername)
@@ -1776,7 +1780,7 @@ Public Class frmexportfiles
             Dim ftpResponse As FtpWebResponse = DirectCast(ftpRequest.GetResponse(), FtpWebResponse)
         Catch ex As WebException
             Dim ftpResponse As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
-            If FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
+            If ftpResponse IsNot Nothing AndAlso FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
                 exists = False
                 Return exists
             End If
@@ -2110,7 +2114,7 @@ Public Class frmexportfiles
         Call procto_importcsvto_mdbdatabase_forPPE(strfoldername)
         add_PPEconfto_file(strfoldername)
 
-        Dim StartPath As String = "C:\" + strfoldername
+        Dim StartPath As String = IO.Path.GetTempPath() + strfoldername
         Dim ZipPath As String = pathorgfolder & "\" + strfoldername + ".zip"
 
         If System.IO.File.Exists(ZipPath) = True Then
@@ -2154,7 +2158,7 @@ Public Class frmexportfiles
 
 
         ' here copying is commited  formoving files to zip folder
-        My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strfoldername, "C:\" + strfoldername, True)
+        My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strfoldername, IO.Path.GetTempPath() + strfoldername, True)
         If System.IO.Directory.Exists(StartPath) Then
             ZipFile.CreateFromDirectory(StartPath, tmpstrzipfilename)
         Else
@@ -2163,7 +2167,7 @@ Public Class frmexportfiles
             Exit Sub
         End If
         ' Here the created directory in C: has to be deleted.
-        Dim dir As New DirectoryInfo("C:\" + strfoldername)
+        Dim dir As New DirectoryInfo(IO.Path.GetTempPath() + strfoldername)
         If dir.Exists Then
             dir.Delete(True)
         End If
@@ -2182,7 +2186,11 @@ Public Class frmexportfiles
         End If
         System.IO.File.Move(oldexten, batchFile)
         upload_exportfileto_ftp(batchFile, strfoldername)
-        MsgBox("Auth file is exported to selected location and also uploaded to following FTP path" & vbCrLf & struploadedpath & " and for your reference FTP path for auth file is copied to clipboard", MsgBoxStyle.Information, "Export exam-QB")
+        If struploadedpath = "" Then
+            MsgBox("Auth file is exported to selected location", MsgBoxStyle.Information, "Export exam-QB")
+        Else
+            MsgBox("Auth file is exported to selected location and also uploaded to following FTP path" & vbCrLf & struploadedpath & " and for your reference FTP path for auth file is copied to clipboard", MsgBoxStyle.Information, "Export exam-QB")
+        End If
         '  here i write a code to delete the folder which is being done as a part of export. I need it in even if i export here. 
 
         Call procto_delete_folder(strfoldername)
@@ -2242,10 +2250,12 @@ Public Class frmexportfiles
                 Exit Sub
             End If
         Catch ex As WebException
+            ' Nothing was uploaded: the callers then report the local export only.
+            struploadedpath = ""
             If True Then
                 Dim ftp As FtpWebResponse = CType(ex.Response, FtpWebResponse)
                 ' Status 530 (NotLoggedIn) means the stored FTP user name or password was refused.
-                If FtpStatusCode.NotLoggedIn = ftp.StatusCode Then
+                If ftp IsNot Nothing AndAlso FtpStatusCode.NotLoggedIn = ftp.StatusCode Then
                     MessageBox.Show("FTP login failed,please enter FTP login details", "login failure")
                 Else
                     MsgBox("Unable upload user export file,please check your internet connection", MsgBoxStyle.Information, "No internet connection")

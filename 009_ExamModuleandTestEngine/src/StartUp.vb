@@ -9,6 +9,10 @@ Friend Class StartUp
     Shared Sub Main()
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
+        ' Many requests leave their response open (an early Exit, or a next form opened before the
+        ' Close); Mono keeps such connections counted until they are closed, and with the default
+        ' limit of two per host the next request to the server would wait for ever.
+        Net.ServicePointManager.DefaultConnectionLimit = 1000
         Dim frm As New frmstarttrial
         frm.Show()
         Application.Run(New StartUpContext)

@@ -29,7 +29,7 @@ Partial Public Class frmaddexam
                 frmexaminfo1.Show()
                 ' This form is disposed only after the exam info form is shown. Show is called
                 ' without an owner, so the new form is not tied to this one and stays open.
-                Me.Dispose(False)
+                Me.Dispose()
 
             Else
                 MsgBox("Demo version allows to create 1 exam only", MsgBoxStyle.Information, "Create New Exam")

@@ -381,7 +381,7 @@ Partial Public Class frmaddexam
         End If
         Dim editdelstuddet As New frmeditdeleteexamdet
         editdelstuddet.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
 
     Private Sub butcanddetails_Click(sender As System.Object, e As System.EventArgs) Handles butcanddetails.Click
@@ -398,7 +398,7 @@ Partial Public Class frmaddexam
 
             Dim frmadd As New frmcandidatedetails("cr", "cr")
             frmadd.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("Please add atleast one group before adding the candidates", MsgBoxStyle.Information, "Add group")
         End If
@@ -412,7 +412,7 @@ Partial Public Class frmaddexam
         If check_candidate_exists() = True Then
             Dim cand As New frmeditdeletecandetails
             cand.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("No candidates for editing", MsgBoxStyle.Information, "Candidate not found")
         End If
@@ -434,7 +434,7 @@ Partial Public Class frmaddexam
         End If
         Dim frmgrp As New frmgroupdetails("cr", "cr")
         frmgrp.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
 
     Private Sub buteditgroup_Click(sender As System.Object, e As System.EventArgs) Handles buteditgroup.Click
@@ -444,7 +444,7 @@ Partial Public Class frmaddexam
         If check_group_exists() = True Then
             Dim frmgrp As New frmeditdeletegroupdetails
             frmgrp.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("No Classes for editing", MsgBoxStyle.Information, "Classes not found")
         End If

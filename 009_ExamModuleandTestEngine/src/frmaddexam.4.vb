@@ -271,7 +271,7 @@ Partial Public Class frmaddexam
                 check_addnotestableexists()
                 Dim frm As frmexaminfo = New frmexaminfo("a")
                 frm.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("Standard edition allows to add upto 3 exams only", MsgBoxStyle.Information, "standard edition")
             End If
@@ -296,7 +296,7 @@ Partial Public Class frmaddexam
 
                 Dim frm As frmcandidatedetails = New frmcandidatedetails("cr", "cr")
                 frm.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("Please add atleast one group before adding the candidates", MsgBoxStyle.Information, "add group")
 
@@ -324,7 +324,7 @@ Partial Public Class frmaddexam
             Dim frm As frmgroupdetails = New frmgroupdetails("cr", "cr")
             frm.Show()
 
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
@@ -337,7 +337,7 @@ Partial Public Class frmaddexam
 
             Dim frm As frmeditdeleteexamdet = New frmeditdeleteexamdet
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
@@ -349,7 +349,7 @@ Partial Public Class frmaddexam
                 Dim frm As frmeditdeletecandetails = New frmeditdeletecandetails()
                 frm.Show()
 
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No candidates for editing", MsgBoxStyle.Information, "Candidate not found")
             End If
@@ -368,7 +368,7 @@ Partial Public Class frmaddexam
                 Dim frm As frmeditdeletegroupdetails = New frmeditdeletegroupdetails()
                 frm.Show()
 
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No groups for editing", MsgBoxStyle.Information, "groups not found")
             End If
@@ -409,7 +409,7 @@ Partial Public Class frmaddexam
             Dim frm As frmeditexam = New frmeditexam
             frm.Show()
 
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
@@ -743,7 +743,7 @@ Partial Public Class frmaddexam
             If checkfor_noofauthors() = True Then
                 Dim frm As frmaddauthor = New frmaddauthor("cr", "cr")
                 frm.Show()
-                Me.Dispose(False)
+                Me.Dispose()
 
             Else
                 MsgBox("Demo version allows to add 1 author only", MsgBoxStyle.Information, "Add author")
@@ -762,7 +762,7 @@ Partial Public Class frmaddexam
             Dim frm As frmeditdeleteauthor = New frmeditdeleteauthor()
             frm.Show()
 
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             MsgBox("No author exists for editing", MsgBoxStyle.Information, "No author")
         End If

@@ -80,7 +80,7 @@ Partial Public Class frmaddexam
                 fad.Show()
                 ' The new form is shown before this one is disposed, so the user is never left
                 ' without a window.
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("Demo version allows to add one author only", MsgBoxStyle.Information, "Add author")
             End If
@@ -113,7 +113,7 @@ Partial Public Class frmaddexam
     End Sub
 
     Private Sub butcandidatelog_Click(sender As Object, e As EventArgs) Handles butcandidatelog.Click
-
+        lblviewlog_LinkClicked(sender, Nothing)
     End Sub
 
     Private Sub butexit_Click(sender As Object, e As EventArgs) Handles butexit.Click
@@ -138,7 +138,7 @@ Partial Public Class frmaddexam
                 ' Blocks the UI thread for one second after the new form is shown and before this
                 ' one is disposed.
                 Thread.Sleep(1000)
-                Me.Dispose(False)
+                Me.Dispose()
             End If
         Else
             Exit Sub
@@ -156,7 +156,7 @@ Partial Public Class frmaddexam
             End If
             Dim frmsub As New frmeditdeletesubtest
             frmsub.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         Else
             Exit Sub
         End If

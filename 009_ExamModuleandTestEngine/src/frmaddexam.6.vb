@@ -276,7 +276,7 @@ Partial Public Class frmaddexam
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
                 strexmessage = ex.Message
-                If "The remote server returned an error:  (530) Not logged in." = strexmessage Then
+                If "The remote server returned an error: (530) Not logged in." = strexmessage Then
                     If cnt < 3 Then
                         blnrec = True
                     Else
@@ -590,7 +590,7 @@ Partial Public Class frmaddexam
             End If
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
             progcnt = progcnt + 20
-            ProgressBar1.Value = progcnt
+            ProgressBar1.Value = Math.Min(progcnt, ProgressBar1.Maximum)
             Try
                 reqFTP = DirectCast(FtpWebRequest.Create(New Uri(ftpSourceFilePath)), FtpWebRequest)
                 reqFTP.Proxy = Nothing

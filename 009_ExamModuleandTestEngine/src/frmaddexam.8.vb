@@ -184,7 +184,7 @@ Partial Public Class frmaddexam
             End If
             Dim frmppe As New frmppecorrection
             frmppe.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
@@ -208,7 +208,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmadsc As New frmeditdeleteauthor
                 frmadsc.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No authors exist for editing")
             End If
@@ -222,7 +222,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmadsc As New frmeditdeleteauthor
                 frmadsc.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No authors exist for editing", MsgBoxStyle.Information, "author not found")
             End If
@@ -241,7 +241,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmgr As New frmaddsection("cr", "cr")
                 frmgr.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("Please add atleast one class before adding the section", MsgBoxStyle.Information, "Add class")
             End If
@@ -255,7 +255,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmins As New frmeditdeletesections
                 frmins.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No sections for editing", MsgBoxStyle.Information, "Sections not found")
             End If
@@ -274,7 +274,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmgr As New frmaddsubgroup("cr", "cr")
                 frmgr.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("Please add atleast one class before adding the section", MsgBoxStyle.Information, "Add class")
             End If
@@ -287,7 +287,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmins As New frmeditdeletesubgroup
                 frmins.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No groups for editing", MsgBoxStyle.Information, "Groups not found")
             End If
@@ -320,7 +320,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmgr As New frmaddsection("cr", "cr")
                 frmgr.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("Please add atleast one class before adding the section", MsgBoxStyle.Information, "Add class")
             End If
@@ -334,7 +334,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmins As New frmeditdeletesections
                 frmins.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No sections for editing", MsgBoxStyle.Information, "Sections not found")
             End If
@@ -357,12 +357,12 @@ Partial Public Class frmaddexam
                 Else
                     Dim frmgr As New frmaddsubgroup("cr", "cr")
                     frmgr.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                 End If
             Else
                 Dim frmgr As New frmaddsubgroup("cr", "cr")
                 frmgr.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             End If
         End If
     End Sub
@@ -374,7 +374,7 @@ Partial Public Class frmaddexam
             If blnresult = True Then
                 Dim frmins As New frmeditdeletesubgroup
                 frmins.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 MsgBox("No groups for editing", MsgBoxStyle.Information, "Groups not found")
             End If
@@ -416,7 +416,7 @@ Partial Public Class frmaddexam
             End If
             Dim frmppe As New frmppecorrection
             frmppe.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
@@ -446,7 +446,7 @@ Partial Public Class frmaddexam
             End If
             Dim frtf As New frmeditdeletesubtest
             frtf.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
@@ -463,7 +463,7 @@ Partial Public Class frmaddexam
             ' Blocks the UI thread for one second after showing the new form, before this one is
             ' disposed.
             Thread.Sleep(1000)
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 

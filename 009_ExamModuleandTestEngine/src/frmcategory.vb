@@ -1277,7 +1277,7 @@ Public Class frmcategory
                     & "&as=" & gstrmode _
                     & "&subcategorymin=" & intsubcatmaxscore _
                     & "&subcategorypass=" & intsubcatpassscore _
-                    & "&subcaegorymust=" & intsubcatmustpass
+                    & "&subcategorymust=" & intsubcatmustpass
                 Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
                 sendreq.Method = "POST"
                 sendreq.ContentType = "application/x-www-form-urlencoded"

@@ -360,12 +360,12 @@ Public Class frmeditexam
             If strexamtype = "Online" Then
                 Dim objfrmauthor As New Frmauthor
                 objfrmauthor.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             ElseIf strexamtype = "PPE" Then
 
                 Dim objfrmauthor As New frmauthorpenpaper
                 objfrmauthor.Show()
-                Me.Dispose(False)
+                Me.Dispose()
 
             End If
         Else

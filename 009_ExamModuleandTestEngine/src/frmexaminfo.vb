@@ -37,7 +37,7 @@ Public Class frmexaminfo
     Private Sub procto_editexamdetails()
         Dim frmaddquest As New Frmauthor
         frmaddquest.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
 
     Private Sub procto_addexamdetails()
@@ -180,7 +180,7 @@ Public Class frmexaminfo
                     frmaddquest.Show()
                     ' The question-authoring form is shown before this one is disposed, so the
                     ' application still has an open form.
-                    Me.Dispose(False)
+                    Me.Dispose()
                 ElseIf responseFromServer = "3" Then  'error in fetching email id
                     MsgBox("Error in fetching email id", MsgBoxStyle.Information, "add new exam")
                     Exit Sub
@@ -262,7 +262,7 @@ Public Class frmexaminfo
                     ' Paper-and-pen exams open frmauthorpenpaper instead of Frmauthor.
                     Dim frmpenpaper As New frmauthorpenpaper
                     frmpenpaper.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                 ElseIf responseFromServer = "3" Then  'error in fetching email id
                     MsgBox("Error in fetching email id", MsgBoxStyle.Information, "add new exam")
                     Exit Sub

@@ -28,6 +28,7 @@ Public Class frmexpversnum
         Me.TopMost = True
         Me.Cursor = Cursors.WaitCursor
         gblnexportcancel = False 'cancel button is not clicked
+        exportpass = "" ' a password of an earlier export (or another flag set in it) does not carry over
         blnok = False
         blncancel = False
         curserverusing = ""
@@ -376,6 +377,7 @@ Public Class frmexpversnum
         End If
         Dim objcreatesup As New frmsuperviserpassword
         objcreatesup.ShowDialog()
+        frmexpversnum_Activated(sender, e)
     End Sub
     Private Sub populate_supervisor()
 
@@ -638,7 +640,8 @@ Public Class frmexpversnum
         End Try
         Return blnassigntoexam
     End Function
-    Private Sub frmexpversnum_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    ''' <summary>Reloads the supervisor grid after a supervisor was created (the unsaved ticks go).</summary>
+    Private Sub frmexpversnum_Activated(sender As Object, e As EventArgs)
         populate_supervisor()
         procto_check_supervisorassigned()
 

@@ -404,7 +404,7 @@ Public Class frmpassword
         Dim reason As CloseReason = e.CloseReason
         If reason = CloseReason.UserClosing Then
 
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 

@@ -16,7 +16,7 @@ Public Class frmstarttrial
 
         Dim objfrmuserlogin As New frmuserlogin
         objfrmuserlogin.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
 
     Private Function validate_data() As Boolean
@@ -323,7 +323,7 @@ Public Class frmstarttrial
             ElseIf result = "1" Then
                 Dim objfrmuserlogin As New frmuserlogin
                 objfrmuserlogin.Show()
-                Me.Dispose(False)
+                Me.Dispose()
             End If
             hsreader.Close()
             hsstream.Close()

@@ -340,12 +340,12 @@ Public Class frmuserlogin
             procto_extractadmin_details(stradminidanddet)
             Dim frm As New frmaddexam
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         ElseIf strmode = "2" Then
             gstrcandid = fetch_authid_from_server()
             Dim frm As New frmauthoraddeditques
             frm.Show()
-            Me.Dispose(False)
+            Me.Dispose()
         End If
     End Sub
 
