@@ -10,9 +10,11 @@ DATA/outbox.txt. The licence/activation side refuses every key: no key or profil
 
     server.py serve [--http 80] [--https 443] [--ftp 21]         (start.sh runs this)
     server.py add-account EMAIL PASSWORD [admin|author|supervisor] [ADMIN-EMAIL]
-    server.py add-schedule ADMINID EXAM CLASS SECTION GROUP TYPE START END   (dates yyyy-mm-dd HH:MM)
+    server.py add-schedule ADMINID EXAM CLASS SECTION GROUP TYPE START END   (dates yyyy-mm-dd HH:MM; TYPE Online,
+        PPE or Lesson; CLASS "" = the download window of the exam's package). No program of the suite writes
+        schedules (the real server's web panel did), so this command stands in for that panel.
 """
-import os, sys, re, json, sqlite3, threading, time, datetime, random, html, shutil, zipfile, ssl
+import os, sys, re, json, sqlite3, threading, time, datetime, html, shutil, zipfile, ssl
 import urllib.parse
 from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
 
