@@ -307,12 +307,25 @@ Partial Module modexportexam
     ''' <summary>
     ''' Opens Modcon.con on the exam's own database (App_path\(exam)\author_db.mdb), which the
     ''' testlet, image drag-and-drop and hotspot editors keep their details in; a missing database
-    ''' is made from the exam schema first.
+    ''' is made from the exam schema first, and the exam's categories are copied into it.
     ''' </summary>
     Public Sub procto_openexamdb()
         Dim strdb As String = App_path() & "\" & gfoldername & "\author_db.mdb"
         If Not File.Exists(strdb) Then JetDatabase.Create(strdb, App_path() & "\Schema\exam_author_db.sql")
         If con IsNot Nothing AndAlso con.State = ConnectionState.Open Then con.Close()
         procto_accdatabase()
+        ' The testlet editor picks its category from this database: the exam's categories on the
+        ' server are added to it when missing.
+        For Each strcat As String In functoret_categories("AuthorExamOperations.php")
+            Dim cmd As New OleDbCommand("select count(*) from Categories where CatName=?", con)
+            cmd.Parameters.AddWithValue("?", strcat)
+            If CInt(cmd.ExecuteScalar()) = 0 Then
+                Dim intindex As Object = New OleDbCommand("select max([Index]) from Categories", con).ExecuteScalar()
+                cmd = New OleDbCommand("insert into Categories([Index],CatName) values(?,?)", con)
+                cmd.Parameters.AddWithValue("?", IIf(IsDBNull(intindex), 0, intindex) + 1)
+                cmd.Parameters.AddWithValue("?", strcat)
+                cmd.ExecuteNonQuery()
+            End If
+        Next
     End Sub
 End Module
