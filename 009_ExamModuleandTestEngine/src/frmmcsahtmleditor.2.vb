@@ -203,7 +203,7 @@ Partial Public Class frmmcsahtmleditor
     End Sub
 
     Private Function fetchdifflevel() As String
-        Return Mid("BIE", cbolevel.SelectedIndex + 1, 1)
+        Return Mid("BIE", Math.Max(1, cbolevel.SelectedIndex + 1), 1)
     End Function
 
     Private Function replace_doublequotes(ByVal strtmpstring As String) As String

@@ -558,7 +558,7 @@ Public Class frmtestlet
         noofscsubqus = sdr(0)
         sdr.Close()
         'explanation for main question and sub question 1 will be same
-        strdisplvl = Mid("BIE", cboLevel.SelectedIndex + 1, 1)
+        strdisplvl = Mid("BIE", Math.Max(1, cboLevel.SelectedIndex + 1), 1)
         intCatind = fetch_categoryindex(cboCategory.SelectedItem)
         ' strexpln starts as Nothing, and VB's = treats Nothing as equal to "", so a testlet with
         ' no explanations stores "NA".
@@ -803,7 +803,7 @@ Public Class frmtestlet
         sdr.Read()
         noofscsubqus = sdr(0)
         sdr.Close()
-        strdisplvl = Mid("BIE", cboLevel.SelectedIndex + 1, 1)
+        strdisplvl = Mid("BIE", Math.Max(1, cboLevel.SelectedIndex + 1), 1)
         intCatind = fetch_categoryindex(cboCategory.SelectedItem)
         If txtexpln.Text = "" Then strexplnqus = "NA" Else strexplnqus = txtexpln.Text
         scom = New OleDbCommand("Insert into Questions(QId,QName,DiffLevel,QType,Grade,CatInd,Expln) values (" & gintqid & ",?,?,?," & noofscsubqus & "," & intCatind & ",?)", con)
@@ -1054,7 +1054,7 @@ Public Class frmtestlet
                 ' was loaded.
                 intqid = Val(txtscqus.Tag)      'main question id is obtained from the tag property
                 intCatind = fetch_categoryindex(cboCategory.SelectedItem)
-                strdisplvl = Mid("BIE", cboLevel.SelectedIndex + 1, 1)
+                strdisplvl = Mid("BIE", Math.Max(1, cboLevel.SelectedIndex + 1), 1)
 
                 'Checking whether the explanation is empty
                 If txtexpln.Text = "" Then strexplnqus = "NA" Else strexplnqus = txtexpln.Text
@@ -1134,7 +1134,7 @@ Public Class frmtestlet
         noofscsubqus = sdr(0)
         sdr.Close()
         'explanation for main question and sub question 1 will be same
-        strdisplvl = Mid("BIE", cboLevel.SelectedIndex + 1, 1)
+        strdisplvl = Mid("BIE", Math.Max(1, cboLevel.SelectedIndex + 1), 1)
         intCatind = fetch_categoryindex(cboCategory.SelectedItem)
         If strexpln = "" Then strexplnqus = "NA" Else strexplnqus = strexpln
         scom = New OleDbCommand("Insert into Questions(QId,QName,DiffLevel,QType,Grade,CatInd,Expln) values (" & scqid & ",?,?,?," & noofscsubqus & "," & intCatind & ",?)", con)
