@@ -54,12 +54,12 @@ Public Class clsrestrorebackup
     ''' Answers.csv (AuthorImportExport op 1) into the program folder; the caller deletes them.
     ''' </summary>
     Public Function check_duplicate_quesexists(ByVal strexamname As String) As Boolean
-        Dim strid As String = IIf(gstrmode = "2", gstradminid, gstrcandid)
+        Dim strid As String = If(gstrmode = "2", gstradminid, gstrcandid)
         functo_posttoserver("AuthorImportExport.php", "&op=1&candidateid=" & strid & "&examname=" & strexamname)
         Dim strfolder As String = "User" & strid & "_" & strexamname
         If Not functo_downloadfile(strfolder & "/Questions.csv", App_path() & "\Questions.csv") Then Return False
         functo_downloadfile(strfolder & "/Answers.csv", App_path() & "\Answers.csv")
-        Dim dtans As DataTable = IIf(File.Exists(App_path() & "\Answers.csv"), functoret_csvtable(App_path() & "\Answers.csv"), New DataTable)
+        Dim dtans As DataTable = If(File.Exists(App_path() & "\Answers.csv"), functoret_csvtable(App_path() & "\Answers.csv"), New DataTable)
         Return functoret_duplicateqids(functoret_csvtable(App_path() & "\Questions.csv"), dtans).Count > 0
     End Function
 
@@ -73,7 +73,7 @@ Public Class clsrestrorebackup
             If dtans.Columns.Contains("QId") Then
                 For Each drans As DataRow In dtans.Rows
                     If (drans("QId") & "") = (drques("QId") & "") Then
-                        strkey = strkey & vbLf & functoret_plain(strqtype, drans("Answer") & "") & "=" & IIf(dtans.Columns.Contains("CorrectAns"), drans("CorrectAns") & "", "")
+                        strkey = strkey & vbLf & functoret_plain(strqtype, drans("Answer") & "") & "=" & If(dtans.Columns.Contains("CorrectAns"), drans("CorrectAns") & "", "")
                     End If
                 Next
             End If

@@ -9,7 +9,7 @@ Public Class frmppecorrection
     Dim dtresults As DataTable
 
     Private Function functoret_adminid() As String
-        Return IIf(gstrmode = "2", gstradminid, gstrcandid)
+        Return If(gstrmode = "2", gstradminid, gstrcandid)
     End Function
 
     Private Sub frmppecorrection_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -42,8 +42,8 @@ Public Class frmppecorrection
 
     ''' <summary>"Pass" or "Fail" and the percentage of a score, as the result list holds them.</summary>
     Public Shared Function functoret_result(ByVal dblscore As Double, ByVal dblmaxscore As Double, ByVal dblpassscore As Double) As String()
-        Dim intperc As Integer = IIf(dblmaxscore > 0, CInt(Math.Round(dblscore * 100 / dblmaxscore)), 0)
-        Return {IIf(dblscore >= dblpassscore, "Pass", "Fail"), CStr(intperc)}
+        Dim intperc As Integer = If(dblmaxscore > 0, CInt(Math.Round(dblscore * 100 / dblmaxscore)), 0)
+        Return {If(dblscore >= dblpassscore, "Pass", "Fail"), CStr(intperc)}
     End Function
 
     Private Sub butsave_Click(sender As Object, e As EventArgs) Handles butsave.Click

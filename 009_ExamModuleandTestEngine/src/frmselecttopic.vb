@@ -18,7 +18,7 @@ Public Class frmselecttopic
 
     Private Sub procto_fillexams()
         cboexam.Items.Clear()
-        For Each strexam As String In functoret_examlist(IIf(rdoppe.Checked, "PPE", "Online"))
+        For Each strexam As String In functoret_examlist(If(rdoppe.Checked, "PPE", "Online"))
             cboexam.Items.Add(strexam)
         Next
         If cboexam.Items.Count > 0 Then cboexam.SelectedIndex = 0
@@ -33,7 +33,7 @@ Public Class frmselecttopic
         If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Try
-            Dim intcount As Integer = procto_exportexamtopdf(cboexam.Text, IIf(rdoppe.Checked, "PPE", "Online"), dlg.FileName, chkanswers.Checked)
+            Dim intcount As Integer = procto_exportexamtopdf(cboexam.Text, If(rdoppe.Checked, "PPE", "Online"), dlg.FileName, chkanswers.Checked)
             Me.Cursor = Cursors.Default
             If intcount = 0 Then
                 MsgBox("This exam has no questions", MsgBoxStyle.Information, "Export to PDF")
@@ -51,13 +51,13 @@ Public Class frmselecttopic
     ''' PDF; returns the number of questions written.
     ''' </summary>
     Public Function procto_exportexamtopdf(ByVal strexam As String, ByVal strexamtype As String, ByVal strpdffile As String, ByVal blnanswers As Boolean) As Integer
-        Dim strid As String = IIf(gstrmode = "2", gstradminid, gstrcandid)
+        Dim strid As String = If(gstrmode = "2", gstradminid, gstrcandid)
         Dim strfolder As String = "User" & strid & "_" & strexam
         functo_posttoserver("AuthorImportExport.php", "&op=1&candidateid=" & strid & "&examname=" & strexam & "&examtype=" & strexamtype & "&as=" & gstrmode)
         If Not functo_downloadfile(strfolder & "/Questions.csv", App_path() & "\Questions.csv") Then Return 0
         functo_downloadfile(strfolder & "/Answers.csv", App_path() & "\Answers.csv")
         Dim dtques As DataTable = functoret_csvtable(App_path() & "\Questions.csv")
-        Dim dtans As DataTable = IIf(File.Exists(App_path() & "\Answers.csv"), functoret_csvtable(App_path() & "\Answers.csv"), New DataTable)
+        Dim dtans As DataTable = If(File.Exists(App_path() & "\Answers.csv"), functoret_csvtable(App_path() & "\Answers.csv"), New DataTable)
         Dim intno As Integer = 0
         Using fs As New FileStream(strpdffile, FileMode.Create)
             Dim doc As New Document(PageSize.A4, 50, 50, 50, 50)
@@ -67,7 +67,7 @@ Public Class frmselecttopic
             doc.Add(New Paragraph(" "))
             For Each drques As DataRow In dtques.Rows
                 intno += 1
-                Dim strqtype As String = IIf(dtques.Columns.Contains("QType"), drques("QType") & "", "")
+                Dim strqtype As String = If(dtques.Columns.Contains("QType"), drques("QType") & "", "")
                 Dim strques As String = drques("QName") & ""
                 If strqtype = "HT" Then strques = HTMLToText(strques)
                 doc.Add(New Paragraph(intno & ". " & strques, FontFactory.GetFont(FontFactory.HELVETICA_BOLD, 11)))

@@ -130,28 +130,20 @@ Partial Module modexportexam
     End Sub
 
     Public Function HTMLToText(ByVal HTMLCode As String) As String
-        'Remove new lines since they are not visible in HTML
         HTMLCode = HTMLCode.Replace("""", "")
-        HTMLCode = HTMLCode.Replace("\n", " ")
-        HTMLCode = HTMLCode.Replace("\t", " ")
-        HTMLCode = Regex.Replace(HTMLCode, "\\s+", "  ")
         HTMLCode = Regex.Replace(HTMLCode, "<head.*?</head>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
         HTMLCode = Regex.Replace(HTMLCode, "<script.*?</script>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        ' The tags go first, then the entities are decoded, so two texts that differ only in their
+        ' markup read the same.
+        HTMLCode = Regex.Replace(HTMLCode, "<[^>]*>", " ")
         Dim sBuilder As New System.Text.StringBuilder(HTMLCode)
-        Dim pairs = New String() {"&nbsp;", " ", "&amp;", "&", "&quot;", """", "&lt;", "<", "&gt;", ">"}
+        Dim pairs = New String() {"&nbsp;", " ", "&quot;", """", "&lt;", "<", "&gt;", ">", "&amp;", "&"}
         Dim i As Integer = 0
         While i < pairs.Length
             sBuilder.Replace(pairs(i), pairs(i + 1))
             i += 2
         End While
-        sBuilder.Replace("<br>", "\n<br>")
-        sBuilder.Replace("<br ", "\n<br ")
-        sBuilder.Replace("<p ", "\n<p ")
-        sBuilder.Replace("<P>", "")
-        sBuilder.Replace("</P>", "")
-        sBuilder.Replace("<IMG src=", " ")
-        sBuilder.Replace(">", " ")
-        Return sBuilder.ToString
+        Return Regex.Replace(sBuilder.ToString, "\s+", " ").Trim()
     End Function
 
 
@@ -224,7 +216,7 @@ Partial Module modexportexam
     End Function
 
     Private Sub procto_fetchcsvfiles(ByVal strexamtype As String)
-        Dim strid As String = IIf(gstrmode = "2", gstradminid, gstrcandid)
+        Dim strid As String = If(gstrmode = "2", gstradminid, gstrcandid)
         Dim strdir As String = functoret_csvfolder()
         If Directory.Exists(strdir) Then Directory.Delete(strdir, True)
         Directory.CreateDirectory(strdir)
@@ -282,7 +274,7 @@ Partial Module modexportexam
                 If ds.Tables.Count > 0 Then procto_inserttable(condb, "AdminConfig", ds.Tables(0))
             End If
             Using cmd As New OleDbCommand("INSERT INTO examinfo (examname, examnumber, authorname, examfoldername) VALUES (?, ?, ?, ?)", condb)
-                cmd.Parameters.AddWithValue("@examname", IIf(gstrexportmode = "st", gfoldername & "#" & gstrsubtest, gfoldername))
+                cmd.Parameters.AddWithValue("@examname", If(gstrexportmode = "st", gfoldername & "#" & gstrsubtest, gfoldername))
                 cmd.Parameters.AddWithValue("@examnumber", gstrexamnumber & "")
                 cmd.Parameters.AddWithValue("@authorname", gstradminname & "")
                 cmd.Parameters.AddWithValue("@examfoldername", gstrexamfoldername & "")
@@ -399,7 +391,7 @@ Partial Module modexportexam
     End Sub
 
     Private Function functoret_packagename() As String
-        Dim strversion As String = IIf(expversnum Is Nothing OrElse expversnum = "", "1.0", expversnum)
+        Dim strversion As String = If(expversnum Is Nothing OrElse expversnum = "", "1.0", expversnum)
         ' gstrexamfoldername is already "(exam or test module)_(admin name)".
         Return gstrexamfoldername & "_" & Format(Now, "dd-MM-yy") & "_v" & strversion
     End Function
