@@ -166,8 +166,9 @@ Public Class frmtestlet
             sdr.Read()
             'assigning the values for Main question table
             txtscqus.Tag = sdr("Qid")
-            ' Testlet_ScmQus.Exp_path replaces this value below whenever that row exists.
-            txtexhibit.Text = sdr("ExhibitPath")
+            ' Testlet_ScmQus.Exp_path replaces this value below whenever that row exists; the
+            ' testlet's own Questions row leaves ExhibitPath empty.
+            txtexhibit.Text = sdr("ExhibitPath") & ""
             txtexpln.Text = sdr("Expln")
             ' Grade holds the sub question count written on save, so the score box shows that
             ' count here.

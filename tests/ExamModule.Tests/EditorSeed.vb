@@ -52,7 +52,8 @@ Public Module EditorSeed
         AddHandler clicker.Tick, Sub()
                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                          If f.GetType().Name.Contains("MessageBox") Then
-                                             Messages.Add(String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & f.Text)
+                                             Dim text As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                             Messages.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
                                              f.DialogResult = answer
                                          End If
                                      Next

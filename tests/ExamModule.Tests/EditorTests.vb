@@ -128,4 +128,41 @@ Public Class EditorTests
                                          dnd.Dispose()
                                      End Sub)
     End Sub
+
+    Private Shared Function Scalar(ByVal sql As String) As Object
+        Dim cmd As Object = CObj(con).CreateCommand()
+        cmd.CommandText = sql
+        Return cmd.ExecuteScalar()
+    End Function
+
+    <Fact>
+    Public Sub Testlet_is_saved_in_the_exam_database_and_a_new_answer_gets_its_own_id()
+        IO.File.Delete(IO.Path.Combine(App_path(), Exam, "author_db.mdb"))
+        gstrqtype = "TL" : gstrevent = "a"
+        Use(New frmtestlet, Sub(f)
+                                f.txtscqus.Text = "Scenario"
+                                f.txtnosubqus.Text = "2"
+                                GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtnosubqus, {EventArgs.Empty})
+                                f.cboCategory.Text = "Algebra"
+                                For Each subq As String In {"first", "second"}
+                                    f.txtscsubqus.Text = subq
+                                    f.optsingans.Checked = True
+                                    For i As Integer = 1 To 4
+                                        Box(Of TextBox)(f, "txtans" & i).Text = subq & " choice " & i
+                                    Next
+                                    Box(Of CheckBox)(f, "chkans1").Checked = True
+                                    f.butsave.PerformClick()
+                                Next
+                            End Sub)
+        Assert.True("TL" = Scalar("select QType from Questions where QId=1"), String.Join(" | ", Messages))
+        Assert.Equal(2, CInt(Scalar("select count(*) from Testlet_ScsubQus where Qid=1")))
+        gstrevent = "e"
+        Use(New frmtestlet, Sub(f)
+                                Assert.Equal("first", f.txtscsubqus.Text)
+                                Box(Of TextBox)(f, "txtans5").Text = "added later"
+                                f.butsave.PerformClick()
+                            End Sub)
+        Assert.Equal(5, CInt(Scalar("select AnsId from Testlet_ScAns where Answer='added later'")))
+        Assert.Equal(0, CInt(Scalar("select count(*) from Testlet_ScAns where AnsId=0")))
+    End Sub
 End Class

@@ -76,6 +76,9 @@ Public Class ExportTests
             Assert.Equal("Say ""hi"", twice", Scalar(CObj(con), "SELECT QName FROM Questions WHERE QId=1"))
             Assert.Equal(2.0, CDbl(Scalar(CObj(con), "SELECT Grade FROM Questions WHERE QId=1")))
             Assert.True(IsDBNull(Scalar(CObj(con), "SELECT Expln FROM Questions WHERE QId=1")))
+            File.WriteAllText(csv, "Index,Answer,CorrectAns,QId" & vbLf & "1,Paris,True,1" & vbLf & "2,Rome,0,1" & vbLf)
+            procto_inserttable(CObj(con), "Answers", functoret_csvtable(csv))
+            Assert.Equal(1, CInt(Scalar(CObj(con), "SELECT count(*) FROM Answers WHERE CorrectAns=True AND QId=1")))
         End Using
     End Sub
 
