@@ -336,13 +336,35 @@ Partial Module modexportexam
             Using cmd As New OleDbCommand(strsql, condb)
                 For Each strcol As String In lstcols
                     Dim objval As Object = dr(strcol)
-                    If IsDBNull(objval) OrElse objval.ToString() = "" Then objval = DBNull.Value
+                    If IsDBNull(objval) OrElse objval.ToString() = "" Then
+                        objval = DBNull.Value
+                    Else
+                        objval = functoret_typedvalue(objval.ToString(), dtdest.Columns(strcol).DataType)
+                    End If
                     cmd.Parameters.AddWithValue("@" & strcol, objval)
                 Next
                 cmd.ExecuteNonQuery()
             End Using
         Next
     End Sub
+
+    ''' <summary>A text of a CSV or XML file as a value of the column's type (yes/no: True, 1, -1, yes).</summary>
+    Public Function functoret_typedvalue(ByVal strval As String, ByVal coltype As Type) As Object
+        If coltype Is GetType(Boolean) Then
+            Select Case LCase(Trim(strval))
+                Case "true", "1", "-1", "yes"
+                    Return True
+                Case Else
+                    Return False
+            End Select
+        End If
+        If coltype Is GetType(String) OrElse coltype Is GetType(Object) Then Return strval
+        Try
+            Return Convert.ChangeType(strval, coltype, Globalization.CultureInfo.InvariantCulture)
+        Catch ex As FormatException
+            Return DBNull.Value
+        End Try
+    End Function
 
     ''' <summary>
     ''' True when the paper exam's configuration (its AdminConfig.xml on the server) exists.

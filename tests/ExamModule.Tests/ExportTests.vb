@@ -25,7 +25,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Online_package_holds_the_exams_questions_markers_and_password()
-        MakeExam("ExpOnline", "Online", "Two plus two|2|4|5", "Capital of France|3|Paris|Rome")
+        Dim exam As String = MakeExam("ExpOnline", "Online", "Two plus two|2|4|5", "Capital of France|3|Paris|Rome")
         Dim pkg As String = "ExpOnline_pkg"
         procto_createfolder_andcopyfiles(pkg)
         procto_sendexamdetailsto_fetchcsvfile()
@@ -37,16 +37,16 @@ Public Class ExportTests
         Using con As IDisposable = Db(pkg)
             Assert.Equal(2, CInt(Scalar(CObj(con), "SELECT count(*) FROM Questions")))
             Assert.Equal(4, CInt(Scalar(CObj(con), "SELECT count(*) FROM Answers")))
-            Assert.Equal("ExpOnline", Scalar(CObj(con), "SELECT examname FROM examinfo"))
+            Assert.Equal(exam, Scalar(CObj(con), "SELECT examname FROM examinfo"))
         End Using
         Assert.Equal(5, gintExTotQues)
-        Assert.Matches("^ExpOnline_" & gstradminname & "_\d\d-\d\d-\d\d_v1\.2$", File.ReadAllText(AppDir() & "\" & pkg & "\exam.enc"))
+        Assert.Matches("^" & exam & "_" & gstradminname & "_\d\d-\d\d-\d\d_v1\.2$", File.ReadAllText(AppDir() & "\" & pkg & "\exam.enc"))
         Assert.Equal("secret1", base64Decode(File.ReadAllText(AppDir() & "\" & pkg & "\exampass.enc")))
     End Sub
 
     <Fact>
     Public Sub Paper_package_has_its_marker_and_a_paper_configuration_the_paper_engine_reads()
-        MakeExam("ExpPaper", "PPE", "Boiling point of water|1|100|50")
+        Dim exam As String = MakeExam("ExpPaper", "PPE", "Boiling point of water|1|100|50")
         Dim pkg As String = "ExpPaper_pkg"
         Assert.True(check_paperconfigfileexists())
         procto_createfolder_andcopyfiles(pkg)
@@ -57,7 +57,7 @@ Public Class ExportTests
         Dim ds As New DataSet
         ds.ReadXml(AppDir() & "\" & pkg & "\exampaperconf.xml")
         Dim row As DataRow = ds.Tables(0).Rows(0)
-        Assert.Equal("ExpPaper", row("examname"))
+        Assert.Equal(exam, row("examname"))
         Assert.True(IsNumeric(row("maxtime")) AndAlso IsNumeric(row("passperc")))
         Assert.Equal("no", row("otp"))
         Assert.True(File.Exists(AppDir() & "\" & pkg & "\ppe.enc"))
@@ -84,10 +84,10 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Export_to_pdf_writes_one_entry_per_question()
-        MakeExam("ExpPdf", "Online", "First question|1|Yes|No", "Second question|1|Up|Down", "Third question|1|In|Out")
+        Dim exam As String = MakeExam("ExpPdf", "Online", "First question|1|Yes|No", "Second question|1|Up|Down", "Third question|1|In|Out")
         Dim pdf As String = AppDir() & "\ExpPdf.pdf"
         Using frm As New frmselecttopic
-            Assert.Equal(3, frm.procto_exportexamtopdf("ExpPdf", "Online", pdf, True))
+            Assert.Equal(3, frm.procto_exportexamtopdf(exam, "Online", pdf, True))
         End Using
         Dim reader As New iTextSharp.text.pdf.PdfReader(pdf)
         Assert.True(reader.NumberOfPages >= 1)

@@ -15,8 +15,10 @@ Module ExportSeed
     End Sub
 
     ''' <summary>A new exam ("Online" or "PPE") with one category and the questions given as
-    ''' "text|grade|choice1|choice2" (the first choice is the correct one); the export's globals point at it.</summary>
-    Public Sub MakeExam(exam As String, type As String, ParamArray questions() As String)
+    ''' "text|grade|choice1|choice2" (the first choice is the correct one); the export's globals point at it. Returns its name.</summary>
+    Public Function MakeExam(exam As String, type As String, ParamArray questions() As String) As String
+        ' A name of its own each run, so that a server kept from an earlier run holds no questions of it.
+        exam = exam & Now.ToString("HHmmssfff")
         LoginAdmin()
         Post(If(type = "PPE", "PaperExamScripts.php", "AuthorCreatedb.php"), "&op=1&candidateid=1&examname=" & exam & "&examnumber=N1&authname=Ann&as=1")
         Post("AuthorExamOperations.php", "&op=1&candidateid=1&examname=" & exam & "&category=General&categorymin=50&categorypass=20&categorymust=0&as=1")
@@ -30,7 +32,8 @@ Module ExportSeed
         gstrexamnumber = "N1"
         gstrexportmode = "mt"
         gstrexamfoldername = exam & "_" & gstradminname
-    End Sub
+        Return exam
+    End Function
 
     Public Function AppDir() As String
         Return Path.GetDirectoryName(GetType(frmabout).Assembly.Location)
