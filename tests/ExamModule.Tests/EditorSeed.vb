@@ -7,7 +7,7 @@ Imports ExamModuleandTestEngine
 ''' set, and a clicker that answers the message boxes the forms show.
 ''' </summary>
 Public Module EditorSeed
-    Public Const Port As Integer = 18089
+    Public Port As Integer
     Public Const Exam As String = "Maths"
     Private server As Process
     Public ReadOnly Messages As New List(Of String)
@@ -26,10 +26,21 @@ Public Module EditorSeed
     ''' <summary>Starts the server once per test run and logs in as its admin (account id 1).</summary>
     Public Sub Start()
         If server Is Nothing Then
-            Dim data As String = Path.Combine(Path.GetTempPath(), "exammodule-tests-" & Process.GetCurrentProcess().Id)
+            Dim data As String = Path.Combine(Path.GetTempPath(), "exammodule-tests-" & Guid.NewGuid().ToString("N"))
             Python("add-account admin@test.example secret1 admin", data, True)
+            Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            free.Start()
+            Port = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+            free.Stop()
             server = Python("serve --http " & Port & " --https 0 --ftp 0", data, False)
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not server.HasExited Then server.Kill()
+            Dim stopserver As EventHandler = Sub()
+                                                 If server.HasExited Then Exit Sub
+                                                 server.Kill()
+                                                 server.WaitForExit(2000)
+                                                 Directory.Delete(data, True)
+                                             End Sub
+            AddHandler AppDomain.CurrentDomain.ProcessExit, stopserver
+            AddHandler AppDomain.CurrentDomain.DomainUnload, stopserver
             Threading.Thread.Sleep(1500)
             gserverurl = "http://127.0.0.1:" & Port & "/Laasdemo"
             gstrcandid = "1" : gstrmode = "1" : gstradminid = "0"
