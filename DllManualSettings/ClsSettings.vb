@@ -10,7 +10,7 @@ Public Class ClsSettings
     ''' <summary>Runs this program's WebBrowser controls in IE11 mode.</summary>
     Public Function ChangeSettings() As Integer
         Return SetValue("Software\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION",
-                        IO.Path.GetFileName(Reflection.Assembly.GetEntryAssembly().Location), 11001)
+                        AppDomain.CurrentDomain.FriendlyName, 11001)
     End Function
 
     ''' <summary>Prints pages from the WebBrowser without a footer.</summary>
