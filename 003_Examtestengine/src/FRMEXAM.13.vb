@@ -203,12 +203,12 @@ Partial Public Class frmexam
         ' paths, nothing happens.
         If pictogglecolor.Tag = My.Application.Info.DirectoryPath + "\togglewhite.jpg" Then 'if the Pic box in question area contains tag value as togglewhite.jpg then change the text to white by calling a procedure
             pictogglecolor.Tag = My.Application.Info.DirectoryPath + "\toggleblack.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath + "\toggleblack.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\toggleblack.jpg"))
             changefrom_blacktowhite()
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
         ElseIf pictogglecolor.Tag = My.Application.Info.DirectoryPath + "\toggleblack.jpg" Then
             pictogglecolor.Tag = My.Application.Info.DirectoryPath + "\togglewhite.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath + "\togglewhite.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\togglewhite.jpg"))
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
             changefrom_whitetoblack()
         End If
@@ -218,7 +218,7 @@ Partial Public Class frmexam
         ' The picture box gets the normal screen image before the layout changes, and the mode is
         ' recorded after.
         picfullscreen.Tag = My.Application.Info.DirectoryPath + "\normalscreen.jpg" 'the pic box contains tag value as normalscreen.jpg
-        picfullscreen.Load(My.Application.Info.DirectoryPath + "\normalscreen.jpg") 'load an image for full screen option
+        picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\normalscreen.jpg")) 'load an image for full screen option
         ' The window title is kept before the form switches to full screen mode.
         simsubqtyp = Me.Text
         proctosetscreenforfullmode() 'calls procedure to set screen for full mode
@@ -412,7 +412,7 @@ Partial Public Class frmexam
                 pichsclk.Top = e.Y
                 pichsclk.Parent = pictestletques
                 pichsclk.BringToFront()
-                pichsclk.Image = Image.FromFile(App_path() & "\" & "hsicon.jpg")
+                pichsclk.Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & "hsicon.jpg"))
                 pichsclk.SizeMode = PictureBoxSizeMode.AutoSize
                 ' Each left click on a hot spot question moves the marker and stores its position
                 ' again.

@@ -40,7 +40,7 @@ Public Class frmDragandDropImage
         If dr.Read() Then
             lblques.Text = dr(1) & ""
             Dim strimg As String = App_path() & "\" & dr(0)
-            If IO.File.Exists(strimg) Then picmainimage.Image = Image.FromFile(strimg.Replace("\", IO.Path.DirectorySeparatorChar))
+            If IO.File.Exists(strimg) Then picmainimage.Image = Image.FromFile(IO.Path.GetFullPath(strimg.Replace("\", IO.Path.DirectorySeparatorChar)))
         End If
         dr.Close()
 

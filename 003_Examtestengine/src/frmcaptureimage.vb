@@ -455,7 +455,7 @@ Public Class frmcaptureimage
     Private Sub display_pdfques()
         PdfViewerControl1.Visible = True
         PdfViewerControl1.Dock = DockStyle.Fill
-        PdfViewerControl1.Load(App_path() & "\" & strfilepath)
+        PdfViewerControl1.Load(IO.Path.GetFullPath(App_path() & "\" & strfilepath))
         ' This blocks the UI thread for one second before Load continues. The two-second timer
         ' starts only afterwards.
         Threading.Thread.Sleep(1000)

@@ -33,9 +33,9 @@ Partial Public Class frmexam
 
         lblexamtitle.Text = gstrExamName
         If IO.File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
         ElseIf IO.File.Exists(My.Application.Info.DirectoryPath & "\banner.png") Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png"))
         End If
 
         'the exam settings of AdminConfig: previous button, review, bookmark and pause timer
@@ -168,7 +168,7 @@ Partial Public Class frmexam
         If e.KeyCode = Keys.Escape Then
             If picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg" Then
                 picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-                picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+                picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
                 proctosetdefvalues()
                 gstrscreenmode = "normalscreen"
                 ToolTip1.SetToolTip(picfullscreen, "Full Screen Mode")

@@ -347,13 +347,13 @@ Partial Public Class frmexam
     Private Sub pictogglecolor_Click(sender As Object, e As EventArgs) Handles pictogglecolor.Click
         If pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\togglewhite.jpg" Then
             pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\toggleblack.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath & "\toggleblack.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\toggleblack.jpg"))
 
             changefrom_blacktowhite()
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
         ElseIf pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\toggleblack.jpg" Then
             pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\togglewhite.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath & "\togglewhite.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\togglewhite.jpg"))
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
             changefrom_whitetoblack()
         End If
@@ -383,13 +383,13 @@ Partial Public Class frmexam
     Private Sub picfullscreen_Click(sender As Object, e As EventArgs) Handles picfullscreen.Click
         If picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
             proctosetdefvalues()
             gstrscreenmode = "normalscreen"
             ToolTip1.SetToolTip(picfullscreen, "Full Screen Mode")
         ElseIf picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\normalscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\normalscreen.jpg"))
 
             ' The form caption is saved in simsubqtyp before the full screen layout is applied.
             simsubqtyp = Me.Text

@@ -649,7 +649,7 @@ Partial Public Class frmexam
             If drnotesReader.HasRows Then
                 ' "NA" marks a question with no notes.
                 If drnotesReader.Item(0) <> "NA" Then
-                    butnotes.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\correct.gif")
+                    butnotes.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\correct.gif"))
                     butnotes.ImageAlign = ContentAlignment.MiddleRight
                 Else
                     butnotes.Image = Nothing

@@ -407,7 +407,7 @@ Partial Public Class frmexam
 
         PdfViewerControl1.Visible = True
         PdfViewerControl1.Dock = DockStyle.Fill
-        PdfViewerControl1.Load(App_path & "\" & strtmpques)
+        PdfViewerControl1.Load(IO.Path.GetFullPath(App_path & "\" & strtmpques))
         PdfViewerControl1.ShowToolBar = False
         panelansoption.Visible = True
 

@@ -565,7 +565,7 @@ Partial Public Class frmexam
             Dim strcorimgpath As String
             strcorimgpath = drddp("CtlPath")
             picdragdropcorans.Visible = True
-            picdragdropcorans.Image = Image.FromFile(App_path() & "\" & strcorimgpath)
+            picdragdropcorans.Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & strcorimgpath))
             picdragdropcorans.SizeMode = PictureBoxSizeMode.AutoSize
             picdragdropcorans.Left = pictestletques.Left
             picdragdropcorans.Top = lblcoransrev.Top + lblcoransrev.Height + 10

@@ -598,7 +598,7 @@ Partial Public Class frmexam
         If strnotesforques <> "NA" And strnotesforques <> "" Then
             butnotes.Enabled = True
             ' Image.FromFile throws if correct.gif is absent from the application folder.
-            butnotes.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\correct.gif")
+            butnotes.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\correct.gif"))
             butnotes.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
         Else
             butnotes.Enabled = False

@@ -340,7 +340,7 @@ Partial Public Class frmexam
             butnotes.Enabled = True
             ' correct.gif must be in the program folder, or Image.FromFile throws
             ' FileNotFoundException.
-            butnotes.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\correct.gif")
+            butnotes.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\correct.gif"))
             butnotes.ImageAlign = ContentAlignment.MiddleRight
         Else
             butnotes.Enabled = False

@@ -124,7 +124,7 @@ Partial Public Class frmexam
             ' An image is loaded from the application folder only for a non-empty name other than
             ' "NA". Otherwise the Nothing image clears the picture box.
             If strtestletimage <> "" And strtestletimage <> "NA" Then
-                imgtestlet = Image.FromFile(App_path() & "\" & reader(3))
+                imgtestlet = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & reader(3)))
             End If
         End If
         reader.Close()

@@ -413,7 +413,7 @@ randomize:
             ansrd.Read()
             ' Only the first PictureBox row is used. CtlPath is relative to the application
             ' folder.
-            pictestletques.Image = Image.FromFile(App_path() & "\" & ansrd("CtlPath"))
+            pictestletques.Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & ansrd("CtlPath")))
 
             pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
             ' This places the picture 10 pixels below the question label, so lblmcsaques must
@@ -488,7 +488,7 @@ randomize:
             pichsclk.Left = lefstr
             pichsclk.Width = gtstr
             pichsclk.Height = hgtstr
-            pichsclk.Image = Image.FromFile(App_path() & "\" & "hsicon.jpg")
+            pichsclk.Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & "hsicon.jpg"))
             pichsclk.SizeMode = PictureBoxSizeMode.AutoSize
         End If
     End Sub

@@ -208,7 +208,7 @@ Partial Public Class frmexam
             Else
                 pictestletques.Visible = True
                 Dim strimagepath As String = App_path() & "\" & strexhibitpath
-                pictestletques.Load(strimagepath)
+                pictestletques.Load(IO.Path.GetFullPath(strimagepath))
                 ' AutoSize is set before setlocationforexhibit, so positioning uses the loaded
                 ' image's own size.
                 pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
@@ -294,36 +294,36 @@ Partial Public Class frmexam
         'ON and OFF pictures are toggled when the color and screen mode is changed
         If gstrfontcolor = "black" Then
             pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\togglewhite.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath & "\togglewhite.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\togglewhite.jpg"))
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
             changefrom_whitetoblack()
         ElseIf gstrfontcolor = "white" Then
             pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\toggleblack.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath & "\toggleblack.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\toggleblack.jpg"))
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
             changefrom_blacktowhite()
         ElseIf gstrfontcolor = "" Then
             pictogglecolor.Tag = My.Application.Info.DirectoryPath & "\toggleblack.jpg"
-            pictogglecolor.Load(My.Application.Info.DirectoryPath & "\toggleblack.jpg")
+            pictogglecolor.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\toggleblack.jpg"))
             ToolTip1.SetToolTip(pictogglecolor, "Toggle Font Color")
             changefrom_blacktowhite()
         End If
 
         If gstrscreenmode = "fullscreen" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\normalscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\normalscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\normalscreen.jpg"))
             ToolTip1.SetToolTip(picfullscreen, "Normal Screen Mode")
             ' The title is saved before full-screen mode clears Me.Text.
             simsubqtyp = Me.Text
             proctosetscreenforfullmode()
         ElseIf gstrscreenmode = "normalscreen" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
             ToolTip1.SetToolTip(picfullscreen, "Full Screen Mode")
             proctosetdefvalues()
         ElseIf gstrscreenmode = "" Then
             picfullscreen.Tag = My.Application.Info.DirectoryPath & "\fullscreen.jpg"
-            picfullscreen.Load(My.Application.Info.DirectoryPath & "\fullscreen.jpg")
+            picfullscreen.Load(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\fullscreen.jpg"))
             ToolTip1.SetToolTip(picfullscreen, "Full Screen Mode")
             proctosetdefvalues()
         End If

@@ -301,10 +301,10 @@ Partial Public Class frmgrade
     End Sub
     Private Sub procto_addlogo()
         If IO.File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.AutoSize
         End If
     End Sub

@@ -127,20 +127,20 @@ Public Class frminstructions
             strpiccheck = IIf(IsDBNull(sqldr(0)), "", sqldr(0))
             If strpiccheck <> "NA" Then
                 If System.IO.File.Exists(App_path() & "\" & strpiccheck) Then
-                    profpic.Load(App_path() & "\" & strpiccheck)
+                    profpic.Load(IO.Path.GetFullPath(App_path() & "\" & strpiccheck))
                 Else
                     If System.IO.File.Exists(App_path() & "\defaultprofpic.jpg") Then
-                        profpic.Load(App_path() & "\defaultprofpic.jpg")
+                        profpic.Load(IO.Path.GetFullPath(App_path() & "\defaultprofpic.jpg"))
                     End If
                 End If
             Else
                 If System.IO.File.Exists(App_path() & "\defaultprofpic.jpg") Then
-                    profpic.Load(App_path() & "\defaultprofpic.jpg")
+                    profpic.Load(IO.Path.GetFullPath(App_path() & "\defaultprofpic.jpg"))
                 End If
             End If
         Else
             If System.IO.File.Exists(App_path() & "\defaultprofpic.jpg") Then
-                profpic.Load(App_path() & "\defaultprofpic.jpg")
+                profpic.Load(IO.Path.GetFullPath(App_path() & "\defaultprofpic.jpg"))
             End If
         End If
         sqldr.Close()

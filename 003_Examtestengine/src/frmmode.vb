@@ -942,10 +942,10 @@ Public Class frmmode
             ' If custombanner.png exists it is used and stretched. Otherwise banner.png must
             ' exist, or FromFile throws. Bitmap.FromFile keeps the file open while the image is in
             ' use.
-            piclogo.Image = System.Drawing.Bitmap.FromFile(My.Application.Info.DirectoryPath + "\custombanner.png")
+            piclogo.Image = System.Drawing.Bitmap.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = System.Drawing.Bitmap.FromFile(My.Application.Info.DirectoryPath + "\banner.png")
+            piclogo.Image = System.Drawing.Bitmap.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.AutoSize
         End If
 

@@ -39,7 +39,7 @@ Public Class frmscorereport
         ' Hides rows 1 and 2 so the viewer fills the form. Any earlier call would leave Panel3
         ' with zero height, and the logo capture would fail.
         proctoset_tablepanellayoutdef()
-        PdfViewerControl1.Load(modcon.App_path() & "\gradesheet.pdf")
+        PdfViewerControl1.Load(IO.Path.GetFullPath(modcon.App_path() & "\gradesheet.pdf"))
     End Sub
 
 
@@ -73,10 +73,10 @@ Public Class frmscorereport
     ''' </summary>
     Private Sub save_imglogo()
         If File.Exists(My.Application.Info.DirectoryPath + "\custombanner.png") = True Then
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath + "\custombanner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath + "\banner.png")
+            piclogo.Image = Image.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath + "\banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.AutoSize
         End If
 

@@ -77,7 +77,7 @@ Public Class frmscorereportviewer
             ' Caret goes to the end first so Paste inserts the scale image after the text.
             RichTextBox1.SelectionStart = Len(RichTextBox1.Text)
             RichTextBox1.SelectionLength = 0
-            Dim images As Image = Image.FromFile(App_path() & "\percscale.png")
+            Dim images As Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\percscale.png"))
             ' Replaces whatever the user had on the clipboard.
             Clipboard.SetImage(images)
             RichTextBox1.Paste()

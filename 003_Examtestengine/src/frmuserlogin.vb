@@ -348,10 +348,10 @@ Public Class frmuserlogin
 
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            piclogo.Image = Bitmap.FromFile(My.Application.Info.DirectoryPath & "\custombanner.png")
+            piclogo.Image = Bitmap.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            piclogo.Image = Bitmap.FromFile(My.Application.Info.DirectoryPath & "\banner.png")
+            piclogo.Image = Bitmap.FromFile(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png"))
             piclogo.SizeMode = PictureBoxSizeMode.Normal
 
         End If

@@ -1,0 +1,106 @@
+Imports System.Reflection
+Imports Examtestengine
+Imports Xunit
+
+''' <summary>Jobs of the exam engine through its own forms and modules, on the seed exam.</summary>
+<Collection("engine")>
+Public Class EngineTests
+
+    Private Shared Function Invoke(ByVal obj As Object, ByVal strname As String, ParamArray args() As Object) As Object
+        Return obj.GetType().GetMethod(strname, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(obj, args)
+    End Function
+
+    Private Shared Function Scalar(ByVal strsql As String) As Object
+        Dim cmd = modcon.con.CreateCommand()
+        cmd.CommandText = strsql
+        Return cmd.ExecuteScalar()
+    End Function
+
+    Private Shared Sub Exec(ByVal strsql As String)
+        Dim cmd = modcon.con.CreateCommand()
+        cmd.CommandText = strsql
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>Exam mode as frmmode leaves it: the questions drawn, the candidate set.</summary>
+    Private Shared Sub StartExam(ByVal strfolder As String)
+        SeedExam.Open(strfolder)
+        modcon.gstrsuser = "default_user" : modcon.gstrcname = "default_user" : modcon.gstremailid = "default_user"
+        modcon.gblnExamMode = True : modcon.gblnrevbutclk = False : modcon.gblnResOpen = False
+        modcon.gintExTotQues = 10 : modcon.gintExamTime = 30 : modcon.gstrExamName = "SeedExam"
+        modcon.gstrExamDate = Date.Now.ToString("d-MMM-yyyy") : modcon.gstrExamTime = Date.Now.ToString("HH:mm:ss")
+        Exec("delete from QuestIds") : Exec("delete from AnsIds")
+        modcon.update_qussno()
+        modcon.FetchQuest("Questions", 10, False, True, 1)
+    End Sub
+
+    <Fact>
+    Public Sub QuestionDrawStopsAtWhatTheSetHolds()
+        SeedExam.Open("SeedDraw")
+        Exec("delete from QuestIds") : Exec("delete from AnsIds")
+        modcon.update_qussno()
+        'asks for 20 random questions of a set that holds 10: the draw ends with the 10
+        Dim t As New Threading.Tasks.Task(Sub() modcon.FetchQuest("Questions", 20, True, True, 1))
+        t.Start()
+        Assert.True(t.Wait(20000), "the question draw did not end")
+        Assert.Equal(10, CInt(Scalar("select count(*) from QuestIds")))
+    End Sub
+
+    <Fact>
+    Public Sub RandomAnswerOrderHoldsOnlyTheAnswersThatExist()
+        SeedExam.Open("SeedRand")
+        'question 1 with a gap in its answer numbers (1, 3, 5)
+        Exec("update Answers set [Index]=5 where QId=1 and [Index]=3")
+        Exec("update Answers set [Index]=3 where QId=1 and [Index]=2")
+        Exec("delete from QuestIds") : Exec("delete from AnsIds")
+        Exec("insert into QuestIds([Index],QId) values(1,1)")
+        modcon.RandAns(True)
+        Dim lst As New List(Of Integer)
+        Dim cmd = modcon.con.CreateCommand()
+        cmd.CommandText = "select AnsId from AnsIds where Qid=1"
+        Dim dr = cmd.ExecuteReader()
+        While dr.Read : lst.Add(dr(0)) : End While
+        dr.Close()
+        lst.Sort()
+        Assert.Equal(New Integer() {1, 3, 5}, lst.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ExamIsTakenAnsweredAndGraded()
+        StartExam("SeedTake")
+        Dim frm As New frmexam() With {.Text = "Exam1"}
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal(1, CInt(modcon.gintqid))
+        'S: the correct option (Answers.Index 2) is chosen, then Next stores it
+        For i As Integer = 0 To UBound(modcon.rdomcsa)
+            If modcon.rdomcsa(i) IsNot Nothing AndAlso CInt(modcon.rdomcsa(i).Tag) = 2 Then modcon.rdomcsa(i).Checked = True
+        Next
+        Invoke(frm, "butnext_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(2, CInt(Scalar("select Answer from AnsSelected where QId=1")))
+        Assert.Equal(True, CBool(Scalar("select Attempted from QuestIds where QId=1")))
+        Assert.Equal(2, CInt(modcon.gintqid))
+        'time taken on question 1 is kept, and the exam can be resumed until it ends
+        Assert.Equal(True, CBool(Scalar("select last_attempted from Question_status where Qid=1")))
+        'FB1 (Grade 2) answered through its text box
+        Invoke(frm, "numqusbut_click", modcon.numqusbut(9), EventArgs.Empty)
+        Assert.Equal(10, CInt(modcon.gintqid))
+        modcon.txtfillans(0).Text = "rome"
+        'DT2 both pairs right
+        Invoke(frm, "numqusbut_click", modcon.numqusbut(6), EventArgs.Empty)
+        Assert.Equal("Rome".ToLower(), CStr(Scalar("select AnsSel from FillNBlankType1 where QID=10")).ToLower())
+        modcon.lbldragtype2ans(0).Tag = 1 : modcon.lbldragtype2ans(1).Tag = 2
+        'end of the exam: what the closing does after its confirmation (a message box): store the answer on screen, grade
+        Invoke(frm, "procto_saveonexamend")
+        frm.Dispose()
+        Dim frmg As New frmgrade
+        frmg.Show()
+        Application.DoEvents()
+        Assert.Equal(2, CInt(Scalar("select count(*) from DragNDrop where Qid=7 and AnsSel=AnsSrno")))
+        Assert.Equal(False, CBool(Scalar("select last_attempted from Question_status where Qid=1")))
+        'S (1) + FB1 (grade 2) + DT2 (1) of 11
+        Assert.Equal(4.0!, CSng(GetType(frmgrade).GetField("CorAnswers", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmg)))
+        frmg.Dispose()
+    End Sub
+
+End Class

@@ -1,0 +1,45 @@
+Imports System.IO
+
+''' <summary>
+''' Makes the seed exam folder under CommonApplicationData\DaldaRex (where the engine looks for it): author_db.mdb
+''' from 009's exam schema plus seed.sql, the exhibit files the questions name, and the engine's first-run files.
+''' </summary>
+Public Module SeedExam
+
+    Public ReadOnly SuiteRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
+
+    Public Function Make(ByVal strfolder As String) As String
+        Dim strap As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DaldaRex", strfolder)
+        If Directory.Exists(strap) Then Directory.Delete(strap, True)
+        Directory.CreateDirectory(strap)
+        Global.System.Data.OleDb.JetDatabase.Create(Path.Combine(strap, "author_db.mdb"), Path.Combine(SuiteRoot, "009_ExamModuleandTestEngine/src/Schema/exam_author_db.sql"))
+        Examtestengine.modcon.gstrexampath = strfolder
+        Examtestengine.modcon.procto_accdatabase()
+        Dim lines = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.sql")).Where(Function(l) Not l.StartsWith("--"))
+        For Each strsql As String In String.Join(vbLf, lines).Split(";"c)
+            If strsql.Trim() <> "" Then
+                Dim cmd = Examtestengine.modcon.con.CreateCommand()
+                cmd.CommandText = strsql
+                cmd.ExecuteNonQuery()
+            End If
+        Next
+        For Each strimg As String In {"dt1.png", "hs.png"}
+            Using bmp As New Bitmap(300, 150)
+                Using g As Graphics = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    g.FillRectangle(Brushes.SteelBlue, 10, 10, 50, 50)
+                End Using
+                bmp.Save(Path.Combine(strap, strimg), Imaging.ImageFormat.Png)
+            End Using
+        Next
+        File.WriteAllText(Path.Combine(strap, "q5.pdf"), "%PDF-1.1" & vbLf & "1 0 obj<</Type/Catalog/Pages 2 0 R>>endobj 2 0 obj<</Type/Pages/Kids[3 0 R]/Count 1>>endobj 3 0 obj<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 100]>>endobj" & vbLf & "trailer<</Root 1 0 R>>" & vbLf & "%%EOF")
+        Return strap
+    End Function
+
+    ''' <summary>Opens the seed exam the way frmmain does for the folder name: settings, database, first-run migration.</summary>
+    Public Sub Open(ByVal strfolder As String)
+        Make(strfolder)
+        Examtestengine.modcon.proc_to_datamigration()
+    End Sub
+
+End Module
