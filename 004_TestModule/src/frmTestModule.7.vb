@@ -29,7 +29,7 @@ Partial Public Class frmTestModule
                 bmp.Dispose()
                 Dim bmp3 As Bitmap = New Bitmap(bmp2)
                 bmp2.Dispose()
-                bmp3.Save(My.Application.Info.DirectoryPath & "\custombanner.png")
+                bmp3.Save(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
                 bmp3.Dispose()
                 PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
                 PictureBox1.SizeMode = PictureBoxSizeMode.Normal
@@ -206,7 +206,7 @@ Partial Public Class frmTestModule
                 bmp.Dispose()
                 Dim bmp3 As Bitmap = New Bitmap(bmp2)
                 bmp2.Dispose()
-                bmp3.Save(My.Application.Info.DirectoryPath & "\custombanner.png")
+                bmp3.Save(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
                 bmp3.Dispose()
                 PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
                 PictureBox1.SizeMode = PictureBoxSizeMode.Normal

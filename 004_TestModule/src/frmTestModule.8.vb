@@ -49,7 +49,7 @@ Partial Public Class frmTestModule
 
                 ' The saved banner is custombanner.png in the application folder. The reset menu
                 ' item deletes that file to fall back to banner.png.
-                saveImage.Save(My.Application.Info.DirectoryPath & "\custombanner.png")
+                saveImage.Save(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
                 saveImage.Dispose()
                 PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
                 PictureBox1.SizeMode = PictureBoxSizeMode.Normal

@@ -123,25 +123,37 @@ Public Class LauncherTests
     End Sub
 
     <Fact>
-    Public Sub Test_module_imported_by_url_lands_where_the_list_and_the_engine_look()
-        Dim strauth As String = Seed.Package("exam.enc", "TMUrl_Tester_01-01-24", "1")
-        Using wc As New Net.WebClient With {.Credentials = New Net.NetworkCredential("laasdemo", "laasdemo-ftp")}
-            wc.UploadFile("ftp://exam-files.example/Laasdemo/TMUrl.auth", strauth)
-        End Using
+    Public Sub Packages_imported_by_url_land_where_the_lists_and_the_engines_look()
         frmStartup.CreateDataFolder()
-        Dim d As New frmDownloadTest
-        d.Show()
-        Dialogs.Watch()
-        d.txtUrl.Text = "http://127.0.0.1/Laasdemo/TMUrl.auth"
-        d.cmdDownload.PerformClick()
-        Assert.Contains("File Download Complete", Dialogs.All())
-        Assert.True(File.Exists(Path.Combine(Seed.PD, "TMUrl_Tester_01-01-24", "exam.enc")))
-        Seed.CloseAll()
+        For Each kind In {("exam.enc", "TMUrlT_Tester_01-01-24"), ("notes.enc", "TMUrlL_Tester_01-01-24"), ("ppe.enc", "TMUrlP_Tester_01-01-24")}
+            Dim strauth As String = Seed.Package(kind.Item1, kind.Item2, "1")
+            Dim strname As String = Path.GetFileName(strauth)
+            Using wc As New Net.WebClient With {.Credentials = New Net.NetworkCredential("laasdemo", "laasdemo-ftp")}
+                wc.UploadFile("ftp://exam-files.example/Laasdemo/" & strname, strauth)
+            End Using
+            Dim strurl As String = "http://127.0.0.1/Laasdemo/" & strname
+            Dialogs.Watch()
+            Select Case kind.Item1
+                Case "exam.enc"
+                    Dim d As New frmDownloadTest : d.Show() : d.txtUrl.Text = strurl : d.cmdDownload.PerformClick()
+                Case "notes.enc"
+                    Dim d As New frmDownloadLesson : d.Show() : d.txtURLLesson.Text = strurl : d.Button1.PerformClick()
+                Case Else
+                    Dim d As New frmDownloadPaper : d.Show() : d.txtURL.Text = strurl : d.cmdDownload.PerformClick()
+            End Select
+            Assert.Contains("File Download Complete", Dialogs.All())
+            Assert.True(File.Exists(Path.Combine(Seed.PD, kind.Item2, kind.Item1)), kind.Item2)
+            Seed.CloseAll()
+        Next
         Dim f As frmTestModule = Seed.Launcher()
-        Assert.Contains(f.dynamicTable.Controls.OfType(Of Label)(), Function(l) l.Text = "TMUrl")
+        Assert.Contains(f.dynamicTable.Controls.OfType(Of Label)(), Function(l) l.Text = "TMUrlT")
+        Assert.Contains(f.dynamicTableLesson.Controls.OfType(Of Label)(), Function(l) l.Text = "TMUrlL")
+        Assert.Contains(f.dynamicTablePPE.Controls.OfType(Of Label)(), Function(l) l.Text = "TMUrlP")
         Seed.CloseAll()
-        Directory.Delete(Path.Combine(Seed.PD, "TMUrl_Tester_01-01-24"), True)
-        frmTestModule.addName = ""
+        For Each strfolder In {"TMUrlT_Tester_01-01-24", "TMUrlL_Tester_01-01-24", "TMUrlP_Tester_01-01-24"}
+            Directory.Delete(Path.Combine(Seed.PD, strfolder), True)
+        Next
+        frmTestModule.addName = "" : frmTestModule.addNameLesson = "" : frmTestModule.addNameppe = ""
     End Sub
 
     <Fact>
@@ -188,6 +200,25 @@ Public Class LauncherTests
         Assert.False(CBool(Seed.Invoke(f, "CheckExamEngineUpdates")))
         Assert.Equal("", Dialogs.All())
         Assert.Equal("Check For Updates", f.CheckForUpdatesToolStripMenuItem.Text)
+        Seed.CloseAll()
+    End Sub
+    <Fact>
+    Public Sub Custom_logo_is_resized_into_the_program_folder_and_reset()
+        Dim f As frmTestModule = Seed.Launcher()
+        Dim strpng As String = Path.Combine(Seed.Work, "logo.png")
+        Using bmp As New Bitmap(300, 40)
+            bmp.Save(strpng, Imaging.ImageFormat.Png)
+        End Using
+        Dim strbanner As String = Path.Combine(Path.GetDirectoryName(GetType(frmTestModule).Assembly.Location), "custombanner.png")
+        Dialogs.Watch(DialogResult.OK, strpng)
+        f.AddCustomLogoToolStripMenuItem.PerformClick()
+        Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(strbanner)))
+            Assert.Equal(New Size(1242, 97), img.Size)
+        End Using
+        Assert.EndsWith("custombanner.png", f.PictureBox1.ImageLocation)
+        f.ResetToDefaultLogoToolStripMenuItem.PerformClick()
+        Assert.False(File.Exists(strbanner))
+        Assert.EndsWith("banner.png", f.PictureBox1.ImageLocation)
         Seed.CloseAll()
     End Sub
 End Class
