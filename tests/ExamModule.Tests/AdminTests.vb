@@ -114,4 +114,22 @@ Public Class AdminTests
                                        End Sub)
         Assert.Equal("2", Post("AuthorOperations.php", "&op=13&candidateid=1&as=1&adminid=0"))
     End Sub
+
+    <Fact>
+    Public Sub Candidate_opened_for_editing_keeps_its_own_class_and_section()
+        For Each c As String() In {New String() {"ClassE", "Early", "eve@test.example"}, New String() {"ClassL", "Late", "lee@test.example"}}
+            Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=" & c(0))
+            Post("AuthorOpScript.php", "&op=1&candidateid=1&as=1&adminid=0&groupname=" & c(0) & "&sectionname=" & c(1))
+            Post("AuthorCandOperations.php", "&op=1&candidateid=1&as=1&adminid=0&candname=" & c(1) & "&candemailid=" & c(2) & "&candpasswd=" & base64Encode("secret1") &
+                 "&userid=" & c(1) & "&candprofpic=NA&class=" & c(0) & "&section=" & c(1) & "&group=NA")
+        Next
+        Use(New frmeditdeletecandetails, Sub(f)
+                                             Dim row As DataGridViewRow = f.dgeditreuseract.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = "eve@test.example")
+                                             row.Selected = True
+                                             f.butedit.PerformClick()
+                                             Dim edit As frmcandidatedetails = Application.OpenForms.OfType(Of frmcandidatedetails)().Single()
+                                             Assert.Equal("ClassE", edit.cboclassname.Text)
+                                             Assert.Equal("Early", edit.cbosectioname.Text)
+                                         End Sub)
+    End Sub
 End Class
