@@ -5,6 +5,17 @@ Imports Xunit
 ''' <summary>Jobs of the content engine through its own forms, on the seed lesson.</summary>
 <Collection("ui")>
 Public Class ContentTests
+    Implements IDisposable
+
+    ''' <summary>The lessons a test made leave the data folder with it.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+        If Modcon.con IsNot Nothing Then Modcon.con.Close()
+        For Each strap In Seed.Made
+            If Directory.Exists(strap) Then Directory.Delete(strap, True)
+        Next
+        Seed.Made.Clear()
+    End Sub
 
     Private Shared Function OpenForm(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().LastOrDefault()

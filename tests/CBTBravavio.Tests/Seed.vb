@@ -10,6 +10,7 @@ Imports CBT_Bravavio
 ''' </summary>
 Public Module Seed
 
+    Public ReadOnly Made As New List(Of String)
     Public ReadOnly SuiteRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
 
     Sub New()
@@ -21,6 +22,7 @@ Public Module Seed
         Dim strap As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "BravavioEnterprise", strfolder)
         If Directory.Exists(strap) Then Directory.Delete(strap, True)
         Directory.CreateDirectory(strap)
+        Made.Add(strap)
         Global.System.Data.OleDb.JetDatabase.Create(Path.Combine(strap, "author_db.mdb"), Path.Combine(SuiteRoot, "002_CBTBravavio/src/Schema/lesson_author_db.sql"))
         Modcon.gstrexampath = strfolder
         Modcon.procto_accdatabase()
