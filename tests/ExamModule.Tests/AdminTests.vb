@@ -132,4 +132,30 @@ Public Class AdminTests
                                              Assert.Equal("Early", edit.cbosectioname.Text)
                                          End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Paper_exam_is_taken_back_from_a_group_it_was_assigned_to()
+        Post("PaperExamScripts.php", "&op=1&candidateid=1&examname=Paper1&examnumber=P1&authname=Ann&as=1")
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=ClassP")
+        Post("AuthorOpScript.php", "&op=1&candidateid=1&as=1&adminid=0&groupname=ClassP&sectionname=SecP")
+        Post("AuthorOpScript.php", "&op=2&candidateid=1&as=1&adminid=0&groupname=ClassP&sectionname=SecP&subsectionname=GrpP")
+        Post("AuthorCandOperations.php", "&op=1&candidateid=1&as=1&adminid=0&candname=Pat&candemailid=pat@test.example&candpasswd=" & base64Encode("secret1") & "&userid=pat&candprofpic=NA&class=ClassP&section=SecP&group=GrpP")
+        Dim candid As String = Post("AuthorCandOperations.php", "&op=3&candidateid=1&as=1&adminid=0&candidatemailid=pat@test.example")
+        Post("AuthorCandOperations.php", "&op=2&candidateid=1&as=1&adminid=0&candid=" & candid & "&groupname=ClassP&sectionname=SecP&subsectionname=GrpP&typeid=cg")
+        Const link As String = "&candidateid=1&as=1&adminid=0&examname=Paper1&groupname=ClassP&sectionname=SecP&subsectionname=GrpP&subtest=NA"
+        Post("AuthorCandOperations.php", "&op=14" & link & "&typeid=pg")
+        Post("AuthorCandOperations.php", "&op=14" & link & "&typeid=eg")
+        Use(New frmexamgrouplink, Sub(f)
+                                      f.rdooffline.Checked = True
+                                      f.rdooffline.PerformClick()
+                                      f.cboexamname.Text = "Paper1"
+                                      f.cboclassname.Text = "ClassP"
+                                      f.cbosectioname.Text = "SecP"
+                                      Dim row As DataGridViewRow = f.dggroupdetails.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "GrpP")
+                                      row.Cells(2).Value = False
+                                      f.butok.PerformClick()
+                                  End Sub)
+        Assert.Equal("0", Post("AuthorCandOperations.php", "&op=16" & link & "&typeid=pg"))
+        Assert.Equal("1", Post("AuthorCandOperations.php", "&op=16" & link & "&typeid=eg"))
+    End Sub
 End Class
