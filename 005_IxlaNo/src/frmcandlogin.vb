@@ -831,6 +831,7 @@ Public Class frmcandlogin
                 newStream = objResponse.GetResponseStream()                         'Again, a generic stream variable, we set that variable to the output of the response stream.
                 Dim objReader As New StreamReader(newStream)                        'Now let's set up our generic stream reader to utilize the output from the server
                 Dim strResult = objReader.ReadToEnd()                               'Using "Read to end" converts from a series of bytes into a UTF8 String on load.
+                objResponse.Close() 'the replies below return before the closing lines
 
                 If strResult = "0" Then 'exam scheduling has been completed and hence user can take exam
                     checkexamscheduled = "zero"
@@ -1012,6 +1013,7 @@ Public Class frmcandlogin
                 newStream = objResponse.GetResponseStream()                         'Again, a generic stream variable, we set that variable to the output of the response stream.
                 Dim objReader As New StreamReader(newStream)                        'Now let's set up our generic stream reader to utilize the output from the server
                 Dim strResult = objReader.ReadToEnd()                               'Using "Read to end" converts from a series of bytes into a UTF8 String on load.
+                objResponse.Close() 'the replies below return before the closing lines
 
                 If strResult = "0" Then 'The candidate has not taken this exam before
                     check_examtaken_already = False

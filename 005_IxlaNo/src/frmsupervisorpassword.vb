@@ -315,6 +315,7 @@ Public Class frmsupervisorpassword
                 newStream = resp.GetResponseStream()
                 Dim sr As New StreamReader(newStream)
                 result = sr.ReadToEnd()
+                resp.Close() 'the replies below return before the closing lines
                 ' "0" means wrong credentials, "1" valid credentials, and "2" an account not yet
                 ' activated. Any other reply falls through and returns False.
                 If result = "0" Then

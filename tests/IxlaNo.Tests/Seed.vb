@@ -33,8 +33,47 @@ Module Seed
         For Each statement As String In sql.Split({";" & vbLf, ";"}, StringSplitOptions.RemoveEmptyEntries)
             If statement.Trim() <> "" Then Exec(statement)
         Next
+        Exec("UPDATE Singuser_login SET User_id=" & AdminId)
         modcon.con.Close()
         Return modstart.functo_startform(ExamFolder & If(keyword = "", "", " " & keyword))
+    End Function
+
+    Private _adminid As String
+    ''' <summary>The exam's admin on the server stand-in (made once), with supervisor sup-ixlano@example.org assigned to Physics.</summary>
+    Public ReadOnly Property AdminId As String
+        Get
+            If _adminid Is Nothing Then
+                Post("desktop_login_standard.php", "op=4&uemail=ixlano-admin@example.org&pwd=adm123&fname=Ada&lname=Admin")
+                _adminid = Post("AuthorCreatedb.php", "op=5&uemail=ixlano-admin@example.org")
+                Post("AuthorOperations.php", "op=14&candidateid=" & _adminid & "&supemailid=sup-ixlano@example.org&suppasswd=sup123&supfirstname=Sam&suplastname=Super")
+                Dim sups As New Xml.XmlDocument
+                sups.LoadXml(New Net.WebClient().DownloadString("http://127.0.0.1/Laasdemo/User" & _adminid & "/SupDetails.xml"))
+                For Each n As Xml.XmlNode In sups.SelectNodes("Authors/SupDetails")
+                    If n.ChildNodes(3).InnerText = "sup-ixlano@example.org" Then Post("AuthorOperations.php", "op=10&candidateid=" & _adminid & "&supid=" & n.ChildNodes(0).InnerText & "&examname=Physics")
+                Next
+            End If
+            Return _adminid
+        End Get
+    End Property
+
+    Public Function Post(script As String, body As String) As String
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
+            Return wc.UploadString("http://127.0.0.1/Laasdemo/" & script, body)
+        End Using
+    End Function
+
+    ''' <summary>A schedule of the server stand-in (as 009 sets it) for the seed's group.</summary>
+    Public Sub AddSchedule(exam As String, start As Date, finish As Date)
+        Dim server As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../../stubs/server/server.py"))
+        Dim args As String = String.Join(" ", {server, "add-schedule", AdminId, exam, "Class10", "SecA", "Sub1", "PPE",
+            """" & start.ToString("yyyy-MM-dd HH:mm") & """", """" & finish.ToString("yyyy-MM-dd HH:mm") & """"})
+        Process.Start(New ProcessStartInfo("python3", args) With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    ''' <summary>SQL that renames the seed's exam, so that schedules and results of one test leave the others alone.</summary>
+    Public Function RenameExam(name As String) As String
+        Return ";UPDATE AdminConfig SET ExamName='" & name & "';UPDATE Tbl_Examgrouplink SET examname='" & name & "' WHERE typeid='pg'"
     End Function
 
     Public Sub Exec(sql As String)
