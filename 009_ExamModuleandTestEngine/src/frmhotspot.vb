@@ -283,7 +283,8 @@ Public Class frmhotspot
         Dim rs As OleDbDataReader = cmd.ExecuteReader
         If rs.HasRows Then
             rs.Read()
-            picmainimage.Image = Image.FromFile(App_path() & "\" & rs("CtlPath"))
+            procto_download_imagefile(rs("CtlPath"))
+            picmainimage.Image = Image.FromFile(IO.Path.Combine(App_path(), rs("CtlPath")))
             strmainimgpath = rs("CtlPath")
 
             picmainimage.Width = rs("CtlWidth")
@@ -343,6 +344,7 @@ Public Class frmhotspot
             panelimgcoord.BringToFront()
 
             panelimgcoord.Location = New Point(52, 22)
+            panelimgcoord.Visible = True
             strfilename1 = System.IO.Path.GetFileName(strtmp)
 
             Dim blnvalidfile As Boolean

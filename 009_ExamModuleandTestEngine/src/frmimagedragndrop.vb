@@ -553,7 +553,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
         dtrdragdroptype1 = cmddragdroptype1.ExecuteReader()
         If dtrdragdroptype1.HasRows = True Then
             dtrdragdroptype1.Read()
-            picmainimage.Load(App_path() & "\" & dtrdragdroptype1.Item(0))
+            picmainimage.Load(IO.Path.Combine(App_path(), dtrdragdroptype1.Item(0)))
             strmainimgpath = dtrdragdroptype1.Item(0)
             strtmppath = strmainimgpath
             txtExhibitPath.Text = strtmppath
