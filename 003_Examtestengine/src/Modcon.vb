@@ -95,13 +95,13 @@ Module modcon
     'Function for exam path
     Public Function App_path()
 
-        App_path = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\DaldaRex\" & gstrexampath
+        App_path = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise\" & gstrexampath
 
     End Function
 
     Public Function App_programdatapath()
 
-        App_programdatapath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\DaldaRex"
+        App_programdatapath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise"
 
     End Function
 
