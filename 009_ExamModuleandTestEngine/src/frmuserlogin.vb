@@ -21,7 +21,8 @@ Public Class frmuserlogin
         gblnftplogincancel = False
         lblmsg.Visible = False
         picshowpass.Tag = App_path() & "\img_hidepass.jpg"
-        procto_setdefaultserver()
+        ' config.inc (written by the server configuration) wins over the default server.
+        proctoset_server()
         procto_addlogo()
         Dim strdomainname As String = ""
         strdomainname = functo_display_domainname()
