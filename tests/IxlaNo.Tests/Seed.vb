@@ -115,10 +115,11 @@ Module Seed
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
+        Application.DoEvents() 'takes up the quit message of an Application.Exit
     End Sub
 End Module
 
-''' <summary>Answers every message box shown while it lives (Yes/OK, or the answer given) and keeps their captions and texts.</summary>
+''' <summary>Answers every message box shown while it lives (Yes, or the answer given) and keeps their captions and texts.</summary>
 Class MsgBoxes
     Implements IDisposable
     Public ReadOnly Shown As New List(Of String)
@@ -137,10 +138,7 @@ Class MsgBoxes
                 Dim fi = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                 If fi IsNot Nothing Then t = t & ": " & CStr(fi.GetValue(f))
                 Shown.Add(t)
-                Dim res As DialogResult = answer
-                Dim hasyes = f.Controls.OfType(Of Button)().Any(Function(b) b.DialogResult = DialogResult.Yes)
-                If Not hasyes AndAlso res = DialogResult.Yes Then res = DialogResult.OK
-                f.DialogResult = res
+                f.DialogResult = answer
                 f.Close()
             End If
         Next
