@@ -1369,24 +1369,90 @@ def eo_delsubtest(f):
 
 # ---------------------------------------------------------------- import/export, backup, notes, config
 
+def filled(v):
+    return v not in (None, "", "NA")
+
+
 def write_csv(own, exam):
-    """User<id>_<exam>/Questions.csv (QId,QType,QName) and Answers.csv (QId,Answer,CorrectAns)."""
+    """The exam's data as one CSV a table of the exam database (column names of its schema), in
+    User<id>_<exam>/: Questions, Answers, Categories, Subcategory, FillNBlankType1, DragNDrop, and the account's
+    candidates, classes, sections, groups and group links (Cand_Details ... Tbl_Examgrouplink)."""
     import csv
     d = user_dir(own, exam)
     qs = questions(own, exam)
-    with open(os.path.join(d, "Questions.csv"), "w", newline="", encoding="utf-8") as fh:
-        w = csv.writer(fh)
-        w.writerow(["QId", "QType", "QName"])
-        for qid, x in qs:
-            w.writerow([qid, x.get("qtype", ""), x.get("qname", "")])
-    with open(os.path.join(d, "Answers.csv"), "w", newline="", encoding="utf-8") as fh:
-        w = csv.writer(fh)
-        w.writerow(["QId", "Answer", "CorrectAns"])
-        for qid, x in qs:
-            for i in range(1, 13):
-                a = x.get("ans%d" % i)
-                if a not in (None, "", "NA"):
-                    w.writerow([qid, a, x.get("c%d" % i, x.get("cor%d" % i, ""))])
+
+    def table(name, cols, rows):
+        with open(os.path.join(d, name + ".csv"), "w", newline="", encoding="utf-8") as fh:
+            w = csv.writer(fh)
+            w.writerow(cols)
+            for r in rows:
+                w.writerow(["" if r.get(c) is None else r.get(c) for c in cols])
+
+    cats = q("select * from category where owner=? and exam=? order by id", own, exam)
+    catind = {c["name"]: i for i, c in enumerate(cats, 1)}
+    subs = q("select * from subcategory where owner=? and exam=? order by id", own, exam)
+    subind = {(c["category"], c["name"]): i for i, c in enumerate(subs, 1)}
+    table("Categories", ["Index", "CatName", "catmaxscore", "catpassscore", "catmustpass", "numofcatpass"],
+          [dict(Index=catind[c["name"]], CatName=c["name"], catmaxscore=c["min"], catpassscore=c["pass"],
+                catmustpass=c["must"], numofcatpass=0) for c in cats])
+    table("Subcategory", ["subcatid", "subcatname", "maincatid", "subcatmaxscore", "subcatpassscore",
+                          "subcatmustpass", "numofsubcatpass"],
+          [dict(subcatid=subind[(c["category"], c["name"])], subcatname=c["name"], maincatid=catind.get(c["category"]),
+                subcatmaxscore=c["min"], subcatpassscore=c["pass"], subcatmustpass=c["must"], numofsubcatpass=0)
+           for c in subs])
+    table("Questions", ["QId", "QName", "DiffLevel", "QType", "ExhibitPath", "Grade", "CatInd", "Expln", "subcatind",
+                        "QSno", "Subqtype", "EnteredBy", "LastEditedBy"],
+          [dict(QId=qid, QName=x.get("qname", ""), DiffLevel=x.get("difflevel", ""), QType=x.get("qtype", ""),
+                ExhibitPath=x.get("exhibit", "NA"), Grade=x.get("grade", ""), CatInd=catind.get(x.get("catid"), 0),
+                Expln=x.get("expln", ""), subcatind=subind.get((x.get("catid"), x.get("subcatid")), 0), QSno=qid,
+                Subqtype=x.get("subqtype", ""), EnteredBy=x.get("EnteredBy", "NA"),
+                LastEditedBy=x.get("LastEditedBy", "NA")) for qid, x in qs])
+    answers, blanks, matches = [], [], []
+    for qid, x in qs:
+        qt = x.get("qtype", "").upper()
+        for i in range(1, 13):
+            a = x.get("ans%d" % i)
+            if qt.startswith("FB"):
+                if filled(a):
+                    blanks.append(dict(AnsSrNo=i, Answer=a, AnsSel="", QID=qid,
+                                       AnsCtlVisible=x.get("c%d" % i, "1") if filled(x.get("c%d" % i)) else "1"))
+            elif qt == "DT2":
+                if filled(a) or filled(x.get("ques%d" % i)):
+                    matches.append(dict(AnsSrno=i, Question=x.get("ques%d" % i, ""), Answer=a or "", AnsRand=i,
+                                        AnsSel=0, Quesctlvisible=x.get("qv%d" % i, "1"),
+                                        AnsCtlvisible=x.get("av%d" % i, "1"), Qid=qid, AnsCor=x.get("cor%d" % i, "0")))
+            elif filled(a):
+                answers.append(dict(Index=len(answers) + 1, Answer=a, CorrectAns=x.get("c%d" % i, x.get("cor%d" % i, "0")),
+                                    QId=qid))
+    table("Answers", ["Index", "Answer", "CorrectAns", "QId"], answers)
+    table("FillNBlankType1", ["AnsSrNo", "Answer", "AnsSel", "QID", "AnsCtlVisible"], blanks)
+    table("DragNDrop", ["AnsSrno", "Question", "Answer", "AnsRand", "AnsSel", "Quesctlvisible", "AnsCtlvisible", "Qid",
+                        "AnsCor"], matches)
+    # the candidates and the classes they and the exam are linked to (the engine's candidate login reads them)
+    table("Cand_Details", ["candid", "candname", "candemailid", "candpassword", "adminid", "user_id", "candprofpic"],
+          [dict(candid=c["id"], candname=c["name"], candemailid=c["email"], candpassword=c["pwd"], adminid=own,
+                user_id=c["userid"], candprofpic=c["profpic"])
+           for c in q("select * from candidate where owner=? order by id", own)])
+    klasses = q("select * from klass where owner=? order by id", own)
+    gid = {k["name"]: k["id"] for k in klasses}
+    secs = q("select * from section where owner=? order by id", own)
+    sid = {(x["klass"], x["name"]): x["id"] for x in secs}
+    table("group_details", ["groupid", "groupname"], [dict(groupid=k["id"], groupname=k["name"]) for k in klasses])
+    table("section_details", ["sectionid", "sectionname", "groupid"],
+          [dict(sectionid=x["id"], sectionname=x["name"], groupid=gid.get(x["klass"])) for x in secs])
+    table("subsection_details", ["subsectionid", "subsectionname", "sectionid", "groupid"],
+          [dict(subsectionid=x["id"], subsectionname=x["name"], sectionid=sid.get((x["klass"], x["section"])),
+                groupid=gid.get(x["klass"])) for x in q("select * from subsection where owner=? order by id", own)])
+    links = [dict(typeid=r["typeid"], candid="", groupname=r["klass"], examname=r["exam"], subtestname=r["subtest"],
+                  sectionname=r["section"], subsectionname=r["subsection"])
+             for r in q("select * from examlink where owner=? and exam=?", own, exam)]
+    links += [dict(typeid=r["typeid"] or "cg", candid=r["candid"], groupname=r["klass"], examname="", subtestname="",
+                   sectionname=r["section"], subsectionname=r["subsection"])
+              for r in q("select * from candlink where owner=?", own)]
+    for i, r in enumerate(links, 1):
+        r["srno"] = i
+    table("Tbl_Examgrouplink", ["srno", "typeid", "candid", "groupname", "examname", "subtestname", "sectionname",
+                                "subsectionname"], links)
     return qs
 
 
