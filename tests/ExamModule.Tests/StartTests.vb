@@ -55,6 +55,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub Author_login_opens_the_author_screen_of_its_admin()
+        Using mb As New MsgBoxes
+            Dim adminemail As String = Admin("start-authadmin@example.org")
+            Dim server As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../../stubs/server/server.py"))
+            Dim psi As New ProcessStartInfo("python3", server & " add-account start-author@example.org aut123 author " & adminemail) With {.UseShellExecute = False}
+            psi.EnvironmentVariables("SUITE_SERVER_DATA") = Path.Combine(Path.GetDirectoryName(server), "data")
+            Process.Start(psi).WaitForExit()
+            Login("Author", "start-author@example.org", "aut123")
+            Dim frm As frmauthoraddeditques = OpenForm(Of frmauthoraddeditques)()
+            Assert.NotNull(frm)
+            Assert.Equal("2", gstrmode)
+            Assert.Equal(MainPost("AuthorCreatedb.php", "op=5&uemail=" & adminemail), gstradminid)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Remembered_password_is_filled_in_at_the_next_login()
         Using mb As New MsgBoxes
             Dim email As String = Admin("start-remember@example.org")
