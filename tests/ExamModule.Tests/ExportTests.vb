@@ -40,6 +40,10 @@ Public Class ExportTests
             Assert.Equal(exam, Scalar(CObj(con), "SELECT examname FROM examinfo"))
         End Using
         Assert.Equal(5, gintExTotQues)
+        Assert.Equal(100, gintmaxscore)
+        ' The converter the export runs next reads the package database as the engines will.
+        Assert.True(New dllConvertDB.DatabaseConverter().ConvertDatabase(AppDir() & "\" & pkg))
+        Assert.True(File.Exists(AppDir() & "/" & pkg & "/author_db.sqlite"))
         Assert.Matches("^" & exam & "_" & gstradminname & "_\d\d-\d\d-\d\d_v1\.2$", File.ReadAllText(AppDir() & "\" & pkg & "\exam.enc"))
         Assert.Equal("secret1", base64Decode(File.ReadAllText(AppDir() & "\" & pkg & "\exampass.enc")))
     End Sub
