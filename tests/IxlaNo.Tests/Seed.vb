@@ -123,6 +123,8 @@ End Module
 Class MsgBoxes
     Implements IDisposable
     Public ReadOnly Shown As New List(Of String)
+    ''' <summary>A file name typed into a "Save As" file dialog, which is then saved.</summary>
+    Public SaveAs As String
     Private ReadOnly answer As DialogResult
     Private WithEvents tmr As New Timer With {.Interval = 50}
 
@@ -133,6 +135,18 @@ Class MsgBoxes
 
     Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If SaveAs IsNot Nothing AndAlso f.Text = "Save As" AndAlso f.Visible Then
+                Shown.Add("Save As")
+                Dim all As New List(Of Control)
+                Dim walk As Action(Of Control) = Sub(c)
+                                                     all.Add(c)
+                                                     For Each ch As Control In c.Controls : walk(ch) : Next
+                                                 End Sub
+                walk(f)
+                all.OfType(Of ComboBox)().First(Function(c) c.Visible AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = SaveAs
+                all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                SaveAs = Nothing
+            End If
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim t As String = f.Text
                 Dim fi = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
