@@ -8,6 +8,7 @@ Imports ExamModuleandTestEngine
 Module ExportSeed
     Public Sub LoginAdmin()
         EditorSeed.Start()
+        gserverurl = "http://127.0.0.1:" & EditorSeed.Port & "/Laasdemo"
         gstrmode = "1"
         gstrcandid = "1"
         gstremailid = "admin@test.example"
