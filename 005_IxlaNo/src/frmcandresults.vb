@@ -290,6 +290,7 @@ Public Class frmcandresults
     Private Sub frmcandresults_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Select Case e.CloseReason
             Case CloseReason.UserClosing
+                update_candidate_loggedout() 'the results login took the seat (op 19), as frmsaveres gives it back
                 Application.Exit()
         End Select
     End Sub

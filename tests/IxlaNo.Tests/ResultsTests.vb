@@ -26,6 +26,22 @@ Public Class ResultsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Closing_the_result_list_gives_the_login_seat_back()
+        Using mb As New MsgBoxes
+            Dim frm As Form = Seed.Start("presults")
+            Seed.Post("desktop_login.php", "op=20&adminid=" & Seed.AdminId & "&studentemail=asha@example.org")
+            frm.Show()
+            Ctl(Of TextBox)(frm, "txtusername").Text = "asha@example.org"
+            Ctl(Of TextBox)(frm, "txtpassword").Text = "secret1"
+            Run(frm, "butenter_Click")
+            Assert.Equal("1", Seed.Post("desktop_login.php", "op=19&adminid=" & Seed.AdminId & "&studentemail=asha@example.org&host=otherpc&ip=10.0.0.9"))
+            Run(OpenForm(Of frmcandresults)(), "butclose_Click")
+            Assert.Equal("2", Seed.Post("desktop_login.php", "op=19&adminid=" & Seed.AdminId & "&studentemail=asha@example.org&host=otherpc&ip=10.0.0.9"))
+            Seed.Post("desktop_login.php", "op=20&adminid=" & Seed.AdminId & "&studentemail=asha@example.org")
+        End Using
+    End Sub
+
     Private Function OpenScoreSheet() As frmscoresheet
         Seed.Start("presults")
         IO.File.WriteAllText(IO.Path.Combine(Seed.ExamPath, "resultlist.xml"), "<ResultList>" &
