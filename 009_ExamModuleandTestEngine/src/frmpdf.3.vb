@@ -17,7 +17,7 @@ Partial Public Class frmpdf
         AddHandler butprevious.Click, AddressOf butprevious_Click
         ReDim chkans(5)
         For i As Integer = 0 To 5
-            chkans(i) = New CheckBox With {.Text = Chr(65 + i), .Left = 10 + i * 70, .Top = 130, .Width = 60}
+            chkans(i) = New CheckBox With {.Name = "chkans" & (i + 1), .Text = Chr(65 + i), .Left = 10 + i * 70, .Top = 130, .Width = 60}
             Me.Controls.Add(chkans(i))
         Next
         cboselnoofansoption.Items.AddRange(New Object() {"2", "4", "5", "6"})

@@ -165,4 +165,24 @@ Public Class EditorTests
         Assert.Equal(5, CInt(Scalar("select AnsId from Testlet_ScAns where Answer='added later'")))
         Assert.Equal(0, CInt(Scalar("select count(*) from Testlet_ScAns where AnsId=0")))
     End Sub
+
+    <Fact>
+    Public Sub Question_of_another_type_is_inserted_at_the_current_position()
+        Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=old&difflevel=B&qtype=S&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=S&ans1=a&ans2=b&c1=1&c2=0")
+        gintqid = 1 : gstrevent = "I" : gstrqtype = "S"
+        Use(New frminsert, Sub(f)
+                               f.rdopdftype.Checked = True
+                               f.butselandclose.PerformClick()
+                               Dim pdf As frmpdf = Application.OpenForms.OfType(Of frmpdf)().Single()
+                               Assert.Equal("1", pdf.lblqid.Text)
+                               pdf.txtquestion.Text = "question1.pdf"
+                               pdf.cboselnoofansoption.Text = "4"
+                               Box(Of CheckBox)(pdf, "chkans3").Checked = True
+                               pdf.cbocategory.Text = "Algebra"
+                               pdf.butins.PerformClick()
+                           End Sub)
+        Assert.Equal(2, Count())
+        Assert.Equal("PDF", Post("AuthorExamOperations.php", "&op=15&candidateid=1&as=1&examname=" & Exam & "&startqid=1"))
+        Assert.Equal("S", Post("AuthorExamOperations.php", "&op=15&candidateid=1&as=1&examname=" & Exam & "&startqid=2"))
+    End Sub
 End Class
