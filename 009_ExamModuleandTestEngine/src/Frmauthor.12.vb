@@ -321,6 +321,10 @@ Partial Public Class Frmauthor
             Catch ex As WebException
 
                 response = ex.Response
+                If response Is Nothing Then
+                    MsgBox(ex.Message)
+                    Exit Sub
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                     Exit Sub
                 End If

@@ -287,9 +287,10 @@ Partial Public Class Frmauthor
                         strdiffinfo = ""
                         gstrdialogtext = ""
                         ' The trial count starts from the number of questions already stored and
-                        ' rises only for newly saved rows. With 7 stored, the fourth new row ends
-                        ' the import. Duplicates that are skipped or overwritten do not count.
-                        intcount = intQID
+                        ' rises only for newly saved rows, across all sheets. With 7 stored, the
+                        ' fourth new row ends the import. Duplicates that are skipped or
+                        ' overwritten do not count.
+                        If i = 0 Then intcount = intQID
                         importqus_database_xls = True
                         strsheetarr(i) = row("TABLE_NAME").ToString()
                         Dim strcursheetname As String = strsheetarr(i)

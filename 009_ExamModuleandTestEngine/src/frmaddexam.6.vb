@@ -616,7 +616,11 @@ Partial Public Class frmaddexam
                 ProgressBar1.Visible = False
             Catch ex As WebException
                 Dim response As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
-
+                If response Is Nothing Then
+                    MsgBox(ex.Message)
+                    ProgressBar1.Visible = False
+                    Exit Sub
+                End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then
                 ElseIf FtpStatusCode.NotLoggedIn = response.StatusCode Then
                     If cnt < 3 And gblnftplogincancel = False Then
