@@ -484,7 +484,7 @@ Partial Public Class frmdragndropmatchtype1
                 objUri = New System.Uri(gserverurl & "/AuthorExamOperations.php") 'hosting the '.php' file in our domain, where '.php' file is placed
                 Dim objHttp As HttpWebRequest = WebRequest.Create(objUri)
                 strcommand = ""
-                strcommand = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strscore & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strcommand = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&as=" & gstrmode & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strscore) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
                 Dim arrData() As Byte = System.Text.Encoding.UTF8.GetBytes(strcommand) 'Encoding our data, GetBytes function will encode our  data in bytes and the resulting bytes array are stored in ‘arrData()’ variable
                 'Specifies the HTTP data transfer method used in this request. In our case the method will be ‘POST’
                 objHttp.Method = "POST"

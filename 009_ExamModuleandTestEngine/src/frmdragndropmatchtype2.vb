@@ -1616,7 +1616,7 @@ TryPreviousQuestion:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & functoret_matchboxes()
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&as=" & gstrmode & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype & functoret_matchboxes()
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)
                 objhttprequest.Method = "POST"
@@ -1841,7 +1841,7 @@ TryUploadFtp:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & functoret_matchboxes()
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&startqid=" & gintqid & "&as=" & gstrmode & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype & functoret_matchboxes()
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)
                 objhttprequest.Method = "POST"
@@ -1906,7 +1906,7 @@ TryUploadFtp:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype & functoret_matchboxes()
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&as=" & gstrmode & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype & functoret_matchboxes()
 
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)

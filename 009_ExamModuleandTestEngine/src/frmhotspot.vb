@@ -683,10 +683,10 @@ Public Class frmhotspot
                 Dim _encoding As System.Text.UTF8Encoding = New System.Text.UTF8Encoding
 
 
-                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & _
-                "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & _
-                "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid & "&as=" & gstrmode & _
-                "&subcatid=" & strsubcategory & "&subqtype=" & strqtype
+                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & _
+                "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & _
+                "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&startqid=" & gintqid & "&as=" & gstrmode & _
+                "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strqtype
 
 
                 ' ------ end ----'
@@ -1856,9 +1856,9 @@ Public Class frmhotspot
                 Dim _encoding As System.Text.UTF8Encoding = New System.Text.UTF8Encoding
 
 
-                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & _
-                "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & _
-                "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strqtype
+                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&as=" & gstrmode & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & _
+                "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & _
+                "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strqtype
 
                 ' ------ end ----'
 
@@ -1949,10 +1949,10 @@ Public Class frmhotspot
                 Dim _encoding As System.Text.UTF8Encoding = New System.Text.UTF8Encoding
 
 
-                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & _
-                "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & _
-                "&catid=" & strcat & "&expln=" & strexpln & _
-               "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strqtype
+                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & _
+                "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & _
+                "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & _
+               "&as=" & gstrmode & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strqtype
 
                 ' ------ end ----'
 

@@ -1131,7 +1131,7 @@ loop1:
 
                 requri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = HttpWebRequest.Create(requri)
-                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&startqid=" & gintqid & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&startqid=" & gintqid & "&as=" & gstrmode & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
 
                 ' Convert the posting string to a byte array
                 bytes = System.Text.Encoding.UTF8.GetBytes(strpostdata)
@@ -2177,7 +2177,7 @@ loop1:
 
                 requri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = HttpWebRequest.Create(requri)
-                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&startqid=" & gintqid & "&as=" & gstrmode & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
 
                 ' Convert the posting string to a byte array
                 bytes = System.Text.Encoding.UTF8.GetBytes(strpostdata)
@@ -2260,7 +2260,7 @@ loop1:
 
                 requri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = HttpWebRequest.Create(requri)
-                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade & "&catid=" & strcat & "&expln=" & strexpln & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqtype
+                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&as=" & gstrmode & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strsubqtype
 
                 ' Convert the posting string to a byte array
                 bytes = System.Text.Encoding.UTF8.GetBytes(strpostdata)
