@@ -331,8 +331,8 @@ Partial Public Class frmpdf
                 objrequest = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 strpostvar = ""
 
-                ' Field values are joined into the body exactly as built, after the quote doubling
-                ' done by the caller. The body starts with "&".
+                ' Text values are URL-encoded after the quote doubling done by the caller. The body
+                ' starts with "&".
                 strpostvar = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & Net.WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & gstrqtype & "&exhibit=" & Net.WebUtility.UrlEncode(strexhibitpath) & "&grade=" & Net.WebUtility.UrlEncode(strgrade) & "&catid=" & Net.WebUtility.UrlEncode(strcat) & _
                              "&expln=" & Net.WebUtility.UrlEncode(strexpln) & "&ans1=" & Net.WebUtility.UrlEncode(strans1) & "&ans2=" & Net.WebUtility.UrlEncode(strans2) & "&ans3=" & Net.WebUtility.UrlEncode(strans3) & "&ans4=" & Net.WebUtility.UrlEncode(strans4) & "&ans5=" & Net.WebUtility.UrlEncode(strans5) & "&ans6=" & Net.WebUtility.UrlEncode(strans6) & "&c1=" & strcor1 & "&c2=" & strcor2 & "&c3=" & strcor3 & "&c4=" & strcor4 & "&c5=" & strcor5 & "&c6=" & strcor6 & "&as=" & gstrmode & "&subcatid=" & Net.WebUtility.UrlEncode(strsubcategory) & "&subqtype=" & strqtype
 
