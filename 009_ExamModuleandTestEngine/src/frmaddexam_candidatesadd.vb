@@ -517,7 +517,7 @@ Partial Public Class frmaddexam
 
         Dim arrstring As String()
 
-        arrstring = {"Slno", "Name", "UserId", "EmailId", "Password", "ProfilePic", "GroupName"}
+        arrstring = {"Slno", "Name", "UserId", "EmailId", "Password", "ProfilePic", "ClassName", "SectionName", "GroupName"}
 
         Dim itmp As Boolean = True
 
