@@ -320,7 +320,7 @@ Partial Module modexportexam
         Return dt
     End Function
 
-    ''' <summary>Inserts the rows of dtsource into strtable, for the columns both have.</summary>
+    ''' <summary>Inserts the rows of dtsource into strtable, for the columns both have (a missing column stays NULL).</summary>
     Public Sub procto_inserttable(ByVal condb As OleDbConnection, ByVal strtable As String, ByVal dtsource As DataTable)
         Dim dtdest As New DataTable
         Using da As New OleDbDataAdapter("SELECT * FROM [" & strtable & "] WHERE 1=0", condb)
@@ -336,7 +336,9 @@ Partial Module modexportexam
             Using cmd As New OleDbCommand(strsql, condb)
                 For Each strcol As String In lstcols
                     Dim objval As Object = dr(strcol)
-                    If IsDBNull(objval) OrElse objval.ToString() = "" Then
+                    ' An empty field stays an empty text in a text column (the engines read those as
+                    ' strings) and is NULL in any other.
+                    If IsDBNull(objval) OrElse (objval.ToString() = "" AndAlso dtdest.Columns(strcol).DataType IsNot GetType(String)) Then
                         objval = DBNull.Value
                     Else
                         objval = functoret_typedvalue(objval.ToString(), dtdest.Columns(strcol).DataType)

@@ -26,6 +26,7 @@ Public Class ExportTests
     <Fact>
     Public Sub Online_package_holds_the_exams_questions_markers_and_password()
         Dim exam As String = MakeExam("ExpOnline", "Online", "Two plus two|2|4|5", "Capital of France|3|Paris|Rome")
+        AssignCandidate(exam, "cara-" & exam & "@example.org")
         Dim pkg As String = "ExpOnline_pkg"
         procto_createfolder_andcopyfiles(pkg)
         procto_sendexamdetailsto_fetchcsvfile()
@@ -37,7 +38,11 @@ Public Class ExportTests
         Using con As IDisposable = Db(pkg)
             Assert.Equal(2, CInt(Scalar(CObj(con), "SELECT count(*) FROM Questions")))
             Assert.Equal(4, CInt(Scalar(CObj(con), "SELECT count(*) FROM Answers")))
+            Assert.Equal("Paris", Scalar(CObj(con), "SELECT a.Answer FROM Answers a, Questions q WHERE a.QId=q.QId AND q.QName='Capital of France' AND a.CorrectAns=True"))
             Assert.Equal(exam, Scalar(CObj(con), "SELECT examname FROM examinfo"))
+            Assert.Equal(1, CInt(Scalar(CObj(con), "SELECT count(*) FROM Cand_Details WHERE candemailid='cara-" & exam & "@example.org'")))
+            Assert.Equal(1, CInt(Scalar(CObj(con), "SELECT count(*) FROM Tbl_Examgrouplink WHERE typeid='eg' AND groupname='Class10' AND examname='" & exam & "'")))
+            Assert.True(CInt(Scalar(CObj(con), "SELECT count(*) FROM Tbl_Examgrouplink WHERE typeid='cg' AND groupname='Class10'")) >= 1)
         End Using
         Assert.Equal(5, gintExTotQues)
         Assert.Equal(100, gintmaxscore)
@@ -67,7 +72,7 @@ Public Class ExportTests
         Assert.True(File.Exists(AppDir() & "\" & pkg & "\ppe.enc"))
     End Sub
 
-    ''' <summary>CSV columns are matched to the table's by name: extra ones are left out, missing and empty ones stay NULL.</summary>
+    ''' <summary>CSV columns are matched to the table's by name: extra ones are left out, missing ones stay NULL, empty texts stay empty.</summary>
     <Fact>
     Public Sub Csv_rows_go_into_the_columns_of_the_same_name()
         LoginAdmin()
@@ -79,7 +84,8 @@ Public Class ExportTests
             procto_inserttable(CObj(con), "Questions", functoret_csvtable(csv))
             Assert.Equal("Say ""hi"", twice", Scalar(CObj(con), "SELECT QName FROM Questions WHERE QId=1"))
             Assert.Equal(2.0, CDbl(Scalar(CObj(con), "SELECT Grade FROM Questions WHERE QId=1")))
-            Assert.True(IsDBNull(Scalar(CObj(con), "SELECT Expln FROM Questions WHERE QId=1")))
+            Assert.Equal("", Scalar(CObj(con), "SELECT Expln FROM Questions WHERE QId=1"))
+            Assert.True(IsDBNull(Scalar(CObj(con), "SELECT DiffLevel FROM Questions WHERE QId=1")))
             File.WriteAllText(csv, "Index,Answer,CorrectAns,QId" & vbLf & "1,Paris,True,1" & vbLf & "2,Rome,0,1" & vbLf)
             procto_inserttable(CObj(con), "Answers", functoret_csvtable(csv))
             Assert.Equal(1, CInt(Scalar(CObj(con), "SELECT count(*) FROM Answers WHERE CorrectAns=True AND QId=1")))

@@ -25,7 +25,7 @@ Module ExportSeed
         Post("AuthorExamOperations.php", "&op=1&candidateid=1&examname=" & exam & "&category=General&categorymin=50&categorypass=20&categorymust=0&as=1")
         For Each q As String In questions
             Dim p() As String = q.Split("|"c)
-            Post("AuthorExamOperations.php", "&op=5&candidateid=1&examname=" & exam & "&as=1&qtype=S&ques=" & p(0) &
+            Post("AuthorExamOperations.php", "&op=5&candidateid=1&examname=" & exam & "&as=1&qtype=S&qname=" & p(0) &
                  "&difflevel=B&exhibitpath=NA&grade=" & p(1) & "&expln=NA&catid=General&subcatid=NA&ans1=" & p(2) & "&ans2=" & p(3) &
                  "&ans3=NA&ans4=NA&ans5=NA&ans6=NA&c1=1&c2=0&c3=0&c4=0&c5=0&c6=0")
         Next
@@ -35,6 +35,16 @@ Module ExportSeed
         gstrexamfoldername = exam & "_" & gstradminname
         Return exam
     End Function
+
+    ''' <summary>A candidate (password "cand123") in class Class10, to which the exam is assigned.</summary>
+    Public Sub AssignCandidate(exam As String, email As String)
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&groupname=Class10&as=1")
+        Post("AuthorCandOperations.php", "&op=1&candidateid=1&candname=Cara&candpasswd=" & base64Encode("cand123") & "&candemailid=" & email &
+             "&userid=cara" & Now.ToString("HHmmssfff") & "&candprofpic=NA&class=Class10&section=NA&group=NA&as=1")
+        Dim candid As String = Post("AuthorCandOperations.php", "&op=3&candidateid=1&candidatemailid=" & email & "&as=1")
+        Post("AuthorCandOperations.php", "&op=2&candidateid=1&candid=" & candid & "&typeid=cg&groupname=Class10&sectionname=&subsectionname=&as=1")
+        Post("AuthorCandOperations.php", "&op=14&candidateid=1&examname=" & exam & "&groupname=Class10&sectionname=&subsectionname=&subtest=&typeid=eg&as=1")
+    End Sub
 
     Public Function AppDir() As String
         Return Path.GetDirectoryName(GetType(frmabout).Assembly.Location)
