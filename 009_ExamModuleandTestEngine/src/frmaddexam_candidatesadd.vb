@@ -615,10 +615,9 @@ Partial Public Class frmaddexam
 
         Dim fpath As String = strfilepath
 
-        Dim i As Int32 = InStrRev(strfilepath, "\")
         ' This cuts the path back to the folder holding the CSV, and picture paths are resolved
         ' against it.
-        If i > 0 Then strfilepath = Mid(strfilepath, 1, i - 1)
+        strfilepath = Path.GetDirectoryName(strfilepath)
 
         strinputfile = Path.GetFullPath(fpath)
 
