@@ -185,4 +185,20 @@ Public Class EditorTests
         Assert.Equal("PDF", Post("AuthorExamOperations.php", "&op=15&candidateid=1&as=1&examname=" & Exam & "&startqid=1"))
         Assert.Equal("S", Post("AuthorExamOperations.php", "&op=15&candidateid=1&as=1&examname=" & Exam & "&startqid=2"))
     End Sub
+
+    <Fact>
+    Public Sub Review_deletes_the_selected_question_and_then_all()
+        For Each q As String In {"keep", "drop", "last"}
+            Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=" & q & "&difflevel=B&qtype=S&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=S&ans1=a&ans2=b&c1=1&c2=0")
+        Next
+        Post("AuthorExamOperations.php", "&op=12&candidateid=1&as=1&examname=" & Exam)
+        Use(New frmreview("online"), Sub(f)
+                                         f.dgreview.ClearSelection()
+                                         f.dgreview.Rows(1).Selected = True
+                                         f.butdelete.PerformClick()
+                                         Assert.Equal({"keep", "last"}, f.dgreview.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
+                                         f.butdeleteall.PerformClick()
+                                     End Sub)
+        Assert.Equal(0, Count())
+    End Sub
 End Class
