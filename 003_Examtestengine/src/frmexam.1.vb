@@ -17,6 +17,7 @@ Partial Public Class frmexam
 
         If gintfontsize = 0 Then strsize = 11 Else strsize = gintfontsize
         prevstrsize = strsize
+        gintfontsize = strsize
         ReDim numqusbut(0), rdomcsa(0), chkmcma(0), lblmcsaans(0), rdotestsim(0), chktestsim(0), buttestsimques(0)
         ReDim lblfilltypeques(0), txtfillans(0), lblfilltypeques1(0), lblfillans1(0)
         ReDim lbldragtype2qus(12), lbldragtype2ans(12), lbldragtype2qusrev(12), lbldragtype2ansrev(12)

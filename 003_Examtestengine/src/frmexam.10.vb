@@ -363,6 +363,7 @@ Partial Public Class frmexam
     ''' WebBrowser1 must already have a loaded document, because Document is Nothing before that.
     ''' </summary>
     Private Sub change_browsercolorto_white()
+        If WebBrowser1.Document Is Nothing Then Exit Sub
         With WebBrowser1.Document
             .BackColor = Color.White
             .ForeColor = Color.Black
@@ -370,6 +371,7 @@ Partial Public Class frmexam
     End Sub
 
     Private Sub change_browsercolorto_black()
+        If WebBrowser1.Document Is Nothing Then Exit Sub
         With WebBrowser1.Document
             .BackColor = Color.Black
             .ForeColor = Color.White

@@ -310,6 +310,8 @@ Partial Public Class frmexam
         Dim objwebdoc As HtmlDocument
 
         objwebdoc = WebBrowser1.Document
+        ' Without a loaded page (Mono's browser loads none) there is nothing to colour.
+        If objwebdoc Is Nothing Then Exit Sub
         ' Only "black" and "white" are recognised. Any other value leaves the document colours
         ' unchanged.
         If gstrfontcolor = "black" Then

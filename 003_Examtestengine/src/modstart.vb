@@ -8,7 +8,8 @@ Public NotInheritable Class modstart
     <STAThread()>
     Public Shared Sub Main()
         Application.EnableVisualStyles()
-        Application.SetCompatibleTextRenderingDefault(False)
+        ' GDI+ text: with Mono's GDI text the drag-and-drop labels, sized to their text, are drawn empty.
+        Application.SetCompatibleTextRenderingDefault(True)
         Dim frm As New frmmain
         frm.Show()
         Application.Run()

@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Makes the seed exam folder under CommonApplicationData\DaldaRex (where the engine looks for it): author_db.mdb
+''' Makes the seed exam folder under CommonApplicationData\BravavioEnterprise (where the engine looks for it): author_db.mdb
 ''' from 009's exam schema plus seed.sql, the exhibit files the questions name, and the engine's first-run files.
 ''' </summary>
 Public Module SeedExam
@@ -9,7 +9,7 @@ Public Module SeedExam
     Public ReadOnly SuiteRoot As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
 
     Public Function Make(ByVal strfolder As String) As String
-        Dim strap As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DaldaRex", strfolder)
+        Dim strap As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "BravavioEnterprise", strfolder)
         If Directory.Exists(strap) Then Directory.Delete(strap, True)
         Directory.CreateDirectory(strap)
         Global.System.Data.OleDb.JetDatabase.Create(Path.Combine(strap, "author_db.mdb"), Path.Combine(SuiteRoot, "009_ExamModuleandTestEngine/src/Schema/exam_author_db.sql"))
@@ -32,7 +32,13 @@ Public Module SeedExam
                 bmp.Save(Path.Combine(strap, strimg), Imaging.ImageFormat.Png)
             End Using
         Next
-        File.WriteAllText(Path.Combine(strap, "q5.pdf"), "%PDF-1.1" & vbLf & "1 0 obj<</Type/Catalog/Pages 2 0 R>>endobj 2 0 obj<</Type/Pages/Kids[3 0 R]/Count 1>>endobj 3 0 obj<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 100]>>endobj" & vbLf & "trailer<</Root 1 0 R>>" & vbLf & "%%EOF")
+        Using fs As New FileStream(Path.Combine(strap, "q5.pdf"), FileMode.Create)
+            Dim doc As New iTextSharp.text.Document()
+            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
+            doc.Open()
+            doc.Add(New iTextSharp.text.Paragraph("Question 5: the answer is Alpha."))
+            doc.Close()
+        End Using
         Return strap
     End Function
 
