@@ -47,10 +47,10 @@ Partial Public Class frmdragndropmatchtype2
                     Exit Sub
                 ElseIf strentry = " " Then
                     MsgBox("Enter valid input")
-                ElseIf strentry < 2 Then
+                ElseIf Val(strentry) < 2 Then
 
                     MsgBox("Minimum number of controls required to enter questions is 2 ")
-                ElseIf strentry > 12 Then
+                ElseIf Val(strentry) > 12 Then
 
                     MsgBox("Maximum number of controls required to enter questions is 12")
                 End If
@@ -71,10 +71,10 @@ Partial Public Class frmdragndropmatchtype2
                     Exit Sub
                 ElseIf strentry = " " Then
                     MsgBox("Enter valid input")
-                ElseIf strentry < 2 Then
+                ElseIf Val(strentry) < 2 Then
 
                     MsgBox("Minimum number of controls required to enter answer is 2 ")
-                ElseIf strentry > 12 Then
+                ElseIf Val(strentry) > 12 Then
 
                     MsgBox("Maximum number of controls required to enter answer is 12")
                 End If

@@ -487,7 +487,7 @@ Public Class frmhotspot
 
         End If
 
-        If txtScore.Text = 0 Then
+        If Val(txtScore.Text) = 0 Then
             MsgBox("Score cannot be zero", MsgBoxStyle.Information, "Score")
             txtScore.Text = ""
             validatedata = False

@@ -807,7 +807,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
             butbrowsepic.Focus()
             Return (False)
         End If
-        If txtScore.Text = 0 Then
+        If Val(txtScore.Text) = 0 Then
             MsgBox("Score cannot be zero", MsgBoxStyle.Information, "Score")
             txtScore.Text = ""
             validatedata = False
