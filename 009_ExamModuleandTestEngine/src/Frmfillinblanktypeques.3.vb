@@ -270,14 +270,14 @@ Partial Public Class Frmfillinblanktypeques
                 MsgBox("Please enter the answers by clicking Enter Answer button", vbInformation, "answer")
                 validatedata = False
                 Exit Function
-            ElseIf intcount <> intcountspecialchar Then
-                Call reset_ansertextboxes()
-                MsgBox("The answer options and specical character(**) do not match your answers will be reset ,please re-enter the answers", vbInformation, "answer")
-                validatedata = False
-                Exit Function
             ElseIf intcount < intcountspecialchar Then
                 Call store_answer_inarray()
                 MsgBox("The answer options and specical character(**) should match , please enter the answers", vbInformation, "answer")
+                validatedata = False
+                Exit Function
+            ElseIf intcount <> intcountspecialchar Then
+                Call reset_ansertextboxes()
+                MsgBox("The answer options and specical character(**) do not match your answers will be reset ,please re-enter the answers", vbInformation, "answer")
                 validatedata = False
                 Exit Function
             Else
