@@ -844,7 +844,7 @@ Module Modrecordvideo
             Dim myEncoderParameters As New EncoderParameters(1)
             Dim myEncoderParameter As New EncoderParameter(encoder, quality)
             myEncoderParameters.Param(0) = myEncoderParameter
-            bmp.Save(DestPath, jpgEncoder, myEncoderParameters)
+            bmp.Save(IO.Path.GetFullPath(DestPath), jpgEncoder, myEncoderParameters)
         End Using
     End Sub
     Private Function GetEncoder(format As ImageFormat) As ImageCodecInfo

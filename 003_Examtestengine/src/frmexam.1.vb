@@ -112,7 +112,7 @@ Partial Public Class frmexam
         Dim cmd As OleDbCommand
         Dim dr As OleDbDataReader
         Dim cmdins As OleDbCommand
-        For Each strsql As String In {"update QuestIds set Attempted=No where Attempted is null", "update QuestIds set Incorrect=No where Incorrect is null",
+        For Each strsql As String In {"update QuestIds set Incorrect=No where Incorrect is null",
                 "update QuestIds set Bookmarked=No", "update QuestIds set Bookmarked=Yes where QId in (select QId from BookMark_lmode)"}
             cmd = New OleDbCommand(strsql, con)
             cmd.ExecuteNonQuery()
@@ -120,6 +120,11 @@ Partial Public Class frmexam
         cmd = New OleDbCommand("select [Index],QId from QuestIds order by [Index]", con)
         dr = cmd.ExecuteReader
         While dr.Read
+            'a resumed exam keeps the answers stored before
+            cmdins = New OleDbCommand("update QuestIds set Attempted=? where QId=?", con)
+            cmdins.Parameters.AddWithValue("@Attempted", functo_quesanswered(dr(1), functo_retqtype(dr(1))))
+            cmdins.Parameters.AddWithValue("@QId", dr(1))
+            cmdins.ExecuteNonQuery()
             Dim cmdchk As New OleDbCommand("select count(*) from Question_status where Qid=?", con)
             cmdchk.Parameters.AddWithValue("@Qid", dr(1))
             If CInt(cmdchk.ExecuteScalar()) = 0 Then

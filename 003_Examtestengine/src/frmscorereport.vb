@@ -59,7 +59,7 @@ Public Class frmscorereport
         Try
             Using targetImage As New Bitmap(Panel1.Width, Panel1.Height)
                 Panel2.DrawToBitmap(targetImage, New Rectangle(0, 0, targetImage.Width, targetImage.Height))
-                targetImage.Save(modcon.App_path() & "\percscale.png")
+                targetImage.Save(IO.Path.GetFullPath(modcon.App_path() & "\percscale.png"))
             End Using
 
         Catch
@@ -84,7 +84,7 @@ Public Class frmscorereport
         Try
             Using targetImage1 As New Bitmap(Panel3.Width, Panel3.Height)
                 Panel3.DrawToBitmap(targetImage1, New Rectangle(0, 0, targetImage1.Width, targetImage1.Height))
-                targetImage1.Save(modcon.App_path() & "\imglogo.png")
+                targetImage1.Save(IO.Path.GetFullPath(modcon.App_path() & "\imglogo.png"))
             End Using
 
         Catch

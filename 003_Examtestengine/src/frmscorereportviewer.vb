@@ -189,7 +189,7 @@ Public Class frmscorereportviewer
         Try
             Using bitmap As New Bitmap(Panel1.Width, Panel1.Height)
                 Panel1.DrawToBitmap(bitmap, New Rectangle(0, 0, bitmap.Width, bitmap.Height))
-                bitmap.Save(App_path() & "\percscale.png")
+                bitmap.Save(IO.Path.GetFullPath(App_path() & "\percscale.png"))
             End Using
         Catch ex As Exception
 
