@@ -32,13 +32,15 @@ Public Module SeedExam
                 bmp.Save(Path.Combine(strap, strimg), Imaging.ImageFormat.Png)
             End Using
         Next
-        Using fs As New FileStream(Path.Combine(strap, "q5.pdf"), FileMode.Create)
-            Dim doc As New iTextSharp.text.Document()
-            iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
-            doc.Open()
-            doc.Add(New iTextSharp.text.Paragraph("Question 5: the answer is Alpha."))
-            doc.Close()
-        End Using
+        For Each strpdf As String() In {New String() {"q5.pdf", "Question 5: the answer is Alpha."}, New String() {"q5expln.pdf", "Alpha is the first letter."}}
+            Using fs As New FileStream(Path.Combine(strap, strpdf(0)), FileMode.Create)
+                Dim doc As New iTextSharp.text.Document()
+                iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fs)
+                doc.Open()
+                doc.Add(New iTextSharp.text.Paragraph(strpdf(1)))
+                doc.Close()
+            End Using
+        Next
         Return strap
     End Function
 

@@ -22,7 +22,7 @@ INSERT INTO Testlet_ScAns VALUES (4,'3',No,2,3,0);
 INSERT INTO Questions VALUES (4,'<p>Which city is the capital of France?</p>','Easy#NA','HT','NA',1,1,'Paris.',0,4,'S','seed','seed');
 INSERT INTO Answers VALUES (1,'Paris',Yes,4);
 INSERT INTO Answers VALUES (2,'Rome',No,4);
-INSERT INTO Questions VALUES (5,'q5.pdf','Easy#NA','PDF','NA',1,1,'The PDF names the answer.',0,5,'S','seed','seed');
+INSERT INTO Questions VALUES (5,'q5.pdf','Easy#NA','PDF','NA',1,1,'q5expln.pdf',0,5,'S','seed','seed');
 INSERT INTO Answers VALUES (1,'Alpha',Yes,5);
 INSERT INTO Answers VALUES (2,'Beta',No,5);
 INSERT INTO Questions VALUES (6,'Label the picture','Easy#NA','DT1','NA',1,1,'Head left, tail right.',0,6,'NA','seed','seed');
