@@ -103,4 +103,30 @@ Public Class EngineTests
         frmg.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub GradedExamIsSavedUnderItsModeAndListed()
+        StartExam("SeedSave")
+        Exec("insert into AnsSelected(QId,Answer) values(1,2)")
+        Dim frmg As New frmgrade
+        frmg.Show()
+        Application.DoEvents()
+        'the grade sheet takes the category grid as a table
+        Dim dt As DataTable = Invoke(frmg, "GetDataTable", frmg.Controls.Find("dgcatwisescore", True)(0), True)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal("General", dt.Rows(0)(1))
+        Invoke(frmg, "saveres_tofile")
+        'the file name holds the year and the 24-hour time, the row the mode of the exam
+        Dim strfile As String = Scalar("select FileName from ResultsBrief")
+        Assert.Matches("^default_user_\d{8}_\d{6}\.txt$", strfile)
+        Assert.True(IO.File.Exists(IO.Path.Combine(CStr(modcon.App_path()), "results", strfile)))
+        Assert.Equal("Exam Mode", CStr(Scalar("select Exammode from ResultsBrief")))
+        frmg.Dispose()
+        'the saved results list shows it
+        Dim frmc As New frmcandresults
+        frmc.Show()
+        Application.DoEvents()
+        Assert.Equal(1, CType(frmc.Controls.Find("dgcandres", True)(0), DataGridView).Rows.Count)
+        frmc.Dispose()
+    End Sub
+
 End Class
