@@ -597,8 +597,24 @@ def write_review(own, exam):
 
 
 def question_data(f):
+    """The question's fields as posted. The editors double ' and " in the texts (SQL escaping for the real
+    server's statements): stored here un-doubled, as the texts read."""
     d = {k: v for k, v in f.items() if k not in ("op", "as", "candidateid", "examname", "startqid")}
+    for k, v in d.items():
+        if re.match(r"^(qname|expln|(ans|ques)\d+)$", k):
+            d[k] = v.replace("''", "'").replace('""', '"')
     return d
+
+
+def log(path, f, text):
+    """A dated line in a log the program shows (frmviewlogfile): ExamLog.txt, CandidateLog.txt."""
+    with _lock, open(path, "a", encoding="utf-8") as fh:
+        fh.write("%s  %s  %s\r\n" % (datetime.datetime.now().strftime("%Y-%m-%d %H:%M:%S"), by_whom(f), text))
+
+
+def exam_log(own, exam, f, text):
+    if own is not None:
+        log(os.path.join(user_dir(own, exam), "ExamLog.txt"), f, text)
 
 
 def next_qid(own, exam):
@@ -616,7 +632,9 @@ def eo_addq(f):
         return "4"
     d = question_data(f)
     d["EnteredBy"], d["LastEditedBy"] = by_whom(f), "NA"
-    save_question(own, exam, next_qid(own, exam), d)
+    qid = next_qid(own, exam)
+    save_question(own, exam, qid, d)
+    exam_log(own, exam, f, "Question %s (%s) added" % (qid, d.get("qtype", "")))
     return "3"
 
 
@@ -632,6 +650,7 @@ def eo_updq(f):
     d = question_data(f)
     d["EnteredBy"], d["LastEditedBy"] = old.get("EnteredBy", "NA"), by_whom(f)
     save_question(own, exam, qid, d)
+    exam_log(own, exam, f, "Question %s (%s) updated" % (qid, d.get("qtype", "")))
     return "3"
 
 
@@ -669,7 +688,7 @@ def eo_question_xml(f):
             row += [("Answer%d" % i, d.get("ans%d" % i, "")), ("Correct%d" % i, d.get("c%d" % i, ""))]
     else:
         row += [("Qid", qid), ("SubQType", d.get("subqtype", "")), ("ExhibitPath", d.get("exhibit", ""))]
-        for i in range(1, 7):
+        for i in range(1, 13 if d.get("qtype", "").upper() == "DT3" else 7):  # DT3: 12 question/answer boxes
             row += [("Question%d" % i, d.get("ques%d" % i, "")), ("Answer%d" % i, d.get("ans%d" % i, "")),
                     ("AnsCor%d" % i, d.get("cor%d" % i, d.get("c%d" % i, ""))),
                     ("Quesctlvisible%d" % i, d.get("qv%d" % i, "")),
@@ -695,6 +714,7 @@ def eo_delq(f):
         q("delete from question where owner=? and exam=? and qid=?", own, exam, qid)
         q("update question set qid=qid-1 where owner=? and exam=? and qid>?", own, exam, qid)
     write_review(own, exam)
+    exam_log(own, exam, f, "Question %s (%s) deleted" % (qid, dict(qs)[qid].get("qtype", "")))
     return "5"
 
 
@@ -720,6 +740,7 @@ def eo_insertq(f):
     d = question_data(f)
     d["EnteredBy"], d["LastEditedBy"] = by_whom(f), "NA"
     save_question(own, exam, qid, d)
+    exam_log(own, exam, f, "Question %s (%s) inserted" % (qid, d.get("qtype", "")))
     return "3"
 
 
@@ -735,8 +756,10 @@ def eo_review(f):
 @op("AuthorExamOperations.php", 13)
 def eo_delall(f):
     own, exam = ex(f)
+    n = len(questions(own, exam))
     q("delete from question where owner=? and exam=?", own, exam)
     write_review(own, exam)
+    exam_log(own, exam, f, "All questions deleted (%d)" % n)
     return "3"
 
 
@@ -790,6 +813,13 @@ def link_key(f):
     return (f.get("groupname", ""), f.get("sectionname", ""), f.get("subsectionname", ""))
 
 
+def cand_log(own, f, done, email):
+    """User<id>/CandidateLog.txt. The dashboard's import (frmaddexam) posts ops 1 and 15 without the class
+    fields that the candidate form sends."""
+    log(os.path.join(user_dir(own), "CandidateLog.txt"), f, "Candidate %s %s" % (
+        email, done if "class" in f or done == "deleted" else done + " (import)"))
+
+
 @op("AuthorCandOperations.php", 1)
 def co_addcand(f):
     own = owner(f)
@@ -804,6 +834,7 @@ def co_addcand(f):
       f.get("candname", ""), email, f.get("candpasswd", ""), uid, f.get("candprofpic", ""), f.get("class", ""),
       f.get("group", ""), f.get("section", ""))
     publish_candidates(own)
+    cand_log(own, f, "added", email)
     return "3"
 
 
@@ -815,8 +846,9 @@ def co_updcand(f):
         return "1"
     q("update candidate set name=?, pwd=?, userid=?, profpic=?, class=?, grp=?, section=? where id=?",
       f.get("candname", ""), f.get("candpasswd", ""), f.get("userid", ""), f.get("candprofpic", ""),
-      f.get("class", ""), f.get("group", ""), f.get("section", ""), c["id"])
+      f.get("class", c["class"]), f.get("group", c["grp"]), f.get("section", c["section"]), c["id"])
     publish_candidates(own)
+    cand_log(own, f, "updated", c["email"])
     return "2"
 
 
@@ -885,6 +917,7 @@ def co_delcand(f):
     q("delete from candidate where id=?", c["id"])
     q("delete from candlink where owner=? and candid=?", own, c["id"])
     publish_candidates(own)
+    cand_log(own, f, "deleted", c["email"])
     return "2"
 
 
@@ -1375,8 +1408,8 @@ def filled(v):
 
 def write_csv(own, exam):
     """The exam's data as one CSV a table of the exam database (column names of its schema), in
-    User<id>_<exam>/: Questions, Answers, Categories, Subcategory, FillNBlankType1, DragNDrop, and the account's
-    candidates, classes, sections, groups and group links (Cand_Details ... Tbl_Examgrouplink)."""
+    User<id>_<exam>/: Questions, Answers, Categories, Subcategory, FillNBlankType1, DragNDrop, DragNDrop1, and the
+    account's candidates, classes, sections, groups and group links (Cand_Details ... Tbl_Examgrouplink)."""
     import csv
     d = user_dir(own, exam)
     qs = questions(own, exam)
@@ -1407,7 +1440,7 @@ def write_csv(own, exam):
                 Expln=x.get("expln", ""), subcatind=subind.get((x.get("catid"), x.get("subcatid")), 0), QSno=qid,
                 Subqtype=x.get("subqtype", ""), EnteredBy=x.get("EnteredBy", "NA"),
                 LastEditedBy=x.get("LastEditedBy", "NA")) for qid, x in qs])
-    answers, blanks, matches = [], [], []
+    answers, blanks, matches, boxes = [], [], [], []
     for qid, x in qs:
         qt = x.get("qtype", "").upper()
         for i in range(1, 13):
@@ -1416,6 +1449,10 @@ def write_csv(own, exam):
                 if filled(a):
                     blanks.append(dict(AnsSrNo=i, Answer=a, AnsSel="", QID=qid,
                                        AnsCtlVisible=x.get("c%d" % i, "1") if filled(x.get("c%d" % i)) else "1"))
+            elif qt == "DT3":  # the engine shows the boxes whose Question / Answer is not NA
+                if filled(a) or filled(x.get("ques%d" % i)):
+                    boxes.append(dict(AnsInd=i, Question=x.get("ques%d" % i) if filled(x.get("ques%d" % i)) else "NA",
+                                      Answer=a if filled(a) else "NA", AnsSel="", QId=qid))
             elif qt == "DT2":
                 if filled(a) or filled(x.get("ques%d" % i)):
                     matches.append(dict(AnsSrno=i, Question=x.get("ques%d" % i, ""), Answer=a or "", AnsRand=i,
@@ -1426,6 +1463,7 @@ def write_csv(own, exam):
                                     QId=qid))
     table("Answers", ["Index", "Answer", "CorrectAns", "QId"], answers)
     table("FillNBlankType1", ["AnsSrNo", "Answer", "AnsSel", "QID", "AnsCtlVisible"], blanks)
+    table("DragNDrop1", ["AnsInd", "Question", "Answer", "AnsSel", "QId"], boxes)
     table("DragNDrop", ["AnsSrno", "Question", "Answer", "AnsRand", "AnsSel", "Quesctlvisible", "AnsCtlvisible", "Qid",
                         "AnsCor"], matches)
     # the candidates and the classes they and the exam are linked to (the engine's candidate login reads them)
@@ -1497,6 +1535,10 @@ def export_questions_admin(f):
     return export_zip(owner(f, "adminid"), [f.get("examname", "")])
 
 
+BACKUP_TABLES = ("exam", "category", "subcategory", "question", "candidate", "klass", "section", "subsection",
+                 "candlink", "examlink", "subtest", "authorexam", "supervisor")
+
+
 @op("AuthorExamBackup.php")
 def exam_backup(f):
     """A zip (at the FTP/HTTP root folder) of the account's stored data and its User<id>* folders."""
@@ -1505,19 +1547,58 @@ def exam_backup(f):
         return ""
     name = "Backup_User%s_%s.zip" % (own, datetime.datetime.now().strftime("%Y%m%d%H%M%S"))
     root = os.path.join(FILES, ROOT)
-    dump = {}
-    for t in ("exam", "category", "subcategory", "question", "candidate", "klass", "section", "subsection",
-              "candlink", "examlink", "subtest", "authorexam", "supervisor"):
-        dump[t] = [dict(r) for r in q("select * from %s where owner=?" % t, own)]
+    dump = {t: [dict(r) for r in q("select * from %s where owner=?" % t, own)] for t in BACKUP_TABLES}
     with zipfile.ZipFile(os.path.join(root, name), "w") as z:
         z.writestr("data.json", json.dumps(dump, indent=1))
         for entry in os.listdir(root):
             if entry == "User%s" % own or entry.startswith("User%s_" % own):
                 for base, _, files in os.walk(os.path.join(root, entry)):
                     for fn in files:
-                        full = os.path.join(base, fn)
-                        z.write(full, os.path.relpath(full, root))
+                        if not fn.startswith("Backup_"):  # a backup uploaded for a restore
+                            full = os.path.join(base, fn)
+                            z.write(full, os.path.relpath(full, root))
     return name
+
+
+@op("AuthorExamBackup.php", 2)
+def exam_restore(f):
+    """Restores a backup zip that the program uploaded by FTP to User<aid>/<filename>: the account's stored data
+    becomes the zip's data.json, and its User<id>[_<exam>] folders are written back. 1 = restored."""
+    own = owner(f, "aid")
+    if own is None:
+        return "0"
+    try:
+        z = zipfile.ZipFile(os.path.join(user_dir(own), os.path.basename(f.get("filename", ""))))
+        dump = json.loads(z.read("data.json"))
+    except (OSError, KeyError, ValueError, TypeError, zipfile.BadZipFile):
+        return "0"
+    root = os.path.realpath(os.path.join(FILES, ROOT))
+    with z, _lock:
+        newid = {}
+        for t in BACKUP_TABLES:
+            q("delete from %s where owner=?" % t, own)
+        for t in BACKUP_TABLES:  # candidate before candlink: an id taken meanwhile gets a new one
+            cols = [c["name"] for c in q("pragma table_info(%s)" % t)]
+            for row in dump.get(t, []):
+                r = {k: v for k, v in row.items() if k in cols and k != "id"}
+                r["owner"] = own
+                if "id" in cols and not q1("select 1 from %s where id=?" % t, row.get("id")):
+                    r["id"] = row.get("id")
+                if t == "candlink":
+                    r["candid"] = newid.get(r.get("candid"), r.get("candid"))
+                cur = db().execute("insert into %s(%s) values(%s)" % (t, ",".join(r), ",".join("?" * len(r))),
+                                   tuple(r.values()))
+                if t == "candidate":
+                    newid[row.get("id")] = cur.lastrowid
+        for n in z.namelist():
+            m = re.match(r"^User\d+(_[^/]+)?/(.+[^/])$", n)
+            dest = m and os.path.realpath(os.path.join(root, "User%s%s" % (own, m.group(1) or ""), m.group(2)))
+            if dest and dest.startswith(root + os.sep):
+                os.makedirs(os.path.dirname(dest), exist_ok=True)
+                with open(dest, "wb") as fh:
+                    fh.write(z.read(n))
+    publish_candidates(own)
+    return "1"
 
 
 @op("AuthorExport.php")
@@ -1617,7 +1698,7 @@ def publish_results(adminid, exam):
     rows = [r for r in rows if main_name(r.get("exam") or r.get("ExamName")) == main_name(exam)]
     d = os.path.join(user_dir(adminid, main_name(exam)), "results")
     os.makedirs(d, exist_ok=True)
-    write_file(os.path.join(d, "resultlist.xml"), xml_table("ResultList", "Result", [
+    write_file(os.path.join(d, "resultlist.xml"), xml_table("ResultList", "ResultsBrief", [
         {k: v for k, v in r.items() if re.match(r"^[A-Za-z_]\w*$", k)} for r in rows]))
 
 
@@ -1908,6 +1989,13 @@ def seed_files():
             write_file(p, "<%s><ver>0.0.0.0</ver><msg>No update is available.</msg><link></link></%s>\n" % (name, name))
 
 
+# The paper exam's editors (frmmcsa1, frmmcsa2, frmpdf1), frmauthorpenpaper, its review and preview send these
+# ops to PaperExamScripts.php with the fields and replies of AuthorExamOperations; paper questions are stored with
+# the others, so the PPE export (AuthorImportExport) packs them.
+for _o in (4, 5, 6, 7, 9, 11, 12, 14, 15, 20):
+    HANDLERS[("paperexamscripts.php", str(_o))] = HANDLERS[("authorexamoperations.php", str(_o))]
+
+
 # ---------------------------------------------------------------- HTTP
 
 class Handler(BaseHTTPRequestHandler):
@@ -1946,8 +2034,6 @@ class Handler(BaseHTTPRequestHandler):
             if body:
                 form.update(parse_form(body))
             fn = HANDLERS.get((script, form.get("op", ""))) or HANDLERS.get((script, ""))
-            if fn is None and script == "paperexamscripts.php":  # a paper exam's questions and categories
-                fn = HANDLERS.get(("authorexamoperations.php", form.get("op", "")))
             if fn is None:
                 sys.stderr.write("no handler: %s op=%s %s\n" % (script, form.get("op"), sorted(form)))
                 return self.send(404, "no such script/op: %s op=%s" % (script, form.get("op")))
