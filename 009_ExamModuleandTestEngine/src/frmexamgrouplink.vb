@@ -1374,6 +1374,7 @@ Public Class frmexamgrouplink
                 Dim ostrmsg As String = sr.ReadToEnd()
                 strgrpsname = ostrmsg
                 If ostrmsg = "1" Then
+                    strgrpsname = "Default group"
                 ElseIf ostrmsg = "2" Then
                     strgrpsname = ""
                 End If
