@@ -1491,6 +1491,10 @@ def write_csv(own, exam):
         r["srno"] = i
     table("Tbl_Examgrouplink", ["srno", "typeid", "candid", "groupname", "examname", "subtestname", "sectionname",
                                 "subsectionname"], links)
+    # the account the package belongs to (the paper engine takes its admin id from here)
+    a = dict(q1("select * from account where id=?", own) or {})
+    table("Singuser_login", ["User_id", "User_Name"],
+          [dict(User_id=own, User_Name=" ".join(filter(None, [a.get("fname"), a.get("lname")])))])
     return qs
 
 
