@@ -355,7 +355,7 @@ Partial Public Class frmexam
             butflashcard.BackColor = Color.FromKnownColor(KnownColor.Window)
             mblnFlashClk = True
             Dim flashcard As New frmflashcard()
-            frmflashcard.ShowDialog()
+            flashcard.ShowDialog()
         End If
     End Sub
 

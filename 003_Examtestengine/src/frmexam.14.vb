@@ -185,7 +185,8 @@ Partial Public Class frmexam
         If reader.HasRows Then
             reader.Read()
             mintCurQuesInd = reader(0)
-            mintrevquessno = mintCurQuesInd
+            ' The button's place in the list shown, which in a review list is the review number.
+            mintrevquessno = Mid(bt.Name, 10)
         End If
         reader.Close()
         Call procto_dispquesandansoption(intqid)

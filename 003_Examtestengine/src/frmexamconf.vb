@@ -11,6 +11,8 @@ Public Class frmexamconf
 
     Dim tval As String
     Dim blnlogin As Boolean
+    ' EnableLogin as loaded, written back unchanged: the form has no box for it.
+    Dim tmplogin As Boolean
 
     Public Sub New(ByVal tmpval As String)
         InitializeComponent()
@@ -158,7 +160,7 @@ Public Class frmexamconf
             ' examstatus True selects Online and False selects Offline. save_adminconf writes the
             ' same mapping back.
             Dim tempexamstatrvmode As Boolean = r.Item("examstatus")
-            Dim tmplogin As Boolean = False
+            tmplogin = r.Item("EnableLogin")
 
             If tempvid = True Then
                 chkvideocasting.CheckState = CheckState.Checked
@@ -314,7 +316,7 @@ Public Class frmexamconf
             Dim tempgeoloc As Boolean = r1.Item("geolocation")
             Dim tempimage As Boolean = r1.Item("imagecasting")
             Dim tempexamstatrvmode As Boolean = r1.Item("examstatus")
-            Dim tmplogin As Boolean = r1.Item("EnableLogin")
+            tmplogin = r1.Item("EnableLogin")
 
             If tempvid = True Then
                 chkvideocasting.CheckState = CheckState.Checked
@@ -440,7 +442,6 @@ Public Class frmexamconf
         Dim tmpstatus As String = ""
         Dim onlinemode As Boolean
         Dim fnlexam, bkques, incorrques, cusexam As Boolean
-        Dim tmplogin As Boolean
         Dim viewcatscore As Boolean
 
         learnmode = IIf(chklearnmode.CheckState = CheckState.Checked, True, False)

@@ -517,9 +517,9 @@ finally1:
             update_incorrectquestbl(shqid, "i")
         End If
         ' A testlet adds the share of its sub-question score that was earned, not the question's
-        ' Grade. Example: shttotscr 2 of intno 3 adds 0.67 to CorAnswers, a Single. CatCorAns is
-        ' Short, so 0 + 0.67 is stored there as 1. With intno 0 the division gives NaN or
-        ' Infinity, and the conversion to Short throws OverflowException.
+        ' Grade. Example: shttotscr 2 of intno 3 adds 0.67 to CatCorAns and CorAnswers. With
+        ' intno 0 the division gives NaN or Infinity, and the later conversion to Integer throws
+        ' OverflowException.
         CatCorAns = CatCorAns + (shttotscr / intno)
         ' catcorans stores the scores
         CorAnswers = CorAnswers + (shttotscr / intno)

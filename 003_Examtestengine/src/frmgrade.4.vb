@@ -15,7 +15,7 @@ Partial Public Class frmgrade
     ''' </summary>
     ''' <param name="shqid">Question Id</param>
     ''' <remarks>
-    ''' Dim CatCorAns as Short : To Store No Of Correctly Answered Qs In A Category
+    ''' Dim CatCorAns as Single : To Store No Of Correctly Answered Qs In A Category
     ''' Dim CorAnswers : Ans Selected In Q
     ''' </remarks>
     Private Sub checkansfor_hotspottypeques(ByVal shqid As Short)

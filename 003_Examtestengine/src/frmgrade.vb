@@ -101,7 +101,7 @@ Partial Public Class frmgrade
     ''' mixes the two widens to Single.
     ''' </summary>
     Private CorAnswers As Single
-    Private CatCorAns As Short
+    Private CatCorAns As Single
 
     '************ Public Variables Used for Grading ************************
     Public mintScoreObt As Integer

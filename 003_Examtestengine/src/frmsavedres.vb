@@ -180,7 +180,7 @@ Public Class frmsavedres
         Dim strcname As String = gstrcname
         Dim intcid As Integer = gintcid
 
-        Dim savedres As New OleDbDataAdapter("SELECT CandidateName,ExamName,ExDate,ExTime,Score,PassScore,MaxScore,Percentage,Result,FileName" &
+        Dim savedres As New OleDbDataAdapter("SELECT CandidateName,ExamName,ExDate,ExTime,Score,PassScore,MaxScore,Percentage,Result,FileName,ExamNum" &
                                              " FROM ResultsBrief where CandidateName=? and [Index]=" & intcid, con)
         savedres.SelectCommand.Parameters.AddWithValue("?", If(strcname, ""))
         Dim savedresds As New DataTable
@@ -201,6 +201,7 @@ Public Class frmsavedres
         gstrExamName = savedresds.Rows(currowind).Item("ExamName")
         gstrExamDate = savedresds.Rows(currowind).Item("ExDate")
         gstrExamTime = savedresds.Rows(currowind).Item("ExTime")
+        gstrexamcode = savedresds.Rows(currowind).Item("ExamNum").ToString()
 
         Dim tscore As Int16 = 0
         Dim tips As Int16 = 0

@@ -268,7 +268,7 @@ Public Class frmscorereport
 
             Next
         Next
-        pdfGrid.Draw(page, New PointF(0, 400))
+        pdfGrid.Draw(page, New PointF(0, 400), gridLayoutFormat)
 
 
     End Sub

@@ -134,7 +134,7 @@ Module moduploadresults
     ''' <summary>
     ''' AdminConfig.ExamName holds "exam#subtest". For example, "Physics#Part A" gives "Part A" here
     ''' and "Physics" from functo_ret_examname. With no "#", this returns "NA" and the exam name is
-    ''' "".
+    ''' the whole value.
     ''' </summary>
     Private Function functoret_subtestname() As String
         Dim cmdgets As OleDbCommand
@@ -272,7 +272,7 @@ Module moduploadresults
             strret = arrln(0)
             Return strret
         Else
-            Return strret
+            Return arrln(0)
         End If
 
     End Function

@@ -561,7 +561,10 @@ namespace Syncfusion.Pdf.Grid
         }
 
         /// <summary>Draws the grid across the client width from the point, going on to new pages where it runs past the bottom.</summary>
-        public PdfGridLayoutResult Draw(Syncfusion.Pdf.PdfPage page, PointF location)
+        public PdfGridLayoutResult Draw(Syncfusion.Pdf.PdfPage page, PointF location) => Draw(page, location, null);
+
+        /// <summary>As above; with Layout OnePage the rows that run past the bottom are not carried to new pages.</summary>
+        public PdfGridLayoutResult Draw(Syncfusion.Pdf.PdfPage page, PointF location, PdfGridLayoutFormat format)
         {
             int columns = 0;
             foreach (var row in Headers) columns = Math.Max(columns, row.Cells.Count);
@@ -587,6 +590,7 @@ namespace Syncfusion.Pdf.Grid
                 }
                 if (y + height > page.Graphics.ClientSize.Height && y > 0)
                 {
+                    if (format?.Layout == PdfLayoutType.OnePage) break;
                     page = page.Document.Pages.Add();
                     y = 0;
                     top = 0;
