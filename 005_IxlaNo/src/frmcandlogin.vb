@@ -81,7 +81,7 @@ Public Class frmcandlogin
                         Dim frmobj As New frmstartexam
                         frmobj.Show()
                         Me.Cursor = Cursors.Default
-                        Me.Dispose(False)
+                        Me.Dispose()
                     Else
                         Me.Cursor = Cursors.Default
                         MsgBox("You have already logged in other system", vbOKOnly + vbInformation, "Already logged in")
@@ -106,7 +106,7 @@ Public Class frmcandlogin
                             Dim frmobj As New frmstartexam 'start the exam with the candidate's login
                             frmobj.Show()
                             Me.Cursor = Cursors.Default
-                            Me.Dispose(False)
+                            Me.Dispose()
                         Else
                             Me.Cursor = Cursors.Default
                             MsgBox("You have already logged in other system", vbOKOnly + vbInformation, "Already logged in")
@@ -144,7 +144,7 @@ Public Class frmcandlogin
                                 Dim frmobj As New frmstartexam
                                 frmobj.Show()
                                 Me.Cursor = Cursors.Default
-                                Me.Dispose(False)
+                                Me.Dispose()
                             Else
                                 Me.Cursor = Cursors.Default
                                 MsgBox("You have already logged in other system", vbOKOnly + vbInformation, "Already logged in")
@@ -167,7 +167,7 @@ Public Class frmcandlogin
                 Dim frmobj As New frmstartexam
                 frmobj.Show()
                 Me.Cursor = Cursors.Default
-                Me.Dispose(False)
+                Me.Dispose()
             End If
         End If
     End Sub
@@ -751,7 +751,7 @@ Public Class frmcandlogin
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim frmobj As New frmresultslogin
         frmobj.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
 
     'Update the login activity to the server
@@ -907,7 +907,7 @@ Public Class frmcandlogin
                 Dim frmobj As New frmstartexam
                 frmobj.Show()
                 Me.Cursor = Cursors.Default
-                Me.Dispose(False)
+                Me.Dispose()
             Else
                 mintExamMins = 59
             End If
@@ -948,7 +948,7 @@ Public Class frmcandlogin
                     Dim frmobj As New frmstartexam
                     frmobj.Show()
                     Me.Cursor = Cursors.Default
-                    Me.Dispose(False)
+                    Me.Dispose()
                 Else
                     mintExamMins = 59
                 End If

@@ -236,7 +236,7 @@ Public Class frmresultslogin
                 If check_candidate_alreadyloggedin_othersystem() = False Then
                     Dim objfrmres As New frmcandresults
                     objfrmres.Show()
-                    Me.Dispose(False)
+                    Me.Dispose()
                 Else
                     Cursor = Cursors.Default
                     MsgBox("You have already logged in other system", MsgBoxStyle.Information, "Already logged in")
@@ -251,7 +251,7 @@ Public Class frmresultslogin
                 Dim objfrmres As New frmcandresults
                 objfrmres.Show()
                 Cursor = Cursors.Default
-                Me.Dispose(False)
+                Me.Dispose()
                 Exit Sub
             Else
                 Exit Sub

@@ -278,7 +278,7 @@ Public Class frmsupervisorpassword
             frm.Show()
             ' Disposing rather than calling Close keeps FormClosing from seeing a user close,
             ' which would call Application.Exit and end the program just after frmpaperconf opens.
-            Call Dispose(False)
+            Call Dispose()
         Else
         End If
     End Sub
