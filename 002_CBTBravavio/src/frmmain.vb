@@ -11,7 +11,8 @@ Public Class frmmain
     Private Sub procto_exec_content()
         Dim strerr As String = ""
 
-        strerr = Command()
+        ' A folder typed in quotes (it holds a space) reaches Command() with its quotes on Mono.
+        strerr = Trim(Command()).Trim(""""c)
 
         gstrexampath = strerr
 

@@ -315,7 +315,7 @@ Public Class Activation
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         If CheckForInternetConnection() = True Then
             Dim WebLink As String = "https://www.vendor.example/BRAVAVIO/bravavio-activation-procedure.html#one"
-            Process.Start(WebLink)
+            Process.Start("xdg-open", WebLink)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
             Exit Sub

@@ -754,7 +754,7 @@ Public Class Reg
         Dim response As MsgBoxResult
         response = MsgBox("You will be now directed to our website where you can buy full version.Do you want to continue?", MsgBoxStyle.YesNo, "Purchase Full Version")
         If response = MsgBoxResult.Yes Then    ' User chose Yes.
-            Shell("explorer.exe https://www.ellerix.com/BRAVAVIO/learning-assessment-software.html", vbMinimizedFocus)
+            Shell("xdg-open https://www.ellerix.com/BRAVAVIO/learning-assessment-software.html", vbMinimizedFocus)
         Else
             rdoDemo.Checked = True
         End If
@@ -777,9 +777,8 @@ Public Class Reg
         If CheckForInternetConnection() = True Then
             ' Launch the browser
             Dim uri As String = "https://www.ellerix.com/BRAVAVIO/bravavio-activation-procedure.html"
-            ' On .NET Framework, Process.Start uses the shell by default, so the URL opens in the
-            ' default browser.
-            Diagnostics.Process.Start(uri)
+            ' xdg-open hands the URL to the desktop's default browser.
+            Diagnostics.Process.Start("xdg-open", uri)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If

@@ -900,7 +900,7 @@ Partial Public Class frmDownloadLesson
         If CheckForInternetConnection() Then
             Dim sURL As String
             sURL = "https://www.ellerix.com/BRAVAVIO/Help/engine-import-lesson-url.html"
-            System.Diagnostics.Process.Start(sURL)
+            System.Diagnostics.Process.Start("xdg-open", sURL)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If

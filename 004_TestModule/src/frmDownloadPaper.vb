@@ -1133,7 +1133,7 @@ Public Class frmDownloadPaper
         If (CheckForInternetConnection() = True) Then
             Dim helpmanual As String = "https://www.vendor.example/BRAVAVIO/Help/engine-import-test-url.html"
 
-            Process.Start(helpmanual)
+            Process.Start("xdg-open", helpmanual)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If

@@ -1041,7 +1041,7 @@ Public Class frmDownloadTest
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         If CheckForInternetConnection() Then
             Dim target As String = "https://help.example/BRAVAVIO/Help/engine-import-test-url.html"
-            Process.Start(target)
+            Process.Start("xdg-open", target)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If

@@ -115,7 +115,6 @@ Partial Public Class frmTestModule
                 Try
                     Dim dir As System.IO.DirectoryInfo
                     dir = New System.IO.DirectoryInfo(di.FullName)
-                    srcStrm.WriteLine("Path# " & di.FullName)
                     Dim strConvert As String = File.ReadAllText(strFilePath)
                     strConvert = strConvert.Replace(vbCrLf, "")
                     ' The version is the text after the last underscore, skipping the one
@@ -132,12 +131,13 @@ Partial Public Class frmTestModule
                         secondPart = secondPart & ".0"
                     End If
                     ' Name, author and date are the first three underscore fields of the untrimmed
-                    ' content. Fewer than three fields throws here, after the Path# line is
-                    ' already written, and the other four lines are skipped.
+                    ' content. Fewer than three fields throws at the Date# line, before any line of
+                    ' this package is written.
                     Dim strFilestring() = strConvert.Split("_")
+                    srcStrm.WriteLine("Date# " & strFilestring(2))
+                    srcStrm.WriteLine("Path# " & di.FullName)
                     srcStrm.WriteLine("Name# " & strFilestring(0))
                     srcStrm.WriteLine("Author# " & strFilestring(1))
-                    srcStrm.WriteLine("Date# " & strFilestring(2))
                     srcStrm.WriteLine("Version# " & secondPart)
                 Catch dirE As Exception
                     Console.WriteLine("Error accessing")
@@ -182,14 +182,14 @@ Partial Public Class frmTestModule
                     Else
                         secondPart = secondPart & ".0"
                     End If
-                    srcStrm.WriteLine("Path# " & di.FullName)
                     ' Unlike exams, lesson name, author and date come from the folder name split
-                    ' on underscores, and only the version comes from notes.enc. The Path# line is
-                    ' written only after parsing succeeds, so a failed lesson writes no lines.
+                    ' on underscores, and only the version comes from notes.enc. A failed lesson
+                    ' throws at the Date# line and writes no lines.
                     Dim strFilestring() = di.Name.Split("_")
+                    srcStrm.WriteLine("Date# " & strFilestring(2))
+                    srcStrm.WriteLine("Path# " & di.FullName)
                     srcStrm.WriteLine("Name# " & strFilestring(0))
                     srcStrm.WriteLine("Author# " & strFilestring(1))
-                    srcStrm.WriteLine("Date# " & strFilestring(2))
                     srcStrm.WriteLine("Version# " & secondPart)
                 Catch dirE As Exception
                     Console.WriteLine("Error accessing")

@@ -288,6 +288,9 @@ Partial Public Class frmTestModule
         dynamicTableLesson.Dock = System.Windows.Forms.DockStyle.Fill
         ' Percent widths are shares of their total, here 220, so the title column gets 65/220,
         ' about 30%.
+        ' The table is reused on each reload: styles of the last list are dropped first.
+        dynamicTableLesson.ColumnStyles.Clear()
+        dynamicTableLesson.RowStyles.Clear()
         dynamicTableLesson.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 6))
         dynamicTableLesson.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 65))
         dynamicTableLesson.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 30))

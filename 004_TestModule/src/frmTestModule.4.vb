@@ -115,6 +115,9 @@ Partial Public Class frmTestModule
         ' value throws.
         dynamicTablePPE.RowCount = ExNum
         dynamicTablePPE.Dock = System.Windows.Forms.DockStyle.Fill
+        ' The table is reused on each reload: styles of the last list are dropped first.
+        dynamicTablePPE.ColumnStyles.Clear()
+        dynamicTablePPE.RowStyles.Clear()
         dynamicTablePPE.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 6))
         dynamicTablePPE.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 65))
         dynamicTablePPE.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 30))
@@ -224,15 +227,13 @@ Partial Public Class frmTestModule
                         ' A version with no dot gets ".0", so "3" is stored as "3.0".
                         ver = ver + ".0"
                     End If
-                    ' The Path line is written before the folder name is split. If the split below
-                    ' has too few parts, the lines already written stay in the file.
-                    sr1.WriteLine("Path" & "# " & dii.FullName)
                     ' The folder name must have at least three "_"-separated parts, read as name,
-                    ' author and date.
+                    ' author and date; with fewer, the Date line throws before any line is written.
                     Dim spl As String() = dii.Name.Split("_")
+                    sr1.WriteLine("Date" & "# " & spl(2))
+                    sr1.WriteLine("Path" & "# " & dii.FullName)
                     sr1.WriteLine("Name" & "# " & spl(0))
                     sr1.WriteLine("Author" & "# " & spl(1))
-                    sr1.WriteLine("Date" & "# " & spl(2))
                     sr1.WriteLine("Version" & "# " & ver)
                 Catch ex As Exception
                     Console.WriteLine("Error accessing")
@@ -377,6 +378,9 @@ Partial Public Class frmTestModule
         dynamicTable.ColumnCount = 7
         dynamicTable.RowCount = ExNum
         dynamicTable.Dock = System.Windows.Forms.DockStyle.Fill
+        ' The table is reused on each reload: styles of the last list are dropped first.
+        dynamicTable.ColumnStyles.Clear()
+        dynamicTable.RowStyles.Clear()
         dynamicTable.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 6))
         dynamicTable.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 65))
         dynamicTable.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 30))

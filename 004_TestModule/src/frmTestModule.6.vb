@@ -289,7 +289,7 @@ Partial Public Class frmTestModule
         Dim url As String
         If CheckForInternetConnection() = True Then
             url = "https://www.vendor.example/BRAVAVIO/Help/bravavio-help-index.html"
-            Process.Start(url)
+            Process.Start("xdg-open", url)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If
@@ -440,7 +440,7 @@ Partial Public Class frmTestModule
         If CheckForInternetConnection() = True Then
             url = "https://www.vendor.example/BRAVAVIO/bravavio-flowchart.html"
 
-            Process.Start(url)
+            Process.Start("xdg-open", url)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If
@@ -464,7 +464,7 @@ Partial Public Class frmTestModule
         Dim url As String
         If CheckForInternetConnection() = True Then
             url = "https://www.vendor.example/BRAVAVIO/bravavio-version-updates.html"
-            Process.Start(url)
+            Process.Start("xdg-open", url)
         Else
             MessageBox.Show("Please check your Internet connection", "No Internet Connection")
         End If

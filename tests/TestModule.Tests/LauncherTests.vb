@@ -88,6 +88,24 @@ Public Class LauncherTests
     End Sub
 
     <Fact>
+    Public Sub Exam_list_keeps_whole_records_beside_a_malformed_package_and_one_layout_on_reload()
+        Dim strbad As String = Path.Combine(Seed.PD, "TMBad")
+        Directory.CreateDirectory(strbad)
+        File.WriteAllText(Path.Combine(strbad, "exam.enc"), "TMBad_v1")
+        Try
+            Dim f As frmTestModule = Seed.Launcher()
+            Seed.Invoke(f, "RemoveControls")
+            Seed.Invoke(f, "LoadFormControls")
+            Dim lines As String() = File.ReadAllLines(Path.Combine(Seed.PD, "DataFile.txt"))
+            Assert.Equal(lines.Count(Function(l) l.StartsWith("Path#")), lines.Count(Function(l) l.StartsWith("Version#")))
+            Assert.Equal(7, f.dynamicTable.ColumnStyles.Count)
+        Finally
+            Directory.Delete(strbad, True)
+            Seed.CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Paper_is_started_in_the_paper_engine_replaced_with_its_results_and_removed_from_the_menu()
         Dim strauth As String = Seed.Package("ppe.enc", "TMPaper_Tester_01-01-24", "1")
         Dim f As frmTestModule = Seed.Launcher()
