@@ -93,13 +93,17 @@ Public Class EngineTests
         'end of the exam: what the closing does after its confirmation (a message box): store the answer on screen, grade
         Invoke(frm, "procto_saveonexamend")
         frm.Dispose()
+        'TL: one of its two sub-questions right
+        Exec("update Testlet_ScsubQus set score=1 where SubQid=1")
         Dim frmg As New frmgrade
         frmg.Show()
         Application.DoEvents()
         Assert.Equal(2, CInt(Scalar("select count(*) from DragNDrop where Qid=7 and AnsSel=AnsSrno")))
         Assert.Equal(False, CBool(Scalar("select last_attempted from Question_status where Qid=1")))
-        'S (1) + FB1 (grade 2) + DT2 (1) of 11
-        Assert.Equal(4.0!, CSng(GetType(frmgrade).GetField("CorAnswers", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmg)))
+        'S (1) + FB1 (grade 2) + DT2 (1) + half the TL, of 12: the category holds the same share (37.5 %)
+        Assert.Equal(4.5!, CSng(GetType(frmgrade).GetField("CorAnswers", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmg)))
+        Dim dt As DataTable = Invoke(frmg, "GetDataTable", frmg.Controls.Find("dgcatwisescore", True)(0), True)
+        Assert.Equal("38", CStr(dt.Rows(0)(2)))
         frmg.Dispose()
     End Sub
 
