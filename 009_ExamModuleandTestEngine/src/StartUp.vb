@@ -1,3 +1,6 @@
+' The version the dashboard shows ("Version 2.0.0") and the update check compares with Author.xml.
+<Assembly: Reflection.AssemblyVersion("2.0.0.0")>
+
 ''' <summary>
 ''' The program's start: frmstarttrial opens first (its Load registers the licence through
 ''' Modcon.main and checks the trial registration). The forms hand over to each other by showing

@@ -8,6 +8,11 @@ Imports Xunit
 ''' </summary>
 <Collection("ui")>
 Public Class StartTests
+    ''' <summary>The connection limit the program's start (StartUp.Main) sets.</summary>
+    Public Sub New()
+        Net.ServicePointManager.DefaultConnectionLimit = 1000
+    End Sub
+
     Private Shared ReadOnly UserDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "BravavioEnterprise", "user")
 
     ''' <summary>An admin of the main server (trial sign-up with this password).</summary>
@@ -146,6 +151,24 @@ Public Class StartTests
             Dim xml As New Xml.XmlDocument
             xml.LoadXml(New Net.WebClient().DownloadString(gserverurl & "/User" & gstrcandid & "_" & gfoldername & "/AdminConfig.xml"))
             Assert.Equal("80", xml.SelectSingleNode("AdminConfig/MaxScore").InnerText)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Backup_downloads_the_servers_backup_of_the_account()
+        Using mb As New MsgBoxes
+            Dim email As String = Admin("start-backup@example.org")
+            Login("Admin", email, "adm123")
+            MainPost("AuthorCreatedb.php", "op=1&candidateid=" & gstrcandid & "&examname=Backed&examnumber=1&authname=Ann")
+            Dim frm As frmaddexam = OpenForm(Of frmaddexam)()
+            Run(frm, "butbackup_Click")
+            Dim msg As String = mb.Shown.FirstOrDefault(Function(s) s.Contains("Backed up successfuly"))
+            Assert.NotNull(msg)
+            Dim zip As String = msg.Substring(msg.IndexOf("/")).Trim()
+            Using archive = IO.Compression.ZipFile.OpenRead(zip.Replace("\", "/"))
+                Assert.Contains(archive.Entries, Function(en) en.FullName.StartsWith("User" & gstrcandid & "_Backed/"))
+            End Using
+            File.Delete(zip.Replace("\", "/"))
         End Using
     End Sub
 
