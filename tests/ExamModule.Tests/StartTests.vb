@@ -155,7 +155,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub Backup_downloads_the_servers_backup_of_the_account()
+    Public Sub Backup_downloads_the_accounts_data_and_restore_brings_it_back()
         Using mb As New MsgBoxes
             Dim email As String = Admin("start-backup@example.org")
             Login("Admin", email, "adm123")
@@ -168,6 +168,12 @@ Public Class StartTests
             Using archive = IO.Compression.ZipFile.OpenRead(zip.Replace("\", "/"))
                 Assert.Contains(archive.Entries, Function(en) en.FullName.StartsWith("User" & gstrcandid & "_Backed/"))
             End Using
+            ' Restore, as the dashboard's Restore runs it on the chosen zip, brings a deleted exam back.
+            MainPost("AuthorCreatedb.php", "op=3&candidateid=" & gstrcandid & "&examname=Backed")
+            Dim obj As New clsrestrorebackup
+            Assert.Equal("", obj.proctorestore_examdata(zip.Replace("\", "/")))
+            Assert.True(obj.gblnrestore)
+            Assert.Contains("Backed", functoret_examlist("Online"))
             File.Delete(zip.Replace("\", "/"))
         End Using
     End Sub
