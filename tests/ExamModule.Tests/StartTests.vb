@@ -92,6 +92,29 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>The mail the server stand-in sends goes to its outbox.</summary>
+    Private Function Outbox() As String
+        Dim f As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../../stubs/server/data/outbox.txt"))
+        Return If(File.Exists(f), File.ReadAllText(f), "")
+    End Function
+
+    <Fact>
+    Public Sub Forgotten_password_and_activation_mail_go_to_the_typed_email()
+        Using mb As New MsgBoxes
+            Dim email As String = Admin("start-mail-" & Now.Ticks & "@example.org")
+            Dim login As New frmuserlogin
+            login.Show()
+            Ctl(Of TextBox)(login, "txtemailid").Text = email
+            Run(login, "lblrecentactemail_LinkClicked", Nothing, Nothing)
+            Assert.Contains("To: " & email & vbLf & "Subject: Activate", Outbox().Replace(vbCrLf, vbLf))
+            Dim frm As New frmforgotpassword(email, "1")
+            frm.Show()
+            Run(frm, "butok_Click")
+            Assert.Contains("To: " & email & vbLf & "Subject: Your password", Outbox().Replace(vbCrLf, vbLf))
+            Assert.Contains(mb.Shown, Function(s) s.Contains("has been sent"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Changed_admin_password_is_the_one_that_logs_in()
         Using mb As New MsgBoxes
