@@ -202,6 +202,20 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub Disclaimer_and_about_open_from_the_help_menu()
+        Using mb As New MsgBoxes
+            Dim frm As New frmaddexam
+            frm.Show()
+            Dim disclaimer As New Frmflowchartanddisclaimer("d")
+            disclaimer.Show()
+            Assert.Equal("Disclaimer", disclaimer.Text)
+            Dim about As New frmabout
+            about.Show()
+            Assert.Equal("Version 2.0.0.0", Ctl(Of Label)(about, "lblversion").Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Closing_the_dashboard_asks_first()
         Using mb As New MsgBoxes(DialogResult.No)
             Dim frm As New frmaddexam
