@@ -672,7 +672,7 @@ Partial Public Class frmaddexam
     Private Sub copy_thefiles_toapppath(ByVal strfilename As String, ByVal strfilename1 As String)
 
         Dim strdestfile As String = App_path() & "\import_candidates\" & strfilename1
-        If strdestfile = strfilename Then
+        If strdestfile.Replace("\", "/") = strfilename.Replace("\", "/") Then
             If File.Exists(App_path() & "\import_candidates\" & strfilename1) = False Then
                 System.IO.File.Copy(strfilename, strdestfile)
             End If
@@ -691,7 +691,7 @@ Partial Public Class frmaddexam
     Private Sub copy_thefiles(ByVal strfilename As String, ByVal strfilename1 As String)
 
         Dim strdestfile As String = App_path() & "\" & strfilename1
-        If strdestfile = strfilename Then
+        If strdestfile.Replace("\", "/") = strfilename.Replace("\", "/") Then
             If File.Exists(App_path() & "\" & strfilename1) = False Then
                 System.IO.File.Copy(strfilename, strdestfile)
             End If
