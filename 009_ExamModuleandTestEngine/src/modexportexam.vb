@@ -273,6 +273,12 @@ Partial Module modexportexam
                 End If
                 If ds.Tables.Count > 0 Then procto_inserttable(condb, "AdminConfig", ds.Tables(0))
             End If
+            If gstrexportmode = "st" Then ' a test module's package: the engines read "exam#module" from AdminConfig
+                Using cmd As New OleDbCommand("UPDATE AdminConfig SET ExamName = ?", condb)
+                    cmd.Parameters.AddWithValue("@examname", gfoldername & "#" & gstrsubtest)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End If
             Using cmd As New OleDbCommand("INSERT INTO examinfo (examname, examnumber, authorname, examfoldername) VALUES (?, ?, ?, ?)", condb)
                 cmd.Parameters.AddWithValue("@examname", If(gstrexportmode = "st", gfoldername & "#" & gstrsubtest, gfoldername))
                 cmd.Parameters.AddWithValue("@examnumber", gstrexamnumber & "")
