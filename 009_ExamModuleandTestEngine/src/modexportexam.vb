@@ -286,11 +286,13 @@ Partial Module modexportexam
                 cmd.Parameters.AddWithValue("@examfoldername", gstrexamfoldername & "")
                 cmd.ExecuteNonQuery()
             End Using
-            Using cmd As New OleDbCommand("SELECT Grade, ExhibitPath FROM Questions", condb)
+            Using cmd As New OleDbCommand("SELECT Grade, ExhibitPath, QType, QName, Expln FROM Questions", condb)
                 Using rdr As OleDbDataReader = cmd.ExecuteReader()
                     While rdr.Read()
                         gintExTotQues += CShort(Val(rdr(0) & ""))
-                        For Each strfile As String In Split(rdr(1) & "", "#")
+                        Dim strfiles As String = rdr(1) & ""
+                        If rdr(2) & "" = "PDF" Then strfiles &= "#" & rdr(3) & "#" & rdr(4) ' the question and explanation PDFs
+                        For Each strfile As String In Split(strfiles, "#")
                             If strfile <> "" And strfile <> "NA" Then
                                 functo_downloadfile(functoret_serverexamfolder() & "/" & strfile, strpath & "\" & Path.GetFileName(strfile))
                             End If
