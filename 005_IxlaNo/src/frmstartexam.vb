@@ -67,7 +67,7 @@ Public Class frmstartexam
     Private Sub procto_readquestions()
         Dim cmd As New OleDbCommand("select * from Questions order by QId", con)
         Dim dr As OleDbDataReader = cmd.ExecuteReader
-        Dim strtext As String
+        Dim strtext, strexhibit As String
         strquestions = New String(-1) {}
         While dr.Read()
             strtext = CStr(IIf(IsDBNull(dr("QName")), "", dr("QName")))
@@ -75,8 +75,9 @@ Public Class frmstartexam
                 'HTML question: its text without the tags
                 strtext = Net.WebUtility.HtmlDecode(Regex.Replace(Regex.Replace(strtext, "<(br|/p|/div|/li)[^>]*>", vbCrLf, RegexOptions.IgnoreCase), "<[^>]+>", ""))
             End If
-            If Not IsDBNull(dr("ExhibitPath")) AndAlso CStr(dr("ExhibitPath")) <> "" Then
-                strtext = strtext & vbCrLf & vbCrLf & "Attached file: " & Split(CStr(dr("ExhibitPath")), "#")(0)
+            strexhibit = Split(CStr(IIf(IsDBNull(dr("ExhibitPath")), "", dr("ExhibitPath"))), "#")(0)
+            If strexhibit <> "" AndAlso strexhibit <> "NA" Then 'NA: no exhibit, as exported packages write it
+                strtext = strtext & vbCrLf & vbCrLf & "Attached file: " & strexhibit
             End If
             ReDim Preserve strquestions(strquestions.Length)
             strquestions(strquestions.Length - 1) = strtext.Trim()

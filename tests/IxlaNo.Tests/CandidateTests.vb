@@ -58,7 +58,7 @@ Public Class CandidateTests
             Assert.True(Login(frm, "asha@example.org", "secret1") Is Nothing, mb.ToString())
             Assert.True(Ctl(Of TextBox)(frm, "txtotppass").Visible)
             Dim outbox As String = IO.File.ReadAllText(IO.Path.Combine(AppContext.BaseDirectory, "../../../../../stubs/server/data/outbox.txt"))
-            Dim otp As String = outbox.Substring(outbox.LastIndexOf("OTP: ") + 5, 6)
+            Dim otp As String = outbox.Substring(outbox.IndexOf("OTP: ", outbox.LastIndexOf("To: asha@example.org")) + 5, 6)
             Ctl(Of TextBox)(frm, "txtotppass").Text = If(otp = "000000", "111111", "000000")
             Run(frm, "butenter_Click")
             Assert.Null(OpenForm(Of frmstartexam)())
@@ -92,14 +92,10 @@ Public Class CandidateTests
             Assert.True(Login(Seed.Start(extrasql:=RenameExam(name)), "asha@example.org", "secret1") Is Nothing, mb.ToString())
             Assert.Contains(mb.Shown, Function(s) s.StartsWith("Exam taken"))
             CloseAll()
-            Seed.Post("desktop_login.php", "op=20&adminid=" & Seed.AdminId & "&studentemail=asha@example.org")
+            Dim frm As Form = Seed.Start()
             Seed.Post("desktop_login.php", "op=19&adminid=" & Seed.AdminId & "&studentemail=asha@example.org&host=otherpc&ip=10.0.0.9")
-            Try
-                Assert.True(Login(Seed.Start(), "asha@example.org", "secret1") Is Nothing, mb.ToString())
-                Assert.Contains(mb.Shown, Function(s) s.StartsWith("Already logged in"))
-            Finally
-                Seed.Post("desktop_login.php", "op=20&adminid=" & Seed.AdminId & "&studentemail=asha@example.org")
-            End Try
+            Assert.True(Login(frm, "asha@example.org", "secret1") Is Nothing, mb.ToString())
+            Assert.Contains(mb.Shown, Function(s) s.StartsWith("Already logged in"))
         End Using
     End Sub
 

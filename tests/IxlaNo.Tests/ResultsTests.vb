@@ -7,11 +7,16 @@ Imports Xunit
 Public Class ResultsTests
     Implements IDisposable
 
+    ''' <summary>A result of the seed's candidate on the server stand-in, as the engine posts it.</summary>
+    Private Sub PostResult()
+        Seed.Post("desktop_login.php", "op=6&adminid=" & Seed.AdminId & "&exam=Physics&ExamName=Physics&SubTestName=NA&CandidateName=Asha%20Rao&UserName=asha@example.org&ExDate=2026/01/05&ExTime=10:00:00%20AM&Score=0&MaxScore=30&PassScore=15&Percentage=0&Result=Pending&FileName=r1.pdf&ExamNum=PE-01")
+    End Sub
+
     <Fact>
     Public Sub Results_login_lists_the_candidate_with_results_on_the_server()
         Using mb As New MsgBoxes
             Dim frm As Form = Seed.Start("presults")
-            Seed.Post("desktop_login.php", "op=6&adminid=" & Seed.AdminId & "&exam=Physics&ExamName=Physics&SubTestName=NA&CandidateName=Asha%20Rao&UserName=asha@example.org&ExDate=2026/01/05&ExTime=10:00:00%20AM&Score=0&MaxScore=30&PassScore=15&Percentage=0&Result=Pending&FileName=r1.pdf&ExamNum=PE-01")
+            PostResult()
             frm.Show()
             Ctl(Of TextBox)(frm, "txtusername").Text = "asha01"
             Ctl(Of TextBox)(frm, "txtpassword").Text = "secret1"
@@ -30,7 +35,7 @@ Public Class ResultsTests
     Public Sub Closing_the_result_list_gives_the_login_seat_back()
         Using mb As New MsgBoxes
             Dim frm As Form = Seed.Start("presults")
-            Seed.Post("desktop_login.php", "op=20&adminid=" & Seed.AdminId & "&studentemail=asha@example.org")
+            PostResult()
             frm.Show()
             Ctl(Of TextBox)(frm, "txtusername").Text = "asha@example.org"
             Ctl(Of TextBox)(frm, "txtpassword").Text = "secret1"
@@ -38,7 +43,6 @@ Public Class ResultsTests
             Assert.Equal("1", Seed.Post("desktop_login.php", "op=19&adminid=" & Seed.AdminId & "&studentemail=asha@example.org&host=otherpc&ip=10.0.0.9"))
             Run(OpenForm(Of frmcandresults)(), "butclose_Click")
             Assert.Equal("2", Seed.Post("desktop_login.php", "op=19&adminid=" & Seed.AdminId & "&studentemail=asha@example.org&host=otherpc&ip=10.0.0.9"))
-            Seed.Post("desktop_login.php", "op=20&adminid=" & Seed.AdminId & "&studentemail=asha@example.org")
         End Using
     End Sub
 

@@ -13,9 +13,10 @@ Module Seed
     End Property
 
     ''' <summary>Makes the folder anew (extra SQL after seed.sql; exampaperconf.xml with the values given) and returns the
-    ''' form the launcher opens for the keyword.</summary>
+    ''' form the launcher opens for the keyword. The seed's candidate starts logged out on the server.</summary>
     Public Function Start(Optional keyword As String = "", Optional extrasql As String = "", Optional conf As String = "") As Form
         Dim here As String = Path.Combine(AppContext.BaseDirectory, "seed")
+        Post("desktop_login.php", "op=20&adminid=" & AdminId & "&studentemail=asha@example.org")
         If modcon.con IsNot Nothing Then modcon.con.Close()
         If Directory.Exists(ExamPath) Then Directory.Delete(ExamPath, True)
         Directory.CreateDirectory(ExamPath)

@@ -6,5 +6,5 @@ INSERT INTO Tbl_Examgrouplink (typeid, candid, groupname, examname, subtestname,
 INSERT INTO Tbl_Examgrouplink (typeid, candid, groupname, examname, subtestname, sectionname, subsectionname) VALUES ('cg', 1, 'Class10', '', '', 'SecA', 'Sub1');
 INSERT INTO Categories ([Index], CatName) VALUES (1, 'Mechanics');
 INSERT INTO Questions (QId, QName, DiffLevel, QType, ExhibitPath, Grade, CatInd) VALUES (1, 'State Newton''s first law and give an example.', 'B', 'S', '', 10, 1);
-INSERT INTO Questions (QId, QName, DiffLevel, QType, ExhibitPath, Grade, CatInd) VALUES (2, '<p>Derive <b>v = u + at</b> from the definition of acceleration.</p>', 'I', 'HT', '', 10, 1);
+INSERT INTO Questions (QId, QName, DiffLevel, QType, ExhibitPath, Grade, CatInd) VALUES (2, '<p>Derive <b>v = u + at</b> from the definition of acceleration.</p>', 'I', 'HT', 'NA', 10, 1);
 INSERT INTO Questions (QId, QName, DiffLevel, QType, ExhibitPath, Grade, CatInd) VALUES (3, 'Solve the problems of the attached sheet.', 'E', 'PDF', 'problems.pdf', 10, 1);
