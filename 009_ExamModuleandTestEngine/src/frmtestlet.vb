@@ -651,7 +651,7 @@ Public Class frmtestlet
             Else
                 ' If the deleted question was the last one, no row has this Index and the screen
                 ' stays cleared.
-                scom = New OleDbCommand("select * from QuestIds where [Index] = " & curqind & " ORDER BY [Index] ", con)
+                scom = New OleDbCommand("select * from QuestIds where Index = " & curqind & " ORDER BY Index ", con)
                 sdr = scom.ExecuteReader
                 If sdr.HasRows Then
                     sdr.Read()
@@ -1207,7 +1207,7 @@ Public Class frmtestlet
             IntPrevQuestionId = curqind         'Holds currentQuestion id in IntPrevQuestionId variable
             ' The reader opens before the zero check below, so that branch closes it before
             ' leaving.
-            scom = New OleDbCommand("SELECT QId,[Index] FROM QuestIds where [Index] > " & curqind & " ORDER BY [Index] ", con)
+            scom = New OleDbCommand("SELECT QId,Index FROM QuestIds where Index > " & curqind & " ORDER BY Index ", con)
             sdr = scom.ExecuteReader
             'if given criteria the QuestionId is also returned as Zero
             If curqind = 0 Then
@@ -1260,7 +1260,7 @@ Public Class frmtestlet
                 MsgBox("No Records")
                 Exit Sub
             End If
-            scom = New OleDbCommand("SELECT QId,[Index]  FROM QuestIds where [Index] < " & curqind & " ORDER BY [Index] desc", con)
+            scom = New OleDbCommand("SELECT QId,Index  FROM QuestIds where Index < " & curqind & " ORDER BY Index desc", con)
             sdr = scom.ExecuteReader
             If sdr.HasRows Then
                 sdr.Read()
