@@ -279,7 +279,7 @@ Public Class frmhotspot
     End Sub
 
     Private Sub proctodisp_hotspottypequestion()
-        Dim cmd As New OleDbCommand("select * from HSImgCoord where Qid=" & gintqid & " and CtlType='PictureBox'", con)
+        Dim cmd As New OleDbCommand("select * from HSImgCoord where Qid=" & gintqid & "and CtlType='PictureBox'", con)
         Dim rs As OleDbDataReader = cmd.ExecuteReader
         If rs.HasRows Then
             rs.Read()
