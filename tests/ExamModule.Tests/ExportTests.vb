@@ -43,6 +43,7 @@ Public Class ExportTests
             Assert.Equal(1, CInt(Scalar(CObj(con), "SELECT count(*) FROM Cand_Details WHERE candemailid='cara-" & exam & "@example.org'")))
             Assert.Equal(1, CInt(Scalar(CObj(con), "SELECT count(*) FROM Tbl_Examgrouplink WHERE typeid='eg' AND groupname='Class10' AND examname='" & exam & "'")))
             Assert.True(CInt(Scalar(CObj(con), "SELECT count(*) FROM Tbl_Examgrouplink WHERE typeid='cg' AND groupname='Class10'")) >= 1)
+            Assert.Equal(CInt(gstrcandid), CInt(Scalar(CObj(con), "SELECT User_id FROM Singuser_login"))) ' the paper engine's admin id
         End Using
         Assert.Equal(5, gintExTotQues)
         Assert.Equal(100, gintmaxscore)
@@ -51,6 +52,23 @@ Public Class ExportTests
         Assert.True(File.Exists(AppDir() & "/" & pkg & "/author_db.sqlite"))
         Assert.Matches("^" & exam & "_" & gstradminname & "_\d\d-\d\d-\d\d_v1\.2$", File.ReadAllText(AppDir() & "\" & pkg & "\exam.enc"))
         Assert.Equal("secret1", base64Decode(File.ReadAllText(AppDir() & "\" & pkg & "\exampass.enc")))
+    End Sub
+
+    <Fact>
+    Public Sub Test_module_package_names_its_module_in_AdminConfig()
+        Dim exam As String = MakeExam("ExpModule", "Online", "Two plus two|2|4|5")
+        Dim pkg As String = "ExpModule_pkg"
+        gstrexportmode = "st" : gstrsubtest = "Part1"
+        Try
+            procto_createfolder_andcopyfiles(pkg)
+            procto_sendexamdetailsto_fetchcsvfile()
+            procto_importcsvto_mdbdatabase(pkg)
+        Finally
+            gstrexportmode = "mt" : gstrsubtest = ""
+        End Try
+        Using con As IDisposable = Db(pkg)
+            Assert.Equal(exam & "#Part1", Scalar(CObj(con), "SELECT ExamName FROM AdminConfig"))
+        End Using
     End Sub
 
     <Fact>
