@@ -174,12 +174,6 @@ def login_author(f):
     return check_login(f.get("uemail"), f.get("pwd"), "supervisor" if f.get("type") == "sup" else "author")
 
 
-@op("desktop_login.php", 11)
-def login_fetch_password(f):
-    a = account(f.get("uemail"), "admin")
-    return a["pwd"] if a else ""
-
-
 @op("desktop_login_standard.php", 1)
 def std_email_registered(f):
     return "1" if account(f.get("uemail"), "admin") else "0"

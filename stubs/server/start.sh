@@ -22,10 +22,9 @@ for h in $HOSTS; do
     || echo "start.sh: cannot add $h to /etc/hosts (run as root)" >&2
 done
 
-for d in BravavioEnterprise DaldaRex ExamEngineEnt; do
-  mkdir -p "/usr/share/$d" && cp "$HERE"/settings/*.inc "$HERE"/settings/*.enc "/usr/share/$d/" \
-    || echo "start.sh: cannot write /usr/share/$d (run as root)" >&2
-done
+SUITE=/usr/share/BravavioEnterprise   # the one data folder every program reads
+mkdir -p "$SUITE" && cp "$HERE"/settings/*.inc "$HERE"/settings/*.enc "$SUITE/" \
+  || echo "start.sh: cannot write $SUITE (run as root)" >&2
 
 HTTP=${SUITE_HTTP_PORT:-80}
 if [ "$("$PY" -c "import urllib.request as u; print(u.urlopen('http://127.0.0.1:$HTTP/Laasdemo/desktop_login.php', b'&op=14', 3).read().decode())" 2>/dev/null)" = "1" ]; then
