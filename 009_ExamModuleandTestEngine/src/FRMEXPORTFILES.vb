@@ -1574,7 +1574,7 @@ Public Class frmexportfiles
     End Function
 
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        System.Diagnostics.Process.Start("https://www.examhelp.example/BRAVAVIO/Help/author-export-exam.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.examhelp.example/BRAVAVIO/Help/author-export-exam.html")
     End Sub
 
     ''' <summary>

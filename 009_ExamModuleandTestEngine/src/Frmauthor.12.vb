@@ -352,7 +352,7 @@ Partial Public Class Frmauthor
         Dim strhtmlopt1, strhtmlopt2, strhtmlopt3, strhtmlopt4, strhtmlopt5, strhtmlopt6 As String
         Dim dttmp As New DataTable
         Dim strdeploypath As String = strfilepath
-        Dim inti As Integer = InStrRev(strfilepath, "\")
+        Dim inti As Integer = InStrRev(strfilepath.Replace("\", "/"), "/")
         If inti > 0 Then
             strfilepath = Mid(strfilepath, 1, inti - 1)
         End If

@@ -532,7 +532,7 @@ Partial Public Class Frmauthor
 	End Sub
 
 	Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-		Process.Start("https://www.ellerix.com/BRAVAVIO/Help/author-add-ques.html")
+		Process.Start("xdg-open", "https://www.ellerix.com/BRAVAVIO/Help/author-add-ques.html")
 	End Sub
 	''' <summary>
 	''' Reads Cand_Details from author_db.mdb on its own connection into the grid, then empties

@@ -492,7 +492,7 @@ Partial Public Class frmaddexam
     End Sub
 
     Private Sub mnucontents_Click(sender As System.Object, e As System.EventArgs) Handles mnucontents.Click
-        Process.Start("https://help.example/BRAVAVIO/Help/bravavio-help-index.html")
+        Process.Start("xdg-open", "https://help.example/BRAVAVIO/Help/bravavio-help-index.html")
     End Sub
 
     Private Sub mnuexit_Click(sender As System.Object, e As System.EventArgs) Handles mnuexit.Click

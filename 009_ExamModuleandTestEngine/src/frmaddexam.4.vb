@@ -255,14 +255,14 @@ Partial Public Class frmaddexam
     End Sub
 
     Private Sub mnuflowchart_Click(sender As System.Object, e As System.EventArgs) Handles mnuflowchart.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/BRAVAVIO/bravavio-flowchart.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.vendor.example/BRAVAVIO/bravavio-flowchart.html")
 
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
 
 
-        System.Diagnostics.Process.Start("http://www.examsite.example")
+        System.Diagnostics.Process.Start("xdg-open", "http://www.examsite.example")
     End Sub
 
     Private Sub mnuaddnewexam_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
@@ -414,7 +414,7 @@ Partial Public Class frmaddexam
     End Sub
 
     Private Sub mnucheckhistory_Click(sender As Object, e As EventArgs) Handles mnucheckhistory.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/BRAVAVIO/bravavio-version-updates.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.vendor.example/BRAVAVIO/bravavio-version-updates.html")
     End Sub
 
 #Region "Importing exam"

@@ -1217,7 +1217,7 @@ Public Class frmcandidatedetails
 
 
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        System.Diagnostics.Process.Start("https://www.examhelp.example/BRAVAVIO/Help/author-add-cand.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.examhelp.example/BRAVAVIO/Help/author-add-cand.html")
 
     End Sub
 

@@ -886,7 +886,7 @@ Public Class frmcategory
     End Function
 
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        Process.Start("https://www.examvendor.example/BRAVAVIO/Help/author-categories.html")
+        Process.Start("xdg-open", "https://www.examvendor.example/BRAVAVIO/Help/author-categories.html")
     End Sub
 
     Private Sub cboaddsubcatname_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbomaincatname.KeyPress

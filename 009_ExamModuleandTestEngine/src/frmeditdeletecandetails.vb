@@ -487,6 +487,6 @@ Public Class frmeditdeletecandetails
 
     Private Sub lblhelp_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         'browse the web document
-        System.Diagnostics.Process.Start("https://www.examhelp.example/BRAVAVIO/Help/author-edit-del-cand.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.examhelp.example/BRAVAVIO/Help/author-edit-del-cand.html")
     End Sub
 End Class

@@ -442,8 +442,8 @@ Public Class frmeditdeleteexamdet
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         Dim strlaunch As String
         strlaunch = "https://help.example/BRAVAVIO/Help/author-edit-del-exam.html"
-        ' On .NET Framework, Process.Start with a URL opens it in the default browser.
-        Process.Start(strlaunch)
+        ' xdg-open hands the URL to the desktop's default browser.
+        Process.Start("xdg-open", strlaunch)
     End Sub
 
 

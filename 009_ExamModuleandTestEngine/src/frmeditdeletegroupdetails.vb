@@ -648,8 +648,7 @@ Public Class frmeditdeletegroupdetails
 
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         Dim help As String = "https://www.examhelp.example/BRAVAVIO/Help/author-edit-del-group.html"
-        ' On .NET Framework, Process.Start hands a URL to the shell, which opens it in the default
-        ' browser.
-        System.Diagnostics.Process.Start(help)
+        ' xdg-open hands the URL to the desktop's default browser.
+        System.Diagnostics.Process.Start("xdg-open", help)
     End Sub
 End Class

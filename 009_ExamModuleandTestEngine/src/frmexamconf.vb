@@ -6,6 +6,8 @@ Imports System.IO
 ''' </summary>
 Public Class frmexamconf
     Dim dtconf As DataTable
+    ''' <summary>The authoring screen in use: the one shown when this opens (editors leave older ones hidden).</summary>
+    Dim frmauthorinuse As Frmauthor = Application.OpenForms.OfType(Of Frmauthor)().LastOrDefault(Function(f) f.Visible)
 
     Private Sub frmexamconf_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         lblexamname.Text = "Exam: " & gfoldername & "      Currently using: " & functo_display_domainname()
@@ -74,7 +76,7 @@ Public Class frmexamconf
 
     ''' <summary>Back to the authoring screen that opened this one and hid itself.</summary>
     Private Sub frmexamconf_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        Dim frm As Frmauthor = Application.OpenForms.OfType(Of Frmauthor)().FirstOrDefault()
+        Dim frm As Frmauthor = frmauthorinuse
         If frm Is Nothing Then frm = New Frmauthor
         frm.Show()
     End Sub

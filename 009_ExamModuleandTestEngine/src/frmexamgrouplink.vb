@@ -979,7 +979,7 @@ Public Class frmexamgrouplink
     End Function
 
     Private Sub lblhelp_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        System.Diagnostics.Process.Start("https://www.vendor.example/BRAVAVIO/Help/author-assign-group.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.vendor.example/BRAVAVIO/Help/author-assign-group.html")
     End Sub
     Private Sub fetch_subtestfromserver(ByVal strtmpexamname As String)
         Dim stros As String = "21"

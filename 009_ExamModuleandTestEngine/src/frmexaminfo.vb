@@ -638,7 +638,7 @@ Public Class frmexaminfo
     End Function
 
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        System.Diagnostics.Process.Start("https://www.helpdesk.example/BRAVAVIO/Help/author-new-exam.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.helpdesk.example/BRAVAVIO/Help/author-new-exam.html")
     End Sub
     ''' <summary>
     ''' Exceptions are swallowed here. strexams then keeps whatever it held from the previous call.

@@ -301,6 +301,6 @@ Public Class frmgroupdetails
     End Sub
 
     Private Sub lblhelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        Process.Start("https://www.vendor-help.example/BRAVAVIO/Help/author-add-group.html")
+        Process.Start("xdg-open", "https://www.vendor-help.example/BRAVAVIO/Help/author-add-group.html")
     End Sub
 End Class

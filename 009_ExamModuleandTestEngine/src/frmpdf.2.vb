@@ -154,6 +154,9 @@ Partial Public Class frmpdf
                 cbosubcategory.Items.Clear()
                 filllevel()
                 fetch_category_details_fromserver()
+                ' The id table is refreshed as Load does, so Previous finds the question just saved.
+                insertqidtable()
+                curqind = UBound(gstrqids) + 1
 
                 ' The label shows the next id from the server. Converting it to Integer throws if
                 ' the text is not numeric.

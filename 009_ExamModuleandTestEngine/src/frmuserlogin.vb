@@ -566,7 +566,7 @@ Public Class frmuserlogin
     End Sub
 
     Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
-        System.Diagnostics.Process.Start("https://www.examvendor.example/BRAVAVIO/Help/author-engine-login.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.examvendor.example/BRAVAVIO/Help/author-engine-login.html")
     End Sub
 
     Private Sub butconfiguredatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butconfiguredatabase.Click
