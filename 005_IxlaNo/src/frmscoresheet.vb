@@ -19,6 +19,7 @@ Public Class frmscoresheet
         procto_display_candidatedetails()
         AddHandler printdocument1.PrintPage, AddressOf printDocument1_PrintPage
         AddHandler printdocument1.QueryPageSettings, AddressOf printDocument1_QueryPageSettings
+        printdocument1.DefaultPageSettings.Landscape = True
     End Sub
 
     Private Sub procto_display_candidatedetails()

@@ -20,7 +20,7 @@ Public Class frmscorereportviewer
     End Function
     Private Sub frmscorereportviewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         display_content_inrichtextbox()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
     Private Sub display_content_inrichtextbox()
         Dim strtempscore() As String

@@ -81,9 +81,13 @@ Public Class ResultsTests
             Dim sheet As frmscoresheet = OpenScoreSheet()
             Dim printed As Boolean
             Dim doc As Drawing.Printing.PrintDocument = CType(Field(sheet, "printdocument1"), Drawing.Printing.PrintDocument)
+            'Mono makes the job's page from the document's default page settings, before any QueryPageSettings
+            Dim landscape As Boolean
             AddHandler doc.EndPrint, Sub() printed = True
+            AddHandler doc.BeginPrint, Sub() landscape = doc.DefaultPageSettings.Landscape
             Run(sheet, "butprint_Click")
             Assert.True(printed, mb.ToString())
+            Assert.True(landscape)
         End Using
     End Sub
 
@@ -99,6 +103,8 @@ Public Class ResultsTests
             Assert.StartsWith("{\rtf", text)
             Assert.Contains("Asha Rao", text)
             Assert.Contains("Exam Number:", text)
+            'the report window leaves the screen once it is done
+            Assert.False(Application.OpenForms.OfType(Of frmscorereportviewer)().Any(Function(f) f.Visible))
         End Using
     End Sub
 
