@@ -133,9 +133,9 @@ Partial Public Class frmcontent
             Me.Cursor = Cursors.WaitCursor
 
             Try
-                ' Process.Start on a file opens it with the program associated with its extension.
-                ' If no program is associated, the exception is caught below.
-                Process.Start(App_path() & "\" & strnotesvalue)
+                ' xdg-open opens the file with the desktop's program for its type. If xdg-open is
+                ' missing, the exception is caught below.
+                Process.Start("xdg-open", """" & (App_path() & "\" & strnotesvalue).Replace("\", "/") & """")
                 ' The document opens outside this form, so only this message is shown here.
                 lblcontext.Visible = True
                 lblcontext.Text = "Your Notes will open in default Word application"
@@ -158,7 +158,7 @@ Partial Public Class frmcontent
         If File.Exists(App_path() & "\" & strnotesvalue) = True Then
             Me.Cursor = Cursors.WaitCursor
             Try
-                Process.Start(App_path() & "\" & strnotesvalue)
+                Process.Start("xdg-open", """" & (App_path() & "\" & strnotesvalue).Replace("\", "/") & """")
                 lblcontext.Visible = True
                 lblcontext.Text = "Your Notes will open in default Power Point application"
                 Me.Cursor = Cursors.Default
@@ -180,7 +180,7 @@ Partial Public Class frmcontent
             Me.Cursor = Cursors.WaitCursor
 
             Try
-                Process.Start(App_path() & "\" & strnotesvalue)
+                Process.Start("xdg-open", """" & (App_path() & "\" & strnotesvalue).Replace("\", "/") & """")
                 lblcontext.Visible = True
                 lblcontext.Text = "Your Notes will open in default Excel application"
                 Me.Cursor = Cursors.Default
@@ -203,7 +203,7 @@ Partial Public Class frmcontent
             Me.Cursor = Cursors.WaitCursor
 
             Try
-                Process.Start(App_path() & "\" & strnotesvalue)
+                Process.Start("xdg-open", """" & (App_path() & "\" & strnotesvalue).Replace("\", "/") & """")
                 lblcontext.Visible = True
                 lblcontext.Text = "Your Notes will open in default Open Office application"
                 Me.Cursor = Cursors.Default

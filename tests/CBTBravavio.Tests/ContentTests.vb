@@ -172,6 +172,38 @@ Public Class ContentTests
     End Sub
 
     <Fact>
+    Public Sub A_word_note_opens_in_the_desktop_program_through_xdg_open()
+        ' An xdg-open first on the PATH that writes down what it is given.
+        Dim strbin As String = Path.Combine(Path.GetTempPath(), "cbt-xdg")
+        Directory.CreateDirectory(strbin)
+        File.WriteAllText(Path.Combine(strbin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > " & strbin & "/opened" & vbLf)
+        Process.Start("chmod", "+x " & strbin & "/xdg-open").WaitForExit()
+        File.Delete(Path.Combine(strbin, "opened"))
+        Dim strpath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", strbin & ":" & strpath)
+        Try
+            Dim strap As String = Seed.Make("TWord_Tester_01-01-24")
+            Seed.Exec("insert into Tbl_Notes values(?,?,?,?,?,?,?,False,False,False)", 10, "Word doc", "word.docx", "DOCX", "3", "NA", "NA")
+            File.WriteAllText(Path.Combine(strap, "word.docx"), "")
+            Modcon.gstrsuser = "ann@example.org" : Modcon.gstremailid = Modcon.gstrsuser
+            Dim f As New frmcontent
+            f.Show()
+            Dialogs.Watch()
+            Seed.Click(f, "III. Documents")
+            Seed.Click(f, "i) Word doc")
+            For i = 1 To 50
+                If File.Exists(Path.Combine(strbin, "opened")) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal("", String.Join("|", Dialogs.Texts))
+            Assert.Equal(Path.Combine(strap, "word.docx"), File.ReadAllText(Path.Combine(strbin, "opened")).Trim())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", strpath)
+        End Try
+        CloseAll()
+    End Sub
+
+    <Fact>
     Public Sub Opening_the_next_note_marks_the_previous_one_read()
         Dim f As frmcontent = Seed.Content("TRead_Tester_01-01-24")
         Seed.Click(f, "i) Welcome text")
