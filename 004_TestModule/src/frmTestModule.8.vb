@@ -181,6 +181,8 @@ Partial Public Class frmTestModule
 
         Panel11.Size = Me.Size
         FullScreen = True
+        ' The focus goes back to the window, so that Esc reaches ProcessCmdKey.
+        Me.Focus()
 
         ' toolnormal is visible only while full screen is active, giving a menu route back besides
         ' Esc.
@@ -200,6 +202,7 @@ Partial Public Class frmTestModule
 
         Panel11.Size = Me.Size
         FullScreen = True
+        Me.Focus()
 
         toolnormal.Visible = True
     End Sub

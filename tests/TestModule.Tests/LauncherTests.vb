@@ -193,6 +193,7 @@ Public Class LauncherTests
         Dialogs.Watch()
         Seed.Invoke(f, "cmdFullscreen_Click", f.cmdFullscreen, EventArgs.Empty)
         Assert.Same(f, f.Panel11.Parent)
+        Assert.True(f.ContainsFocus)
         Seed.Invoke(f, "ProcessCmdKey", New Message(), Keys.Escape)
         Assert.NotSame(f, f.Panel11.Parent)
         Seed.CloseAll()
@@ -205,6 +206,9 @@ Public Class LauncherTests
         f.AboutToolStripMenuItem.PerformClick()
         f.ToolStripMenuItem1.PerformClick()
         Assert.Equal("About|EULA", Dialogs.All())
+        Dim d As New EULA
+        d.Show()
+        Assert.Contains("without warranty", d.txtEula.Text)
         f.cmdExit.PerformClick()
         Assert.True(f.IsDisposed)
         Assert.True(Application.OpenForms.OfType(Of Reg)().Single().Visible)

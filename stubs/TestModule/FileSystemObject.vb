@@ -1,9 +1,9 @@
-Imports System.IO
-Imports System.Runtime.InteropServices
-
 ' Stand-in for the Windows scripting runtime's Scripting.FileSystemObject (COM), which Reg reads through
 ' CreateObject for the volume serial of the program's drive. Here the drive is the file system the program sits on,
 ' and its serial is the file system id that statvfs reports.
+Imports System.IO
+Imports System.Runtime.InteropServices
+
 Namespace Global.Scripting
     <ProgId("Scripting.FileSystemObject")>
     Public Class FileSystemObject
