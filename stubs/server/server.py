@@ -585,7 +585,9 @@ def save_question(own, exam, qid, d):
 
 
 def write_review(own, exam):
-    """Review.xml: QuestionList/Question (Qid, QName) of the exam, read by the review form."""
+    """Review.xml: QuestionList/Question (Qid, QName) of the exam, read by the review form; and AdminConfig.xml,
+    whose NofQues follows the number of questions until the author sets it."""
+    write_adminconfig(own, exam)
     write_file(os.path.join(user_dir(own, exam), "Review.xml"), xml_table("QuestionList", "Question", [
         dict(Qid=qid, QName=d.get("qname", "")) for qid, d in questions(own, exam)]))
 
@@ -676,8 +678,8 @@ def eo_question_xml(f):
     row = [("QName", d.get("qname", "")), ("catInd", d.get("catid", "")), ("Difflevel", d.get("difflevel", "")),
            ("Exhibit", d.get("exhibit", "NA")), ("Grade", d.get("grade", "")), ("CatName", d.get("catid", "")),
            ("Expln", d.get("expln", "")), ("SubCatName", d.get("subcatid", "")), ("QType", d.get("qtype", ""))]
-    if d.get("qtype", "").upper().startswith("FB"):  # fill-in-blank: answer and flag in pairs, as many as filled (>= 4)
-        n = max([4] + [i for i in range(1, 13) if d.get("ans%d" % i, "") not in ("", "NA")])
+    if d.get("qtype", "").upper().startswith("FB"):  # fill-in-blank: answer and flag in pairs, one per filled blank
+        n = max([1] + [i for i in range(1, 13) if d.get("ans%d" % i, "") not in ("", "NA")])
         for i in range(1, n + 1):
             row += [("Answer%d" % i, d.get("ans%d" % i, "")), ("Correct%d" % i, d.get("c%d" % i, ""))]
     else:
@@ -1023,7 +1025,7 @@ ADMINCONFIG = ["Index", "ExamNum", "ExamName", "Etype", "NofQues", "PassPercenta
                "Exams", "TrailVersionQuests", "BookmarkDef", "Pausetimerdef", "default_user", "MinTime",
                "geolocation", "otp", "imagecasting", "videocasting", "ExamStatus", "CatEnabled", "AddQType",
                "candview"]
-CONFIG_DEFAULTS = dict(NofQues="0", PassPercentage="70", MaxScore="100", MaxTime="60", LearnMode="True",
+CONFIG_DEFAULTS = dict(PassPercentage="70", MaxScore="100", MaxTime="60", LearnMode="True",
                        ExamMode="True", SimulatorMode="True", BeginScore="1", IntScore="1", ExpScore="1",
                        Previous="True", Review="True", Exams="1", TrailVersionQuests="0", BookmarkDef="True",
                        Pausetimerdef="True", default_user="False", MinTime="0", geolocation="0", otp="0",
@@ -1036,7 +1038,7 @@ def write_adminconfig(own, exam):
     e = exam_row(own, exam)
     if e is None:
         return False
-    conf = dict(CONFIG_DEFAULTS)
+    conf = dict(CONFIG_DEFAULTS, NofQues=str(len(questions(own, exam))))  # as the program keeps it (Frmauthor)
     conf.update(json.loads(e["config"] or "{}"))
     conf.update(Index="1", ExamNum=e["number"], ExamName=e["name"], Etype=e["type"])
     write_file(os.path.join(user_dir(own, exam), "AdminConfig.xml"),
@@ -1675,13 +1677,7 @@ def notes_classes(f):
 
 @op("autoconfig.php", 2)
 def autoconfig_changed(f):
-    return "1"  # 1 = the admin still uses this server
-
-
-@op("autoconfig.php", 3)
-def autoconfig_fetch(f):
-    with open(os.path.join(HERE, "settings", "config.inc"), encoding="utf-8") as fh:
-        return fh.read()
+    return "1"  # 1 = the admin still uses this server: no own-server config.inc to fetch (op 3)
 
 
 # ---------------------------------------------------------------- candidate side: results, sessions, schedules
@@ -1829,7 +1825,8 @@ def parse_when(t):
 @op("desktop_login.php", 15)
 def dl_schedule_state(f):
     """0 = not scheduled; 1 = scheduled on an earlier day; 2 = on a later day; 3 = open now; 4 = the time to
-    begin is over; <n>#<minutes> = opens later today in that many minutes."""
+    begin is over; <n>#<minutes> = opens later today in that many whole minutes and some seconds (the client
+    counts minutes:59 down; 0 = within this minute, it opens at once)."""
     rows = schedules(f.get("adminid"), f.get("examname"), f.get("classname"), f.get("sectionname"),
                      f.get("groupname"), f.get("type"))
     if not rows:
@@ -1844,7 +1841,7 @@ def dl_schedule_state(f):
     if st.date() > now.date():
         return "2"
     if now < st:
-        return "5#%d" % ((st - now).seconds // 60 + 1)
+        return "5#%d" % ((st - now).seconds // 60)
     return "3" if now <= en else "4"
 
 

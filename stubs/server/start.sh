@@ -3,8 +3,8 @@
 # in the foreground (end it with Ctrl+C, or run it with & in the background). Set-up first, idempotent (run as root):
 #  - hosts entries that point the fixed hosts the programs name (FTP roots, update and registration sites, the
 #    www.google.com connectivity probe) at this machine;
-#  - the settings files (settings/*.inc, *.enc) in CommonApplicationData (/usr/share under Mono), where the programs
-#    read them;
+#  - the settings files (settings/*.inc, *.enc: the default server) in CommonApplicationData (/usr/share under
+#    Mono), where the programs read them; no config.inc, a user's own-server configuration;
 #  - a local certificate authority, trusted by the system and Mono's store, for the https hosts.
 # Data: $SUITE_SERVER_DATA (default stubs/server/data): server.db, outbox.txt (mail), files/ (HTTP and FTP root).
 set -e

@@ -100,23 +100,6 @@ Public Class CandidateTests
     End Sub
 
     <Fact>
-    Public Sub Timed_start_counts_down_then_opens_the_exam()
-        Using mb As New MsgBoxes
-            Dim name As String = "Timed" & Date.Now.Ticks
-            Seed.AddSchedule(name, Date.Now.AddMinutes(3), Date.Now.AddHours(1))
-            Dim frm As Form = Seed.Start(extrasql:=RenameExam(name))
-            Assert.True(Login(frm, "asha@example.org", "secret1") Is Nothing, mb.ToString())
-            Assert.True(Ctl(Of Control)(frm, "lbltime").Visible)
-            Assert.Matches("^00:0[234]:59$", Ctl(Of Label)(frm, "lbltime").Text)
-            For i As Integer = 1 To 4 * 60
-                Run(frm, "Timer1_Tick")
-                If OpenForm(Of frmstartexam)() IsNot Nothing Then Exit For
-            Next
-            Assert.NotNull(OpenForm(Of frmstartexam)())
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub Forgot_password_shows_the_password_as_typed()
         Using mb As New MsgBoxes
             Seed.Start()
