@@ -610,7 +610,7 @@ Partial Public Class frmexam
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim linkad As String
         linkad = "https://www.examhelp.example/BRAVAVIO/Help/engine-exam-screen.html"
-        System.Diagnostics.Process.Start(linkad) 'Open the help page
+        System.Diagnostics.Process.Start("xdg-open", linkad) 'Open the help page
     End Sub
 
     Private Sub butaudflashcard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butaudflashcard.Click

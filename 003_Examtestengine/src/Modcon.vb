@@ -1074,6 +1074,9 @@ Module modcon
     End Function
     ''procedure to get the user's exam status from the server if no records are there in local machine
     Public Sub update_user_status_fromserver_tolocal()
+        Dim cmdrec As New OleDbCommand("select count(*) from Question_status where uemailid=?", con)
+        cmdrec.Parameters.AddWithValue("@uemailid", If(gstrsuser, ""))
+        If cmdrec.ExecuteScalar() <> 0 Then Exit Sub
         Dim strxmlfilename As String = functoret_filename()
         If procto_downloadfile(strxmlfilename) Then
             procto_delete_table_entries()

@@ -54,12 +54,12 @@ Partial Public Class frmexam
         dr.Close()
         butprev.Enabled = False
 
-        'the clock: the exam time, or what remained of it in the resumed exam
+        'the clock: the exam time, or what remained of it when the resumed exam stopped (the least time left stored)
         mintExamHrs = gintExamTime \ 60
         mintExamMins = gintExamTime Mod 60
         mintExamSec = 0
         If Me.Text = "Previous Exam" Then
-            cmd = New OleDbCommand("select time_remained from Question_status where last_attempted=Yes and time_remained<>''", con)
+            cmd = New OleDbCommand("select time_remained from Question_status where last_attempted=Yes and time_remained<>'' order by time_remained", con)
             dr = cmd.ExecuteReader
             If dr.Read() Then
                 Dim arrtime() As String = Split(dr(0), ":")

@@ -1020,7 +1020,7 @@ Public Class frmexamconf
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Process.Start("https://docs.example/Help/engine-exam-config.html")
+        Process.Start("xdg-open", "https://docs.example/Help/engine-exam-config.html")
     End Sub
 
 End Class

@@ -322,7 +322,7 @@ Partial Public Class frmgrade
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("https://www.ellerix.com/BRAVAVIO/Help/engine-grade.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.ellerix.com/BRAVAVIO/Help/engine-grade.html")
     End Sub
     Private Sub procto_upload_filetoserver(ByVal strfilename As String)
         Dim shtftptimes As Integer = 0

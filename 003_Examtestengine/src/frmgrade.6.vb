@@ -72,6 +72,18 @@ Partial Public Class frmgrade
 
                         Case "DT2"
                             checkansfor_dragdroptype2ques(dbquid)
+
+                        Case "TL"
+                            checkansfor_testlettypeques(dbquid)
+
+                        Case "DT1"
+                            checkansfor_dragdroptype1ques(dbquid)
+
+                        Case "DT3"
+                            checkansfor_dragdroptype3ques(dbquid)
+
+                        Case "HS"
+                            checkansfor_hotspottypeques(dbquid)
                     End Select
                 End If
             End While
@@ -370,6 +382,18 @@ Partial Public Class frmgrade
 
                         Case "DT2"
                             checkansfor_dragdroptype2ques(dbquid)
+
+                        Case "TL"
+                            checkansfor_testlettypeques(dbquid)
+
+                        Case "DT1"
+                            checkansfor_dragdroptype1ques(dbquid)
+
+                        Case "DT3"
+                            checkansfor_dragdroptype3ques(dbquid)
+
+                        Case "HS"
+                            checkansfor_hotspottypeques(dbquid)
                     End Select
                 End If
             End While

@@ -592,6 +592,9 @@ Partial Public Class frmgrade
         TableLayoutPanel7.RowStyles.Item(2).Height = 35
         TableLayoutPanel7.RowStyles.Item(3).SizeType = SizeType.Absolute
         TableLayoutPanel7.RowStyles.Item(3).Height = 40
+        'the category grid (row 1) and the sub-category grid it fills (row 2) are shown together in the category panel
+        TableLayoutPanel7.Controls.Add(dgcatwisescore1, 0, 1) : TableLayoutPanel7.SetColumnSpan(dgcatwisescore1, 2)
+        panelcategory.Controls.Add(TableLayoutPanel7) : TableLayoutPanel7.Dock = DockStyle.Fill : TableLayoutPanel7.Visible = True
     End Sub
     Private Sub procto_setdeftablepanellayout()
         dgcatwisescore.Visible = True

@@ -967,7 +967,7 @@ Public Class frmmode
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("https://www.ellerix.example/BRAVAVIO/Help/engine-modes.html")
+        System.Diagnostics.Process.Start("xdg-open", "https://www.ellerix.example/BRAVAVIO/Help/engine-modes.html")
     End Sub
 
 

@@ -895,6 +895,7 @@ Public Class frmsavedres
                 'If question id exists in the question ids then only get the ques atatus details
                 If check_qid_existsin_questids(intqid) Then
                     inttimetaken = fetch_timetaken_forques(intqid)
+                    intques_ansselected = 0
                     If strqtype = "S" Then
                         intques_ansselected = functoret_ansselected_forS(intqid)
                     ElseIf strqtype = "M" Then
@@ -909,6 +910,8 @@ Public Class frmsavedres
                         intques_ansselected = functoret_ansselected_forFB1(intqid)
                     ElseIf strqtype = "DT2" Then
                         intques_ansselected = functoret_ansselected_forDT2(intqid)
+                    ElseIf strqtype = "TL" Or strqtype = "DT1" Or strqtype = "DT3" Or strqtype = "HS" Then
+                        intques_ansselected = functoret_ansselected_forother(intqid, strqtype)
                     End If
 
                     ' Outcome codes are 1 correct, 0 unanswered, 2 incorrect. Any other value is
@@ -1057,6 +1060,7 @@ Public Class frmsavedres
         While r.Read()
             intqid = CInt(r(1))
             strqtyp = functo_ret_qtype(intqid)
+            intques_ansselected = 0
 
             tmpqtimetotal = fetch_timetaken_forques(intqid)
             intqansid = fetchcoransid(intqid)
@@ -1075,6 +1079,8 @@ Public Class frmsavedres
                 intques_ansselected = functoret_ansselected_forFB1(intqid)
             ElseIf strqtyp = "DT2" Then
                 intques_ansselected = functoret_ansselected_forDT2(intqid)
+            ElseIf strqtyp = "TL" Or strqtyp = "DT1" Or strqtyp = "DT3" Or strqtyp = "HS" Then
+                intques_ansselected = functoret_ansselected_forother(intqid, strqtyp)
             End If
 
 
@@ -1093,6 +1099,33 @@ Public Class frmsavedres
         r.Close()
 
     End Sub
+
+    ''' <summary>
+    ''' Status of a TL, DT1, DT3 or HS question as the grade takes it: 0 when nothing was answered,
+    ''' 1 when no answer part is wrong, 2 otherwise.
+    ''' </summary>
+    Private Function functoret_ansselected_forother(ByVal inttmpqid As Integer, ByVal strqtyp As String) As Integer
+        Dim strans, strwrong As String
+        Select Case strqtyp
+            Case "TL"
+                strans = "select count(*) from Testlet_ScAns where AnsSel<>0 and Qid=?"
+                strwrong = "select count(*) from Testlet_ScAns where ((CorrectAns=Yes and AnsSel=0) or (CorrectAns=No and AnsSel<>0)) and Qid=?"
+            Case "DT1"
+                strans = "select count(*) from DragDropType1 where AnsSel<>0 and QId=?"
+                strwrong = "select count(*) from DragDropType1 where dispcoranssrno<>0 and dispcoranssrno<>AnsSel and QId=?"
+            Case "DT3"
+                strans = "select count(*) from DragNDrop1 where AnsSel<>'' and Qid=?"
+                strwrong = "select count(*) from DragNDrop1 where Answer<>'NA' and (AnsSel is null or AnsSel<>Answer) and Qid=?"
+            Case Else
+                strans = "select count(*) from HsIconCoord where QID=?"
+                strwrong = "select count(*) from HsIconCoord where AnsCor=No and QID=?"
+        End Select
+        Dim cmd As New OleDbCommand(strans, con)
+        cmd.Parameters.AddWithValue("?", inttmpqid)
+        If cmd.ExecuteScalar() = 0 Then Return 0
+        cmd.CommandText = strwrong
+        Return IIf(cmd.ExecuteScalar() = 0, 1, 2)
+    End Function
 
     ''' <summary>
     ''' Subqtype of the question with this id and type, or an empty string when none matches.
