@@ -232,6 +232,7 @@ Partial Public Class Frmauthor
                 procto_delete_file(destFile)
             End If
             ' The template is copied under a different name, SampleQus_Excelfile.xls.
+            System.IO.Directory.CreateDirectory(targetPath) ' a Linux home may have no Desktop folder yet
             System.IO.File.Copy(strpath, destFile)
 
             ' upload_sample_excelfile catches and shows its own errors, so the success message

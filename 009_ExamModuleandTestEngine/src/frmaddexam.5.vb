@@ -184,6 +184,7 @@ Partial Public Class frmaddexam
                     procto_delete_file(strdestfile)
                 End If
 
+                IO.Directory.CreateDirectory(s_path) ' a Linux home may have no Desktop folder yet
                 IO.File.Copy(strsamplefile, strdestfile)
                 ' The upload handles its own errors and no-network case, so the success message
                 ' below still appears when the upload did not happen.

@@ -339,7 +339,7 @@ Partial Class frmaddexam
         '
         'lblcandexcelfile
         '
-        Me.lblcandexcelfile.Anchor = System.Windows.Forms.AnchorStyles.Left
+        Me.lblcandexcelfile.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.lblcandexcelfile.AutoSize = True
         Me.lblcandexcelfile.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblcandexcelfile.Location = New System.Drawing.Point(7, 125)

@@ -74,11 +74,11 @@ Partial Public Class frmaddexam
 	''' </summary>
 	Dim blnskipoverwriteall As Boolean
 	''' <summary>
-	''' These arrays are declared without a size, so they are Nothing, not empty, until assigned.
-	''' Reading Length or an element before assignment throws NullReferenceException.
+	''' These start with one empty slot (the slot the loops never compare), so an account with no
+	''' candidates on the server, which fills nothing, checks against an empty list.
 	''' </summary>
-	Dim strcanduseridarr() As String
-	Dim strcandemailidarr() As String
+	Dim strcanduseridarr(0) As String
+	Dim strcandemailidarr(0) As String
 	''' <summary>
 	''' These are separate arrays from the pair above. Assigning one pair does not allocate or
 	''' change the other.

@@ -1,0 +1,107 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports ExamModuleandTestEngine
+Imports Xunit
+
+''' <summary>
+''' Issue 19 (items 6-8), on the main server stand-in: the sample sheets the links put on the desktop
+''' import back once a row is filled in; candidates import into an account that has none, with their
+''' passwords stored as the candidate form stores them.
+''' </summary>
+<Collection("ui")>
+Public Class Issue19bTests
+    Implements IDisposable
+    Private ReadOnly stamp As String = Now.ToString("HHmmssfff")
+    Private WithEvents errorlog As New Timer With {.Interval = 200, .Enabled = True}
+
+    ''' <summary>The connection limit the program's start (StartUp.Main) sets.</summary>
+    Public Sub New()
+        Net.ServicePointManager.DefaultConnectionLimit = 1000
+    End Sub
+
+    ''' <summary>A sheet the import refuses shows its error log as a dialog: closed, so that the test fails rather than waits.</summary>
+    Private Sub errorlog_Tick(sender As Object, e As EventArgs) Handles errorlog.Tick
+        For Each f As frmexcelfileerrorlog In Application.OpenForms.OfType(Of frmexcelfileerrorlog)().ToList()
+            f.Dispose()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        errorlog.Dispose()
+    End Sub
+
+    ''' <summary>A new admin of the main server, logged in as the program leaves it (mode 1, its id).</summary>
+    Private Sub NewAdmin()
+        Dim email As String = "i19b-" & stamp & "@example.org"
+        MainPost("desktop_login_standard.php", "op=4&uemail=" & email & "&pwd=adm123&fname=Ann&lname=Lee&type=demo&ptype=enterprise")
+        gserverurl = "http://127.0.0.1/Laasdemo"
+        gstrmode = "1" : gstradminid = "0"
+        gstrcandid = MainPost("AuthorCreatedb.php", "op=5&uemail=" & email)
+    End Sub
+
+    ''' <summary>As a user does: takes the sheet the link put on the desktop, fills in one row under its
+    ''' header and saves it (.xlsx) into the folder the import reads. Returns the file's name.</summary>
+    Private Shared Function FillIn(sample As String, folder As String, row As Dictionary(Of String, String)) As String
+        Dim desk As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), sample)
+        Dim header As New List(Of String)
+        Using r = ExcelDataReader.ExcelReaderFactory.CreateReader(File.OpenRead(desk))
+            r.Read()
+            For i As Integer = 0 To r.FieldCount - 1
+                header.Add(CStr(r.GetValue(i)))
+            Next
+        End Using
+        File.Delete(desk)
+        Dim cells = Function(n As Integer, vals As IEnumerable(Of String)) "<row r=""" & n & """>" & String.Concat(vals.Select(Function(v, i) If(v = "", "",
+            "<c r=""" & Chr(65 + i) & n & """ t=""inlineStr""><is><t>" & Security.SecurityElement.Escape(v) & "</t></is></c>"))) & "</row>"
+        Dim name As String = Path.GetFileNameWithoutExtension(sample) & ".xlsx"
+        Directory.CreateDirectory(Path.Combine(AppDir(), folder))
+        Dim xlsx As String = Path.Combine(AppDir(), folder, name)
+        File.Delete(xlsx)
+        Using zip As ZipArchive = ZipFile.Open(xlsx, ZipArchiveMode.Create)
+            For Each part As String() In {
+                New String() {"xl/workbook.xml", "<workbook xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets><sheet name=""Sheet1"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>"},
+                New String() {"xl/_rels/workbook.xml.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet"" Target=""worksheets/sheet1.xml""/></Relationships>"},
+                New String() {"xl/worksheets/sheet1.xml", "<worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>" &
+                    cells(1, header) & cells(2, header.Select(Function(h) If(row.ContainsKey(h), row(h), ""))) & "</sheetData></worksheet>"}}
+                Using w As New StreamWriter(zip.CreateEntry(part(0)).Open())
+                    w.Write(part(1))
+                End Using
+            Next
+        End Using
+        Return name
+    End Function
+
+    <Fact>
+    Public Sub Sample_question_sheet_downloads_and_imports_back()
+        Using mb As New MsgBoxes
+            NewAdmin()
+            gfoldername = "Sample" & stamp
+            MainPost("AuthorCreatedb.php", "op=1&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&examnumber=1&authname=Ann")
+            Dim frm As New Frmauthor
+            frm.Show()
+            Run(frm, "lbldownloadexcelfile_LinkClicked", Nothing, New LinkLabelLinkClickedEventArgs(Nothing))
+            Dim name As String = FillIn("SampleQus_Excelfile.xls", "import_questions", New Dictionary(Of String, String) From {
+                {"Slno", "1"}, {"Question", "Two plus two?"}, {"Option1", "4"}, {"Option2", "5"}, {"correctanswer", "O1"}, {"DifficultyLevel", "B"},
+                {"QType", "S"}, {"Grade", "1"}, {"Category", "General"}, {"CatMinScore", "50"}, {"CatPassScore", "20"}, {"CatMustPass", "0"}})
+            Assert.True(CBool(Run(frm, "importqus_database_xls", name)), mb.ToString())
+            Assert.Equal("1", MainPost("AuthorExamPreview.php", "op=2&candidateid=" & gstrcandid & "&examname=" & gfoldername))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Sample_candidate_sheet_imports_into_an_account_without_candidates_and_the_password_is_stored_encoded()
+        Using mb As New MsgBoxes
+            NewAdmin()
+            Dim frm As New frmaddexam
+            frm.Show()
+            Run(frm, "lblcandexcelfile_LinkClicked", Nothing, New LinkLabelLinkClickedEventArgs(Nothing))
+            Dim email As String = "ivy" & stamp & "@example.org"
+            Dim name As String = FillIn("SampleCand_Excelfile.xls", "import_candidates", New Dictionary(Of String, String) From {
+                {"Slno", "1"}, {"Name", "Ivy Reed"}, {"EmailId", email}, {"Password", "secret9"}, {"ClassName", "ClassI"}, {"SectionName", "SecI"}, {"GroupName", "GrpI"}})
+            Run(frm, "procto_import_candidatedetails_fromexcel", name)
+            Dim cand() As String = Split(MainPost("AuthorCandOperations.php", "op=4&candidateid=" & gstrcandid & "&candidatemailid=" & email), "#")
+            Assert.True(cand.Length > 3, mb.ToString())
+            Assert.Equal(base64Encode("secret9"), cand(3))
+        End Using
+    End Sub
+End Class
