@@ -100,6 +100,26 @@ Public Class CandidateTests
     End Sub
 
     <Fact>
+    Public Sub Timed_start_counts_down_then_opens_the_exam_within_a_minute_of_its_start()
+        Using mb As New MsgBoxes
+            Dim name As String = "Timed" & Date.Now.Ticks
+            Dim start As Date = Date.Now.AddMinutes(3)
+            Seed.AddSchedule(name, start, Date.Now.AddHours(1)) ' kept in whole minutes
+            Dim frm As Form = Seed.Start(extrasql:=RenameExam(name))
+            Assert.True(Login(frm, "asha@example.org", "secret1") Is Nothing, mb.ToString())
+            Dim left As Double = (start.AddSeconds(-start.Second) - Date.Now).TotalSeconds
+            Assert.True(Ctl(Of Control)(frm, "lbltime").Visible)
+            Assert.Matches("^00:0[234]:59$", Ctl(Of Label)(frm, "lbltime").Text)
+            Dim ticks As Integer = 0 ' the form's timer ticks once a second
+            Do While OpenForm(Of frmstartexam)() Is Nothing AndAlso ticks < 5 * 60
+                Run(frm, "Timer1_Tick")
+                ticks += 1
+            Loop
+            Assert.InRange(ticks, left - 1, left + 60)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Forgot_password_shows_the_password_as_typed()
         Using mb As New MsgBoxes
             Seed.Start()
