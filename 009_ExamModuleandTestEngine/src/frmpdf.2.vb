@@ -781,6 +781,9 @@ Partial Public Class frmpdf
                     butprevious.Enabled = False
                     MsgBox("You are at the First Question", MsgBoxStyle.Information, "Exam Questions")
                     curqind = curqind + 1
+                    ' With no saved question of this type there is none to reload either: the loop
+                    ' ends here, and Previous stays for the question saved next.
+                    If UBound(gstrqids) = 0 Then butprevious.Enabled = True : Exit Do
                 End If
             Loop
         End If

@@ -36,7 +36,7 @@ Public Class Issue19aTests
     End Sub
 
     <Fact>
-    Public Sub Pdf_question_added_then_previous_shows_it()
+    Public Sub Pdf_previous_before_and_after_the_first_question_is_added()
         Using mb As New MsgBoxes
             MakeExam("Pdf", "Online")
             gstrqtype = "PDF" : gstrevent = "a"
@@ -50,6 +50,11 @@ Public Class Issue19aTests
                                        Throw New Exception(mb.ToString())
                                    End Sub
             guard.Start()
+            ' Issue 23: Previous with no PDF question saved yet tells the user once.
+            Run(f, "butprevious_Click")
+            Assert.Equal(1, mb.Shown.Count)
+            Assert.True(f.butprevious.Enabled)
+            Run(f, "butaddnew_Click")
             f.txtquestion.Text = "question1.pdf"
             Ctl(Of CheckBox)(f, "chkans2").Checked = True
             f.cbocategory.Text = "General"
