@@ -116,6 +116,8 @@ namespace dllConvertDBLesson
             OleDbDataReader dr = null;
             OleDbCommand com = null;
 
+            try
+            {
             con.Open();
 
             com = new OleDbCommand();
@@ -147,6 +149,8 @@ namespace dllConvertDBLesson
 
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from subsection_details";
             com.Connection = con;
@@ -176,6 +180,8 @@ namespace dllConvertDBLesson
 
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from group_details";
             com.Connection = con;
@@ -200,6 +206,8 @@ namespace dllConvertDBLesson
 
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from Tbl_Examgrouplink";
             com.Connection = con;
@@ -232,6 +240,8 @@ namespace dllConvertDBLesson
 
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from section_details";
             com.Connection = con;
@@ -257,6 +267,8 @@ namespace dllConvertDBLesson
 
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from Cand_Details";
             com.Connection = con;
@@ -294,6 +306,8 @@ namespace dllConvertDBLesson
                 }
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from Tbl_Notes_category";
             com.Connection = con;
@@ -323,6 +337,8 @@ namespace dllConvertDBLesson
 
             }
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from Tbl_Notes";
             com.Connection = con;
@@ -358,6 +374,8 @@ namespace dllConvertDBLesson
             }
 
 
+            dr.Close();
+            com.Dispose();
             com = new OleDbCommand();
             com.CommandText = "Select * from AdminConfig";
             com.Connection = con;
@@ -494,10 +512,16 @@ namespace dllConvertDBLesson
 
             }
 
-            // The source connection is closed only on this path. An exception earlier leaves it
-            // open until it is garbage-collected.
+            }
+            finally
+            {
+            // The source reader, command and connection are closed on every path, including
+            // after an exception.
+            if (dr != null) { dr.Close(); }
+            if (com != null) { com.Dispose(); }
             con.Close();
             con.Dispose();
+            }
         }
     }
 }
