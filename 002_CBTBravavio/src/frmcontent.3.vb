@@ -16,7 +16,9 @@ Partial Public Class frmcontent
         Dim tempImage As System.Drawing.Image
         '  Using...End Using makes sure the file stream is disposed
         Using streamTemp As Stream = File.OpenRead(_strimagefilepath)
-            tempImage = System.Drawing.Image.FromStream(streamTemp)
+            Using streamImage As System.Drawing.Image = System.Drawing.Image.FromStream(streamTemp)
+                tempImage = New System.Drawing.Bitmap(streamImage)
+            End Using
         End Using
 
 
@@ -303,6 +305,7 @@ Partial Public Class frmcontent
         lstrcommand = New OleDbCommand("select * from Tbl_Notes_Category where notes_catname=?", con)
         lstrcommand.Parameters.AddWithValue("@notes_catname", strparentnodename)
         lstrResult = lstrcommand.ExecuteReader()
+        Try
 
         If lstrResult.HasRows = True Then
             ' Only the first matching category row is used.
@@ -316,9 +319,11 @@ Partial Public Class frmcontent
             strl2id = lstrResult("l2id")
 
         End If
+        Finally
         ' The reader is closed before the update runs, because an OleDb connection rejects a new
         ' command while a reader on it is open.
         lstrResult.Close()
+        End Try
 
         ' notes_ind is the category's own id at its level, and l1id/l2id are its ancestors. For an
         ' L3 category with notes_ind 7, l1id 2 and l2id 5, notes titled strnodename under 2/5/7
