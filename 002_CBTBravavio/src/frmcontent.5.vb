@@ -30,12 +30,11 @@ Partial Public Class frmcontent
                 ' Only the first matching category row is read, so a duplicated name uses
                 ' whichever row comes back first.
                 dr.Read()
-                ' Convert.ToString turns a null notes_ind into an empty string. The other three
-                ' fields are assigned directly.
+                ' Convert.ToString turns a null field into an empty string.
                 strparentref = Convert.ToString(dr.Item("notes_ind"))
-                strparentref3 = dr.Item("notes_type")
-                strparentref2 = dr.Item("l1id")
-                strparentref4 = dr.Item("l2id")
+                strparentref3 = Convert.ToString(dr.Item("notes_type"))
+                strparentref2 = Convert.ToString(dr.Item("l1id"))
+                strparentref4 = Convert.ToString(dr.Item("l2id"))
             End If
             dr.Close()
             ' If no category row matched, the type stays empty and none of the branches below
