@@ -360,10 +360,11 @@ Partial Public Class frmcontent
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
             request.Method = WebRequestMethods.Ftp.UploadFile
             Dim bFile() As Byte = System.IO.File.ReadAllBytes(strtargetfile)
-            Dim strmfileloc As Stream = request.GetRequestStream()
-            strmfileloc.Write(bFile, 0, bFile.Length)
-            strmfileloc.Close()
-            strmfileloc.Dispose()
+            Using strmfileloc As Stream = request.GetRequestStream()
+                strmfileloc.Write(bFile, 0, bFile.Length)
+                strmfileloc.Close()
+                strmfileloc.Dispose()
+            End Using
             procto_delete_filefromlocalpath(strfilepath)
             Me.Cursor = Cursors.Default
         Catch ex As Exception
@@ -448,8 +449,8 @@ Partial Public Class frmcontent
             Or System.Net.SecurityProtocolType.Tls12
         Dim request As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
-            Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
-            Dim myStream As Stream = response.GetResponseStream()
+            Using response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
+            Using myStream As Stream = response.GetResponseStream()
             Dim incomingBytes(20000000) As Byte
             Dim readIn As Integer = incomingBytes.Length
             Dim totalBytes = 0
@@ -459,10 +460,13 @@ Partial Public Class frmcontent
                 totalBytes += n
                 readIn -= n
             Loop
-            Dim theStream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            Using theStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             theStream.Write(incomingBytes, 0, totalBytes)
             myStream.Close()
             theStream.Close()
+            End Using
+            End Using
+            End Using
             Return True
         Catch ex As Exception
 
