@@ -19,7 +19,7 @@ Public Class frmforgotpass
         strtmppass = functoretuserpass()
 
         If strtmppass <> "" Then
-            MsgBox("Your password is: " & strtmppass)
+            proocto_fetchpasswordfromserver()
         ElseIf strtmppass = "" Then
             MsgBox("Please check your Email-id")
             Exit Sub
@@ -82,6 +82,10 @@ Public Class frmforgotpass
                 reader = New StreamReader(dataStream)
                 ' Read the content.
                 Dim responseFromServer As String = reader.ReadToEnd()
+                ' Clean up the streams.
+                reader.Close()
+                dataStream.Close()
+                response.Close()
                 ' Show the result.
                 If responseFromServer = "0" Then
 
@@ -97,11 +101,6 @@ Public Class frmforgotpass
                     Exit Sub
                 End If
 
-
-                ' Clean up the streams.
-                reader.Close()
-                dataStream.Close()
-                response.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
