@@ -196,7 +196,7 @@ Public Class frmmain
         check_adobe_other = False
         Dim regkey2 As Microsoft.Win32.RegistryKey
         ' SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths
-        regkey2 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Windows").OpenSubKey("CurrentVersion").OpenSubKey("App Paths").OpenSubKey("AcroRd32.exe")
+        regkey2 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe")
         If regkey2 IsNot Nothing Then
             Dim objac32 As Object
             objac32 = regkey2.GetValue("")
@@ -204,6 +204,7 @@ Public Class frmmain
             If objac32 IsNot Nothing Then
                 check_adobe_other = True
             End If
+            regkey2.Close()
 
         End If
 
