@@ -199,8 +199,9 @@ Module modcon
             dr = cmd.ExecuteReader()
             If dr.HasRows Then
                 dr.Read()
-                intminrand = dr(0)
-                intmaxrand = dr(1)
+                If IsDBNull(dr(0)) Then intMaxQuests = 0
+                intminrand = IIf(IsDBNull(dr(0)), 0, dr(0))
+                intmaxrand = IIf(IsDBNull(dr(1)), 0, dr(1))
             End If
             dr.Close()
             Do
@@ -503,6 +504,7 @@ Module modcon
                 dr1.Read()
                 If dr1(0) = 0 Then
                     blnresult = False
+                    dr1.Close()
                     Exit Do
                 End If
                 dr1.Close()
@@ -559,16 +561,21 @@ Module modcon
         Dim cmd As OleDbCommand
         Dim dr As OleDbDataReader
         Dim blnresult As Boolean = True
-        cmd = New OleDbCommand("select AnsSrno,AnsSel from DragNDrop where Qid=" & inttmpqid & " and AnsCor=yes and AnsSel <> 0", con)
+        cmd = New OleDbCommand("select AnsSrno,AnsSel from DragNDrop where Qid=" & inttmpqid & " and AnsCor=yes", con)
         dr = cmd.ExecuteReader()
-        If dr.HasRows Then
-            Do While dr.Read()
+        Dim blnanswered As Boolean = False
+        Do While dr.Read()
+            If IsDBNull(dr("AnsSel")) OrElse dr("AnsSel") = 0 Then
+                blnresult = False
+            Else
+                blnanswered = True
                 If dr("AnsSrno") <> dr("AnsSel") Then
                     blnresult = False
-                    Exit Do
                 End If
-            Loop
-        Else
+            End If
+        Loop
+        dr.Close()
+        If blnanswered = False Then
             Return (0)
         End If
 
@@ -594,19 +601,20 @@ Module modcon
             cmd.ExecuteNonQuery()
             intcnt = intcnt + 1
         Loop
+        dr.Close()
     End Sub
 
     'Function to convert the HTML code to plain text formt
     Public Function HTMLToText(ByVal HTMLCode As String) As String
         'Remove new lines since they are not visible in HTML
         HTMLCode = HTMLCode.Replace("""", "")
-        HTMLCode = HTMLCode.Replace("\n", " ")
+        HTMLCode = HTMLCode.Replace(vbLf, " ")
 
         'Replace \t with space
-        HTMLCode = HTMLCode.Replace("\t", " ")
+        HTMLCode = HTMLCode.Replace(vbTab, " ")
 
         'Remove multiple white spaces from HTML
-        HTMLCode = Regex.Replace(HTMLCode, "\\s+", "  ")
+        HTMLCode = Regex.Replace(HTMLCode, "\s+", "  ")
 
         'Remove HEAD tag
         HTMLCode = Regex.Replace(HTMLCode, "<head.*?</head>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
@@ -614,8 +622,17 @@ Module modcon
         'Remove any JavaScript
         HTMLCode = Regex.Replace(HTMLCode, "<script.*?</script>", "", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
 
-        'Replace special characters like &, <, >, " etc.
         Dim sBuilder As New System.Text.StringBuilder(HTMLCode)
+        ''To add the line break to display it properly in the textbox
+        sBuilder.Replace("<br>", vbCrLf & "<br>")
+        sBuilder.Replace("<br ", vbCrLf & "<br ")
+        sBuilder.Replace("<p ", vbCrLf & "<p ")
+        sBuilder.Replace("<P>", "")
+        sBuilder.Replace("</P>", "")
+        sBuilder.Replace("<IMG src=", " ")
+        'Remove HTML tags, before the special characters below are put back
+        sBuilder = New System.Text.StringBuilder(Regex.Replace(sBuilder.ToString, "<[^>]*>", " ").Replace(">", " "))
+        'Replace special characters like &, <, >, " etc.
         Dim pairs = New String() {"&nbsp;", " ", "&amp;", "&", "&quot;", """", _
         "&lt;", "<", "&gt;", ">", _
         "&reg;", "Â®", "&copy;", "Â©", _
@@ -625,15 +642,6 @@ Module modcon
             sBuilder.Replace(pairs(i), pairs(i + 1))
             i += 2
         End While
-        ''To add the line break to display it properly in the textbox
-        sBuilder.Replace("<br>", "\n<br>")
-        sBuilder.Replace("<br ", "\n<br ")
-        sBuilder.Replace("<p ", "\n<p ")
-        sBuilder.Replace("<P>", "")
-        sBuilder.Replace("</P>", "")
-        sBuilder.Replace("<IMG src=", " ")
-        'Remove HTML tags
-        sBuilder.Replace(">", " ")
         HTMLToText = sBuilder.ToString
     End Function
 
@@ -1665,6 +1673,8 @@ Module modcon
                 intmaxrand = IIf(IsDBNull(dr(1)), 0, dr(1))
                 dr.Close()
             End If
+            'a set with fewer questions than asked for gives what it holds
+            If intquesperexam < intMaxQuests Then intMaxQuests = intquesperexam
             Do
                 Randomize()
                 irand = Int((intmaxrand - intminrand + 1) * Rnd() + intminrand) ' Introduces new random number
@@ -1694,6 +1704,8 @@ Module modcon
                     Exit Do
                 End If
             Loop
+        Else
+            proctodisp_quesinnormalorder(strTblName, intMaxQuests, intStartInd)
         End If
         RandAns(blnRandAns)
     End Sub
