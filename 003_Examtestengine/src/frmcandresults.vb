@@ -144,7 +144,7 @@ Public Class frmcandresults
                 ' disp_suserdet. The globals are set before frmsavedres is created.
                 gstrcname = dgcandres.Rows(indexsel).Cells(1).Value
                 gintcid = dgcandres.Rows(indexsel).Cells(0).Value
-                If gblnmuser = True Then
+                If gblnmuser = True AndAlso dgcandres.Columns.Count > 2 Then
                     stremailid = dgcandres.Rows(indexsel).Cells(2).Value
                 End If
                 gblncandres = True
@@ -157,7 +157,7 @@ Public Class frmcandresults
             Else
                 gstrcname = dgcandres.Rows(selectedRowIndex).Cells(1).Value
                 gintcid = dgcandres.Rows(selectedRowIndex).Cells(0).Value
-                If gblnmuser = True Then
+                If gblnmuser = True AndAlso dgcandres.Columns.Count > 2 Then
                     stremailid = dgcandres.Rows(selectedRowIndex).Cells(2).Value
                 End If
                 gblncandres = True
