@@ -1045,7 +1045,7 @@ Public Class frmcaptureimage
 
                 'In this block the questions options have not yet been ordered or numbered. They are being numbered for the first
                 'time here.
-                For j = 0 To maxanssrno - 1
+                For j = minanssrno - 1 To maxanssrno - 1
 n:
                     Randomize()
                     ' Draws a whole number from min to max. With min 1 and max 4, Int(4 * Rnd + 1)
