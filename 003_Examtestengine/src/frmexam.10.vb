@@ -35,6 +35,7 @@ Partial Public Class frmexam
 
             myReader.Close()
         Else
+            myReader.Close()
             MsgBox("Incorrect answered questions are not available", MsgBoxStyle.Information, "Incorrect questions")
             ' When no question is marked incorrect, the form falls back to the first question of
             ' the whole exam.
@@ -54,7 +55,7 @@ Partial Public Class frmexam
                 gblnrevincorrectques = False
             ElseIf gblnrevbutclk Then
                 gblnrevbutclk = False
-                Me.Dispose(False)
+                Me.Dispose()
                 frmgrade.Show()
                 Exit Sub
             End If
