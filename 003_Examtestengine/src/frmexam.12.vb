@@ -349,8 +349,8 @@ Partial Public Class frmexam
             'Flash Card Click for PDF questions
         ElseIf strQuestType = "PDF" Then
             Dim frmflsaho As New frmpdfflashcard()
-            frmflsaho.ShowDialog()
             frmflsaho.Text = "Flash Card"
+            frmflsaho.ShowDialog()
         ElseIf strQuestType = "DT2" Or strQuestType = "DT3" Or strQuestType = "TL" Or strQuestType = "HS" Then
             butflashcard.BackColor = Color.FromKnownColor(KnownColor.Window)
             mblnFlashClk = True
@@ -568,7 +568,7 @@ Partial Public Class frmexam
         Call setdefaultin_navmode()
         Dim hcmdidreader As OleDbCommand
         Dim drIDreader As OleDbDataReader
-        ' Repeats until a row is found. Every pass runs the leave-question steps below again,
+        ' Both branches below leave the loop after one pass of the leave-question steps,
         ' including time, bookmark and control removal.
         Do While True
             If butnext.Enabled = False Then 'To enable next button after being disbaled once the user reaches first question(without clicking on next butn)
@@ -615,12 +615,10 @@ Partial Public Class frmexam
                 butprev.Enabled = False
                 'No more questions
                 MsgBox("You are at the First Question", MsgBoxStyle.Information, "Exam Questions")
-                ' With no earlier match the index is moved up by one so the next pass finds the
-                ' question being left. At index 1, nothing lies below 1, the index becomes 2, and
-                ' the next pass finds index 1 again and shows it again. The increment here and the
-                ' decrement above cancel out in mintrevquessno.
-                mintCurQuesInd = mintCurQuesInd + 1
-                mintrevquessno = mintrevquessno + 1
+                ' With no earlier match the question being left is shown again, and the index and
+                ' mintrevquessno stay as they are.
+                Call procto_dispquesandansoption(gintqid)
+                Exit Do
             End If
         Loop
         drIDreader.Close()
