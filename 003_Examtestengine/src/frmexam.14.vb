@@ -67,6 +67,7 @@ Partial Public Class frmexam
             ' Nothing and its upper bound equals the number of buttons.
             ReDim Preserve numqusbut(UBound(numqusbut) + 1)
         End While
+        reader.Close()
         ' Buttons start as ButtonFace, and these procedures then recolour them by status. Review
         ' and results mode use a separate procedure.
         If gblnResOpen = False And gblnrevbutclk = False Then
@@ -151,6 +152,7 @@ Partial Public Class frmexam
             i = i + 1
             ReDim Preserve numqusbut(UBound(numqusbut) + 1)
         End While
+        reader.Close()
         If gblnResOpen = False And gblnrevbutclk = False Then
             proctofindquesattempted()
         Else
