@@ -12,7 +12,7 @@ Partial Public Class frmexam
     ''' </summary>
     Private Sub procto_dispquesandansoption(ByVal shqid As Short)
         Dim cmdpop As OleDbCommand
-        Dim drpop As OleDbDataReader
+        Dim drpop As OleDbDataReader = Nothing
         Dim strpartname As String = ""
         Dim strexpln As String = ""
         Dim strflashcard As String = ""
@@ -59,6 +59,8 @@ Partial Public Class frmexam
 
             drpop.Close()
         Catch ex As Exception
+        Finally
+            If drpop IsNot Nothing AndAlso Not drpop.IsClosed Then drpop.Close()
         End Try
 
         Select Case strpartname
@@ -177,7 +179,7 @@ Partial Public Class frmexam
     End Sub
 
     Private Sub display_quesans_inshowans_expln()
-        Dim drshowex As OleDbDataReader
+        Dim drshowex As OleDbDataReader = Nothing
         Dim cmdshowex As OleDbCommand
         Dim strques_answerspart As String = ""
         Dim strexpln As String = ""
@@ -188,7 +190,7 @@ Partial Public Class frmexam
             drshowex = cmdshowex.ExecuteReader
             drshowex.Read()
             strques_answerspart = strQuestType
-            strexpln = drshowex.Item("Expln")
+            strexpln = drshowex.Item("Expln").ToString()
             strexpln = remove_spantags(strexpln)
 
             strques = drshowex.Item(1)
@@ -203,6 +205,8 @@ Partial Public Class frmexam
             End Select
 
         Catch ex As Exception
+        Finally
+            If drshowex IsNot Nothing AndAlso Not drshowex.IsClosed Then drshowex.Close()
         End Try
     End Sub
 
@@ -282,9 +286,9 @@ Partial Public Class frmexam
 
         Next
         If blnexpln = True Or gblnResOpen = True Or gblnrevbutclk = True Then
-            strqtext = strhtmlcontent1.Replace("<expln></expln>", strflashcard)
+            strqtext = strhtmlcontent.Replace("<expln></expln>", strflashcard)
         Else
-            strqtext = strhtmlcontent1
+            strqtext = strhtmlcontent
         End If
         ' The page file is overwritten only if it already exists. It is never created here.
         strfilename = App_path & "\" & "testexpln.html"
@@ -298,13 +302,18 @@ Partial Public Class frmexam
         Call proctoset_tablepanellayoutdef()
         WebBrowser1.Visible = True
         WebBrowser1.Dock = DockStyle.Fill
+        RemoveHandler WebBrowser1.DocumentCompleted, AddressOf procto_colordoc_oncompleted
+        AddHandler WebBrowser1.DocumentCompleted, AddressOf procto_colordoc_oncompleted
         WebBrowser1.Navigate(strfilename)
-        Call proctochange_colorforhtmltypeques()
         ' Button colouring only runs in exam mode. Review and results modes colour buttons in
         ' procto_dispstatus or procto_dispbutstatus_inrevmode.
         If gblnResOpen = False And gblnrevbutclk = False Then
             Call proctocheck_quesmarkedforreview()
         End If
+    End Sub
+    Private Sub procto_colordoc_oncompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs)
+        RemoveHandler WebBrowser1.DocumentCompleted, AddressOf procto_colordoc_oncompleted
+        Call proctochange_colorforhtmltypeques()
     End Sub
     Private Sub proctochange_colorforhtmltypeques()
         Dim objwebdoc As HtmlDocument
@@ -333,7 +342,7 @@ Partial Public Class frmexam
         Dim intqid As Short
         Dim drchkqidref As OleDbDataReader
         Dim cmdchkqidref As OleDbCommand
-        Dim drquesattmpted As OleDbDataReader
+        Dim drquesattmpted As OleDbDataReader = Nothing
         Dim strmarkedrevques As String = ""
 
 
@@ -385,6 +394,7 @@ Partial Public Class frmexam
             drquesattmpted.Close()
             intincreq = intincreq + 1
         End While
+        If drquesattmpted IsNot Nothing AndAlso Not drquesattmpted.IsClosed Then drquesattmpted.Close()
         drchkqidref.Close()
 
     End Sub
