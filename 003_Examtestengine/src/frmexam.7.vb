@@ -130,7 +130,9 @@ Partial Public Class frmexam
         reader.Close()
         ' image handling
         pictestletques.Visible = True
+        Dim oldtestletimg As Image = pictestletques.Image
         pictestletques.Image = imgtestlet
+        If oldtestletimg IsNot Nothing Then oldtestletimg.Dispose()
         pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
         'Label for description  of testlet type
         lbltestletquesdes = New Label()
@@ -328,12 +330,12 @@ Partial Public Class frmexam
                     chktestsim(i).CheckState = CheckState.Checked
 
                     If gblnrevbutclk = True Or gblnResOpen = True Then
-                        sqlcommand = New OleDb.OleDbCommand("select AnsId from Testlet_ScAns where Qid=? and SubQid=? and CorrectAns=Yes order by AnsId", con)
+                        sqlcommand = New OleDb.OleDbCommand("select AnsId from Testlet_ScAns where Qid=? and SubQid=? and AnsId=? and CorrectAns=Yes", con)
                         sqlcommand.Parameters.AddWithValue("?", gintqid)
                         sqlcommand.Parameters.AddWithValue("?", scsubqid)
+                        sqlcommand.Parameters.AddWithValue("?", reader(0))
                         reader2 = sqlcommand.ExecuteReader
-                        reader2.Read()
-                        If reader2(0) <> reader1(0) Then
+                        If Not reader2.HasRows Then
                             chktestsim(i).BackColor = Color.FromArgb(255, 106, 106)
                         Else
                             chktestsim(i).BackColor = Color.PaleGreen
@@ -569,6 +571,7 @@ Partial Public Class frmexam
                         reader1.Read()
                         If reader1(0) = 0 Then
                             score = 0
+                            reader1.Close()
                             Exit While
                         End If
                         reader1.Close()
