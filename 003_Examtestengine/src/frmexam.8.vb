@@ -491,6 +491,7 @@ randomize:
             pichsclk.Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & "hsicon.jpg"))
             pichsclk.SizeMode = PictureBoxSizeMode.AutoSize
         End If
+        ansrd1.Close()
     End Sub
     Private Sub display_hotspotcorimage()
         Dim lefstr As Single, topstr As Single, gtstr As Single, hgtstr As Single
