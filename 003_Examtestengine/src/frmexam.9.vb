@@ -82,42 +82,41 @@ Partial Public Class frmexam
         ' Cursor.Position is in screen pixels, not panel coordinates, so these bands depend on
         ' where the form sits on screen. From Y 300 upward every band adds 2, and DragOver keeps
         ' firing, so the panel scrolls down steadily while the cursor hovers. For example, holding
-        ' at Y 650 for 10 events scrolls 20 pixels. Below 300 the value is set to 40 rather than
-        ' scrolled up.
+        ' at Y 650 for 10 events scrolls 20 pixels. Below 300 the panel scrolls up by 2 instead.
         Dim i As Integer = Cursor.Position.Y
         If panelques.VerticalScroll.Visible = True Then
             If i >= 1000 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 900 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 800 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 700 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 600 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 543 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 500 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 400 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 300 Then
-                panelques.VerticalScroll.Value += 2
+                panelques.VerticalScroll.Value = Math.Min(panelques.VerticalScroll.Value + 2, panelques.VerticalScroll.Maximum)
             ElseIf i >= 200 Then
-                panelques.VerticalScroll.Value = 40
+                panelques.VerticalScroll.Value = Math.Max(panelques.VerticalScroll.Value - 2, panelques.VerticalScroll.Minimum)
             Else
-                panelques.VerticalScroll.Value = 40
+                panelques.VerticalScroll.Value = Math.Max(panelques.VerticalScroll.Value - 2, panelques.VerticalScroll.Minimum)
             End If
         End If
 
     End Sub
 
-    Private Sub lbldragtype2ans_dragleave(ByVal sender As Object, ByVal e As DragEventArgs)
+    Private Sub lbldragtype2ans_dragleave(ByVal sender As Object, ByVal e As EventArgs)
         Dim lbldleav As Label = CType(sender, Label)
-        ' The colour is reset only when the drop was not accepted. Accepted targets keep their
+        ' The colour is reset only for a slot nothing has been dropped on. Filled slots keep their
         ' highlight.
-        If (e.Effect = DragDropEffects.None) Then
+        If lbldleav.Tag = 0 Then
             lbldleav.BackColor = Color.LightGray
         End If
     End Sub
