@@ -43,6 +43,7 @@ Partial Public Class frmexam
                 ' only holds if this runs before the show routine.
                 If gblnrevbutclk = True Then lblmcsaans(intindex).BackColor = Color.FromArgb(255, 106, 106)
             End If
+            rdoAnsSel.Close()
             intindex += 1
         End While
         rdoAns.Close()
@@ -337,6 +338,7 @@ Partial Public Class frmexam
                 End If
                 If gblnrevbutclk = True Then lblmcsaans(intindex).BackColor = Color.FromArgb(255, 106, 106)
             End If
+            rdoAnsSel.Close()
             intindex += 1
         End While
         rdoAns.Close()
