@@ -69,6 +69,7 @@ Public Class frmexamproperties
         q = "select * from AdminConfig"
         cmd = New OleDb.OleDbCommand(q, con)
         dbr = cmd.ExecuteReader
+        Try
         ' Only the first AdminConfig row is read. If the table is empty, the labels keep their
         ' designer placeholder text.
         If dbr.HasRows Then
@@ -79,7 +80,9 @@ Public Class frmexamproperties
             lblpassscore.Text = dbr.Item("PassPercentage")
             lblexams.Text = dbr.Item("Exams")
         End If
+        Finally
         dbr.Close()
+        End Try
         q = "select count(*) from questions"
         cmd = New OleDb.OleDbCommand(q, con)
         dbr = cmd.ExecuteReader
