@@ -1,6 +1,7 @@
 Option Explicit On
 Public Class frmforgotpass
     Dim strid As String = ""
+    Dim blnclose As Boolean = True
   
     Public Sub New(ByVal stremailid As String)
 
@@ -12,6 +13,7 @@ Public Class frmforgotpass
 
     Private Sub butenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butenter.Click
         Dim strpass As String = ""
+        blnclose = True
         If Me.txtemailid.Text = "" Then
             MsgBox("Please enter the email id", MsgBoxStyle.Information, "Forgot Password")
             Me.txtemailid.Focus()
@@ -33,11 +35,12 @@ Public Class frmforgotpass
                     Exit Sub
                 End If
               End If
-            Me.Close()
+            If blnclose Then Me.Close()
         End If
     End Sub
     Private Sub proocto_fetchpasswordfromserver()
         If validate_data() = False Then
+            blnclose = False
             Exit Sub
         End If
         Dim stradminid As String = ""
@@ -75,6 +78,9 @@ Public Class frmforgotpass
 
                 Dim objsr As System.IO.StreamReader = New System.IO.StreamReader(objoutstream)
                 Dim strretcode As String = objsr.ReadToEnd
+                objsr.Close()
+                objoutstream.Close()
+                objpostResponse.Close()
 
                 If strretcode = "0" Then
                     MsgBox("Error while sending,could not send", MsgBoxStyle.Information, "Error")
@@ -87,10 +93,8 @@ Public Class frmforgotpass
                     Exit Sub
                 End If
 
-                objsr.Close()
-                objoutstream.Close()
-                objpostResponse.Close()
             Else
+                blnclose = False
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
