@@ -110,6 +110,7 @@ Public Class frmforgotsupervisorpass
             End If
 
         Catch ex As Exception
+            MsgBox("The request could not be completed: " & ex.Message, MsgBoxStyle.Exclamation, "Error")
 
         End Try
         Me.Close()
