@@ -509,6 +509,7 @@ Partial Public Class frmgrade
         If rstscdr.Item(0) <> 0 Then
             rstscdr.Close()
         Else
+            rstscdr.Close()
             'Insert Values
             Dim strsavepath As String = App_path() & "\results\" & strfilename
             Dim strsavepath2 As String = App_path() & "\" & strfilename
