@@ -217,6 +217,10 @@ Partial Public Class frmgrade
         Dim gra As Graphics = Graphics.FromImage(bmp)
         Dim srcPoint As Point = Me.PointToScreen(pnlmain.Location)
         gra.CopyFromScreen(srcPoint.X, srcPoint.Y, 0, 0, s)
+        gra.Dispose()
+        gg.Dispose()
+        Me.Controls.Remove(pnlmain)
+        pnlmain.Dispose()
     End Sub
     Private Function fetch_allresultdetails() As String
         Dim strtosendtoreportsize As String = ""
@@ -369,8 +373,9 @@ Partial Public Class frmgrade
             requestStream.Close()
             requestStream.Dispose()
             procto_delete_filefromlocalpath(strgradefilepath)
-            Cursor = Cursors.Default
         Catch ex As Exception
+        Finally
+            Cursor = Cursors.Default
         End Try
     End Sub
     Private Function functoret_catdet() As String
