@@ -135,9 +135,9 @@ Partial Public Class frmgrade
         Dim intcatscore As Integer
         Dim strcatstatus As String = ""
         If strstat = "y" Then
-            ' Both operands are Short, so the product is Short and must stay within 32767. For
-            ' example, 100 percent of a max score of 328 overflows.
-            intcatscore = (intcatper * intcatmaxscore) / 100
+            ' The product is taken as Integer, since it can exceed 32767. For example, 100
+            ' percent of a max score of 328.
+            intcatscore = (CInt(intcatper) * intcatmaxscore) / 100
             ' Equal to the pass score counts as Pass. A missing or null pass score reads as 0, so
             ' every score passes.
             If intcatscore < curcatpasscore Then
@@ -439,7 +439,7 @@ Partial Public Class frmgrade
         Dim intcatscore As Integer
         Dim strcatstatus As String = ""
         If strstat = "y" Then
-            intcatscore = (intcatper * intcatmaxscore) / 100
+            intcatscore = (CInt(intcatper) * intcatmaxscore) / 100
             If intcatscore < curcatpasscore Then
                 strcatstatus = "Fail"
             Else
