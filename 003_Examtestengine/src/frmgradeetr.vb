@@ -28,24 +28,30 @@ Partial Public Class frmgrade
                 httpWReq.Method = "POST"
                 httpWReq.ContentType = "application/x-www-form-urlencoded"
                 socketstream = httpWReq.GetRequestStream()
-                socketstream.Write(byteData, 0, byteData.Length)
-                socketstream.Close()
+                Try
+                    socketstream.Write(byteData, 0, byteData.Length)
+                Finally
+                    socketstream.Close()
+                End Try
                 Dim httpWResponse As System.Net.WebResponse
                 httpWResponse = httpWReq.GetResponse()
-                socketstream = httpWResponse.GetResponseStream()
-                Dim sreader As New StreamReader(socketstream)
-                Dim respones As String
-                respones = sreader.ReadToEnd()
+                Try
+                    socketstream = httpWResponse.GetResponseStream()
+                    Dim sreader As New StreamReader(socketstream)
+                    Dim respones As String
+                    respones = sreader.ReadToEnd()
 
-                ' A reply of "0" is accepted silently, and any reply other than "0" or "1" is also
-                ' ignored.
-                If respones = "0" Then
-                ElseIf respones = "1" Then
-                    MsgBox("Results saved", MsgBoxStyle.Information, "Results")
-                End If
-                sreader.Close()
-                socketstream.Close()
-                httpWResponse.Close()
+                    ' A reply of "0" is accepted silently, and any reply other than "0" or "1" is also
+                    ' ignored.
+                    If respones = "0" Then
+                    ElseIf respones = "1" Then
+                        MsgBox("Results saved", MsgBoxStyle.Information, "Results")
+                    End If
+                    sreader.Close()
+                    socketstream.Close()
+                Finally
+                    httpWResponse.Close()
+                End Try
             Else
                 ' With no network available, the results are not sent and no message is shown.
                 Exit Sub
@@ -91,6 +97,8 @@ Partial Public Class frmgrade
             strquestype = functo_ret_qtype(shtans)
             strsubqtype = functo_retsubqtype(shtans, strquestype)
             inttottime = fetch_timetaken_forques(shtans)
+            intchoice1 = 0
+            stransfsel = ""
             If strquestype = "S" Then
                 intchoice1 = functoret_ansselected_forS(shtans)
                 stransfsel = fetchansidanssel_fors(shtans)
@@ -112,8 +120,9 @@ Partial Public Class frmgrade
                 intchoice1 = functoret_ansselected_forDT2(shtans)
                 stransfsel = fetchansidanssel_forDT2(shtans)
             End If
-            ' intchoice1 is not reset on each row, so a question type not matched above keeps the
-            ' previous question's status. Status 1 is correct, 0 is incorrect and 2 is unanswered.
+            ' intchoice1 is reset on each row, so a question type not matched above counts as
+            ' incorrect, as on the first row, and not with the previous question's status. Status
+            ' 1 is correct, 0 is incorrect and 2 is unanswered.
             If intchoice1 = 1 Then
                 shtanssig = 1
                 inttschoolcorrect = inttschoolcorrect + inttottime
@@ -214,6 +223,7 @@ Partial Public Class frmgrade
         Else
             ' No selection rows gives "0", the same value the single-answer fetch returns.
             strans = "0"
+            tmprs.Close()
             Return strans
         End If
         tmprs.Close()
@@ -240,6 +250,7 @@ Partial Public Class frmgrade
         Else
             ' "NA" means the question has no visible blank controls.
             strans = "NA"
+            tmprs.Close()
             Return strans
         End If
 
@@ -282,6 +293,7 @@ Partial Public Class frmgrade
         Else
             ' "NA" means the question has no visible drag items.
             strans = "NA"
+            tmprs.Close()
             Return strans
         End If
         tmprs.Close()
@@ -342,6 +354,7 @@ Partial Public Class frmgrade
                 ' part of this exam add nothing to the totals.
                 If check_qid_existsin_questids(inttqid) = True Then
                     inttottimetake = fetch_timetaken_forques(inttqid)
+                    intchoice1 = 0
 
                     If strquestype = "S" Then
                         intchoice1 = functoret_ansselected_forS(inttqid)
@@ -556,7 +569,9 @@ Partial Public Class frmgrade
             ' whenever that handler runs for the page.
             graphic.RotateTransform(If(e.PageSettings.Landscape, 30, 60))
             ' Add the watermarktext (if it isn't empty)
-            graphic.DrawString(gstrwatermarktext, New Font("Arial", 45, FontStyle.Bold), New SolidBrush(Color.FromArgb(64, Color.Black)), 0, 0)
+            Using fntwatermark As New Font("Arial", 45, FontStyle.Bold), brwatermark As New SolidBrush(Color.FromArgb(64, Color.Black))
+                graphic.DrawString(gstrwatermarktext, fntwatermark, brwatermark, 0, 0)
+            End Using
         End If
 
     End Sub
