@@ -43,13 +43,14 @@ Public Class frmhtmlflashcard
       rs = cmd.ExecuteReader
       If rs.HasRows Then
         rs.Read()
-        strexpln = rs.Item(0)
+        strexpln = rs.Item(0).ToString()
       End If
       rs.Close()
       ' If the template lacks the exact empty expln tag, the page shows the template without the
       ' explanation.
       strhtml = strfile.Replace("<expln></expln>", strexpln)
       Dim strpath As String = App_path() & "\testexpln.html"
+      If Not File.Exists(strpath) Then File.WriteAllText(strpath, "")
       If File.Exists(strpath) Then
         File.WriteAllText(strpath, "") 'clears the file content before adding new text
         Dim wfile As New System.IO.StreamWriter(strpath)
@@ -61,7 +62,6 @@ Public Class frmhtmlflashcard
       WebBrowser1.Navigate(App_path() & "\testexpln.html")
     End If
 
-    AddHandler WebBrowser1.Document.Click, AddressOf WebBrowser1_click
   End Sub
   Private Sub DisplayHtml(ByVal strhtml As String)
     Dim strpath As String = App_path() & "\tempexpln.html"
@@ -153,6 +153,8 @@ Public Class frmhtmlflashcard
 
   Private Sub WebBrowser1_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
     Dim html As HtmlDocument = WebBrowser1.Document
+    RemoveHandler html.Click, AddressOf WebBrowser1_click
+    AddHandler html.Click, AddressOf WebBrowser1_click
     ' Any other theme value leaves the page's own colours.
     If gstrfontcolor = "black" Then
       html.BackColor = Drawing.Color.Black
