@@ -163,7 +163,9 @@ Public Class frminstructions
                     Dim strarrexamstatus() As String
 
                     strarrexamstatus = Split(strexamstatus, "#")
-                    If strexamstatus = "three" Then
+                    ' With no reply (no network or a failed request) the exam goes ahead, as the
+                    ' login and the already-taken check below let it.
+                    If strexamstatus = "three" Or strexamstatus Is Nothing Then
                         Dim blnalreadytakentest As Boolean
 
                         ' Any reply other than "1", no network, or an exception all leave this
@@ -193,8 +195,8 @@ Public Class frminstructions
                         End If
 
                     Else
-                        ' Reached for "zero", "zzero", "one", "two" and "four", for any reply
-                        ' without a '#', and when checkexamscheduled returns Nothing.
+                        ' Reached for "zero", "zzero", "one", "two" and "four", and for any reply
+                        ' without a '#'.
                         MsgBox("Time is over,you can't take the exam", MsgBoxStyle.Information, "Time up")
                         Me.Cursor = Cursors.Default
 
@@ -789,7 +791,9 @@ L1:
 
             ' AForge hands over a frame that is only valid while this handler runs, so it is
             ' cloned before being kept. This runs on the capture thread, not the UI thread.
+            Dim oldbitmap As Bitmap = videobitmap
             videobitmap = DirectCast(eventArgs.Frame.Clone(), Bitmap) ' converted to bitmap
+            If oldbitmap IsNot Nothing Then oldbitmap.Dispose()
 
         Catch ex As Exception
 
@@ -965,6 +969,8 @@ L1:
                 serveroutput = response.GetResponseStream()
                 Dim srreader As StreamReader = New StreamReader(serveroutput)
                 Dim serveroutput1 As String = srreader.ReadToEnd()
+                srreader.Close()
+                response.Close()
                 If serveroutput1 = "0" Then 'then the exam is not scheduled for this group
                     returnval = "zero"
                     Return returnval
@@ -1064,8 +1070,8 @@ L1:
         Dim strexamname, strexamarr(), strsubstestname, strtesttyp, examdate As String
         strexamname = functoret_examname() 'name of the exam
         strsubstestname = "NA"
-        ' In a custom format '/' is replaced by the current culture's date separator.
-        examdate = Date.Now.ToString("yyyy/MM/dd")
+        ' The invariant culture keeps '/' as the date separator.
+        examdate = Date.Now.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture)
         strtesttyp = "Exam Mode"
         strexamarr = Split(strexamname, "#")
         If UBound(strexamarr) > 0 Then
@@ -1092,7 +1098,7 @@ L1:
                 Dim strrequest As String = ""
                 Dim bytearr() As Byte
 
-                strrequest = "&op=" & intopcode & "&adminid=" & adminiddb & "&CandidateName=" & gstrcname & "&ExamName=" & strexamname & "&UserName=" & gstremailid & "&Exammode=" & strtesttyp & "&SubTestName=" & strsubstestname & "&ExDate=" & examdate & "&exam=" & strexamname
+                strrequest = "&op=" & intopcode & "&adminid=" & adminiddb & "&CandidateName=" & Uri.EscapeDataString(If(gstrcname, "")) & "&ExamName=" & Uri.EscapeDataString(If(strexamname, "")) & "&UserName=" & Uri.EscapeDataString(If(gstremailid, "")) & "&Exammode=" & strtesttyp & "&SubTestName=" & Uri.EscapeDataString(If(strsubstestname, "")) & "&ExDate=" & examdate & "&exam=" & Uri.EscapeDataString(If(strexamname, ""))
 
                 bytearr = System.Text.Encoding.UTF8.GetBytes(strrequest)
 
@@ -1105,6 +1111,8 @@ L1:
                 serveroutput = response.GetResponseStream()
                 Dim srreader As StreamReader = New StreamReader(serveroutput)
                 Dim serveroutput1 As String = srreader.ReadToEnd()
+                srreader.Close()
+                response.Close()
                 If serveroutput1 = "0" Then 'then the exam has not been given by the candidate yet
                     returnval = False
                     Return returnval
