@@ -19,12 +19,12 @@ Public Class frmmain
 
         strexamname = Command()
         ' Keywords are checked in a fixed order (examprop, results, examconf, sync), and the first
-        ' one found decides which form opens.
-        cnt = strexamname.LastIndexOf("examprop")
+        ' one found as the last word decides which form opens.
+        cnt = If((" " & strexamname.Trim()).EndsWith(" examprop"), strexamname.LastIndexOf("examprop"), -1)
 
         If (cnt > -1) Then
             'get exam name is the first argument
-            gstrexampath = strexamname.Substring(0, cnt - 1)
+            gstrexampath = strexamname.Substring(0, Math.Max(cnt - 1, 0))
             ' Every branch sets up the server settings first, then the database and migration, and
             ' only then opens its form.
             proctocheckfor_userconfigureddatabase()
@@ -39,9 +39,9 @@ Public Class frmmain
         'check if command line string has been passed for results
         'procto_getstudentresults" with exam name
         'this will direct user 
-        cnt = strexamname.LastIndexOf("results")
+        cnt = If((" " & strexamname.Trim()).EndsWith(" results"), strexamname.LastIndexOf("results"), -1)
         If (cnt > -1) Then
-            gstrexampath = strexamname.Substring(0, cnt - 1)
+            gstrexampath = strexamname.Substring(0, Math.Max(cnt - 1, 0))
             proctocheckfor_userconfigureddatabase()
             procto_accdatabase()
             proc_to_datamigration()
@@ -51,9 +51,9 @@ Public Class frmmain
             Exit Sub
 
         End If
-        cnt = strexamname.LastIndexOf("examconf")
+        cnt = If((" " & strexamname.Trim()).EndsWith(" examconf"), strexamname.LastIndexOf("examconf"), -1)
         If (cnt > -1) Then
-            gstrexampath = strexamname.Substring(0, cnt - 1)
+            gstrexampath = strexamname.Substring(0, Math.Max(cnt - 1, 0))
             proctocheckfor_userconfigureddatabase()
             procto_accdatabase()
             proc_to_datamigration()
@@ -85,9 +85,9 @@ Public Class frmmain
 
         'Check for net connected before upgrade
 
-        cnt = strexamname.LastIndexOf("sync")
+        cnt = If((" " & strexamname.Trim()).EndsWith(" sync"), strexamname.LastIndexOf("sync"), -1)
         If (cnt > -1) Then
-            gstrexampath = strexamname.Substring(0, cnt - 1)
+            gstrexampath = strexamname.Substring(0, Math.Max(cnt - 1, 0))
             proctocheckfor_userconfigureddatabase()
             procto_accdatabase()
             proc_to_datamigration()
@@ -270,6 +270,7 @@ Public Class frmmain
 
             fstream = New FileStream(path, FileMode.Open, FileAccess.Read)
             reader = New StreamReader(fstream)
+            Try
 
 
             'now retriev info from file
@@ -289,8 +290,10 @@ Public Class frmmain
 
             Loop
 
-            reader.Close()
-            If (UBound(strarraycontact) > 0) Then
+            Finally
+                reader.Close()
+            End Try
+            If (UBound(strarraycontact) > 3) Then
                 gstrserusername = strarraycontact(1)
                 gstrserpasswd = strarraycontact(2)
                 gserverurl = strarraycontact(4)
