@@ -51,7 +51,7 @@ Public Class frmmode
 
         ' Setting Checked from code does not raise Click. The learn-mode disabling was already
         ' done inside fetch_admindet.
-        rdolearnmode.Checked = True
+        If rdolearnmode.Enabled = True Then rdolearnmode.Checked = True
     End Sub
 
     Private Sub fetchexamname()
@@ -492,6 +492,7 @@ Public Class frmmode
             gintExamTime = 30
             gstrexamcode = cmdread.Item(6)
         End If
+        cmdread.Close()
 
         If rdolearnmode.Checked = True Then
             Dim frmsetting As New frmsettings
@@ -518,7 +519,6 @@ Public Class frmmode
         Else
             ' Reached only when neither mode radio is checked.
             MsgBox("Please select a option", MsgBoxStyle.Information, "Option")
-            cmdread.Close()
         End If
     End Sub
     Private Sub update_exammodefalse()
@@ -545,6 +545,7 @@ Public Class frmmode
             MsgBox("Questions are not available", MsgBoxStyle.Information, "No questions")
             gblnExamMode = False
             update_exammodefalse()
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -754,8 +755,7 @@ Public Class frmmode
     End Function
 
     ''' <summary>
-    ''' Removes only the exam, final, bookmark and incorrect controls. The custom-exam button, label
-    ''' and combo stay in the panel.
+    ''' Removes the exam, final, bookmark, incorrect and custom-exam controls from the panel.
     ''' </summary>
     Private Sub remove_but()
         Dim i As Integer
@@ -768,11 +768,16 @@ Public Class frmmode
         panelselexam.Controls.Remove(rdoincorquesexam)
         panelselexam.Controls.Remove(butclearbookmark)
         panelselexam.Controls.Remove(butclearincorrect)
+        panelselexam.Controls.Remove(rdocustomiseexam)
+        panelselexam.Controls.Remove(butaddcustques)
+        panelselexam.Controls.Remove(butclearcustques)
+        panelselexam.Controls.Remove(lblselcustexam)
+        panelselexam.Controls.Remove(cmbcustexam)
     End Sub
 
     Public Sub setdefcond_Examconf()
         ' Must run before noofexams is overwritten, because remove_but loops over the old count.
-        ' Custom-exam controls are not removed there.
+        ' Custom-exam controls are removed there too.
         Call remove_but()
         Dim cmd As OleDbCommand = New OleDbCommand("select LearnMode,ExamMode,Exams FROM AdminConfig where Index = 1 ", con)
         Dim cmdread As OleDbDataReader = cmd.ExecuteReader
@@ -819,6 +824,7 @@ Public Class frmmode
             gintExamTime = cmdread(2)
             gstrexamcode = cmdread.Item(6)
         End If
+        cmdread.Close()
 
         If rdolearnmode.Checked = True Then
             Dim frmsetting As New frmsettings
@@ -1005,7 +1011,7 @@ Public Class frmmode
 
                 ' The fields are read from Cand_Details and Tbl_Examgrouplink just before this
                 ' post.
-                postData = "&op=" + strposst + "&adminid=" + stradminid + "&classname=" + strgroupname + "&exam=" + strexname + "&sectionname=" + strsecname + "&groupname=" + strsubsecname
+                postData = "&op=" + strposst + "&adminid=" + WebUtility.UrlEncode(stradminid) + "&classname=" + WebUtility.UrlEncode(strgroupname) + "&exam=" + WebUtility.UrlEncode(strexname) + "&sectionname=" + WebUtility.UrlEncode(strsecname) + "&groupname=" + WebUtility.UrlEncode(strsubsecname)
 
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
 
