@@ -69,20 +69,32 @@ Public Class frmwatermarktext
                 ' Only the bare file name is stored, so the report must look for the image in the
                 ' program folder, where the copy below places it.
                 gstrwatermarkimagepath = filename
-                copy_thefiles(fpath, filename)
+                Try
+                    gstrwatermarkimagepath = copy_thefiles(fpath, filename)
+                Catch ex As Exception
+                    MsgBox("The image could not be copied to the program folder: " & ex.Message, vbExclamation, "Select image")
+                    txtwimage.Text = ""
+                    gstrwatermarkimagepath = ""
+                End Try
             Else
                 MsgBox("Cancelled")
             End If
         End Sub
-        Private Sub copy_thefiles(ByVal strfilename As String, ByVal strfilename1 As String)
+        Private Function copy_thefiles(ByVal strfilename As String, ByVal strfilename1 As String) As String
             Dim stroldfilename As String
             stroldfilename = App_path() & "\" & strfilename1
-            ' File.Copy without overwrite throws if the target exists, so an image already in the
-            ' program folder under the same name is kept and no copy is made.
+            ' A different file of the same name in the program folder (an exhibit of the exam, or an
+            ' image in use) is kept: the chosen image is copied under a name of its own, and the
+            ' name used is returned. The same image already there is not copied again.
+            If File.Exists(stroldfilename) AndAlso Not File.ReadAllBytes(strfilename).SequenceEqual(File.ReadAllBytes(stroldfilename)) Then
+                strfilename1 = Path.GetFileNameWithoutExtension(strfilename1) & "_" & DateTime.Now.ToString("yyyyMMddHHmmss") & Path.GetExtension(strfilename1)
+                stroldfilename = App_path() & "\" & strfilename1
+            End If
             If File.Exists(App_path() & "\" & strfilename1) = False Then
                 System.IO.File.Copy(strfilename, stroldfilename)
             End If
-        End Sub
+            Return strfilename1
+        End Function
 
     Private Sub rdowimage_Click(sender As Object, e As EventArgs) Handles rdowimage.Click
         If rdowimage.Checked = True Then
