@@ -101,7 +101,7 @@ Module moduploadresults
             Dim strpost As String = ""
 
 
-            strpost = "&op=" & stropname & "&adminid=" & stradminid & "&exam=" & strexamname & "&CandidateName=" & strcname & "&UserName=" & struname & "&ExamName=" & strexamname & "&ExDate=" & strexdt & "&ExTime=" & strextime & "&Score=" & mintScoreObt & "&PassScore=" & mintPassScore & "&MaxScore=" & mintMaxScore & "&Percentage=" & mintPerObt & "&Result=" & mstres & "&FileName=" & strfilename & "&ExamNum=" & strexamnum & "&Exammode=" & strexammode & "&SubTestName=" & strsubtestname
+            strpost = "&op=" & stropname & "&adminid=" & WebUtility.UrlEncode(stradminid) & "&exam=" & WebUtility.UrlEncode(strexamname) & "&CandidateName=" & WebUtility.UrlEncode(strcname) & "&UserName=" & WebUtility.UrlEncode(struname) & "&ExamName=" & WebUtility.UrlEncode(strexamname) & "&ExDate=" & WebUtility.UrlEncode(strexdt) & "&ExTime=" & WebUtility.UrlEncode(strextime) & "&Score=" & mintScoreObt & "&PassScore=" & mintPassScore & "&MaxScore=" & mintMaxScore & "&Percentage=" & mintPerObt & "&Result=" & WebUtility.UrlEncode(mstres) & "&FileName=" & WebUtility.UrlEncode(strfilename) & "&ExamNum=" & WebUtility.UrlEncode(strexamnum) & "&Exammode=" & WebUtility.UrlEncode(strexammode) & "&SubTestName=" & WebUtility.UrlEncode(strsubtestname)
 
 
             Dim EncodedPostBytes As Byte() = Encoding.UTF8.GetBytes(strpost)
@@ -211,6 +211,8 @@ Module moduploadresults
             FileStream.Close()
 
             FileStream.Dispose()
+            Dim ftpresp As FtpWebResponse = CType(ftpcf.GetResponse(), FtpWebResponse)
+            ftpresp.Close()
             ' The local copy is deleted only after the write succeeds. On any failure it stays in
             ' App_path().
             procto_delete_filefromlocalpath(strtmpfilepath)
@@ -303,6 +305,8 @@ Module moduploadresults
         intQidInd = 0
         intQid = 0
         strscrrecpath = ""
+        strexammode = ""
+        strQType = ""
         ' A missing result file is skipped quietly. The summary is then built from empty tables.
         strFPath = App_path() & "\results\" & strfname
         If System.IO.File.Exists(strFPath) = False Then
@@ -476,8 +480,10 @@ Module moduploadresults
             strQType = functo_ret_qtype(shqid)
             strsubtype = functo_retsubqtype(shqid, strQType)
             inttimetakentoansques = fetch_timetaken_forques(shqid)
-            ' Questions of any other type reuse intansasexpected and stransel from the previous
-            ' question in the loop.
+            ' Each question starts from the initial values, so questions of any other type do not
+            ' reuse the previous question's intansasexpected and stransel.
+            intansasexpected = 0
+            stransel = ""
             If strQType = "S" Then
 
                 intansasexpected = functoret_ansselected_forS(shqid)
@@ -593,6 +599,7 @@ Module moduploadresults
             Loop
         Else
             Dim strh1 As String = "0"
+            dtrgets.Close()
             Return strh1
         End If
         dtrgets.Close()
@@ -675,8 +682,8 @@ Module moduploadresults
         cmdgetscatind = New OleDbCommand("select * from Categories", con)
         dtrgetscatind = cmdgetscatind.ExecuteReader
         Do While dtrgetscatind.Read
-            ' Totals restart for each category. intansselofq is not reset per question, so an
-            ' unmatched type keeps the previous value.
+            ' Totals restart for each category. intansselofq is reset to 0 for each question, so an
+            ' unmatched type does not keep the previous value.
             inttottimetakntocompene = 0
             inttotansconstcatid = 0
             inttottimetakntocompeneunans = 0
@@ -696,6 +703,7 @@ Module moduploadresults
                 If check_qid_existsin_questids(intqid) = True Then
 
                     inttimetakn = fetch_timetaken_forques(intqid)
+                    intansselofq = 0
                     If strqtype = "S" Then
                         intansselofq = functoret_ansselected_forS(intqid)
                     ElseIf strqtype = "M" Then
