@@ -3,13 +3,13 @@ Imports System.Runtime.InteropServices
 Module Locale
 
     '/***************************** External Functions *****************************/
-    Declare Function GetThreadLocale Lib "kernel32" () As Long
+    Declare Function GetThreadLocale Lib "kernel32" () As Int32
     Declare Function GetSystemDefaultLCID Lib "kernel32" () As Int32
     ''' <summary>
-    ''' VBByRefStr lets the native call write into the String argument, and the ANSI entry point
-    ''' counts in the ANSI code page.
+    ''' VBByRefStr lets the native call write into the String argument, and the wide entry point
+    ''' counts in characters.
     ''' </summary>
-    Declare Function GetLocaleInfo Lib "kernel32" Alias "GetLocaleInfoA" (ByVal Locale As Int32, ByVal LCType As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpLCData As String, ByVal cchData As Int32) As Int32
+    Declare Unicode Function GetLocaleInfo Lib "kernel32" Alias "GetLocaleInfoW" (ByVal Locale As Int32, ByVal LCType As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpLCData As String, ByVal cchData As Int32) As Int32
 
     '/******************************* Constants **********************************/
     '/*
