@@ -52,7 +52,9 @@ Partial Public Class frmDownloadLesson
     Private Sub _Downloader_AmountDownloadedChanged(ByVal iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged
         ProgressBar1.Value = Convert.ToInt32(iNewProgress)
         lblProgress1.Text = WebFileDownloader.FormatFileSize(iNewProgress) & " of " & WebFileDownloader.FormatFileSize(ProgressBar1.Maximum) & " downloaded"
+        Button1.Enabled = False
         Application.DoEvents()
+        Button1.Enabled = True
     End Sub
 
     Private Function Update_sechduled_table() As String
@@ -108,7 +110,7 @@ Partial Public Class frmDownloadLesson
                 uri = New Uri(gserverurl + "/desktop_login.php")
                 fileReq = System.Net.HttpWebRequest.Create(uri)
                 Dim usrpass_str As String = ""
-                usrpass_str = "&op=13&link=" + alink + "&type=Lesson"
+                usrpass_str = "&op=13&link=" + Uri.EscapeDataString(alink) + "&type=Lesson"
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(usrpass_str)
                 fileReq.Method = "POST"
                 fileReq.ContentType = "application/x-www-form-urlencoded"
@@ -149,7 +151,7 @@ Partial Public Class frmDownloadLesson
                 uri = New Uri(gserverurl + "/desktop_login.php")
                 fileReq = System.Net.HttpWebRequest.Create(uri)
                 Dim usrpass_str As String = ""
-                usrpass_str = "&op=16&link=" + alink
+                usrpass_str = "&op=16&link=" + Uri.EscapeDataString(alink)
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(usrpass_str)
                 fileReq.Method = "POST"
                 fileReq.ContentType = "application/x-www-form-urlencoded"
@@ -284,7 +286,7 @@ Partial Public Class frmDownloadLesson
                     Exit Sub
                 Else
                     Dim sourceFileSplit As String() = fname.Split(".")
-                    Dim fileext As String = sourceFileSplit(1)
+                    Dim fileext As String = If(sourceFileSplit.Length > 1, sourceFileSplit.Last(), "")
                     If fileext = "auth" Then
                         DownURl = txtURLLesson.Text.Trim()
                         Dim atype As String = check_authfle_type(DownURl)
@@ -449,8 +451,13 @@ Partial Public Class frmDownloadLesson
                                             lblProgress1.Visible = False
                                             _Downloader.DwCancelFrm = False
                                         Catch ex As Exception
-                                            MsgBox("Some Files of the Lesson are locked, please restart Exam Engine to replace the Lesson.")
+                                            MsgBox("An error occured while adding the Lesson: " & ex.Message, MsgBoxStyle.Information, "Add Lesson")
+                                            ProgressBar1.Visible = False
+                                            lblProgress1.Visible = False
                                             _Downloader.DwCancelFrm = False
+                                            If IO.Directory.Exists(ff_path) Then
+                                                IO.Directory.Delete(ff_path, True)
+                                            End If
                                         End Try
                                     Else
                                         MsgBox("Only .auth file URls for lessons can be used.", MsgBoxStyle.Information, "Download URL Invalid")
@@ -639,8 +646,13 @@ Partial Public Class frmDownloadLesson
                                                 lblProgress1.Visible = False
                                                 _Downloader.DwCancelFrm = False
                                             Catch ex As Exception
-                                                MsgBox("Some Files of the Lesson are locked, please restart Exam Engine to replace the Lesson.")
+                                                MsgBox("An error occured while adding the Lesson: " & ex.Message, MsgBoxStyle.Information, "Add Lesson")
+                                                ProgressBar1.Visible = False
+                                                lblProgress1.Visible = False
                                                 _Downloader.DwCancelFrm = False
+                                                If IO.Directory.Exists(ff_path) Then
+                                                    IO.Directory.Delete(ff_path, True)
+                                                End If
                                             End Try
                                         Else
                                             MsgBox("Only .auth file URls for lessons can be used.", MsgBoxStyle.Information, "Download URL Invalid")
@@ -825,8 +837,13 @@ Partial Public Class frmDownloadLesson
                                                 lblProgress1.Visible = False
                                                 _Downloader.DwCancelFrm = False
                                             Catch ex As Exception
-                                                MsgBox("Some Files of the Lesson are locked, please restart Exam Engine to replace the Lesson.")
+                                                MsgBox("An error occured while adding the Lesson: " & ex.Message, MsgBoxStyle.Information, "Add Lesson")
+                                                ProgressBar1.Visible = False
+                                                lblProgress1.Visible = False
                                                 _Downloader.DwCancelFrm = False
+                                                If IO.Directory.Exists(ff_path) Then
+                                                    IO.Directory.Delete(ff_path, True)
+                                                End If
                                             End Try
                                         Else
                                             MsgBox("Only .auth file URls for lessons can be used.", MsgBoxStyle.Information, "Download URL Invalid")
