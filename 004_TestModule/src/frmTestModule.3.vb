@@ -6,6 +6,8 @@ Imports System.IO
 Partial Public Class frmTestModule
     Inherits System.Windows.Forms.Form
 
+    Private lessonHeaderTable As TableLayoutPanel
+
     Private Function Button_Remove_Lesson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Cleared so that the reload after a removal selects row 0 rather than looking up a lesson
         ' path.
@@ -64,7 +66,9 @@ Partial Public Class frmTestModule
                 RemoveControlsLesson()
                 LoadFormControlsLesson()
             Catch ex As Exception
-                MsgBox("Some Files of the lesson are locked, please restart Exam Engine to delete the Lesson.")
+                MsgBox("The lesson could not be removed completely. " & ex.Message, MsgBoxStyle.Exclamation, "Remove Lesson")
+                RemoveControlsLesson()
+                LoadFormControlsLesson()
             End Try
         End If
 
@@ -358,6 +362,11 @@ Partial Public Class frmTestModule
         lbl4.Anchor = AnchorStyles.Left
         lbl4.Font = New Font("Segoe UI", 11.25, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         dynamicTableC.Controls.Add(lbl4, 4, 0)
+        If lessonHeaderTable IsNot Nothing Then
+            Panel2.Controls.Remove(lessonHeaderTable)
+            lessonHeaderTable.Dispose()
+        End If
+        lessonHeaderTable = dynamicTableC
         Panel2.Controls.Add(dynamicTableC)
     End Sub
 
