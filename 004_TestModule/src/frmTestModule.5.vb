@@ -12,8 +12,8 @@ Partial Public Class frmTestModule
     ''' <summary>
     ''' Installs the picked .auth package under ProgramData_Path(), using the exam name stored
     ''' inside the package. The user must confirm before an installed copy is replaced. Any
-    ''' exception not caught by an inner Try ends the import through the outer Catch without a
-    ''' message.
+    ''' exception not caught by an inner Try ends the import through the outer Catch, which shows
+    ''' the error and removes the Temp folder.
     ''' </summary>
     Private Sub ImportTest()
         Dim fdQ As New OpenFileDialog
@@ -135,10 +135,11 @@ Partial Public Class frmTestModule
                                     'Continue add
                                     Try
                                         ' Reports and results are deleted before the folder
-                                        ' itself. If either is missing or locked, Directory.Delete
-                                        ' throws and the Catch shows the locked-files message.
-                                        Directory.Delete(ExamreName & "\Reports", True)
-                                        Directory.Delete(ExamreName & "\results", True)
+                                        ' itself; an absent one is skipped. If one is locked,
+                                        ' Directory.Delete throws and the Catch shows the
+                                        ' locked-files message.
+                                        If Directory.Exists(ExamreName & "\Reports") Then Directory.Delete(ExamreName & "\Reports", True)
+                                        If Directory.Exists(ExamreName & "\results") Then Directory.Delete(ExamreName & "\results", True)
                                         Directory.Delete(ExamreName, True)
 
                                         Directory.CreateDirectory(ExamreName)
@@ -158,6 +159,13 @@ Partial Public Class frmTestModule
                                         Directory.CreateDirectory(ExamreName & "\results")
                                     Catch ex As Exception
                                         MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                        If File.Exists(path.Trim()) Then
+                                            File.Delete(path)
+                                        End If
+                                        If Directory.Exists(TempFolderPath) Then
+                                            Directory.Delete(TempFolderPath, True)
+                                        End If
+                                        Return
                                     End Try
 
                                 Else
@@ -179,8 +187,8 @@ Partial Public Class frmTestModule
                                 If dialogResult = MsgBoxResult.Ok Then
                                     'Continue add
                                     Try
-                                        Directory.Delete(ExamreName & "\Reports", True)
-                                        Directory.Delete(ExamreName & "\results", True)
+                                        If Directory.Exists(ExamreName & "\Reports") Then Directory.Delete(ExamreName & "\Reports", True)
+                                        If Directory.Exists(ExamreName & "\results") Then Directory.Delete(ExamreName & "\results", True)
                                         Directory.Delete(ExamreName, True)
 
                                         Directory.CreateDirectory(ExamreName)
@@ -194,6 +202,13 @@ Partial Public Class frmTestModule
                                         Directory.CreateDirectory(ExamreName & "\results")
                                     Catch ex As Exception
                                         MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                        If File.Exists(path.Trim()) Then
+                                            File.Delete(path)
+                                        End If
+                                        If Directory.Exists(TempFolderPath) Then
+                                            Directory.Delete(TempFolderPath, True)
+                                        End If
+                                        Return
                                     End Try
 
                                 Else
@@ -213,8 +228,8 @@ Partial Public Class frmTestModule
                                     'Continue add
 
                                     Try
-                                        Directory.Delete(ExamreName & "\Reports", True)
-                                        Directory.Delete(ExamreName & "\results", True)
+                                        If Directory.Exists(ExamreName & "\Reports") Then Directory.Delete(ExamreName & "\Reports", True)
+                                        If Directory.Exists(ExamreName & "\results") Then Directory.Delete(ExamreName & "\results", True)
                                         Directory.Delete(ExamreName, True)
 
                                         Directory.CreateDirectory(ExamreName)
@@ -228,6 +243,13 @@ Partial Public Class frmTestModule
                                         Directory.CreateDirectory(ExamreName & "\results")
                                     Catch ex As Exception
                                         MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                        If File.Exists(path.Trim()) Then
+                                            File.Delete(path)
+                                        End If
+                                        If Directory.Exists(TempFolderPath) Then
+                                            Directory.Delete(TempFolderPath, True)
+                                        End If
+                                        Return
                                     End Try
 
                                 Else
@@ -283,6 +305,13 @@ Partial Public Class frmTestModule
             End If
 
         Catch ex As Exception
+            MsgBox("Add test module failed: " & ex.Message, MsgBoxStyle.Information, "Add Test Module")
+            Try
+                If Directory.Exists(ProgramData_Path() & "\Temp") Then
+                    Directory.Delete(ProgramData_Path() & "\Temp", True)
+                End If
+            Catch
+            End Try
         End Try
 
     End Sub
