@@ -25,6 +25,8 @@ Partial Public Class frmTestModule
                 ' does not affect the next one.
                 Dim image2 As System.Drawing.Image = New Bitmap(ResizeImage(img, New System.Drawing.Size(1242, 97)))
                 bmp = New Bitmap(image2)
+                image2.Dispose()
+                img.Dispose()
                 Dim bmp2 As Bitmap = New Bitmap(bmp)
                 bmp.Dispose()
                 Dim bmp3 As Bitmap = New Bitmap(bmp2)
@@ -202,6 +204,8 @@ Partial Public Class frmTestModule
                 Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(custombanner.FileName)
                 Dim image2 As System.Drawing.Image = New Bitmap(ResizeImage(img, New System.Drawing.Size(1242, 97)))
                 bmp = New Bitmap(image2)
+                image2.Dispose()
+                img.Dispose()
                 Dim bmp2 As Bitmap = New Bitmap(bmp)
                 bmp.Dispose()
                 Dim bmp3 As Bitmap = New Bitmap(bmp2)
@@ -309,6 +313,7 @@ Partial Public Class frmTestModule
                     If File.Exists(TempDir1 + "\notes.enc") Then
                         Dim srFileRead As FileStream = New FileStream(TempDir1 & "\notes.enc", FileMode.Open, FileAccess.Read)
                         Dim sr As StreamReader = New StreamReader(srFileRead)
+                        Try
                         sr.BaseStream.Seek(0, SeekOrigin.Begin)
                         ' Each line is one lesson entry. The success message and the list reload
                         ' below run once per line.
@@ -404,9 +409,11 @@ Partial Public Class frmTestModule
                                             Next
                                         Catch ex As Exception
                                             MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                            Exit Sub
                                         End Try
                                     Else
                                         MsgBox("Lesson replacing cancelled", MsgBoxStyle.Information, "Lesson Already Exists")
+                                        sr.Close()
                                         Try
                                             If File.Exists(TempZip.Trim) Then
                                                 File.Delete(TempZip)
@@ -434,9 +441,11 @@ Partial Public Class frmTestModule
                                                 Next
                                             Catch ex As Exception
                                                 MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                                Exit Sub
                                             End Try
                                         Else
                                             MsgBox("Lesson replacing cancelled", MsgBoxStyle.Information, "Lesson Already Exists")
+                                            sr.Close()
                                             If File.Exists(TempZip.Trim) Then
                                                 File.Delete(TempZip)
                                             End If
@@ -459,9 +468,11 @@ Partial Public Class frmTestModule
                                                 Next
                                             Catch ex As Exception
                                                 MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                                Exit Sub
                                             End Try
                                         Else
                                             MsgBox("Lesson replacing cancelled", MsgBoxStyle.Information, "Lesson Already Exists")
+                                            sr.Close()
                                             Try
                                                 If File.Exists(TempZip.Trim) Then
                                                     File.Delete(TempZip)
@@ -491,8 +502,10 @@ Partial Public Class frmTestModule
                             RemoveControlsLesson()
                             LoadFormControlsLesson()
                         End While
+                        Finally
                         sr.Close()
                         sr.Dispose()
+                        End Try
 
                         ' Temp is removed only after every line is processed, because each line
                         ' copies from TempDir1.
