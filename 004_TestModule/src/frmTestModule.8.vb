@@ -39,6 +39,8 @@ Partial Public Class frmTestModule
                 ' above.
                 Dim ResizedImage As Image = New Bitmap(ResizeImage(LoadedImage, New Size(1242, 97)))
                 Dim bmp1 As New Bitmap(ResizedImage)
+                LoadedImage.Dispose()
+                ResizedImage.Dispose()
                 Dim bmp2 As New Bitmap(CType(bmp1, Image))
 
                 bmp1.Dispose()
@@ -147,6 +149,7 @@ Partial Public Class frmTestModule
                 ' Drops the earlier meeting browser from the panel, so only the new one is docked
                 ' to fill it.
                 Panel11.Controls.Remove(browser)
+                If browser IsNot Nothing Then browser.Dispose()
 
                 browser = New CefSharp.WinForms.ChromiumWebBrowser(meetingUrl, Nothing)
                 browser.BringToFront()
@@ -211,6 +214,8 @@ Partial Public Class frmTestModule
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
         Me.WindowState = FormWindowState.Normal
         Panel11.Parent = TableLayoutPanel8
+        Panel11.Location = New Point(3, 3)
+        Panel11.Size = New Size(975, 335)
         TableLayoutPanel8.BringToFront()
         FullScreen = False
 
@@ -332,10 +337,10 @@ Partial Public Class frmTestModule
         If z = MsgBoxResult.Ok Then
             Try
                 ' Reports and results are deleted before the exam folder itself. If any delete
-                ' fails, including when one of these folders is absent, control goes to the catch
-                ' and the locked-files message is shown.
-                Directory.Delete(selectExamPath & "\Reports", True)
-                Directory.Delete(selectExamPath & "\results", True)
+                ' fails, control goes to the catch and the locked-files message is shown. An absent
+                ' folder is skipped.
+                If Directory.Exists(selectExamPath & "\Reports") Then Directory.Delete(selectExamPath & "\Reports", True)
+                If Directory.Exists(selectExamPath & "\results") Then Directory.Delete(selectExamPath & "\results", True)
                 Directory.Delete(selectExamPath, True)
                 MsgBox("Test module removed successfully", MsgBoxStyle.Information, "Remove Test Module")
                 ' Rebuilds the paper buttons so the removed entry disappears.
