@@ -66,7 +66,11 @@ Module Modrecvid
         Try
             ' The frame is cloned because the device keeps ownership of the original after the
             ' handler returns.
+            Dim previous As Bitmap = videobitmap
             videobitmap = DirectCast(eventArgs.Frame.Clone(), Bitmap)
+            If previous IsNot Nothing Then
+                previous.Dispose()
+            End If
         Catch ex As Exception
         End Try
     End Sub
