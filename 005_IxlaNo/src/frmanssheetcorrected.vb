@@ -78,7 +78,7 @@ Public Class frmanssheetcorrected
 
         'Check if the file exists in local device
         '> Delete if exists
-        If checkfor_fileexists(strfname) Then procto_delete_file(strfname)
+        If checkfor_fileexists(strfname) AndAlso System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then procto_delete_file(strfname)
 
         'Download the file from the url
         If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then GetFile(strtext, strfname)
@@ -118,7 +118,7 @@ Public Class frmanssheetcorrected
         Dim RespStream As IO.Stream = Nothing
         Dim FileStream As IO.FileStream = Nothing
         Dim Req As System.Net.HttpWebRequest
-        Dim Resp As System.Net.HttpWebResponse
+        Dim Resp As System.Net.HttpWebResponse = Nothing
 
         ' This sets the protocols for the whole process, not just this request.
         Net.ServicePointManager.SecurityProtocol = (Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12)
@@ -154,8 +154,13 @@ Public Class frmanssheetcorrected
             FileStream.Close()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
 
 
+        Finally
+            If FileStream IsNot Nothing Then FileStream.Close()
+            If RespStream IsNot Nothing Then RespStream.Close()
+            If Resp IsNot Nothing Then Resp.Close()
         End Try
 
     End Sub
