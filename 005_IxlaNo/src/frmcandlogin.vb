@@ -115,6 +115,9 @@ Public Class frmcandlogin
                         MsgBox("Exam is taken already", vbOKOnly + vbInformation, "Exam taken")
                         Me.Cursor = Cursors.Default
                     End If
+                ElseIf dateval Is Nothing Then 'schedule status could not be fetched from the server
+                    MsgBox("Unable to check the exam schedule. Check your network connection and try again.", vbOKOnly + vbInformation, "Exam schedule")
+                    Me.Cursor = Cursors.Default
                 ElseIf dateval = "four" Then 'user cannot start the exam as the Admin would have ended the exam
                     MsgBox("The time to begin the exam has ended.", MsgBoxStyle.Information, "Exam ended")
                     Me.Cursor = Cursors.Default
@@ -261,7 +264,7 @@ Public Class frmcandlogin
                 Dim requestURL As New Uri(gserverurl & "/desktop_login.php")
                 Dim objRequestD As HttpWebRequest = CType(WebRequest.Create(requestURL), HttpWebRequest)
                 Dim postParams As String = ""
-                postParams = "&op=" & op & "&uemail=" & curemailid & "&otp=" & random_num
+                postParams = "&op=" & op & "&uemail=" & Uri.EscapeDataString(curemailid) & "&otp=" & random_num
                 Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(postParams)
                 objRequestD.Method = "POST"
                 objRequestD.ContentType = "application/x-www-form-urlencoded"
@@ -294,7 +297,7 @@ Public Class frmcandlogin
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -459,6 +462,7 @@ Public Class frmcandlogin
             End While
         Else
             check_candidate_assignedto_groupandexam = False
+            dr.Close()
             Exit Function
         End If
         dr.Close()
@@ -951,6 +955,7 @@ Public Class frmcandlogin
                     Me.Dispose()
                 Else
                     mintExamMins = 59
+                    mintExamSec = 59
                 End If
             Else
                 mintExamSec = 59
@@ -1000,7 +1005,7 @@ Public Class frmcandlogin
                 Dim objRequestD As HttpWebRequest = CType(WebRequest.Create(requestURL), HttpWebRequest)
                 Dim postParams As String = ""
                 'String containing all the post parameters
-                postParams = "&op=" & op & "&adminid=" & stradminid & "&ExamName=" & stexname & "&UserName=" & gstremailid & "&SubTestName=" & stsubtest & "&ExDate=" & stdate
+                postParams = "&op=" & op & "&adminid=" & stradminid & "&ExamName=" & stexname & "&UserName=" & Uri.EscapeDataString(gstremailid) & "&SubTestName=" & stsubtest & "&ExDate=" & stdate
                 Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(postParams)
                 objRequestD.Method = "POST"
                 objRequestD.ContentType = "application/x-www-form-urlencoded"
@@ -1031,6 +1036,7 @@ Public Class frmcandlogin
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            check_examtaken_already = True
             Exit Function
         End Try
     End Function
@@ -1058,7 +1064,7 @@ Public Class frmcandlogin
                 Dim objRequestD As HttpWebRequest = CType(WebRequest.Create(requestURL), HttpWebRequest)
                 Dim postParams As String = ""
                 'String containing all the post parameters
-                postParams = "&op=" & op & "&adminid=" & stradminid & "&studentemail=" & stremailid & "&host=" & strhostname & "&ip=" & strIPaddress
+                postParams = "&op=" & op & "&adminid=" & stradminid & "&studentemail=" & Uri.EscapeDataString(stremailid) & "&host=" & strhostname & "&ip=" & strIPaddress
                 Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(postParams)
                 objRequestD.Method = "POST"
                 objRequestD.ContentType = "application/x-www-form-urlencoded"
@@ -1082,9 +1088,11 @@ Public Class frmcandlogin
                 objResponse.Close()
             Else
                 'No internet connection
+                check_candidate_alreadyloggedin_othersystem = True
                 Exit Function
             End If
         Catch ex As Exception
+            check_candidate_alreadyloggedin_othersystem = True
             Exit Function
         End Try
     End Function
