@@ -67,7 +67,7 @@ Public Class frmcandresults
                 myHttpWebRequest1 = HttpWebRequest.Create(myUri)
                 Dim postData1 As String = ""
 
-                postData1 = "&op=" & strop & "&examname=" & strexamname & "&adminid=" & stradminid & "&subtest=" & strsubtest
+                postData1 = "&op=" & Uri.EscapeDataString(strop) & "&examname=" & Uri.EscapeDataString(strexamname) & "&adminid=" & Uri.EscapeDataString(stradminid) & "&subtest=" & Uri.EscapeDataString(strsubtest)
                 Dim postBytes1() As Byte = System.Text.Encoding.UTF8.GetBytes(postData1)
                 myHttpWebRequest1.Method = "POST"
                 myHttpWebRequest1.ContentType = "application/x-www-form-urlencoded"
@@ -75,8 +75,9 @@ Public Class frmcandresults
                 myStream.Write(postBytes1, 0, postBytes1.Length)
                 myStream.Close()
                 Dim myHttpWebResponse1 As WebResponse = myHttpWebRequest1.GetResponse
+                Using myHttpWebResponse1
                 myStream = myHttpWebResponse1.GetResponseStream
-                Dim myReader1 As StreamReader = New StreamReader(myStream)
+                Using myReader1 As StreamReader = New StreamReader(myStream)
                 Dim Strresult As String
                 Strresult = myReader1.ReadToEnd()
 
@@ -98,6 +99,8 @@ Public Class frmcandresults
                 myReader1.Close()
                 myStream.Close()
                 myHttpWebResponse1.Close()
+                End Using
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -235,7 +238,8 @@ Public Class frmcandresults
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
 
             httpRes = DirectCast(myreq.GetResponse(), HttpWebResponse)
-            Dim rStream As Stream = httpRes.GetResponseStream()
+            Using httpRes
+            Using rStream As Stream = httpRes.GetResponseStream()
 
             ' A VB array bound is the last index, so this holds 50,000,001 bytes; reading stops
             ' when the stream ends or the buffer is full, and only bytesRead bytes are written.
@@ -261,7 +265,7 @@ Public Class frmcandresults
             ' OpenOrCreate does not truncate an existing file, so a longer older copy would keep
             ' its trailing bytes; procto_readfromxmlfile deletes the old copy first for this
             ' reason.
-            Dim fstr As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            Using fstr As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fstr.Write(buffer, 0, bytesRead)
 
 
@@ -270,6 +274,9 @@ Public Class frmcandresults
             fstr.Close()
 
             Return True
+            End Using
+            End Using
+            End Using
 
         Catch ex As Exception
 
