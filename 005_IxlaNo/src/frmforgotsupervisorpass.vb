@@ -79,12 +79,14 @@ Public Class frmforgotsupervisorpass
             objWebRequest.ContentType = "application/x-www-form-urlencoded"
 
             reqstream = objWebRequest.GetRequestStream()
-            reqstream.Write(byteData, 0, byteData.Length)
-
-            reqstream.Close()
+            Try
+                reqstream.Write(byteData, 0, byteData.Length)
+            Finally
+                reqstream.Close()
+            End Try
 
             'Read the response.
-            Dim objWebResponse As WebResponse = objWebRequest.GetResponse()
+            Using objWebResponse As WebResponse = objWebRequest.GetResponse()
             reqstream = objWebResponse.GetResponseStream()
 
             Dim objStreamReader As New StreamReader(reqstream)
@@ -108,6 +110,7 @@ Public Class frmforgotsupervisorpass
             objStreamReader.Close()
             reqstream.Close()
             objWebResponse.Close()
+            End Using
 
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
@@ -115,7 +118,7 @@ Public Class frmforgotsupervisorpass
             End If
 
         Catch ex As Exception
-
+            MsgBox("Unable to send the password request: " & ex.Message, vbExclamation, "Request failed")
         End Try
 
         Me.Close()
