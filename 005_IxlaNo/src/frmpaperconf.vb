@@ -18,7 +18,8 @@ Public Class frmpaperconf
             dsqus.ReadXml(App_path() & "\exampaperconf.xml")
             ' Only the first table in the file is used; later tables are ignored.
             dtexamconf = dsqus.Tables(0)
-
+        Else
+            Exit Sub
         End If
         ' Each row overwrites the controls and strexamname, so after the loop they hold the values
         ' of the last row in the file.
@@ -200,7 +201,7 @@ Public Class frmpaperconf
                 txtmaxtime.Text = ""
                 txtmaxtime.Focus()
                 Exit Function
-            ElseIf txtmaxtime.Text <= 0 Then
+            ElseIf Val(txtmaxtime.Text) <= 0 Then
                 MsgBox("Maximum time cannot be less than or equal to zero", MsgBoxStyle.Information, "Exam Time")
                 status = False
                 txtmaxtime.Text = ""
@@ -209,7 +210,7 @@ Public Class frmpaperconf
             End If
             ' The minimum time may equal the maximum time; an empty minimum counts as 0 and
             ' passes.
-            If Val(txtmintime.Text) > txtmaxtime.Text Then
+            If Val(txtmintime.Text) > Val(txtmaxtime.Text) Then
                 MsgBox("Please Specify the Time Less than or equal to maximum time", MsgBoxStyle.Information, "Exam Time")
                 status = False
                 txtmintime.Text = ""
