@@ -283,7 +283,7 @@ Public Class frmresultslogin
                 strlogtype = "em"
                 candfound = True
                 Exit While
-            ElseIf strcreds = strtempuid Then
+            ElseIf strtempuid <> "" AndAlso strcreds = strtempuid Then
                 strlogtype = "uid"
                 candfound = True
                 Exit While
@@ -399,7 +399,7 @@ Public Class frmresultslogin
 
                 request_deskloginstatus = WebRequest.Create(uri_desklogin)
                 Dim strdeskloginstatus As String = ""
-                strdeskloginstatus = "&op=" & strcmd & "&adminid=" & stradminid & "&studentemail=" & strstudentemail & "&host=" & strhostdtls & "&ip=" & strsystemdtls
+                strdeskloginstatus = "&op=" & strcmd & "&adminid=" & WebUtility.UrlEncode(stradminid) & "&studentemail=" & WebUtility.UrlEncode(strstudentemail) & "&host=" & WebUtility.UrlEncode(strhostdtls) & "&ip=" & WebUtility.UrlEncode(strsystemdtls)
 
                 Dim byte_deskloginstatus() As Byte = System.Text.Encoding.UTF8.GetBytes(strdeskloginstatus)
                 request_deskloginstatus.Method = "POST"
@@ -410,20 +410,22 @@ Public Class frmresultslogin
                 datastream.Close()
 
                 'Get the response
-                Dim response_deskloginstatus As WebResponse = request_deskloginstatus.GetResponse()
-                datastream = response_deskloginstatus.GetResponseStream()
-                Dim readerdeskloginstatus As New StreamReader(datastream)
-                Dim responsedeskloginstatus As String = readerdeskloginstatus.ReadToEnd()
+                Using response_deskloginstatus As WebResponse = request_deskloginstatus.GetResponse()
+                    datastream = response_deskloginstatus.GetResponseStream()
+                    Using readerdeskloginstatus As New StreamReader(datastream)
+                        Dim responsedeskloginstatus As String = readerdeskloginstatus.ReadToEnd()
 
-                If responsedeskloginstatus = "1" Then
-                    bln_already_otherloggedin = True
-                ElseIf responsedeskloginstatus = "2" Then
-                    bln_already_otherloggedin = False
-                End If
+                        If responsedeskloginstatus = "1" Then
+                            bln_already_otherloggedin = True
+                        ElseIf responsedeskloginstatus = "2" Then
+                            bln_already_otherloggedin = False
+                        End If
 
-                readerdeskloginstatus.Close()
-                datastream.Close()
-                response_deskloginstatus.Close()
+                        readerdeskloginstatus.Close()
+                        datastream.Close()
+                        response_deskloginstatus.Close()
+                    End Using
+                End Using
             End If
         Catch ex As Exception
         End Try
