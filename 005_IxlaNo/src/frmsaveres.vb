@@ -22,7 +22,7 @@ Public Class frmsaveres
             ds.ReadXml(App_path() & "\resultlist.xml")
             ' Only the first table is read; with no file, dtresults has no rows and the grid stays
             ' empty.
-            dtresults = ds.Tables(0)
+            If ds.Tables.Count > 0 Then dtresults = ds.Tables(0)
         End If
 
 
