@@ -82,12 +82,13 @@ Public Class frmscorereportviewer
             RichTextBox1.SelectionLength = 0
 
 
-            Dim img As Image = Image.FromFile(app_path() + "\percscale.png")
-            ' The bar goes in through the clipboard, so this replaces whatever the user had
-            ' copied.
-            Clipboard.SetImage(img)
+            Using img As Image = Image.FromFile(app_path() + "\percscale.png")
+                ' The bar goes in through the clipboard, so this replaces whatever the user had
+                ' copied.
+                Clipboard.SetImage(img)
 
-            RichTextBox1.Paste()
+                RichTextBox1.Paste()
+            End Using
 
             saveto_rtffile()
         End If
@@ -228,8 +229,9 @@ Public Class frmscorereportviewer
 
                 bitmap.Save(app_path() + "\percscale.png")
             End Using
-        Catch
-            MessageBox.Show("Error.....")
+        Catch ex As Exception
+            MessageBox.Show("Error....." & ex.Message)
+            Throw
 
         End Try
 
