@@ -171,12 +171,17 @@ Public Class frmscoresheet
         Dim s As Size = Me.Size
         Dim scn As System.Windows.Forms.Screen = System.Windows.Forms.Screen.FromPoint(Me.Location)
         Dim scnsize As Size = Me.ClientSize
+        If bmp IsNot Nothing Then bmp.Dispose()
         bmp = New Bitmap(s.Width, s.Height, myGraphics)
+        myGraphics.Dispose()
         Dim memoryGraphics As Graphics = Graphics.FromImage(bmp)
         Dim strpt As Point = Me.PointToScreen(myPanel.Location)
         ' Only a client-sized area is copied from the screen, so any window covering the form is
         ' captured too. The rest of the form-sized bitmap stays blank.
         memoryGraphics.CopyFromScreen(strpt.X, strpt.Y, 0, 0, scnsize)
+        memoryGraphics.Dispose()
+        Me.Controls.Remove(myPanel)
+        myPanel.Dispose()
     End Sub
 
     Private Sub frmscoresheet_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
