@@ -457,7 +457,7 @@ Module modcon
 				request = DirectCast(WebRequest.Create(address), System.Net.HttpWebRequest)
 
 				strmsg = ""
-				strmsg = "&op=" & strotpmethod & "&adminid=" & stradminid & "&StudentID=" & struserid & "&GrouName=" & strgroupname & "&ExamName=" & strmainexamname & "&GeoLocation=" & strgeolocation & "&TimeStarted=" & strtime & "&Date=" & strdate & "&Duration=" & strduration & "&FolderName=" & gstruservidfoldename & "&sectionname=" & strsecname & "&subsectionname=" & strsubsectionname
+				strmsg = "&op=" & strotpmethod & "&adminid=" & WebUtility.UrlEncode(stradminid) & "&StudentID=" & WebUtility.UrlEncode(struserid) & "&GrouName=" & WebUtility.UrlEncode(strgroupname) & "&ExamName=" & WebUtility.UrlEncode(strmainexamname) & "&GeoLocation=" & WebUtility.UrlEncode(strgeolocation) & "&TimeStarted=" & WebUtility.UrlEncode(strtime) & "&Date=" & WebUtility.UrlEncode(strdate) & "&Duration=" & WebUtility.UrlEncode(strduration) & "&FolderName=" & WebUtility.UrlEncode(gstruservidfoldename) & "&sectionname=" & WebUtility.UrlEncode(strsecname) & "&subsectionname=" & WebUtility.UrlEncode(strsubsectionname)
 				byteData = System.Text.Encoding.UTF8.GetBytes(strmsg)
 				' Set type to POST  
 				request.Method = "POST"
@@ -773,7 +773,7 @@ Module modcon
                 request = DirectCast(WebRequest.Create(address), System.Net.HttpWebRequest)
 
                 strmsg = ""
-                strmsg = "&op=" & strotpmethod & "&adminid=" & stradminid & "&StudentID=" & struserid & "&GrouName=" & strgroupname & "&ExamName=" & strmainexamname & "&GeoLocation=" & strgeolocation & "&TimeStarted=" & strtime & "&Date=" & strdate & "&Duration=" & strduration & "&FolderName=" & gstruservidfoldename & "&sectionname=" & strsecname & "&subsectionname=" & strsubsectionname
+                strmsg = "&op=" & strotpmethod & "&adminid=" & WebUtility.UrlEncode(stradminid) & "&StudentID=" & WebUtility.UrlEncode(struserid) & "&GrouName=" & WebUtility.UrlEncode(strgroupname) & "&ExamName=" & WebUtility.UrlEncode(strmainexamname) & "&GeoLocation=" & WebUtility.UrlEncode(strgeolocation) & "&TimeStarted=" & WebUtility.UrlEncode(strtime) & "&Date=" & WebUtility.UrlEncode(strdate) & "&Duration=" & WebUtility.UrlEncode(strduration) & "&FolderName=" & WebUtility.UrlEncode(gstruservidfoldename) & "&sectionname=" & WebUtility.UrlEncode(strsecname) & "&subsectionname=" & WebUtility.UrlEncode(strsubsectionname)
                 byteData = System.Text.Encoding.UTF8.GetBytes(strmsg)
                 ' Set type to POST  
                 request.Method = "POST"
@@ -871,11 +871,11 @@ Module modcon
 			End Using
 		Catch ex As WebException
 			Dim response = DirectCast(ex.Response, FtpWebResponse)
-			If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+			If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
 
 				check_folderexists = False
 
-			ElseIf response.StatusCode = FtpStatusCode.NotLoggedIn Then
+			ElseIf response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.NotLoggedIn Then
 				check_folderexists = False
 			Else
 
@@ -963,7 +963,7 @@ Module modcon
 
 			ftpresp = DirectCast(ex.Response, FtpWebResponse)
 
-			If ftpresp.StatusCode = FtpStatusCode.NotLoggedIn Then
+			If ftpresp IsNot Nothing AndAlso ftpresp.StatusCode = FtpStatusCode.NotLoggedIn Then
 				If intnumoflogin < 5 And gblnftplogincancel = False Then
 					blndispftplogin = True
 
@@ -1015,7 +1015,7 @@ Module modcon
         contentString = File.ReadAllText(strxmlfilepath)
         contentString = contentString.Replace("</root>", "")
         contentString = Trim(contentString)
-        contentString += Space(5) & "<galeria>" & vbCrLf & Space(10) & "<id>" & gintidcnt & "</id>" & vbCrLf & Space(10) & "<time>" & strtime & "</time>" & vbCrLf & Space(10) & "<img>" & strtmpdestpath & "</img>" & vbCrLf & Space(5) & "</galeria>" & vbCrLf & "</root>"
+        contentString += Space(5) & "<galeria>" & vbCrLf & Space(10) & "<id>" & gintidcnt & "</id>" & vbCrLf & Space(10) & "<time>" & System.Security.SecurityElement.Escape(strtime) & "</time>" & vbCrLf & Space(10) & "<img>" & System.Security.SecurityElement.Escape(strtmpdestpath) & "</img>" & vbCrLf & Space(5) & "</galeria>" & vbCrLf & "</root>"
         ' Write contents back.
         Dim objWriter2 As New System.IO.StreamWriter(strxmlfilepath, False)
         objWriter2.Write(contentString)
@@ -1087,7 +1087,7 @@ Module modcon
 
 			ftpresp = DirectCast(ex.Response, FtpWebResponse)
 
-			If ftpresp.StatusCode = FtpStatusCode.NotLoggedIn Then
+			If ftpresp IsNot Nothing AndAlso ftpresp.StatusCode = FtpStatusCode.NotLoggedIn Then
 				If intnumoflogin < 5 And gblnftplogincancel = False Then
 					blndispftplogin = True
 
