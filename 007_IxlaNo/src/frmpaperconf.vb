@@ -14,6 +14,7 @@ Public Class frmpaperconf
             dsqus.ReadXml(App_path() & "\exampaperconf.xml")
             dtexamconf = dsqus.Tables(0)
         End If
+        If dtexamconf Is Nothing Then Exit Sub
 
         ' These are declared outside the loop, so a missing column leaves its box unchecked for
         ' the first row and carries the previous row's value for later rows.
@@ -142,12 +143,12 @@ Public Class frmpaperconf
             ' Only rows whose examname matches the name loaded in procto_readfrom_xmlfile are
             ' changed.
             If r.Item("examname") = strexamname Then
-                r.Item("geoloc") = geoloc
-                r.Item("otp") = otp
-                r.Item("imagecasting") = imagecaste
-                r.Item("screenrec") = screencast
+                If dtexamconf.Columns.Contains("geoloc") Then r.Item("geoloc") = geoloc
+                If dtexamconf.Columns.Contains("otp") Then r.Item("otp") = otp
+                If dtexamconf.Columns.Contains("imagecasting") Then r.Item("imagecasting") = imagecaste
+                If dtexamconf.Columns.Contains("screenrec") Then r.Item("screenrec") = screencast
                 r.Item("maxtime") = maxtime
-                r.Item("mintime") = mintime
+                If dtexamconf.Columns.Contains("mintime") Then r.Item("mintime") = mintime
             End If
         Next
 
@@ -222,7 +223,7 @@ Public Class frmpaperconf
             txtmaxtime.Focus()
             Exit Function
 
-        ElseIf txtmaxtime.Text <= 0 Then
+        ElseIf Val(txtmaxtime.Text) <= 0 Then
             MsgBox("Maximum time cannot be less than or equal to zero", MsgBoxStyle.Information, "Exam Time")
             validate_data = False
             txtmaxtime.Text = ""
@@ -231,7 +232,7 @@ Public Class frmpaperconf
         End If
 
         ' The max text converts to a number here, so the comparison is numeric.
-        If Val(txtmintime.Text) > txtmaxtime.Text Then
+        If Val(txtmintime.Text) > Val(txtmaxtime.Text) Then
             MsgBox("Please Specify the Time Less than or equal to maximum time", MsgBoxStyle.Information, "Exam Time")
             validate_data = False
             txtmintime.Text = ""
