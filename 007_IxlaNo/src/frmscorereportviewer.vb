@@ -225,6 +225,7 @@ Public Class frmscorereportviewer
             End Using
         Catch
             MessageBox.Show("Error.....")
+            Throw
         End Try
 
     End Sub
