@@ -149,8 +149,8 @@ Partial Public Class Frmauthor
         Dim bretval As Boolean = True
         Dim strext As String
         strext = System.IO.Path.GetExtension(strques)
-        ' The extension comparison is case-sensitive, so "Q1.PDF" fails.
-        If strext <> ".pdf" Then
+        ' The extension comparison ignores case, so "Q1.PDF" passes.
+        If Not String.Equals(strext, ".pdf", StringComparison.OrdinalIgnoreCase) Then
             'clear the variable.
             strques = ""
             bretval = False
@@ -179,7 +179,7 @@ Partial Public Class Frmauthor
         Dim bretval As Boolean = True
         Dim strext As String
         strext = System.IO.Path.GetExtension(strques)
-        If strext <> ".pdf" Then
+        If Not String.Equals(strext, ".pdf", StringComparison.OrdinalIgnoreCase) Then
             'clear the variable.
             strques = ""
             bretval = False
@@ -292,7 +292,7 @@ Partial Public Class Frmauthor
                 Dim query As String = ""
                 Dim data As Byte()
                 ' The form body is op=1, the candidate or admin id, and the exam folder name.
-                query = "&op=" & strqueryoption & "&candidateid=" & strcandid & "&examname=" & gfoldername
+                query = "&op=" & strqueryoption & "&candidateid=" & Uri.EscapeDataString(strcandid) & "&examname=" & Uri.EscapeDataString(gfoldername)
                 data = Encoding.UTF8.GetBytes(query)
 
                 _HttpWRequest2.Method = "POST"
@@ -345,7 +345,7 @@ Partial Public Class Frmauthor
         strqusanscsvurl = gserverurl & "/" & foldertocopyserver & "/" & "Answers.csv"
         strqusanscsvFN = App_path() & "\Answers.csv"
 
-        ' This deletes before downloading. GetFile swallows its errors, so after a failed
+        ' This deletes before downloading. GetFile does not rethrow its errors, so after a failed
         ' download no earlier Answers.csv is left to be read as current. OpenOrCreate would
         ' also not truncate an old, longer file.
         If checkfor_fileexists(strqusanscsvFN) Then
@@ -376,8 +376,8 @@ Partial Public Class Frmauthor
         strqusanscsvurl = gserverurl & "/" & foldertocopyserver & "/" & "Questions.csv"
         strqusanscsvFN = App_path() & "\Questions.csv"
 
-        ' This deletes first for the same reasons as the answers file: silent download
-        ' failures, and OpenOrCreate not truncating.
+        ' This deletes first for the same reasons as the answers file: download failures
+        ' that are not rethrown, and OpenOrCreate not truncating.
         If checkfor_fileexists(strqusanscsvFN) Then
             procto_delete_file(strqusanscsvFN)
         End If
@@ -405,15 +405,15 @@ Partial Public Class Frmauthor
     End Sub
 
     ''' <summary>
-    ''' This downloads the URL into newFile. Every exception is swallowed, so a failure leaves
-    ''' the caller with no file and no message.
+    ''' This downloads the URL into newFile. Every exception is shown in a message and not
+    ''' rethrown, so a failure leaves the caller with no file.
     ''' </summary>
     Private Sub GetFile(ByVal filename As String, ByVal newFile As String)
         'This procedure downloads files from the server url
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
         Dim req As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
         Try
-            Dim res As HttpWebResponse = CType(req.GetResponse, HttpWebResponse)
+            Using res As HttpWebResponse = CType(req.GetResponse, HttpWebResponse)
             Dim resstream As Stream = res.GetResponseStream()
             ' The upper bound is inclusive, so this allocates 20,000,001 bytes on every call.
             ' Any response longer than that is cut off at that size.
@@ -431,12 +431,13 @@ Partial Public Class Frmauthor
             End While
             ' OpenOrCreate does not truncate an existing file, so a shorter download would
             ' leave the old tail bytes. Callers delete the target file first for this reason.
-            Dim fs As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
-            fs.Write(img, 0, last)
+            Using fs As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+                fs.Write(img, 0, last)
+            End Using
             resstream.Close()
-            fs.Close()
+            End Using
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -498,7 +499,7 @@ Partial Public Class Frmauthor
         'need to check the questions.csv file for the existing question entry
 
         For Each row As DataRow In quesfromexcel.Rows
-            intqid = IIf(IsDBNull(row("QId")), "NA", row("QId"))
+            intqid = IIf(IsDBNull(row("QId")), 0, row("QId"))
             strqtype = IIf(IsDBNull(row("QType")), "NA", row("QType"))
 
             strfinalquestion = IIf(IsDBNull(row("QName")), "NA", row("QName"))
@@ -518,7 +519,7 @@ Partial Public Class Frmauthor
 
             ansfromexcel = get_ansfrom_csv()
             For Each row As DataRow In ansfromexcel.Rows
-                intreturnqid = IIf(IsDBNull(row("QId")), "NA", row("QId"))
+                intreturnqid = IIf(IsDBNull(row("QId")), 0, row("QId"))
 
                 ' Answer rows for the matched QId are collected in file order.
                 If intreturnqid = intqid Then
