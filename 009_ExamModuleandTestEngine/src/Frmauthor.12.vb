@@ -112,7 +112,7 @@ Partial Public Class Frmauthor
                 Dim MyUri As New Uri(gserverurl & "/AuthorExportQuestions.php")
                 myHttpWebRequest = CType(System.Net.WebRequest.Create(MyUri), System.Net.HttpWebRequest)
                 Dim data As String = ""
-                data = ("&adminid=" & gstradminid & "&authorid=" & gstrcandid & "&examname=" & gfoldername)
+                data = ("&adminid=" & Uri.EscapeDataString(gstradminid) & "&authorid=" & Uri.EscapeDataString(gstrcandid) & "&examname=" & Uri.EscapeDataString(gfoldername))
                 Dim byteData() As Byte = System.Text.Encoding.UTF8.GetBytes(data)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
@@ -126,10 +126,14 @@ Partial Public Class Frmauthor
                 If results = "No Exams are assigned to this author" Then
                     MsgBox("No exams are assigned to this author")
                     Me.Cursor = Cursors.Default
+                    postReader.Close()
+                    webResponse.Close()
                     Exit Sub
                 ElseIf results = "0" Then
                     MsgBox("Unable to download zip file, Questions are not available.", MsgBoxStyle.Information, "export questions")
                     Me.Cursor = Cursors.Default
+                    postReader.Close()
+                    webResponse.Close()
                     Exit Sub
                 Else
                     strdirectoryname = results
@@ -161,7 +165,7 @@ Partial Public Class Frmauthor
                 Dim MyUri As New Uri(gserverurl & "/AuthorExportQuestionsAdmin.php")
                 myHttpWebRequest = CType(System.Net.WebRequest.Create(MyUri), System.Net.HttpWebRequest)
                 Dim data As String = ""
-                data = ("&adminid=" & gstrcandid & "&examname=" & gfoldername)
+                data = ("&adminid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(gfoldername))
                 Dim byteData() As Byte = System.Text.Encoding.UTF8.GetBytes(data)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
@@ -175,10 +179,14 @@ Partial Public Class Frmauthor
                 If results = "No Exams are assigned to this author" Then
                     MsgBox("No exams are assigned to this author", MsgBoxStyle.Information, "export questions")
                     Me.Cursor = Cursors.Default
+                    postReader.Close()
+                    webResponse.Close()
                     Exit Sub
                 ElseIf results = "0" Then
                     MsgBox("Unable to download zip file, Questions are not available.", MsgBoxStyle.Information, "export questions")
                     Me.Cursor = Cursors.Default
+                    postReader.Close()
+                    webResponse.Close()
                     Exit Sub
                 Else
                     strdirectoryname = results
@@ -208,7 +216,7 @@ Partial Public Class Frmauthor
                 Dim MyUri As New Uri(gserverurl & "/AuthorExportQuestions.php")
                 myHttpWebRequest = CType(System.Net.WebRequest.Create(MyUri), System.Net.HttpWebRequest)
                 Dim data As String = ""
-                data = ("&adminid=" & gstrcandid & "&authorid=" & gstrauthid & "&examname=" & gfoldername)
+                data = ("&adminid=" & gstrcandid & "&authorid=" & gstrauthid & "&examname=" & Uri.EscapeDataString(gfoldername))
                 Dim byteData() As Byte = System.Text.Encoding.UTF8.GetBytes(data)
                 myHttpWebRequest.Method = "POST"
                 myHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
@@ -222,10 +230,14 @@ Partial Public Class Frmauthor
                 If results = "No Exams are assigned to this author" Then
                     MsgBox("No exams are assigned to this author", MsgBoxStyle.Information, "export questions")
                     Me.Cursor = Cursors.Default
+                    postReader.Close()
+                    webResponse.Close()
                     Exit Sub
                 ElseIf results = "0" Then
                     MsgBox("Unable to download zip file, Questions are not available.", MsgBoxStyle.Information, "export questions")
                     Me.Cursor = Cursors.Default
+                    postReader.Close()
+                    webResponse.Close()
                     Exit Sub
                 Else
                     strdirectoryname = results
@@ -286,7 +298,7 @@ Partial Public Class Frmauthor
         Dim ByteRead As Integer = 0
         Dim Buffer(2047) As Byte
         Dim ftpStream As Stream = Nothing
-        Dim localFileStream As FileStream
+        Dim localFileStream As FileStream = Nothing
         Dim response As FtpWebResponse
         Dim inti As Integer = 0
         Dim blnerror As Boolean = False
@@ -300,6 +312,7 @@ Partial Public Class Frmauthor
                 inti = inti + 1
             End If
             System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
+            Dim ftpresp As WebResponse = Nothing
             Try
                 Dim ftpreq As FtpWebRequest = WebRequest.Create(New Uri(ftpSourceFilePath))
                 ftpreq.Proxy = Nothing
@@ -308,7 +321,8 @@ Partial Public Class Frmauthor
                 ftpreq.KeepAlive = False
                 ftpreq.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
                 ftpreq.Method = WebRequestMethods.Ftp.DownloadFile
-                ftpStream = ftpreq.GetResponse().GetResponseStream()
+                ftpresp = ftpreq.GetResponse()
+                ftpStream = ftpresp.GetResponseStream()
                 localFileStream = New FileStream(localDestinationFilePath, System.IO.FileMode.Create)
                 While True
                     ByteRead = ftpStream.Read(Buffer, 0, Buffer.Length)
@@ -341,7 +355,11 @@ Partial Public Class Frmauthor
                         Exit While
                     End If
                 End If
-
+                MsgBox(ex.Message, MsgBoxStyle.Information, "export questions")
+            Finally
+                If localFileStream IsNot Nothing Then localFileStream.Close()
+                If ftpStream IsNot Nothing Then ftpStream.Close()
+                If ftpresp IsNot Nothing Then ftpresp.Close()
             End Try
             Exit While
         End While
