@@ -85,9 +85,9 @@ Partial Public Class Frmauthor
 				Dim strurl As New Uri(gserverurl & "/AuthorExamOperations.php")
 				Dim postreq As HttpWebRequest = DirectCast(WebRequest.Create(strurl), HttpWebRequest)
 				strpostData = ""
-				' Fields are concatenated as they stand, and the body starts with "&", which makes
-				' an empty first pair before op.
-				strpostData = "&op=" & strop & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Modcon.gfoldername & "&as=" & Modcon.gstrmode
+				' Fields are concatenated with the exam name escaped, and the body starts with "&",
+				' which makes an empty first pair before op.
+				strpostData = "&op=" & strop & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Uri.EscapeDataString(Modcon.gfoldername) & "&as=" & Modcon.gstrmode
 
 				Dim postBytes As Byte() = Encoding.UTF8.GetBytes(strpostData)
 				postreq.Method = "POST"
@@ -108,6 +108,9 @@ Partial Public Class Frmauthor
 				' not kept, since this Sub returns nothing.
 				If strxmlstring = "2" Then
 					MsgBox("could not fetch any questions", MsgBoxStyle.Information, "questions not available")
+					postreqreader.Close()
+					postreqstream.Close()
+					postresstream.Close()
 					Exit Sub
 				End If
 
@@ -196,6 +199,7 @@ Partial Public Class Frmauthor
 			objcon.Open()
 		Catch ex As Exception
 			MsgBox("Connection failed")
+			Return False
 		End Try
 		Dim objcmd As OleDb.OleDbCommand
 		objcmd = New OleDb.OleDbCommand("select * from Tbl_Examgrouplink where typeid='cg'", objcon)
@@ -224,6 +228,7 @@ Partial Public Class Frmauthor
 			objcon.Open()
 		Catch ex As Exception
 			MsgBox("Connection failed", MsgBoxStyle.Information, "connection failure")
+			Return False
 		End Try
 		Dim objcmd As OleDb.OleDbCommand
 		objcmd = New OleDb.OleDbCommand("select * from group_details", objcon)
@@ -251,6 +256,7 @@ Partial Public Class Frmauthor
 			objdr.Close()
 			Return True
 		Else
+			objdr.Close()
 			Return False
 		End If
 	End Function
@@ -550,6 +556,7 @@ Partial Public Class Frmauthor
 			objcon.Open()
 		Catch ex As Exception
 			MsgBox("Connection failed", MsgBoxStyle.Information, "connection failure")
+			Exit Sub
 		End Try
 
 		Dim objcmd As OleDb.OleDbCommand
