@@ -36,9 +36,9 @@ Partial Public Class Frmauthor
                 Dim postData As String = ""
 
 
-                postData = "&op=" & strop & "&candidateid=" & gstrcandid & "&typeid=" & _
-                            strcandtypeid & "&examname=" & gfoldername & "&as=" & gstrmode & _
-                            "&adminid=" & gstradminid
+                postData = "&op=" & strop & "&candidateid=" & Uri.EscapeDataString(gstrcandid) & "&typeid=" & _
+                            strcandtypeid & "&examname=" & Uri.EscapeDataString(gfoldername) & "&as=" & Uri.EscapeDataString(gstrmode) & _
+                            "&adminid=" & Uri.EscapeDataString(gstradminid)
 
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(postData)
                 request.Method = "POST"
@@ -48,21 +48,24 @@ Partial Public Class Frmauthor
                 dataStream.Write(byteArray, 0, byteArray.Length)
                 dataStream.Close()
                 response = request.GetResponse()
-                dataStream = response.GetResponseStream()
-                reader = New StreamReader(dataStream)
+                Try
+                    dataStream = response.GetResponseStream()
+                    reader = New StreamReader(dataStream)
 
 
-                Dim strresult As String = reader.ReadToEnd()
-                If strresult = "0" Then
-                    check_candidate_assigned_toexam = False
-                ElseIf strresult = "1" Then
-                    check_candidate_assigned_toexam = True
+                    Dim strresult As String = reader.ReadToEnd()
+                    If strresult = "0" Then
+                        check_candidate_assigned_toexam = False
+                    ElseIf strresult = "1" Then
+                        check_candidate_assigned_toexam = True
 
-                End If
+                    End If
 
-                reader.Close()
-                dataStream.Close()
-                response.Close()
+                    reader.Close()
+                    dataStream.Close()
+                Finally
+                    response.Close()
+                End Try
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -141,6 +144,7 @@ Partial Public Class Frmauthor
             Try
 
                 response = DirectCast(request.GetResponse(), FtpWebResponse)
+                response.Close()
                 exist = True
             Catch ex As WebException
                 Dim ftpResponse As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
