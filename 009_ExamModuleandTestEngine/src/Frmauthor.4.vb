@@ -238,8 +238,9 @@ Partial Public Class Frmauthor
                 Else
                     If blnskipoverwriteall = False Then
                         strexistingques = "Slno:" & "    " & strexlslno & " " & "Question already exist do you want to skip or overwrite it"
-                        Dim frmdia As New frmdialog(strexistingques)
-                        frmdia.ShowDialog()
+                        Using frmdia As New frmdialog(strexistingques)
+                            frmdia.ShowDialog()
+                        End Using
                     End If
                     ' When blnskipoverwriteall is True the dialog is not shown, so gstrdialogtext
                     ' still holds "skipall" or "overwriteall" and is reused for every later
