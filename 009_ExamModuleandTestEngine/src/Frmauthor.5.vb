@@ -44,7 +44,7 @@ Partial Public Class Frmauthor
                 Dim logdata As String = ""
                 ' op=1 adds a category. The score limits go in as categorymin, categorypass and
                 ' categorymust.
-                logdata = "&op=" & strmode & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&category=" & strcategory & "&as=" & gstrmode & "&categorymin=" & intmaxscore & "&categorypass=" & intpassscore & "&categorymust=" & intmustpass
+                logdata = "&op=" & strmode & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&category=" & WebUtility.UrlEncode(strcategory) & "&as=" & gstrmode & "&categorymin=" & intmaxscore & "&categorypass=" & intpassscore & "&categorymust=" & intmustpass
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(logdata)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -59,6 +59,8 @@ Partial Public Class Frmauthor
 
                 Dim result As String
                 result = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 strcategory = result
                 ' Replies "1" and "3" count as success and "2" as failure. Any other reply leaves
                 ' the default False.
@@ -125,6 +127,8 @@ Partial Public Class Frmauthor
                 responseStream = response.GetResponseStream()
                 Dim reader As New StreamReader(responseStream)
                 Dim strresult As String = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 strcategory = strresult
                 If strresult = "1" Then
                     Exit Sub
@@ -141,6 +145,7 @@ Partial Public Class Frmauthor
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub save_question_detailsto_server(strques As String, strdifflvl As String, strexhibitpath As String, strgrade As String,
@@ -158,8 +163,8 @@ Partial Public Class Frmauthor
                 Dim request As HttpWebRequest = DirectCast(WebRequest.Create(uri), HttpWebRequest)
                 ' op=5 adds a question with up to six answers and their correct flags c1 to c6.
                 ' The type comes from strquesttype.
-                logdata = "&op=" & strmode & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & strques & "&difflevel=" & strdifflvl & "&qtype=" & strquesttype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade &
-                    "&catid=" & strcat & "&expln=" & strexpln & "&ans1=" & strans1 & "&ans2=" & strans2 & "&ans3=" & strans3 & "&ans4=" & strans4 & "&ans5=" & strans5 & "&ans6=" & strans6 & "&c1=" & strcor1 & "&c2=" & strcor2 &
+                logdata = "&op=" & strmode & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&qname=" & WebUtility.UrlEncode(strques) & "&difflevel=" & strdifflvl & "&qtype=" & strquesttype & "&exhibit=" & strexhibitpath & "&grade=" & strgrade &
+                    "&catid=" & strcat & "&expln=" & WebUtility.UrlEncode(strexpln) & "&ans1=" & WebUtility.UrlEncode(strans1) & "&ans2=" & WebUtility.UrlEncode(strans2) & "&ans3=" & WebUtility.UrlEncode(strans3) & "&ans4=" & WebUtility.UrlEncode(strans4) & "&ans5=" & WebUtility.UrlEncode(strans5) & "&ans6=" & WebUtility.UrlEncode(strans6) & "&c1=" & strcor1 & "&c2=" & strcor2 &
                     "&c3=" & strcor3 & "&c4=" & strcor4 & "&c5=" & strcor5 & "&c6=" & strcor6 & "&as=" & gstrmode & "&subcatid=" & strsubcategory & "&subqtype=" & strsubqt
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(logdata)
 
@@ -173,6 +178,8 @@ Partial Public Class Frmauthor
                 responseStream = response.GetResponseStream()
                 Dim reader As New StreamReader(responseStream)
                 Dim strresult As String = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 If strresult = "1" Then
                     MsgBox("Could not enter question", MsgBoxStyle.Information, "insert questions")
                     Exit Sub
@@ -182,6 +189,7 @@ Partial Public Class Frmauthor
                 ElseIf strresult = "3" Then
                     ' A reply of "3" means the question was stored. Files are uploaded only after
                     ' that, so a rejected question never sends its files.
+                    strexmessage = ""
                     proctoupload_qusaudandexhibit(strexhibitpath)
                     ' The difficulty-level argument is what gets split on "#" here, and its second
                     ' part is uploaded as the explanation audio.
@@ -197,8 +205,8 @@ Partial Public Class Frmauthor
                         proctoupload_explnaudiofille(strdifflvl)
                         procto_upload_imagefiles()
                     End If
-                    ' Because each upload resets strexmessage, this check sees only the result of
-                    ' the last file uploaded.
+                    ' A failed upload stays in strexmessage, so this check sees a failure of any
+                    ' file uploaded.
                     If strexmessage = "" Then
                         Exit Sub
                     ElseIf strexmessage <> "" Then
@@ -256,6 +264,8 @@ Partial Public Class Frmauthor
                 responseStream = response.GetResponseStream()
                 Dim reader As New StreamReader(responseStream)
                 Dim strresult As String = reader.ReadToEnd()
+                reader.Close()
+                response.Close()
                 ' Replies "1" and "2" end without any message, unlike
                 ' save_question_detailsto_server, which reports them.
                 If strresult = "1" Then
@@ -356,8 +366,9 @@ Partial Public Class Frmauthor
     ''' </summary>
     Private Sub upload_exhibit_toftpserver(strexhibitpath As String)
         Dim cnt As Integer = 0, trytoftplogin As Boolean = False
-        ' This is cleared at the start of every upload, so after several uploads it holds only the
-        ' last one's error.
+        ' This is cleared at the start of every upload; a successful upload restores any earlier
+        ' error, so after several uploads a failure of any of them is kept.
+        Dim strprevmessage As String = strexmessage
         strexmessage = ""
         modexportexam.checkfor_ftploginfile()
         While (True)
@@ -394,17 +405,17 @@ Partial Public Class Frmauthor
                 frequest.Method = WebRequestMethods.Ftp.UploadFile
                 'open file to upload
                 BinaryReader = System.IO.File.ReadAllBytes(str1path)
-                Dim sremailstream As Stream = frequest.GetRequestStream()
-                sremailstream.Write(BinaryReader, 0, BinaryReader.Length)
-                sremailstream.Close()
-                sremailstream.Dispose()
-                strexmessage = ""
+                Using sremailstream As Stream = frequest.GetRequestStream()
+                    sremailstream.Write(BinaryReader, 0, BinaryReader.Length)
+                    sremailstream.Close()
+                End Using
+                strexmessage = strprevmessage
                 Me.Cursor = Cursors.Default
             Catch se As WebException
                 strexmessage = se.Message
-                ' The match is on the exact message text, so the same 530 reply worded differently
-                ' is treated like any other failure.
-                If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+                ' The match is on the 530 status code of the FTP reply, whatever the wording of
+                ' the message.
+                If TypeOf se.Response Is FtpWebResponse AndAlso DirectCast(se.Response, FtpWebResponse).StatusCode = FtpStatusCode.NotLoggedIn Then
                     ' cnt goes up once per login dialog, so there are at most three prompts and
                     ' four attempts in all before giving up.
                     If cnt < 3 And modexportexam.gblnftplogincancel = False Then
