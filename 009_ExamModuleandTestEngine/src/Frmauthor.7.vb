@@ -15,7 +15,7 @@ Partial Public Class Frmauthor
         Dim i As Integer
         Dim strPassportPath As String = ""
         Dim strdbpath As String = ""
-        Dim oledbcon As System.Data.OleDb.OleDbConnection
+        Dim oledbcon As System.Data.OleDb.OleDbConnection = Nothing
         Dim ds As Data.DataSet
         Dim da As OleDbDataAdapter
         Dim thetable As Data.DataTable
@@ -169,6 +169,8 @@ Partial Public Class Frmauthor
                             strquesav = Path.GetFileName(strquesav)
                             copy_thefiles(strpath, strexcelfile)
                             strPassportPath = strquesav
+                        Else
+                            strPassportPath = ""
                         End If
                         stransw1 = System.Convert.ToString(IIf(IsDBNull((rtable.Item("Option1"))), "NA", rtable.Item("Option1")))
                         stransw1 = save_editorcontent_inaddmode(stransw1)
@@ -285,6 +287,7 @@ Partial Public Class Frmauthor
                     MsgBox("Imported successfully", MsgBoxStyle.Information, "import from excel")
                     j = j + 1
                 Next
+                importqus_database_html = True
             Else
                 Me.Cursor = Cursors.Default
                 importqus_database_html = False
@@ -294,6 +297,8 @@ Partial Public Class Frmauthor
             MsgBox(ex.Message)
             Me.Cursor = Cursors.Default
 
+        Finally
+            If oledbcon IsNot Nothing Then oledbcon.Close()
         End Try
     End Function
 
@@ -438,7 +443,7 @@ Partial Public Class Frmauthor
         secondindex = secondindex - index
 
         If secondindex > 0 Then
-            If secondindex > index Then
+            If secondindex > 2 Then
                 strspan = strinput.Substring(index, secondindex)
                 strinput = strinput.Replace(strspan, "").Replace("</SPAN>", "")
 
@@ -550,14 +555,13 @@ Partial Public Class Frmauthor
                     For Each imgmatch As Match In Regex.Matches(strline, strtagval, RegexOptions.IgnoreCase)
                         If imgmatch.Index > 0 Then
                             Dim strtmpimgval, strtempstr As String
-                            strtmpimgval = strline
+                            strtmpimgval = strline.Substring(imgmatch.Index)
                             strtmpimgval = Trim(strtmpimgval)
                             i = InStr(strtmpimgval, "SRC", CompareMethod.Text)
 
                             If i > 0 Then
-                                ' Same offset arithmetic as display_imagetag, applied to the whole
-                                ' trimmed line, so every IMG match on a line reads that line's
-                                ' first SRC.
+                                ' Same offset arithmetic as display_imagetag, applied to the text
+                                ' from this IMG match onward, so each match reads its own SRC.
                                 startindex = i + 4
 
                                 endindex = strtmpimgval.IndexOf("""", startindex)
