@@ -279,10 +279,10 @@ Partial Public Class Frmauthor
                 ' The whole template is read into memory and written in a single call.
                 Dim fileContents As Byte() = File.ReadAllBytes(Readfilepath)
 
-                Dim requestStream As Stream = request.GetRequestStream()
-                requestStream.Write(fileContents, 0, fileContents.Length)
-                requestStream.Close()
-                requestStream.Dispose()
+                Using requestStream As Stream = request.GetRequestStream()
+                    requestStream.Write(fileContents, 0, fileContents.Length)
+                    requestStream.Close()
+                End Using
                 strexmessage = ""
                 ' The wait cursor is reset on every exit path, including the no-network and error
                 ' paths.
