@@ -182,12 +182,13 @@ Partial Public Class Frmauthor
         'Calling the method to preapre the backup data
         objDBConversionModule.ConvertDatabase(stroldfolderpath)
 
-        ' The exam folder is copied to the root of drive C with overwrite on, and that copy is
+        ' The exam folder is copied to a new folder under the temporary directory, and that copy is
         ' what gets zipped. It is deleted again once the archive exists.
-        My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strfoldername, "C:\" & strfoldername, True)
+        Dim strtempcopyroot As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        My.Computer.FileSystem.CopyDirectory(App_path() & "\" & strfoldername, strtempcopyroot & "\" & strfoldername, True)
 
         Dim strfolderpasstozip, strzippath As String
-        strfolderpasstozip = "C:\" & strfoldername
+        strfolderpasstozip = strtempcopyroot & "\" & strfoldername
         strzippath = strzipfilename
         If (System.IO.Directory.Exists(strfolderpasstozip)) Then
             'create the zip file 
@@ -197,7 +198,7 @@ Partial Public Class Frmauthor
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
-        Dim objdircopy As New DirectoryInfo("C:\" & strfoldername)
+        Dim objdircopy As New DirectoryInfo(strtempcopyroot)
         If (objdircopy.Exists = True) Then
             objdircopy.Delete(True)
         End If
@@ -237,9 +238,8 @@ Partial Public Class Frmauthor
         End If
 
 
-        ' The name is taken as a relative path, so it is resolved against the current working
-        ' directory.
-        objdirectory = New DirectoryInfo(strfoldername)
+        ' The name is resolved against the application folder.
+        objdirectory = New DirectoryInfo(App_path() & "\" & strfoldername)
 
         If (objdirectory.Exists) Then
             objdirectory.Delete(True)
@@ -402,8 +402,8 @@ Partial Public Class Frmauthor
                 strdata = ""
 
                 ' Operation code 4 asks the server about categories for this candidate, exam and
-                ' mode. Field values are joined as they stand, without URL encoding.
-                strdata = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&as=" + gstrmode
+                ' mode. The exam name is URL-encoded; the other field values are joined as they stand.
+                strdata = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + WebUtility.UrlEncode(gfoldername) + "&as=" + gstrmode
 
 
                 Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(strdata)
@@ -422,6 +422,10 @@ Partial Public Class Frmauthor
                 Dim strenrqdata As String
                 strenrqdata = objstreamreader.ReadToEnd()
 
+                objstreamreader.Close()
+                objstream.Close()
+                objwebresponse.Close()
+
                 ' A reply of exactly "1" means no category exists for the exam, so the author is
                 ' blocked from adding questions.
                 If strenrqdata = "1" Then
@@ -429,10 +433,6 @@ Partial Public Class Frmauthor
                     blncatexists = False
                     Return blncatexists
                 End If
-
-                objstreamreader.Close()
-                objstream.Close()
-                objwebresponse.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
