@@ -350,7 +350,7 @@ Partial Public Class Frmfillinblanktypeques
         Next
         For intans = 0 To intcountspecialchar - 1
             txtansopt(intans).Visible = True
-            txtansopt(intans).Text = arranswers(intans)
+            txtansopt(intans).Text = If(intans <= UBound(arranswers), arranswers(intans), "")
             lblansopt(intans).Visible = True
             lblansopt(intans).Text = intans + 1 & "."
         Next
@@ -484,6 +484,7 @@ Partial Public Class Frmfillinblanktypeques
                 Call PopulatequestionandAnswer()
             Else
                 'get current qid
+                If curqind > UBound(gstrqids) Then curqind = UBound(gstrqids)
                 If check_curqindexists() = True Then
                     Call PopulatequestionandAnswer()
                 End If
@@ -496,9 +497,9 @@ Partial Public Class Frmfillinblanktypeques
         check_questidexists = False
         For int3 = 0 To UBound(gstrqids) - 1
             ctlqid = Split(gstrqids(int3), "#")
-            curqind = ctlqid(0)
             qid = ctlqid(1)
             If qid = gintqid Then
+                curqind = ctlqid(0)
                 check_questidexists = True
                 Exit For
             End If
