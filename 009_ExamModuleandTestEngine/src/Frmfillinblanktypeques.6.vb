@@ -176,8 +176,11 @@ Startupload: If blnlogin = True Then
 
             ftpStream = ftpRequest.GetRequestStream()
 
-            ftpStream.Write(fileContents, 0, fileContents.Length)
-            ftpStream.Close()
+            Try
+                ftpStream.Write(fileContents, 0, fileContents.Length)
+            Finally
+                ftpStream.Close()
+            End Try
             ftpStream.Dispose()
             strexmessage = ""
             Me.Cursor = Cursors.Default
@@ -220,7 +223,7 @@ Startupload: If blnlogin = True Then
                 Dim objstream As Stream = Nothing
                 req = DirectCast(WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim postData As String = ""
-                postData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername _
+                postData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(gfoldername) _
                 & "&startqid=" & gintqid & "&as=" & gstrmode & "&qtype=" & gstrqtype
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(postData)
                 req.Method = "POST"
@@ -229,9 +232,10 @@ Startupload: If blnlogin = True Then
                 dataStream.Write(byteArray, 0, byteArray.Length)
                 dataStream.Close()
                 Response = req.GetResponse()
-                dataStream = Response.GetResponseStream()
-                Dim sr = New StreamReader((dataStream))
-                strrespfromsrv = sr.ReadToEnd()
+                Try
+                    dataStream = Response.GetResponseStream()
+                    Dim sr = New StreamReader((dataStream))
+                    strrespfromsrv = sr.ReadToEnd()
                 ' Replies "1" to "4" name the step that failed and "5" means success. Any other
                 ' reply shows nothing.
                 If strrespfromsrv = "1" Then
@@ -245,9 +249,11 @@ Startupload: If blnlogin = True Then
                 ElseIf strrespfromsrv = "5" Then
                     MsgBox("Question deleted successfully", MsgBoxStyle.Information, "delete question")
                 End If
-                sr.Close()
-                dataStream.Close()
-                Response.Close()
+                    sr.Close()
+                    dataStream.Close()
+                Finally
+                    Response.Close()
+                End Try
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
             End If
@@ -281,14 +287,17 @@ Startupload: If blnlogin = True Then
                 dataStream.Write(byteArray, 0, byteArray.Length)
                 dataStream.Close()
                 Response = req.GetResponse()
-                dataStream = Response.GetResponseStream()
-                Dim sr = New StreamReader((dataStream))
-                strscreencount = sr.ReadToEnd()
-                intscreencount = CInt(strscreencount)
-                fetch_totalques = intscreencount
-                sr.Close()
-                dataStream.Close()
-                Response.Close()
+                Try
+                    dataStream = Response.GetResponseStream()
+                    Dim sr = New StreamReader((dataStream))
+                    strscreencount = sr.ReadToEnd()
+                    intscreencount = CInt(strscreencount)
+                    fetch_totalques = intscreencount
+                    sr.Close()
+                    dataStream.Close()
+                Finally
+                    Response.Close()
+                End Try
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
             End If
