@@ -108,7 +108,7 @@ Partial Public Class Frmfillinblanktypeques
                 Exit Sub
             End If
         Catch ex As Exception
-
+            stradminname = "No Record Found"
 
         End Try
 
@@ -155,7 +155,7 @@ Partial Public Class Frmfillinblanktypeques
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strauthname = "No Record Found"
 
         End Try
 
@@ -209,11 +209,14 @@ Partial Public Class Frmfillinblanktypeques
         'create the request object based on the file name
         Dim req As HttpWebRequest = _
                    CType(WebRequest.Create(filename), HttpWebRequest)
+        Dim resp As HttpWebResponse = Nothing
+        Dim respstream As Stream = Nothing
+        Dim writestream As FileStream = Nothing
         Try
             'retreive the response object (using the request object)
-            Dim resp As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
+            resp = CType(req.GetResponse(), HttpWebResponse)
             'create a read stream object to read the file
-            Dim respstream As Stream = resp.GetResponseStream()
+            respstream = resp.GetResponseStream()
             'prepare to read the file into a byte array
             Dim b(20000000) As Byte
             Dim totalLenght As Int32 = b.Length
@@ -229,7 +232,7 @@ Partial Public Class Frmfillinblanktypeques
             End While
 
             'open a write stream and write the byte array to the new file
-            Dim writestream As New FileStream(newFile, _
+            writestream = New FileStream(newFile, _
                FileMode.OpenOrCreate, FileAccess.Write)
             writestream.Write(b, 0, pos)
 
@@ -240,6 +243,10 @@ Partial Public Class Frmfillinblanktypeques
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If writestream IsNot Nothing Then writestream.Close()
+            If respstream IsNot Nothing Then respstream.Close()
+            If resp IsNot Nothing Then resp.Close()
         End Try
     End Function
     Private Sub procto_download_quesdetfile()
@@ -396,7 +403,7 @@ Partial Public Class Frmfillinblanktypeques
                 uribase = New Uri(gserverurl + "/AuthorExamOperations.php")
                 request = WebRequest.Create(uribase)
                 Dim strrq As String = ""
-                strrq = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&startqid=" & gintqid & "&as=" & gstrmode
+                strrq = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & WebUtility.UrlEncode(gfoldername) & "&startqid=" & gintqid & "&as=" & gstrmode
                 Dim str() As Byte = System.Text.Encoding.UTF8.GetBytes(strrq)
 
                 ' Set the ContentType and Method properties.
@@ -414,6 +421,10 @@ Partial Public Class Frmfillinblanktypeques
                 Dim sr As StreamReader = New StreamReader(classStream)
 
                 Dim strstream As String = sr.ReadToEnd()
+                ' Close  the Stream object.
+                sr.Close()
+                classStream.Close()
+                getResponse.Close()
                 If strstream = "1" Then
                     MsgBox("Could not reorder question table", MsgBoxStyle.Information, "Question")
                     Exit Sub
@@ -423,10 +434,6 @@ Partial Public Class Frmfillinblanktypeques
                 ElseIf strstream = "3" Then
                     Exit Sub
                 End If
-                ' Close  the Stream object.
-                sr.Close()
-                classStream.Close()
-                getResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
