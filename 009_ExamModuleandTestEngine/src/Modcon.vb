@@ -149,6 +149,8 @@ Module Modcon
         cmd1.ExecuteNonQuery()
         cmd1 = New OleDbCommand("UPDATE Type1ImagePath set QId = QId-1 where QId > " & gintqid, con)
         cmd1.ExecuteNonQuery()
+        cmd1 = New OleDbCommand("UPDATE QuestIds set QId = QId-1 where QId > " & gintqid, con)
+        cmd1.ExecuteNonQuery()
         cmd1 = New OleDbCommand("UPDATE Testlet_ScmQus set QId = QId-1 where QId > " & gintqid, con)
         cmd1.ExecuteNonQuery()
         cmd1 = New OleDbCommand("UPDATE Testlet_ScsubQus set QId = QId-1 where QId > " & gintqid, con)
@@ -397,6 +399,7 @@ Module Modcon
         End Try
         ' DoesTableExist opens its own connection from constr while cnx stays open, so the file is
         ' opened twice at the same time.
+        Try
         If DoesTableExist(strtable1, constr) = False Then
             cmd = New OleDbCommand("CREATE TABLE " & strtable1 & "(AnsSrNo INTEGER , Answer Memo ,AnsSel Memo,QID number,AnsCtlVisible YesNo)", cnx)
             cmd.ExecuteNonQuery()
@@ -434,9 +437,11 @@ Module Modcon
             cmd = New OleDbCommand("update AdminDef set FinalExamdef=true , BookmarkedQuesDef=true , IncorrectQuesDef=true ,CustomiseExamDef=true , EnableLogin=false , ExamsEnabled=1 ", cnx)
             cmd.ExecuteNonQuery()
         End If
-        cnx.Close()
-        cnx.Dispose()
-        cnx.Close()
+        Finally
+            cnx.Close()
+            cnx.Dispose()
+            cnx.Close()
+        End Try
     End Sub
     'Function to check for table
     Private Function DoesTableExist(ByVal tblName As String, ByVal cnnStr As String) As Boolean
@@ -663,16 +668,17 @@ Module Modcon
     'Function to download file from the server
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
-        Dim strm As Stream
+        Dim strm As Stream = Nothing
         Dim Req As HttpWebRequest = HttpWebRequest.Create(filename)
-        Dim Data As WebResponse
+        Dim Data As WebResponse = Nothing
+        Dim NewFile2 As FileStream = Nothing
 
         Try
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
             Data = Req.GetResponse
             strm = Data.GetResponseStream()
-            ' The body goes into one fixed buffer of 1,000,001 bytes. Reading stops when the
-            ' buffer is full, so any part of a response beyond that size is not written.
+            ' The body goes into a buffer that starts at 1,000,001 bytes and is doubled whenever
+            ' it fills, so the whole response is kept.
             Dim Buffer(1000000) As Byte
             Dim Length As Integer = Buffer.Length
             Dim LngBuf As Integer = 0
@@ -683,10 +689,14 @@ Module Modcon
                 End If
                 LngBuf += y
                 Length -= y
+                If Length = 0 Then
+                    ReDim Preserve Buffer(Buffer.Length * 2 - 1)
+                    Length = Buffer.Length - LngBuf
+                End If
             End While
             ' The file is created only after the whole body has been read, so a failed download
             ' never leaves a partial file at newFile.
-            Dim NewFile2 As New FileStream(newFile, FileMode.Create, FileAccess.Write)
+            NewFile2 = New FileStream(newFile, FileMode.Create, FileAccess.Write)
             NewFile2.Write(Buffer, 0, LngBuf)
 
             strm.Close()
@@ -694,6 +704,10 @@ Module Modcon
             GetFile = True
         Catch ex As Exception
             GetFile = False
+        Finally
+            If NewFile2 IsNot Nothing Then NewFile2.Close()
+            If strm IsNot Nothing Then strm.Close()
+            If Data IsNot Nothing Then Data.Close()
         End Try
     End Function
     'Function to get the baseboard serial number on the machine
@@ -740,6 +754,7 @@ Module Modcon
     Function functoret_noofauthors()
         Dim intcnt As Integer = 0
         Dim strops As String = "2"
+        Dim response As WebResponse = Nothing
         Try
             If NetworkInterface.GetIsNetworkAvailable Then
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
@@ -764,7 +779,7 @@ Module Modcon
                 stream.Write(parameter, 0, parameter.Length)
                 ' Close stream
                 stream.Close()
-                Dim response As WebResponse = httpreq.GetResponse()
+                response = httpreq.GetResponse()
                 ' Retrieve the contents of the page into a stream by using the GetResponseStream method:
                 stream = response.GetResponseStream
                 ' Open the stream using StreamReader for easy access.
@@ -791,6 +806,8 @@ Module Modcon
                 Exit Function
             End If
         Catch ex As Exception
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
         Return intcnt
     End Function
@@ -1318,6 +1335,9 @@ Module Modcon
                     i = 0
                     intcnt = i
 
+                    reader.Close()
+                    stream.Close()
+                    response.Close()
                     GoTo cntinue
                 ElseIf srvroutput = "2" Then
                     'file is found
@@ -1443,6 +1463,9 @@ cntinue:
                     i = 0
                     intcnt = i
 
+                    reader.Close()
+                    stream.Close()
+                    response.Close()
                     GoTo cntinue
 
                 End If
@@ -1533,6 +1556,9 @@ cntinue:
                     i = 0
                     intcnt = i
 
+                    reader.Close()
+                    stream.Close()
+                    response.Close()
                     GoTo cntinue
 
                 End If
