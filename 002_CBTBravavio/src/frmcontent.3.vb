@@ -311,12 +311,11 @@ Partial Public Class frmcontent
             ' Only the first matching category row is used.
             lstrResult.Read()
             strnotesid = Convert.ToString(lstrResult("notes_ind"))
-            ' With Option Strict off, a null in notes_type, l1id or l2id throws
-            ' InvalidCastException on assignment.
-            strnotestype = lstrResult("notes_type")
+            ' Convert.ToString turns a null field into an empty string.
+            strnotestype = Convert.ToString(lstrResult("notes_type"))
 
-            strl1id = lstrResult("l1id")
-            strl2id = lstrResult("l2id")
+            strl1id = Convert.ToString(lstrResult("l1id"))
+            strl2id = Convert.ToString(lstrResult("l2id"))
 
         End If
         Finally
