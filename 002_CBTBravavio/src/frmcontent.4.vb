@@ -25,12 +25,11 @@ Partial Public Class frmcontent
             drbookmark = cbobookmark.ExecuteReader
             If drbookmark.HasRows = True Then
                 drbookmark.Read()
-                ' Convert.ToString turns a DBNull notes_ind into an empty string. The other three
-                ' columns are assigned directly, so they must hold values in the matched row.
+                ' Convert.ToString turns a DBNull field into an empty string.
                 strnotesind = Convert.ToString(drbookmark.Item("notes_ind"))
-                strnotestype = drbookmark.Item("notes_type")
-                strnotesindl1 = drbookmark.Item("l1id")
-                strnotesindl2 = drbookmark.Item("l2id")
+                strnotestype = Convert.ToString(drbookmark.Item("notes_type"))
+                strnotesindl1 = Convert.ToString(drbookmark.Item("l1id"))
+                strnotesindl2 = Convert.ToString(drbookmark.Item("l2id"))
             End If
             ' The reader must be closed before the next ExecuteReader on the same connection,
             ' which allows only one open reader at a time.
@@ -144,9 +143,9 @@ Partial Public Class frmcontent
             If drbookmark.HasRows = True Then
                 drbookmark.Read()
                 strnotesind = Convert.ToString(drbookmark.Item("notes_ind"))
-                strnotestype = drbookmark.Item("notes_type")
-                strnotesindl1 = drbookmark.Item("l1id")
-                strnotesindl2 = drbookmark.Item("l2id")
+                strnotestype = Convert.ToString(drbookmark.Item("notes_type"))
+                strnotesindl1 = Convert.ToString(drbookmark.Item("l1id"))
+                strnotesindl2 = Convert.ToString(drbookmark.Item("l2id"))
             End If
             drbookmark.Close()
             If (strnotestype = "L2") Then
@@ -529,9 +528,9 @@ Partial Public Class frmcontent
             If drbookmark.HasRows = True Then
                 drbookmark.Read()
                 strnotesind = Convert.ToString(drbookmark.Item("notes_ind"))
-                strnotestype = drbookmark.Item("notes_type")
-                strnotesindl1 = drbookmark.Item("l1id")
-                strnotesindl2 = drbookmark.Item("l2id")
+                strnotestype = Convert.ToString(drbookmark.Item("notes_type"))
+                strnotesindl1 = Convert.ToString(drbookmark.Item("l1id"))
+                strnotesindl2 = Convert.ToString(drbookmark.Item("l2id"))
             End If
             drbookmark.Close()
             If (strnotestype = "L2") Then
