@@ -100,12 +100,21 @@ Public Class ContentTests
     <Fact>
     Public Sub Forgot_password_gives_the_password_of_the_email_id()
         Seed.Make("TForgot_Tester_01-01-24")
+        ' The candidates of a lesson are its admin's candidates on the server, which mails the password.
+        Seed.Post("desktop_login_standard.php", "op=4&uemail=cbt-forgot@example.org&pwd=adm123&fname=Cy&lname=Admin")
+        Dim stradminid As String = Seed.Post("AuthorCreatedb.php", "op=5&uemail=cbt-forgot@example.org")
+        Seed.Post("AuthorCandOperations.php", "op=1&candidateid=" & stradminid & "&candname=Ann Lee&candemailid=ann@example.org&candpasswd=secret&userid=ann")
+        Seed.Exec("update Cand_Details set adminid=?", CInt(stradminid))
+        Dim stroutbox As String = Path.Combine(Seed.SuiteRoot, "stubs/server/data/outbox.txt")
+        Dim strsent As String = File.ReadAllText(stroutbox)
         Dim f As New frmforgotpass
         f.Show()
         Dialogs.Watch()
         f.txtemailid.Text = "ann@example.org"
         f.butenter.PerformClick()
-        Assert.Contains("Your password is: secret", String.Join("|", Dialogs.Texts))
+        Assert.Contains("Password has been send to your email id", String.Join("|", Dialogs.Texts))
+        Assert.DoesNotContain("secret", String.Join("|", Dialogs.Texts))
+        Assert.Contains("To: ann@example.org", File.ReadAllText(stroutbox).Substring(strsent.Length))
         CloseAll()
     End Sub
 
@@ -215,6 +224,22 @@ Public Class ContentTests
         Seed.Click(f, "iii) Picture", MouseButtons.Right)
         Assert.True(Seed.Note("Rich notes", "viewed"))
         Assert.False(Seed.Note("Picture", "viewed"))
+        CloseAll()
+    End Sub
+
+    <Fact>
+    Public Sub A_section_whose_level_ids_are_null_keeps_its_notes_read_bookmarks_and_resets()
+        Dim f As frmcontent = Seed.Content("TNullIds_Tester_01-01-24")
+        Seed.Exec("update Tbl_Notes_Category set l1id=Null,l2id=Null where notes_type='L1'")
+        Seed.Click(f, "i) Welcome text")
+        Seed.Click(f, "ii) Rich notes")
+        Assert.True(Seed.Note("Welcome text", "viewed"))
+        Seed.Click(f, "i) Welcome text", MouseButtons.Right)
+        f.mnubookmarklab.PerformClick()
+        Assert.True(Seed.Note("Welcome text", "bookmarked"))
+        Seed.Click(f, "i) Welcome text", MouseButtons.Right)
+        f.mnuresetlabs.PerformClick()
+        Assert.False(Seed.Note("Welcome text", "viewed"))
         CloseAll()
     End Sub
 

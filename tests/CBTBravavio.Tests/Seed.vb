@@ -61,6 +61,14 @@ Public Module Seed
         cmd.ExecuteNonQuery()
     End Sub
 
+    ''' <summary>A call to the server stand-in, posted as the programs post it.</summary>
+    Public Function Post(ByVal strscript As String, ByVal strbody As String) As String
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
+            Return wc.UploadString(Modcon.gserverurl & "/" & strscript, strbody)
+        End Using
+    End Function
+
     Public Function Scalar(ByVal strsql As String, ParamArray args() As Object) As Object
         Dim cmd = Modcon.con.CreateCommand()
         cmd.CommandText = strsql
