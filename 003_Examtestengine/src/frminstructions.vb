@@ -957,7 +957,7 @@ L1:
                 Dim request As System.Net.HttpWebRequest = System.Net.WebRequest.Create(adminuri)
                 Dim strrequest As String = ""
                 Dim bytearr() As Byte
-                strrequest = "&op=" & intopcode & "&adminid=" & adminiddb & "&classname=" & strgrpname & "&examname=" & strexamname & "&sectionname=" & strsecname & "&groupname=" & strsubsec & "&type=" & strtesttyp & "&subtest=" & strsubstestname
+                strrequest = "&op=" & intopcode & "&adminid=" & adminiddb & "&classname=" & WebUtility.UrlEncode(strgrpname) & "&examname=" & WebUtility.UrlEncode(strexamname) & "&sectionname=" & WebUtility.UrlEncode(strsecname) & "&groupname=" & WebUtility.UrlEncode(strsubsec) & "&type=" & strtesttyp & "&subtest=" & WebUtility.UrlEncode(strsubstestname)
                 bytearr = System.Text.Encoding.UTF8.GetBytes(strrequest)
 
                 request.Method = "POST"
