@@ -372,6 +372,8 @@ Partial Public Class frmgrade
             requestStream.Write(fileContents, 0, fileContents.Length)
             requestStream.Close()
             requestStream.Dispose()
+            Dim ftpresp As FtpWebResponse = CType(reqftp.GetResponse(), FtpWebResponse)
+            ftpresp.Close()
             procto_delete_filefromlocalpath(strgradefilepath)
         Catch ex As Exception
         Finally
