@@ -1012,7 +1012,7 @@ Public Class frmuserlogin
         Dim examname As String
         Dim str2tmp As String
         Dim opcode As String
-        str2tmp = DateTime.Now.ToString("yyyy/MM/dd")
+        str2tmp = DateTime.Now.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture)
         opcode = "17"
         Dim exammode As String
         exammode = "Exam Mode"
@@ -1041,7 +1041,7 @@ Public Class frmuserlogin
                 myhttprequest = HttpWebRequest.Create(uri)
                 Dim data As String = ""
 
-                data = "&op=" & opcode & "&adminid=" & str & "&CandidateName=" & gstrcname & "&ExamName=" & examname & "&UserName=" & gstremailid & "&Exammode=" & exammode & "&SubTestName=" & subtest & "&ExDate=" & str2tmp & "&exam=" & examname
+                data = "&op=" & opcode & "&adminid=" & str & "&CandidateName=" & WebUtility.UrlEncode(gstrcname) & "&ExamName=" & WebUtility.UrlEncode(examname) & "&UserName=" & WebUtility.UrlEncode(gstremailid) & "&Exammode=" & exammode & "&SubTestName=" & WebUtility.UrlEncode(subtest) & "&ExDate=" & str2tmp & "&exam=" & WebUtility.UrlEncode(examname)
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(data)
                 ' Set the ContentType property of the WebRequest.
                 myhttprequest.Method = "POST"
@@ -1055,15 +1055,14 @@ Public Class frmuserlogin
                 Dim sr As StreamReader = New StreamReader(stream)
                 Dim strres As String
                 strres = sr.ReadToEnd()
+                sr.Close()
+                myhttpresponse.Close()
 
                 If strres = "0" Then
                     Return False
                 ElseIf strres = "1" Then
                     Return True
                 End If
-                sr.Close()
-                stream.Close()
-                myhttpresponse.Close()
             Else
                 Exit Function
             End If
