@@ -807,7 +807,7 @@ Public Class frmuserlogin
 
                 myhttprequest = HttpWebRequest.Create(uri)
                 Dim data As String = ""
-                data = "&op=" & opcode & "&adminid=" & str & "&classname=" & strgrpname & "&examname=" & examname & "&sectionname=" & strsecname & "&groupname=" & strsubsec & "&type=" & status & "&subtest=" & subtest
+                data = "&op=" & opcode & "&adminid=" & str & "&classname=" & WebUtility.UrlEncode(strgrpname) & "&examname=" & WebUtility.UrlEncode(examname) & "&sectionname=" & WebUtility.UrlEncode(strsecname) & "&groupname=" & WebUtility.UrlEncode(strsubsec) & "&type=" & status & "&subtest=" & WebUtility.UrlEncode(subtest)
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(data)
                 ' Set the ContentType property of the WebRequest.
                 myhttprequest.Method = "POST"
