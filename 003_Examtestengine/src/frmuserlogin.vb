@@ -202,6 +202,7 @@ Public Class frmuserlogin
         If System.IO.File.Exists(strpath) = True Then
             Dim stream As New System.IO.FileStream(strpath, IO.FileMode.Open, IO.FileAccess.Read)
             file = New System.IO.StreamReader(stream)
+            Try
             Do While (file.Peek() <> -1)
                 str1 = file.ReadLine()
                 str1 = Trim(str1)
@@ -209,8 +210,10 @@ Public Class frmuserlogin
                 param(UBound(param)) = str1
                 ReDim Preserve param(UBound(param) + 1)
             Loop
-            file.Close()
-            If UBound(param) > 0 Then
+            Finally
+                file.Close()
+            End Try
+            If UBound(param) > 3 Then
                 gstrserusername = (param(1))
                 gstrserpasswd = (param(2))
                 gserverurl = (param(4))
