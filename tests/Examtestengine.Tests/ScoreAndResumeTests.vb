@@ -78,4 +78,62 @@ Partial Public Class EngineTests
         frmr.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub CategoryScoreAboveWhatAShortHoldsIsGraded()
+        StartExam("SeedCatMax")
+        Exec("update AdminConfig set viewcatscore=Yes")
+        'a category and its sub-category of 400 marks, all of them on question 1, answered right
+        Exec("update Categories set catmaxscore=400")
+        Exec("insert into Subcategory values (1,'Seed sub',1,400,0,No,0)")
+        Exec("update Questions set subcatind=1, Grade=0") : Exec("update Questions set Grade=400 where QId=1")
+        Exec("insert into AnsSelected(QId,Answer) values(1,2)")
+        Dim frmg As New frmgrade
+        frmg.Show()
+        Application.DoEvents()
+        Dim dt As DataTable = Invoke(frmg, "GetDataTable", frmg.Controls.Find("dgcatwisescore1", True)(0), True)
+        Assert.Equal("400", CStr(dt.Rows(0)(2)))
+        Assert.Equal(400, CInt(CType(frmg.Controls.Find("dgsubcatwisescore", True)(0), DataGridView).Rows(0).Cells(2).Value))
+        frmg.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ReportCarriesNoStatusToAQuestionItCannotMark()
+        StartExam("SeedReport")
+        'question 1 (S) answered right, then the testlet, which the report does not mark
+        Exec("delete from QuestIds") : Exec("insert into QuestIds([Index],QId) values(1,1)") : Exec("insert into QuestIds([Index],QId) values(2,3)")
+        Exec("insert into AnsSelected(QId,Answer) values(1,2)")
+        Dim strreport As String = Invoke(New frmgrade, "functo_ret_quesdet")
+        Assert.Contains("Qid - 1:1:", strreport)
+        Assert.Contains("Qid - 3:0:0:" & vbCrLf, strreport)
+    End Sub
+
+    <Fact>
+    Public Sub ModeFormLeavesLearnModeOffWhenTheExamTurnsItOff()
+        SeedExam.Open("SeedNoLearn")
+        Exec("update AdminConfig set LearnMode=No")
+        Dim frmm As New frmmode
+        frmm.Show()
+        Application.DoEvents()
+        'Next goes on with the mode that is checked: exam mode, not the learn mode the exam turned off
+        Assert.False(CType(frmm.Controls.Find("rdolearnmode", True)(0), RadioButton).Checked)
+        Assert.True(CType(frmm.Controls.Find("rdoexammode", True)(0), RadioButton).Checked)
+        frmm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub WatermarkImageOfAnExhibitsNameIsUsedAndTheExhibitKept()
+        SeedExam.Open("SeedWatermark")
+        Dim strap As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "BravavioEnterprise", "SeedWatermark")
+        Dim bytexhibit() As Byte = IO.File.ReadAllBytes(IO.Path.Combine(strap, "dt1.png"))
+        'a picture of its own, named like the exam's exhibit dt1.png
+        Dim strmine As String = IO.Path.Combine(IO.Path.GetTempPath(), "wmpick", "dt1.png")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strmine))
+        Using bmp As New Bitmap(123, 45)
+            bmp.Save(strmine, Imaging.ImageFormat.Png)
+        End Using
+        Dim strname As String = Invoke(New frmwatermarktext, "copy_thefiles", strmine, "dt1.png")
+        Assert.Equal(IO.File.ReadAllBytes(strmine), IO.File.ReadAllBytes(IO.Path.Combine(strap, strname)))
+        Assert.Equal(bytexhibit, IO.File.ReadAllBytes(IO.Path.Combine(strap, "dt1.png")))
+    End Sub
+
 End Class
