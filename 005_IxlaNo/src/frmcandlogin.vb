@@ -822,7 +822,7 @@ Public Class frmcandlogin
                 Dim objRequestD As HttpWebRequest = CType(WebRequest.Create(requestURL), HttpWebRequest)
                 Dim postParams As String = ""
                 'String containing all the post parameters
-                postParams = "&op=" & op & "&adminid=" & stradminid & "&classname=" & strgrpname & "&examname=" & stexname & "&sectionname=" & strsecname & "&groupname=" & strsubsec & "&type=" & strtype & "&subtest=" & stsubtest
+                postParams = "&op=" & op & "&adminid=" & stradminid & "&classname=" & WebUtility.UrlEncode(strgrpname) & "&examname=" & WebUtility.UrlEncode(stexname) & "&sectionname=" & WebUtility.UrlEncode(strsecname) & "&groupname=" & WebUtility.UrlEncode(strsubsec) & "&type=" & strtype & "&subtest=" & WebUtility.UrlEncode(stsubtest)
                 Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(postParams)
                 objRequestD.Method = "POST"
                 objRequestD.ContentType = "application/x-www-form-urlencoded"
@@ -1005,7 +1005,7 @@ Public Class frmcandlogin
                 Dim objRequestD As HttpWebRequest = CType(WebRequest.Create(requestURL), HttpWebRequest)
                 Dim postParams As String = ""
                 'String containing all the post parameters
-                postParams = "&op=" & op & "&adminid=" & stradminid & "&ExamName=" & stexname & "&UserName=" & Uri.EscapeDataString(gstremailid) & "&SubTestName=" & stsubtest & "&ExDate=" & stdate
+                postParams = "&op=" & op & "&adminid=" & stradminid & "&ExamName=" & Uri.EscapeDataString(stexname) & "&UserName=" & Uri.EscapeDataString(gstremailid) & "&SubTestName=" & Uri.EscapeDataString(stsubtest) & "&ExDate=" & stdate
                 Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(postParams)
                 objRequestD.Method = "POST"
                 objRequestD.ContentType = "application/x-www-form-urlencoded"
