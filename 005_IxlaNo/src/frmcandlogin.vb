@@ -197,7 +197,7 @@ Public Class frmcandlogin
                 strvalue = "em"
                 blnuserexists = True
                 Exit While
-            ElseIf ustrname = struserid Then
+            ElseIf struserid <> "" AndAlso ustrname = struserid Then
                 strvalue = "uid"
                 blnuserexists = True
                 Exit While
