@@ -34,7 +34,9 @@ Public Class CandidateTests
             CloseAll()
             Dim other As String = ";INSERT INTO Cand_Details (candid, candname, candemailid, candpassword, adminid, user_id, candprofpic) VALUES (2, 'Ben', 'ben@example.org', 'c2VjcmV0MQ==', '7', 'ben01', 'NA')"
             Assert.True(Login(Seed.Start(extrasql:=other), "ben@example.org", "secret1") Is Nothing, mb.ToString())
-            Assert.Equal(2, mb.Shown.Where(Function(s) s.StartsWith("Check login details")).Count())
+            CloseAll()
+            Assert.True(Login(Seed.Start(extrasql:=";UPDATE Cand_Details SET user_id=NULL"), "", "") Is Nothing, mb.ToString())
+            Assert.Equal(3, mb.Shown.Where(Function(s) s.StartsWith("Check login details")).Count())
         End Using
     End Sub
 
@@ -116,6 +118,19 @@ Public Class CandidateTests
                 ticks += 1
             Loop
             Assert.InRange(ticks, left - 1, left + 60)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Countdown_goes_on_past_a_full_hour_without_losing_a_minute()
+        Using mb As New MsgBoxes
+            Dim frm As Form = Seed.Start()
+            frm.Show()
+            Run(frm, "calulate_timeleft", 60) ' 01:00:59
+            For i As Integer = 1 To 61
+                Run(frm, "Timer1_Tick")
+            Next
+            Assert.Equal("00:59:58", Ctl(Of Label)(frm, "lbltime").Text)
         End Using
     End Sub
 

@@ -32,6 +32,17 @@ Public Class ResultsTests
     End Sub
 
     <Fact>
+    Public Sub Results_login_with_empty_name_and_password_is_refused()
+        Using mb As New MsgBoxes
+            Dim frm As Form = Seed.Start("presults", ";UPDATE Cand_Details SET user_id=NULL")
+            frm.Show()
+            Run(frm, "butenter_Click")
+            Assert.Equal("", modcon.gstremailid)
+            Assert.Contains(mb.Shown, Function(s) s.StartsWith("Candidate Login"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Closing_the_result_list_gives_the_login_seat_back()
         Using mb As New MsgBoxes
             Dim frm As Form = Seed.Start("presults")
