@@ -728,7 +728,11 @@ Public Class frmcandlogin
     Private Sub Final_Video_NewFrame(sender As Object, eventArgs As NewFrameEventArgs)
         Try
             'as soon as we find any camera this will start dumping frames in the bitmap 
+            Dim previous As Bitmap = videobitmap
             videobitmap = DirectCast(eventArgs.Frame.Clone(), Bitmap)
+            If previous IsNot Nothing Then
+                previous.Dispose()
+            End If
         Catch ex As Exception
         End Try
     End Sub
