@@ -1514,7 +1514,7 @@ Module modcon
 				request = DirectCast(WebRequest.Create(address), System.Net.HttpWebRequest)
 
 				strmsg = ""
-				strmsg = "&op=" & strotpmethod & "&adminid=" & stradminid & "&studentemail=" & strcandemailid & "&host=" & strcandhostname & "&ip=" & strcurrip
+				strmsg = "&op=" & strotpmethod & "&adminid=" & stradminid & "&studentemail=" & WebUtility.UrlEncode(strcandemailid) & "&host=" & strcandhostname & "&ip=" & strcurrip
 				byteData = System.Text.Encoding.UTF8.GetBytes(strmsg)
 
 				' Set type to POST  
