@@ -71,7 +71,7 @@ Public Class frmforgotsupervisorpass
             Dim reqstream As Stream = Nothing
             Dim myParam As String = ""
 
-            myParam = "&uemail=" & txtemailid.Text & "&type=" & type
+            myParam = "&uemail=" & WebUtility.UrlEncode(txtemailid.Text) & "&type=" & type
 
             Dim byteData As Byte() = System.Text.Encoding.UTF8.GetBytes(myParam)
 
