@@ -87,7 +87,7 @@ Public Class frmsupervisorpassword
                 Dim uri As New System.Uri(gserverurl & "/AuthorOperations.php")
                 Dim req As Net.HttpWebRequest = Net.WebRequest.Create(uri)
                 Dim postData As String = ""
-                postData = "&op=" & op & "&candidateid=" & intcandid & "&supid=" & intsupid & "&examname=" & strexamname1
+                postData = "&op=" & op & "&candidateid=" & intcandid & "&supid=" & intsupid & "&examname=" & WebUtility.UrlEncode(strexamname1)
                 Dim byteVersion() As Byte = System.Text.Encoding.UTF8.GetBytes(postData)
                 req.Method = "POST"
                 req.ContentType = "application/x-www-form-urlencoded"
