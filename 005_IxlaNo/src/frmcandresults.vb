@@ -179,7 +179,7 @@ Public Class frmcandresults
         strfname = App_path() & "\resultlist.xml"
         If IO.File.Exists(strfname) Then
             dSet.ReadXml(App_path() & "\resultlist.xml")
-            dtques = dSet.Tables(0)
+            If dSet.Tables.Count > 0 Then dtques = dSet.Tables(0)
         End If
 
         ' dtques stays empty when the file is missing, so the grid stays empty.
