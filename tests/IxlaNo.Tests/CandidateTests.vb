@@ -98,6 +98,12 @@ Public Class CandidateTests
             Seed.Post("desktop_login.php", "op=19&adminid=" & Seed.AdminId & "&studentemail=asha@example.org&host=otherpc&ip=10.0.0.9")
             Assert.True(Login(frm, "asha@example.org", "secret1") Is Nothing, mb.ToString())
             Assert.Contains(mb.Shown, Function(s) s.StartsWith("Already logged in"))
+            CloseAll()
+            frm = Seed.Start()
+            frm.Show()
+            modcon.gserverurl = "http://127.0.0.1:9" ' the server does not answer
+            Assert.True(Login(frm, "asha@example.org", "secret1") Is Nothing, mb.ToString())
+            Assert.Contains(mb.Shown, Function(s) s.StartsWith("Exam schedule"))
         End Using
     End Sub
 
