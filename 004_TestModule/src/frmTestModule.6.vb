@@ -92,8 +92,8 @@ Partial Public Class frmTestModule
                                 Dim msgresult As MsgBoxResult = MsgBox("You have a newer version of the test module already installed. Do you want to replace the exam with an older version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                 If msgresult = MsgBoxResult.Ok Then
                                     Try
-                                        Directory.Delete(strexampath & "\" & "Reports", True)
-                                        Directory.Delete(strexampath & "\" & "results", True)
+                                        If Directory.Exists(strexampath & "\" & "Reports") Then Directory.Delete(strexampath & "\" & "Reports", True)
+                                        If Directory.Exists(strexampath & "\" & "results") Then Directory.Delete(strexampath & "\" & "results", True)
                                         Directory.Delete(strexampath, True)
                                         Directory.CreateDirectory(strexampath)
                                         Dim diSourceDir As New DirectoryInfo(sdestinationPath)
@@ -106,7 +106,13 @@ Partial Public Class frmTestModule
                                         Directory.CreateDirectory(strexampath & "\" & "results")
                                     Catch ex As Exception
                                         MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
-
+                                        If File.Exists(sdestinationZipFileName.Trim()) = True Then
+                                            File.Delete(sdestinationZipFileName)
+                                        End If
+                                        If Directory.Exists(tempPath) = True Then
+                                            Directory.Delete(tempPath, True)
+                                        End If
+                                        Exit Sub
                                     End Try
 
                                 Else
@@ -123,8 +129,8 @@ Partial Public Class frmTestModule
                                 Dim msgresult As MsgBoxResult = MsgBox("You have an older version of the test module already installed. Do you want to replace the exam with a new version? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                 If msgresult = MsgBoxResult.Ok Then
                                     Try
-                                        Directory.Delete(strexampath & "\" & "Reports", True)
-                                        Directory.Delete(strexampath & "\" & "results", True)
+                                        If Directory.Exists(strexampath & "\" & "Reports") Then Directory.Delete(strexampath & "\" & "Reports", True)
+                                        If Directory.Exists(strexampath & "\" & "results") Then Directory.Delete(strexampath & "\" & "results", True)
                                         Directory.Delete(strexampath, True)
                                         Directory.CreateDirectory(strexampath)
                                         Dim diSourceDir As New DirectoryInfo(sdestinationPath)
@@ -137,7 +143,13 @@ Partial Public Class frmTestModule
                                         Directory.CreateDirectory(strexampath & "\" & "results")
                                     Catch ex As Exception
                                         MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
-
+                                        If File.Exists(sdestinationZipFileName.Trim()) = True Then
+                                            File.Delete(sdestinationZipFileName)
+                                        End If
+                                        If Directory.Exists(tempPath) = True Then
+                                            Directory.Delete(tempPath, True)
+                                        End If
+                                        Exit Sub
                                     End Try
 
                                 Else
@@ -155,8 +167,8 @@ Partial Public Class frmTestModule
                                 Dim msgresult As MsgBoxResult = MsgBox("You already have this version of the test module installed. Do you want to replace the exam? All previous results will be lost.", MsgBoxStyle.OkCancel, "Replace Exam")
                                 If msgresult = MsgBoxResult.Ok Then
                                     Try
-                                        Directory.Delete(strexampath & "\" & "Reports", True)
-                                        Directory.Delete(strexampath & "\" & "results", True)
+                                        If Directory.Exists(strexampath & "\" & "Reports") Then Directory.Delete(strexampath & "\" & "Reports", True)
+                                        If Directory.Exists(strexampath & "\" & "results") Then Directory.Delete(strexampath & "\" & "results", True)
                                         Directory.Delete(strexampath, True)
                                         Directory.CreateDirectory(strexampath)
                                         Dim diSourceDir As New DirectoryInfo(sdestinationPath)
@@ -169,7 +181,13 @@ Partial Public Class frmTestModule
                                         Directory.CreateDirectory(strexampath & "\" & "results")
                                     Catch ex As Exception
                                         MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
-
+                                        If File.Exists(sdestinationZipFileName.Trim()) = True Then
+                                            File.Delete(sdestinationZipFileName)
+                                        End If
+                                        If Directory.Exists(tempPath) = True Then
+                                            Directory.Delete(tempPath, True)
+                                        End If
+                                        Exit Sub
                                     End Try
 
                                 Else
@@ -220,7 +238,13 @@ Partial Public Class frmTestModule
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox("Add test module failed: " & ex.Message, MsgBoxStyle.Information, "Add Test Module")
+            Try
+                If Directory.Exists(ProgramData_Path() & "\Temp") Then
+                    Directory.Delete(ProgramData_Path() & "\Temp", True)
+                End If
+            Catch
+            End Try
         End Try
 
     End Sub
