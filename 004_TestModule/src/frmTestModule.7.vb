@@ -257,7 +257,7 @@ Partial Public Class frmTestModule
     ''' <summary>
     ''' Installs lessons from an .auth package. The package is copied into Temp as a zip, extracted,
     ''' and one lesson is installed for each line of its notes.enc. Any exception not caught inside
-    ''' is swallowed by the outer Catch with no message.
+    ''' ends the import through the outer Catch, which shows the error and removes the Temp folder.
     ''' </summary>
     Private Sub ImportLesson()
         Dim AddLesson As New OpenFileDialog
@@ -330,7 +330,7 @@ Partial Public Class frmTestModule
                             ' after it is dropped. For "Intro_v2": LastIndexOf is 5, the length is
                             ' 8, length3 = 8-5-2 = 1, the name is "Intro" and the version is "2".
                             ' A line with no underscore gives -1, Substring(0, -1) throws, and the
-                            ' outer Catch ends the import silently.
+                            ' outer Catch ends the import with a message.
                             character2 = lineArray.Trim.LastIndexOf("_")
                             length3 = lineArray.Trim.Length
                             length3 = length3 - character2 - 2
@@ -525,6 +525,13 @@ Partial Public Class frmTestModule
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox("Add lesson failed: " & ex.Message, MsgBoxStyle.Information, "Add Lesson")
+            Try
+                If Directory.Exists(ProgramData_Path() & "\Temp") Then
+                    Directory.Delete(ProgramData_Path() & "\Temp", True)
+                End If
+            Catch
+            End Try
         End Try
     End Sub
 
