@@ -68,7 +68,9 @@ Public Class frmDownloadTest
     Private Sub _Downloader_AmountDownloadedChanged(ByVal iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged
         ProgressBar1.Value = Convert.ToInt32(iNewProgress)
         lblprogress.Text = WebFileDownloader.FormatFileSize(iNewProgress) & " of " & WebFileDownloader.FormatFileSize(ProgressBar1.Maximum) & " downloaded"
+        cmdDownload.Enabled = False
         System.Windows.Forms.Application.DoEvents()
+        cmdDownload.Enabled = True
     End Sub
 
     Private Function check_authfle_type(ByVal alink As String) As String
@@ -86,7 +88,7 @@ Public Class frmDownloadTest
 
                 Dim data As String = ""
 
-                data = "&op=16&link=" & alink
+                data = "&op=16&link=" & Uri.EscapeDataString(alink)
 
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(data)
                 request.Method = "POST"
@@ -152,7 +154,7 @@ Public Class frmDownloadTest
                     Exit Sub
                 End If
                 Dim fileparts As String() = ulink.Split("."c)
-                Dim filetype As String = fileparts(1)
+                Dim filetype As String = If(fileparts.Length > 1, fileparts.Last(), "")
                 If filetype = "auth" Then
                     DownURl = txtUrl.Text.Trim()
                     Dim type As String = check_authfle_type(DownURl)
@@ -333,8 +335,13 @@ Public Class frmDownloadTest
                                         _Downloader.DwCancelFrm = True
 
                                     Catch ex As Exception
-                                        MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                        MsgBox("An error occured while adding the test module: " & ex.Message, vbInformation, "Add Test Module")
+                                        ProgressBar1.Visible = False
+                                        lblprogress.Visible = False
                                         _Downloader.DwCancelFrm = True
+                                        If System.IO.Directory.Exists(foldname) Then
+                                            System.IO.Directory.Delete(foldname, True)
+                                        End If
                                     End Try
                                 Else
                                     MsgBox("Only .auth file URls for test module can be used.", vbInformation, "Download URL Invalid")
@@ -547,8 +554,13 @@ Public Class frmDownloadTest
                                             _Downloader.DwCancelFrm = True
 
                                         Catch ex As Exception
-                                            MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                            MsgBox("An error occured while adding the test module: " & ex.Message, vbInformation, "Add Test Module")
+                                            ProgressBar1.Visible = False
+                                            lblprogress.Visible = False
                                             _Downloader.DwCancelFrm = True
+                                            If System.IO.Directory.Exists(foldname) Then
+                                                System.IO.Directory.Delete(foldname, True)
+                                            End If
                                         End Try
                                     Else
                                         MsgBox("Only .auth file URls for test module can be used.", vbInformation, "Download URL Invalid")
@@ -774,8 +786,13 @@ Public Class frmDownloadTest
                                             _Downloader.DwCancelFrm = True
 
                                         Catch ex As Exception
-                                            MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                            MsgBox("An error occured while adding the test module: " & ex.Message, vbInformation, "Add Test Module")
+                                            ProgressBar1.Visible = False
+                                            lblprogress.Visible = False
                                             _Downloader.DwCancelFrm = True
+                                            If System.IO.Directory.Exists(foldname) Then
+                                                System.IO.Directory.Delete(foldname, True)
+                                            End If
                                         End Try
                                     Else
                                         MsgBox("Only .auth file URls for test module can be used.", vbInformation, "Download URL Invalid")
@@ -904,7 +921,7 @@ Public Class frmDownloadTest
 
                 Dim data As String = ""
 
-                data = "&op=13&link=" & alink & "&type=Online"
+                data = "&op=13&link=" & Uri.EscapeDataString(alink) & "&type=Online"
 
                 Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(data)
                 request.Method = "POST"
