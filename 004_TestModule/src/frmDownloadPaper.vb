@@ -77,7 +77,9 @@ Public Class frmDownloadPaper
         Me.ProgressBar1.Value = iNewProgress
         Me.lblprogress.Text = WebFileDownloader.FormatFileSize(iNewProgress) + " of " + WebFileDownloader.FormatFileSize(Me.ProgressBar1.Maximum) + " downloaded"
 
+        cmdDownload.Enabled = False
         Application.DoEvents()
+        cmdDownload.Enabled = True
 
     End Sub
 
@@ -126,7 +128,7 @@ Public Class frmDownloadPaper
                 Exit Sub
             End If
             Dim farray1() As String = filename.Split(".")
-            Dim Fext As String = farray1(1)
+            Dim Fext As String = If(farray1.Length > 1, farray1.Last(), "")
             If Fext <> "auth" Then
                 MsgBox("Only .auth file URls can be used.", MsgBoxStyle.Information, "Download URL Invalid")
                 Exit Sub
@@ -321,8 +323,13 @@ Public Class frmDownloadPaper
 
                                     Catch ex As Exception
 
-                                        MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                        MsgBox("An error occured while adding the test module: " & ex.Message, MsgBoxStyle.Information, "Add Test Module")
+                                        ProgressBar1.Visible = False
+                                        lblprogress.Visible = False
                                         _Downloader.DwCancelFrm = True
+                                        If (System.IO.Directory.Exists(tempPath)) Then
+                                            System.IO.Directory.Delete(tempPath, True)
+                                        End If
                                     End Try
 
                                 Else
@@ -545,8 +552,13 @@ Public Class frmDownloadPaper
 
                                             Catch ex As Exception
 
-                                                MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                                MsgBox("An error occured while adding the test module: " & ex.Message, MsgBoxStyle.Information, "Add Test Module")
+                                                ProgressBar1.Visible = False
+                                                lblprogress.Visible = False
                                                 _Downloader.DwCancelFrm = True
+                                                If (System.IO.Directory.Exists(Ppath23)) Then
+                                                    System.IO.Directory.Delete(Ppath23, True)
+                                                End If
                                             End Try
 
                                         Else
@@ -779,8 +791,13 @@ Public Class frmDownloadPaper
 
                                                 Catch ex As Exception
 
-                                                    MsgBox("Some Files of the test modules are locked, please restart Exam Engine to replace the Test Module.")
+                                                    MsgBox("An error occured while adding the test module: " & ex.Message, MsgBoxStyle.Information, "Add Test Module")
+                                                    ProgressBar1.Visible = False
+                                                    lblprogress.Visible = False
                                                     _Downloader.DwCancelFrm = True
+                                                    If (System.IO.Directory.Exists(Ppath23)) Then
+                                                        System.IO.Directory.Delete(Ppath23, True)
+                                                    End If
                                                 End Try
 
                                             Else
@@ -850,7 +867,7 @@ Public Class frmDownloadPaper
                 'Here you create an instance of HTTPWebRequest
                 objHttpWebRequest = CType(WebRequest.Create(objUri), HttpWebRequest)
                 Dim PostData As String = ""
-                PostData = "&op=16&link=" + alink
+                PostData = "&op=16&link=" + Uri.EscapeDataString(alink)
                 Dim bytes() As Byte
 
                 bytes = Encoding.UTF8.GetBytes(PostData)
@@ -965,7 +982,7 @@ Public Class frmDownloadPaper
                 'Here you create an instance of HTTPWebRequest
                 objHttpWebRequest = CType(WebRequest.Create(objUri), HttpWebRequest)
                 Dim PostData As String = ""
-                PostData = "&op=13&link=" + alink + "&type=PPE"
+                PostData = "&op=13&link=" + Uri.EscapeDataString(alink) + "&type=PPE"
                 Dim bytes() As Byte
 
                 bytes = Encoding.UTF8.GetBytes(PostData)
