@@ -14,6 +14,9 @@ Imports System.Security.Cryptography
 Partial Public Class frmTestModule
     Inherits System.Windows.Forms.Form
 
+    Private examHeaderTable As TableLayoutPanel
+    Private paperHeaderTable As TableLayoutPanel
+
 #Region "Option for listing PPE Files"
     ''' <summary>
     ''' Rebuilds the PPE exam records in the database from DataFilePPE.txt, one record per five-line
@@ -184,6 +187,11 @@ Partial Public Class frmTestModule
         Label4.Anchor = AnchorStyles.Left
         Label4.Font = New Font("Segoe UI", 11.25, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         tl.Controls.Add(Label4, 4, 0)
+        If paperHeaderTable IsNot Nothing Then
+            PanelQPaperTitle.Controls.Remove(paperHeaderTable)
+            paperHeaderTable.Dispose()
+        End If
+        paperHeaderTable = tl
         PanelQPaperTitle.Controls.Add(tl)
     End Sub
     ''' <summary>
@@ -366,6 +374,11 @@ Partial Public Class frmTestModule
         Label4.Anchor = AnchorStyles.Left
         Label4.Font = New Font("Segoe UI", 11.25, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
         tl.Controls.Add(Label4, 4, 0)
+        If examHeaderTable IsNot Nothing Then
+            Panel7.Controls.Remove(examHeaderTable)
+            examHeaderTable.Dispose()
+        End If
+        examHeaderTable = tl
         Panel7.Controls.Add(tl)
     End Sub
     ''' <summary>
