@@ -72,6 +72,13 @@ Public Class LauncherTests
         Assert.Contains("Test module added successfully", Dialogs.All())
         Dim strfolder As String = Path.Combine(Seed.PD, "TMExam_Tester_01-01-24")
         Assert.True(Directory.Exists(Path.Combine(strfolder, "results")))
+        ' A newer package replaces the installed one, also where its Reports folder is gone.
+        strauth = Seed.Package("exam.enc", "TMExam_Tester_01-01-24", "3")
+        Directory.CreateDirectory(Path.Combine(strfolder, "results"))
+        File.WriteAllText(Path.Combine(strfolder, "exam.enc"), "TMExam_Tester_01-01-24_v2")
+        Dialogs.Watch(DialogResult.OK, strauth)
+        f.cmdImportTest.PerformClick()
+        Assert.Equal("TMExam_Tester_01-01-24_v3", File.ReadAllText(Path.Combine(strfolder, "exam.enc")))
         Dim row As Integer = f.radioSelectExam
         Assert.Equal("In." & row, f.dynamicTable.Controls.OfType(Of Button)().Single(Function(b) b.BackColor = Color.Orange).Name)
         Assert.EndsWith("ExamSimulator-Demo.exe TMExam_Tester_01-01-24",
@@ -132,7 +139,8 @@ Public Class LauncherTests
         f.cmdPPELocal.PerformClick()
         Assert.Equal("TMPaper_Tester_01-01-24_v2", File.ReadAllText(Path.Combine(strfolder, "ppe.enc")))
         Assert.False(File.Exists(Path.Combine(strfolder, "results", "ann.xml")))
-        ' File › Paper Pen Test › Remove Paper removes the selected paper.
+        ' File › Paper Pen Test › Remove Paper removes the selected paper, also where its Reports folder is gone.
+        Directory.Delete(Path.Combine(strfolder, "Reports"), True)
         Dialogs.Watch(DialogResult.OK)
         f.RemovePaperToolStripMenuItem.PerformClick()
         Assert.Contains("removed successfully", Dialogs.All())
@@ -145,7 +153,7 @@ Public Class LauncherTests
         frmStartup.CreateDataFolder()
         For Each kind In {("exam.enc", "TMUrlT_Tester_01-01-24"), ("notes.enc", "TMUrlL_Tester_01-01-24"), ("ppe.enc", "TMUrlP_Tester_01-01-24")}
             Dim strauth As String = Seed.Package(kind.Item1, kind.Item2, "1")
-            Dim strname As String = Path.GetFileName(strauth)
+            Dim strname As String = Path.GetFileNameWithoutExtension(strauth) & ".v1.auth" ' a versioned name: its extension is the last part
             Using wc As New Net.WebClient With {.Credentials = New Net.NetworkCredential("laasdemo", "laasdemo-ftp")}
                 wc.UploadFile("ftp://exam-files.example/Laasdemo/" & strname, strauth)
             End Using
