@@ -265,6 +265,7 @@ Partial Public Class frmdragndropmatchtype1
                 Exit Sub
             End If
         Catch ex As Exception
+            stradminname = "No Record Found"
         End Try
     End Sub
     Private Sub fetch_authnameforid(ByVal intauthid As Integer)
@@ -304,6 +305,7 @@ Partial Public Class frmdragndropmatchtype1
                 Exit Sub
             End If
         Catch ex As Exception
+            strauthname = "No Record Found"
         End Try
     End Sub
     Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
