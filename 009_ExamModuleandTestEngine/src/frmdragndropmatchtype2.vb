@@ -1249,6 +1249,7 @@ TryPreviousQuestion:
                 Exit Sub
             End If
         Catch ex As Exception
+            stradminname = "No Record Found"
         End Try
     End Sub
     Private Sub fetch_authnameforid(ByVal intauthid As Integer)
@@ -1289,6 +1290,7 @@ TryPreviousQuestion:
                 Exit Sub
             End If
         Catch ex As Exception
+            strauthname = "No Record Found"
         End Try
     End Sub
 
