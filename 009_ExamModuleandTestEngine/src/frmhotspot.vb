@@ -1498,6 +1498,7 @@ Public Class frmhotspot
 
 
         Catch exp As Exception
+            stradminname = "No Record Found"
 
 
         End Try
@@ -1566,6 +1567,7 @@ Public Class frmhotspot
 
 
         Catch exp As Exception
+            strauthname = "No Record Found"
 
 
         End Try
