@@ -1997,6 +1997,7 @@ loop1:
 
             End If
         Catch ex As Exception
+            stradminname = "No Record Found"
         End Try
     End Sub
 
@@ -2046,6 +2047,7 @@ loop1:
 
             End If
         Catch ex As Exception
+            strauthname = "No Record Found"
         End Try
     End Sub
 
