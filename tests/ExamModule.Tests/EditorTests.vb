@@ -114,6 +114,39 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Fill_in_blank_keeps_the_typed_answer_when_the_question_gets_more_blanks()
+        gstrqtype = "FB1" : gstrevent = "a"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            f.rtxtquest.Text = "Water boils at ** degrees"
+                                            Box(Of Button)(f, "cmdAnswer").PerformClick()
+                                            Box(Of TextBox)(f, "txtans1").Text = "100"
+                                            f.rtxtquest.Text = "Water boils at ** degrees, ice melts at ** and ** degrees"
+                                            f.cboLevel.SelectedIndex = 0
+                                            f.cboCategory.Text = "Algebra"
+                                            f.butsave.PerformClick()
+                                            Assert.Equal("100", Box(Of TextBox)(f, "txtans1").Text)
+                                            Assert.True(Box(Of TextBox)(f, "txtans3").Visible)
+                                        End Sub)
+        Assert.Equal(0, Count())
+    End Sub
+
+    <Fact>
+    Public Sub Deleting_a_fill_in_blank_question_shows_its_neighbour()
+        For Each q As String In {"FB1|fb one", "S|choice", "FB1|fb two", "FB1|fb three"}
+            Post("AuthorExamOperations.php", "&op=29&candidateid=1&as=1&examname=" & Exam & "&qname=" & q.Split("|"c)(1) & "&difflevel=E&qtype=" & q.Split("|"c)(0) & "&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ans1=x&c1=1")
+        Next
+        gstrqtype = "FB1" : gstrevent = "e"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            f.butdelete.PerformClick()
+                                            Assert.Equal("fb two", f.rtxtquest.Text)
+                                            f.butnext.PerformClick()
+                                            f.butdelete.PerformClick()
+                                            Assert.Equal("fb two", f.rtxtquest.Text)
+                                        End Sub)
+        Assert.Equal(2, Count())
+    End Sub
+
+    <Fact>
     Public Sub Review_lists_every_question_and_opens_a_match_question_for_editing()
         Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=Match them&difflevel=B&qtype=DT3&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ques1=cat&ans1=meow&ques2=dog&ans2=woof")
         Post("AuthorExamOperations.php", "&op=12&candidateid=1&as=1&examname=" & Exam)

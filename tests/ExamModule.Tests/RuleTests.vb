@@ -46,4 +46,28 @@ Public Class RuleTests
         Assert.Equal("", obj.proctorestore_examdata(empty))
         Assert.False(obj.gblnrestore)
     End Sub
+
+    <Fact>
+    Public Sub Download_larger_than_a_megabyte_is_written_whole()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url As String = "http://127.0.0.1:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        free.Stop()
+        Dim body(2500000) As Byte
+        Call New Random(1).NextBytes(body)
+        Dim listener As New Net.HttpListener
+        listener.Prefixes.Add(url)
+        listener.Start()
+        listener.BeginGetContext(Sub(ar)
+                                     Dim ctx As Net.HttpListenerContext = listener.EndGetContext(ar)
+                                     ctx.Response.OutputStream.Write(body, 0, body.Length)
+                                     ctx.Response.Close()
+                                 End Sub, Nothing)
+        Dim target As String = Path.Combine(Path.GetTempPath(), "getfile" & Now.Ticks & ".bin")
+        Dim getfile As Reflection.MethodInfo = GetType(frmabout).Assembly.GetType("ExamModuleandTestEngine.Modcon").GetMethod("GetFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Assert.True(CBool(getfile.Invoke(Nothing, {url & "big", target})))
+        listener.Stop()
+        Assert.Equal(body, File.ReadAllBytes(target))
+        File.Delete(target)
+    End Sub
 End Class
