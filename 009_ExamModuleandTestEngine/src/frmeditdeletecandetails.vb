@@ -179,6 +179,10 @@ Public Class frmeditdeletecandetails
 
                 iTotalBytesRead += iBytesRead
                 iBytesToRead -= iBytesRead
+                If iBytesToRead = 0 Then
+                    ReDim Preserve bytBuffer(bytBuffer.Length * 2 - 1)
+                    iBytesToRead = bytBuffer.Length - iTotalBytesRead
+                End If
 
             End While
 
