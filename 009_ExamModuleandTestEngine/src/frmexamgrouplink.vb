@@ -336,7 +336,7 @@ Public Class frmexamgrouplink
         Try
             response = request.GetResponse()
             Dim ResponseStream As IO.Stream = response.GetResponseStream()
-            Dim Buffer(1000000) As [Byte] ' buffer for stream...may need to be larger for really big files...
+            Dim Buffer(1000000) As [Byte] ' buffer for stream, doubled below whenever it fills
             Dim nRemaining As Integer = Buffer.Length
             Dim nAddpos As Integer = 0
             While (nRemaining > 0)
@@ -346,6 +346,10 @@ Public Class frmexamgrouplink
                 End If
                 nAddpos = nAddpos + nRead
                 nRemaining = nRemaining - nRead
+                If nRemaining = 0 Then
+                    ReDim Preserve Buffer(Buffer.Length * 2 - 1)
+                    nRemaining = Buffer.Length - nAddpos
+                End If
             End While
             Dim fsNewFile As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             fsNewFile.Write(Buffer, 0, nAddpos)
