@@ -149,7 +149,7 @@ Module modcon
 				ReDim Preserve strallstrings(UBound(strallstrings) + 1)
 			Loop
 			sr.Close()
-			If UBound(strallstrings) > 0 Then
+			If UBound(strallstrings) > 3 Then
 				gstrserusername = strallstrings(1)
 				gstrserpasswd = strallstrings(2)
 				gserverurl = strallstrings(4)
