@@ -120,7 +120,7 @@ Public Class frmmain
 
             filer.Close()
 
-            If UBound(strconfigarr) > 0 Then
+            If UBound(strconfigarr) > 3 Then
 
                 Modcon.gstrserusername = strconfigarr(1)
                 Modcon.gstrserpasswd = strconfigarr(2)
