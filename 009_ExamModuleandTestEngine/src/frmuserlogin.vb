@@ -590,7 +590,7 @@ Public Class frmuserlogin
                 ReDim Preserve strarrfilecontent(UBound(strarrfilecontent) + 1)
             End While
             sr.Close()
-            If UBound(strarrfilecontent) > 0 Then
+            If UBound(strarrfilecontent) > 3 Then
                 gstrserusername = strarrfilecontent(1)
                 gstrserpasswd = strarrfilecontent(2)
                 gserverurl = strarrfilecontent(4)
@@ -1512,7 +1512,7 @@ Public Class frmuserlogin
                 ReDim Preserve strarrfilecontent(UBound(strarrfilecontent) + 1)
             End While
             sr.Close()
-            If UBound(strarrfilecontent) > 0 Then
+            If UBound(strarrfilecontent) > 3 Then
                 strserverurl = strarrfilecontent(4)
             End If
         Else
