@@ -944,7 +944,7 @@ Public Class frmexamconf
             End Using
         Catch ex As WebException
             Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-            If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 'Does not exist
                 Return False
             End If
@@ -966,7 +966,7 @@ Public Class frmexamconf
             End Using
         Catch ex As WebException
             Dim response As FtpWebResponse = CType(ex.Response, FtpWebResponse)
-            If response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
+            If response IsNot Nothing AndAlso response.StatusCode = FtpStatusCode.ActionNotTakenFileUnavailable Then
                 'Does not exist
                 Return False
             End If
