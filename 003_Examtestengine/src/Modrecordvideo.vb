@@ -500,7 +500,7 @@ Module Modrecordvideo
         Dim strfinalimgaddress As String = gserverurl & "/" & struserfolname & "/user_video/" & gstruservidfoldename & "/" & strimguserimagefname
         txtreader = txtreader.Replace("</root>", "")
         txtreader = Trim(txtreader)
-        txtreader = txtreader & Space(5) & "<galeria>" & vbCrLf & Space(10) & "<id>" & gintidcnt & "</id>" & vbCrLf & Space(10) & "<time>" & strtime & "</time>" & vbCrLf & Space(10) & "<img>" & strfinalimgaddress & "</img>" & vbCrLf & Space(5) & "</galeria>" & vbCrLf & "</root>"
+        txtreader = txtreader & Space(5) & "<galeria>" & vbCrLf & Space(10) & "<id>" & gintidcnt & "</id>" & vbCrLf & Space(10) & "<time>" & System.Security.SecurityElement.Escape(strtime) & "</time>" & vbCrLf & Space(10) & "<img>" & System.Security.SecurityElement.Escape(strfinalimgaddress) & "</img>" & vbCrLf & Space(5) & "</galeria>" & vbCrLf & "</root>"
 
         Dim fs As StreamWriter = New StreamWriter(strtmpfilepath, False)
         fs.Write(txtreader)
