@@ -221,8 +221,7 @@ Public Class frmsupervisorpassword
         Try
             Dim resp As Net.HttpWebResponse = DirectCast(req.GetResponse, HttpWebResponse)
             Dim ss As System.IO.Stream = resp.GetResponseStream
-            ' New Byte(1000000) holds 1,000,001 bytes. Reading stops once it is full, so only that
-            ' many bytes of the file are ever saved.
+            ' New Byte(1000000) holds 1,000,001 bytes; it is doubled below whenever it fills.
             Dim bytes As Byte() = New Byte(1000000) {}
             Dim noBytes As Integer = bytes.Length
             Dim bytesShort As Integer = 0
@@ -233,6 +232,10 @@ Public Class frmsupervisorpassword
                 End If
                 bytesShort += morebytes
                 noBytes -= morebytes
+                If noBytes = 0 Then
+                    ReDim Preserve bytes(bytes.Length * 2 - 1)
+                    noBytes = bytes.Length - bytesShort
+                End If
             End While
             Dim fs As New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             fs.Write(bytes, 0, bytesShort)
