@@ -185,8 +185,8 @@ Partial Public Class frmexam
 
         Dim anscmd3 As OleDbCommand
         Dim ansrd3 As OleDbDataReader
-        ' AnsSrno of the visible rows must run from 1 to intmax. The loop below needs intmax
-        ' distinct values to draw from intmin to intmax.
+        ' The loop below draws one distinct value from intmin to intmax for each row from intmin
+        ' to intmax.
         anscmd2 = New OleDbCommand("select min(AnsSrno),max(AnsSrno) from DragNDrop where QID=" & gintqid & " and Quesctlvisible=yes", con)
         ansrd2 = anscmd2.ExecuteReader()
         ansrd2.Read()
@@ -202,7 +202,7 @@ Partial Public Class frmexam
         If ansrd3.HasRows Then
             ansrd3.Read()
             If IIf(IsDBNull(ansrd3("AnsRand")), 0, ansrd3("AnsRand")) = 0 Then
-                For i = 0 To intmax - 1
+                For i = intmin - 1 To intmax - 1
 randomize:
                     Randomize()
                     ' With intmin 1 and intmax 4, this gives Int(4 * Rnd() + 1), a whole number
