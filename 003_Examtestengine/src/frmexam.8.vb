@@ -413,7 +413,9 @@ randomize:
             ansrd.Read()
             ' Only the first PictureBox row is used. CtlPath is relative to the application
             ' folder.
+            Dim oldhsimg As Image = pictestletques.Image
             pictestletques.Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\" & ansrd("CtlPath")))
+            If oldhsimg IsNot Nothing Then oldhsimg.Dispose()
 
             pictestletques.SizeMode = PictureBoxSizeMode.AutoSize
             ' This places the picture 10 pixels below the question label, so lblmcsaques must
