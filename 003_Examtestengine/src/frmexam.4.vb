@@ -459,7 +459,9 @@ Partial Public Class frmexam
         Using imgstream As Stream = File.OpenRead(savePath)
             myFile = Image.FromStream(imgstream)
         End Using
+        Dim oldexhibitimg As Image = pictestletques.Image
         pictestletques.Image = myFile
+        If oldexhibitimg IsNot Nothing Then oldexhibitimg.Dispose()
     End Sub
 
     Private Sub setlocationforexhibitfor_fillinblanktypeques()
