@@ -61,12 +61,10 @@ Partial Public Class frmexam
                 IntPrevQuestionId = mintCurQuesInd
                 butnext.Enabled = False
                 MsgBox("You are at the Last Question", MsgBoxStyle.Information, "Exam Questions") 'If the next Index is not available show msgbox
-                ' Stepping back one index makes the next pass select the first question at or
-                ' after the current index, which is normally the current question again, so it is
-                ' redrawn after its controls were removed. The decrement of the review counter is
-                ' undone by the increment on that pass.
-                mintCurQuesInd = IntPrevQuestionId - 1
-                mintrevquessno = mintrevquessno - 1
+                ' With no later match the question being left is shown again, and the index and
+                ' mintrevquessno stay as they are.
+                procto_dispquesandansoption(gintqid)
+                Exit Do
             End If
         Loop
         disp_bookmarkedques()
