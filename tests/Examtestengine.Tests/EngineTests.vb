@@ -44,6 +44,12 @@ Public Class EngineTests
         t.Start()
         Assert.True(t.Wait(20000), "the question draw did not end")
         Assert.Equal(10, CInt(Scalar("select count(*) from QuestIds")))
+        'the final exam's draw likewise
+        Exec("delete from QuestIds") : Exec("delete from AnsIds")
+        t = New Threading.Tasks.Task(Sub() modcon.Fetchquesfor_finalexam("Questions", 20, True, False, 1))
+        t.Start()
+        Assert.True(t.Wait(20000), "the final exam's question draw did not end")
+        Assert.Equal(10, CInt(Scalar("select count(*) from QuestIds")))
     End Sub
 
     <Fact>
@@ -63,6 +69,39 @@ Public Class EngineTests
         dr.Close()
         lst.Sort()
         Assert.Equal(New Integer() {1, 3, 5}, lst.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub DragDropWithAnEmptyTargetIsScoredWrong()
+        SeedExam.Open("SeedDT2Part")
+        'DT2 (question 7): the first item placed right, the second target left empty
+        Exec("update DragNDrop set AnsSel=1 where Qid=7 and AnsSrno=1")
+        Assert.Equal(2, modcon.functoret_ansselected_forDT2(7))
+    End Sub
+
+    <Fact>
+    Public Sub DragDropOrderIsDrawnWhenTheFirstRowIsHidden()
+        StartExam("SeedDT2Order")
+        'DT2 (question 7) with its first question row hidden: the second row alone gets its place
+        Exec("update DragNDrop set Quesctlvisible=No where Qid=7 and AnsSrno=1")
+        modcon.gintqid = 7
+        Dim th As New Threading.Thread(Sub() Invoke(New frmexam(), "randomizedragtype2_questionoptions")) With {.IsBackground = True}
+        th.Start()
+        Assert.True(th.Join(20000), "the order draw did not end")
+        Assert.Equal(2, CInt(Scalar("select AnsRand from DragNDrop where Qid=7 and AnsSrno=2")))
+    End Sub
+
+    <Fact>
+    Public Sub HtmlQuestionWithoutOptionsShowsItsText()
+        StartExam("SeedHTNoOpt")
+        'HT (question 4) without answer options
+        Exec("delete from Answers where QId=4") : Exec("delete from AnsIds where QId=4")
+        Dim frm As New frmexam() With {.Text = "Exam1"}
+        frm.Show()
+        Application.DoEvents()
+        Invoke(frm, "numqusbut_click", modcon.numqusbut(3), EventArgs.Empty)
+        Assert.Contains("capital of France", IO.File.ReadAllText(IO.Path.Combine(CStr(modcon.App_path()), "testexpln.html")))
+        frm.Dispose()
     End Sub
 
     <Fact>
