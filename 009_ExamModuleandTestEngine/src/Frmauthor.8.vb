@@ -25,8 +25,8 @@ Partial Public Class Frmauthor
             Case "PDF"
                 'store the pdffile to  inside application path under question folder
                 Dim strext As String = IO.Path.GetExtension(strques)
-                ' The comparison is case-sensitive, so "x.PDF" gives an empty question.
-                If Not strext = ".pdf" Then
+                ' The comparison ignores case, so "x.PDF" is kept like "x.pdf".
+                If Not String.Equals(strext, ".pdf", StringComparison.OrdinalIgnoreCase) Then
                     strques = ""
                     Return strques
                 End If
@@ -64,7 +64,7 @@ Partial Public Class Frmauthor
                 If Not strexpln = "NA" Then
                     Dim strext As String = ""
                     strext = IO.Path.GetExtension(strexpln)
-                    If Not strext = ".pdf" Then
+                    If Not String.Equals(strext, ".pdf", StringComparison.OrdinalIgnoreCase) Then
                         strexpln = ""
                         Return strexpln
                     End If
