@@ -527,8 +527,9 @@ Partial Public Class Frmauthor
                                 If blnskipoverwriteall = False Then
                                     strdiffinfo = "Slno:    " & strqno & " Question already exist do you want to skip or overwrite it"
 
-                                    Dim frmdiag As New frmdialog(strdiffinfo)
-                                    frmdiag.ShowDialog()
+                                    Using frmdiag As New frmdialog(strdiffinfo)
+                                        frmdiag.ShowDialog()
+                                    End Using
                                 End If
                                 ' An empty dialog text, for example when the dialog was closed
                                 ' without a choice, leaves the duplicate untouched.
