@@ -88,6 +88,57 @@ Public Class Issue19bTests
         End Using
     End Sub
 
+    ''' <summary>A new exam of NewAdmin on the main server, its question sheet filled in with one row, imported; returns the
+    ''' first question as the server stores it (op 8 writes it to Question.xml).</summary>
+    Private Function ImportOne(row As Dictionary(Of String, String), mb As MsgBoxes) As DataRow
+        NewAdmin()
+        gfoldername = "Signs" & stamp
+        MainPost("AuthorCreatedb.php", "op=1&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&examnumber=1&authname=Ann")
+        Dim frm As New Frmauthor
+        frm.Show()
+        Run(frm, "lbldownloadexcelfile_LinkClicked", Nothing, New LinkLabelLinkClickedEventArgs(Nothing))
+        For Each kv In New Dictionary(Of String, String) From {{"Slno", "1"}, {"Option1", "Yes"}, {"Option2", "No"}, {"correctanswer", "O1"},
+                {"DifficultyLevel", "B"}, {"QType", "S"}, {"Grade", "1"}, {"Category", "General"}, {"CatMinScore", "50"}, {"CatPassScore", "20"}, {"CatMustPass", "0"}}
+            If Not row.ContainsKey(kv.Key) Then row(kv.Key) = kv.Value
+        Next
+        Run(frm, "importqus_database_xls", FillIn("SampleQus_Excelfile.xls", "import_questions", row))
+        Assert.True("4" = MainPost("AuthorExamOperations.php", "op=8&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&startqid=1"), mb.ToString())
+        Dim ds As New DataSet
+        ds.ReadXml(gserverurl & "/User" & gstrcandid & "_" & gfoldername & "/Question.xml")
+        Return ds.Tables(0).Rows(0)
+    End Function
+
+    <Fact>
+    Public Sub Question_and_answer_with_plus_and_ampersand_import_as_written()
+        Using mb As New MsgBoxes
+            Dim q As DataRow = ImportOne(New Dictionary(Of String, String) From {{"Question", "Is 1+1 = 2 & 2+2 = 4?"}, {"Option1", "Yes & yes"}}, mb)
+            Assert.Equal("Is 1+1 = 2 & 2+2 = 4?", q("QName"))
+            Assert.Equal("Yes & yes", q("Answer1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Pdf_question_whose_extension_is_upper_case_imports()
+        Using mb As New MsgBoxes
+            Dim pdf As String = Path.Combine(Path.GetTempPath(), "i19b-" & stamp, "Q1.PDF")
+            Directory.CreateDirectory(Path.GetDirectoryName(pdf))
+            File.WriteAllText(pdf, "%PDF-1.4" & vbLf & "%%EOF" & vbLf)
+            Dim q As DataRow = ImportOne(New Dictionary(Of String, String) From {{"Question", pdf}, {"QType", "PDF"}}, mb)
+            Assert.Equal("Q1.PDF", q("QName"))
+        End Using
+    End Sub
+
+    ''' <summary>The import's duplicate check reads the exam's Questions.csv and Answers.csv; rows without a QId are passed over.</summary>
+    <Fact>
+    Public Sub Duplicate_check_passes_over_rows_without_a_question_id()
+        File.WriteAllText(Path.Combine(AppDir(), "Questions.csv"), "QId,QType,QName" & vbLf & ",S,Left blank" & vbLf & "7,S,Two plus two?" & vbLf)
+        File.WriteAllText(Path.Combine(AppDir(), "Answers.csv"), "Index,Answer,CorrectAns,QId" & vbLf & "1,x,0," & vbLf & "2,4,1,7" & vbLf & "3,5,0,7" & vbLf & "4,6,0,7" & vbLf & "5,7,0,7" & vbLf)
+        Using frm As New Frmauthor
+            frm.GetType().GetField("strquesttype", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, "S")
+            Assert.Equal(7, CInt(Run(frm, "check_question_alreadyexists", "Two plus two?", "4", "5", "6", "7", "NA", "NA", "1", "0", "0", "0", "NA", "NA")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Sample_candidate_sheet_imports_into_an_account_without_candidates_and_the_password_is_stored_encoded()
         Using mb As New MsgBoxes
