@@ -1733,7 +1733,7 @@ TryUploadFtp:
             Me.Cursor = Cursors.Default
         Catch myerror As System.Net.WebException
             strexmessage = myerror.Message
-            If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+            If strexmessage.Contains("(530)") Then
                 If inttrycnt < 3 And gblnftplogincancel = False Then
                     blnftplogin = True
                     GoTo TryUploadFtp
