@@ -75,10 +75,10 @@ Partial Public Class frmdragndropmatchtype1
             Me.Cursor = Cursors.Default
         Catch wex As WebException
             strexmessage = wex.Message
-            ' This is an exact match on the message text. Only this 530 reply leads to a login
+            ' The match is on the (530) status in the message, whatever its wording. Only this reply leads to a login
             ' retry, and any other WebException just leaves its message in strexmessage and
             ' returns.
-            If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+            If strexmessage.Contains("(530)") Then
                 ' gblnftplogincancel also ends the retries. It is reset to False in the branch
                 ' below, so the next upload starts with it clear.
                 If nmcount < 3 And gblnftplogincancel = False Then
