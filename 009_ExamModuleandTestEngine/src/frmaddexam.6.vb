@@ -276,7 +276,7 @@ Partial Public Class frmaddexam
                 Me.Cursor = Cursors.Default
             Catch ex As Exception
                 strexmessage = ex.Message
-                If "The remote server returned an error: (530) Not logged in." = strexmessage Then
+                If strexmessage.Contains("(530)") Then
                     If cnt < 3 Then
                         blnrec = True
                     Else
