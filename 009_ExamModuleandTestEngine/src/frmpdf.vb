@@ -659,7 +659,7 @@ Start:
             Me.Cursor = Cursors.Default
         Catch exp As System.Net.WebException
             strexmessage = exp.Message
-            If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+            If strexmessage.Contains("(530)") Then
                 ' intcnt counts the dialogs already shown. After the third refusal, or when the
                 ' cancel flag is set, the upload is abandoned.
                 If intcnt < 3 And Not gblnftplogincancel Then
