@@ -1327,7 +1327,7 @@ Public Class frmcandidatedetails
             Catch ex As Exception
                 strexmessage = ex.Message
 
-                If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+                If strexmessage.Contains("(530)") Then
                     If intftplogincnt < 3 And gblnftplogincancel = False Then
 
                         blnretry = True
