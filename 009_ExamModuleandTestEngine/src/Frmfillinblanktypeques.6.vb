@@ -188,9 +188,9 @@ Startupload: If blnlogin = True Then
         Catch wex As WebException
 
             strexmessage = wex.Message
-            ' This compares the exact message text, not a status code. Any other WebException only
-            ' leaves its text in strexmessage, with no retry, dialog or cursor reset.
-            If strexmessage = "The remote server returned an error: (530) Not logged in." Then
+            ' A 530 reply is matched by its code in the message, whatever its wording. Any other
+            ' WebException only leaves its text in strexmessage, with no retry, dialog or cursor reset.
+            If strexmessage.Contains("(530)") Then
                 ' Once gblnftplogincancel is True, no further dialog is shown.
                 If intcounter < 3 And gblnftplogincancel = False Then
                     blnlogin = True
