@@ -2491,7 +2491,7 @@ ext1:
             Dim strerr As String
             strerr = ew.Message
             strexmessage = strerr
-            If strerr = "The remote server returned an error: (530) Not logged in." Then
+            If strerr.Contains("(530)") Then
                 If intcnt < 3 And gblnftplogincancel = False Then
                     blncheckfile = True
                     GoTo ext1
