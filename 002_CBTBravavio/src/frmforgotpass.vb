@@ -4,11 +4,13 @@ Imports System.IO
 Imports SYSTEM.Data
 
 Public Class frmforgotpass
+    Dim blnclose As Boolean = True
 
 
     Private Sub butenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butenter.Click
 
         Dim strtmppass As String = ""
+        blnclose = True
 
         If txtemailid.Text = "" Then
             MsgBox("Please enter the email id")
@@ -25,7 +27,7 @@ Public Class frmforgotpass
             Exit Sub
         End If
 
-        Me.Close()
+        If blnclose Then Me.Close()
 
     End Sub
 
@@ -34,6 +36,7 @@ Public Class frmforgotpass
         Dim strop As String = ""
         Dim stradminid As String = ""
         If validate_data() = False Then
+            blnclose = False
             Exit Sub
         End If
 
@@ -102,7 +105,7 @@ Public Class frmforgotpass
                 End If
 
             Else
-
+                blnclose = False
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
