@@ -143,6 +143,9 @@ Partial Public Class frmaddexam
                 datastream = myResponse.GetResponseStream()
                 Dim sr As New StreamReader(datastream)
                 Dim responsestr As String = sr.ReadToEnd()
+                sr.Close()
+                datastream.Close()
+                myResponse.Close()
                 If responsestr = "1" Then
                     result = False
                     Exit Try
@@ -150,12 +153,9 @@ Partial Public Class frmaddexam
                     result = False
                     Exit Try
                 End If
-                sr.Close()
-                datastream.Close()
-                myResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
-                Return result
+                Return False
             End If
         Catch ex As Exception
             result = False
@@ -190,6 +190,9 @@ Partial Public Class frmaddexam
                 datastream = myResponse.GetResponseStream()
                 Dim sr As New StreamReader(datastream)
                 Dim responsestr As String = sr.ReadToEnd()
+                sr.Close()
+                datastream.Close()
+                myResponse.Close()
                 If responsestr = "1" Then
                     result = False
                     Exit Try
@@ -197,12 +200,9 @@ Partial Public Class frmaddexam
                     result = False
                     Exit Try
                 End If
-                sr.Close()
-                datastream.Close()
-                myResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
-                Return result
+                Return False
             End If
         Catch ex As Exception
             result = False
@@ -462,6 +462,7 @@ Partial Public Class frmaddexam
                 con.Open()
             Catch ex As Exception
                 MsgBox("Connection failed", MsgBoxStyle.Information, "connection failure")
+                Exit Sub
             End Try
             cmdloadstud = New OleDbCommand("select * from Cand_Details", con)
             drstud = cmdloadstud.ExecuteReader
@@ -633,7 +634,7 @@ Partial Public Class frmaddexam
                 myResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
-                Return result
+                Return False
             End If
         Catch ex As Exception
             result = False
