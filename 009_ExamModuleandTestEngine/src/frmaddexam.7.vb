@@ -525,7 +525,7 @@ Partial Public Class frmaddexam
     End Sub
     ''' <summary>
     ''' The return type is Object. The result is True for any reply other than "0". It stays Nothing
-    ''' when offline or when an exception is swallowed, and Nothing = False is True, so callers
+    ''' when offline or when an exception is caught and shown, and Nothing = False is True, so callers
     ''' treat those cases as "no notes".
     ''' </summary>
     Private Function fetch_subjectdetails()
@@ -567,6 +567,9 @@ Partial Public Class frmaddexam
 
                 If strresponse = "0" Then
                     fetch_subjectdetails = False
+                    sr1.Close()
+                    writer1.Close()
+                    reply1.Close()
                     Exit Function
                 Else
                     fetch_subjectdetails = True
@@ -579,7 +582,7 @@ Partial Public Class frmaddexam
                 Exit Function
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
