@@ -76,6 +76,9 @@ Partial Public Class frmaddexam
                 responseStream = myWebResponse.GetResponseStream()
                 Dim sr As New StreamReader(responseStream)
                 Dim responsedata As String = sr.ReadToEnd()
+                sr.Close()
+                responseStream.Close()
+                myWebResponse.Close()
                 If responsedata = "1" Then
                     authornos = 0
                 ElseIf responsedata = "2" Then
@@ -84,9 +87,6 @@ Partial Public Class frmaddexam
                     authornos = proctoread_authordetfrom_xmlfile()
                 End If
 
-                sr.Close()
-                responseStream.Close()
-                myWebResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
