@@ -24,7 +24,7 @@ Partial Public Class Frmauthor
     Private Function importqus_database_pdf() As Boolean
         Dim strfilename As String = ""
         Dim dtbl As DataTable
-        Dim dcon_importexcel As OleDbConnection
+        Dim dcon_importexcel As OleDbConnection = Nothing
         Dim dset_importexcel As DataSet
         Dim dada_importexcel As OleDbDataAdapter
         Dim strcategory As String = ""
@@ -120,9 +120,9 @@ Partial Public Class Frmauthor
                         End If
                         strquestion = IIf(IsDBNull(dr.Item("Question")), "NA", dr.Item("Question"))
                         strexten = System.IO.Path.GetExtension(strquestion)
-                        ' The check is case-sensitive, so "Q1.PDF" is rejected. An empty cell
-                        ' becomes "NA", which has no extension and also fails here.
-                        If strexten <> ".pdf" Then
+                        ' The check ignores case, so "Q1.PDF" is accepted. An empty cell
+                        ' becomes "NA", which has no extension and fails here.
+                        If strexten.ToLower() <> ".pdf" Then
                             MsgBox("Invalid question file format,please check", MsgBoxStyle.Information, "import from excel")
                             Me.Cursor = Cursors.Default
 
@@ -148,7 +148,7 @@ Partial Public Class Frmauthor
                         strexpln = IIf(IsDBNull(dr.Item("Expln")), "NA", dr.Item("Expln"))
                         strexten = ""
                         strexten = System.IO.Path.GetExtension(strexpln)
-                        If strexten <> ".pdf" Then
+                        If strexten.ToLower() <> ".pdf" Then
                             MsgBox("Invalid explanation file format,please check", MsgBoxStyle.Information, "import from excel")
                             Me.Cursor = Cursors.Default
 
@@ -278,6 +278,7 @@ Partial Public Class Frmauthor
                     ' i indexes strworksheet and moves forward once per sheet.
                     i = i + 1
                 Next
+                Return True
             Else
                 Me.Cursor = Cursors.Default
                 Return False
@@ -287,6 +288,9 @@ Partial Public Class Frmauthor
             ' Any exception, such as a column missing from the sheet, is shown as a message and
             ' ends the import.
             MsgBox(ex.Message)
+            If dcon_importexcel IsNot Nothing Then
+                dcon_importexcel.Dispose()
+            End If
         End Try
     End Function
 #End Region
