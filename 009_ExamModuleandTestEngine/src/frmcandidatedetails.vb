@@ -360,7 +360,7 @@ Public Class frmcandidatedetails
 
                     objwebreq_beta = DirectCast(WebRequest.Create(objwExeversion_beta), HttpWebRequest)
                     Dim strPost As String = ""
-                    strPost = "&op=" & strtype & "&candidateid=" & gstrcandid & "&candname=" & txtcandname.Text & "&candemailid=" & txtemailid.Text & "&candpasswd=" & strpasswd & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & strusedid & "&candprofpic=" & strprofpic & "&class=" & strclass & "&section=" & strsection & "&group=" & strgroup
+                    strPost = "&op=" & strtype & "&candidateid=" & gstrcandid & "&candname=" & WebUtility.UrlEncode(txtcandname.Text) & "&candemailid=" & WebUtility.UrlEncode(txtemailid.Text) & "&candpasswd=" & WebUtility.UrlEncode(strpasswd) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & WebUtility.UrlEncode(strusedid) & "&candprofpic=" & WebUtility.UrlEncode(strprofpic) & "&class=" & WebUtility.UrlEncode(strclass) & "&section=" & WebUtility.UrlEncode(strsection) & "&group=" & WebUtility.UrlEncode(strgroup)
                     Dim encoding As Encoding = encoding.UTF8
                     Dim postByteArray() As Byte = encoding.GetBytes(strPost)
 
@@ -373,6 +373,9 @@ Public Class frmcandidatedetails
                     wStream = objrespose_beta.GetResponseStream()
                     objReader_beta = New StreamReader(wStream)
                     Dim strresult As String = objReader_beta.ReadToEnd
+                    objReader_beta.Close()
+                    wStream.Close()
+                    objrespose_beta.Close()
 
                     If strresult = "1" Then
                         save_candidatedetailsto_server = False
@@ -392,9 +395,6 @@ Public Class frmcandidatedetails
 
                         Exit Function
                     End If
-                    objReader_beta.Close()
-                    wStream.Close()
-                    objrespose_beta.Close()
                 Else
                     MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                     Exit Function
@@ -707,6 +707,9 @@ Public Class frmcandidatedetails
                 wStream = objrespose_beta.GetResponseStream()
                 objReader_beta = New StreamReader(wStream)
                 Dim strresult As String = objReader_beta.ReadToEnd
+                objReader_beta.Close()
+                wStream.Close()
+                objrespose_beta.Close()
                 intcandid = CInt(strresult)
                 If strresult = "0" Then
                     MsgBox("No candidates found", MsgBoxStyle.Information, "no candidates")
@@ -781,7 +784,7 @@ Public Class frmcandidatedetails
 
                     objwebreq_beta = DirectCast(WebRequest.Create(objwExeversion_beta), HttpWebRequest)
                     Dim strPost As String = ""
-                    strPost = "&op=" & strtype & "&candidateid=" & gstrcandid & "&candname=" & txtcandname.Text & "&candemailid=" & txtemailid.Text & "&candpasswd=" & strpasswd & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & strusedid & "&candprofpic=" & strprofpic & "&class=" & strclass & "&section=" & strsection & "&group=" & strgroup
+                    strPost = "&op=" & strtype & "&candidateid=" & gstrcandid & "&candname=" & WebUtility.UrlEncode(txtcandname.Text) & "&candemailid=" & WebUtility.UrlEncode(txtemailid.Text) & "&candpasswd=" & WebUtility.UrlEncode(strpasswd) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & WebUtility.UrlEncode(strusedid) & "&candprofpic=" & WebUtility.UrlEncode(strprofpic) & "&class=" & WebUtility.UrlEncode(strclass) & "&section=" & WebUtility.UrlEncode(strsection) & "&group=" & WebUtility.UrlEncode(strgroup)
 
                     Dim encoding As Encoding = encoding.UTF8
                     Dim postByteArray() As Byte = encoding.GetBytes(strPost)
@@ -1417,6 +1420,7 @@ Public Class frmcandidatedetails
             myFileStream.Close()
             GetFile = True
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "download candidate profile picture")
             GetFile = False
             Exit Function
         End Try
@@ -1477,7 +1481,7 @@ Public Class frmcandidatedetails
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -1597,6 +1601,9 @@ Public Class frmcandidatedetails
                 wStream = objrespose_beta.GetResponseStream()
                 objReader_beta = New StreamReader(wStream)
                 Dim strresult As String = objReader_beta.ReadToEnd
+                objReader_beta.Close()
+                wStream.Close()
+                objrespose_beta.Close()
                 strgrpsname = strresult
                 If strresult = "1" Then
                     strgrpsname = ""
@@ -1605,16 +1612,13 @@ Public Class frmcandidatedetails
                     strgrpsname = ""
                     Exit Sub
                 End If
-                objReader_beta.Close()
-                wStream.Close()
-                objrespose_beta.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
