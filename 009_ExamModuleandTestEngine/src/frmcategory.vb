@@ -22,7 +22,8 @@ Public Class frmcategory
     ''' </summary>
     Dim intadminmaxscore As Integer
     ''' <summary>
-    ''' Running sums filled from the score XML files. Callers reset them before each fetch because
+    ''' Running sums filled from the score XML files. inttotcatmaxscore and inttotsubcatmaxscore are
+    ''' set to the exam max when their fetch fails. Callers reset them before each fetch because
     ''' the fetch adds onto them.
     ''' </summary>
     Dim inttotcatmaxscore As Integer
@@ -112,6 +113,7 @@ Public Class frmcategory
                 Dim serverresponse As String = reader.ReadToEnd()
 
                 strcategory = serverresponse
+                serverreply.Close()
                 ' Reply codes for op 1 are "1" for a duplicate name, "2" for not added and "3" for
                 ' added. Any other reply shows nothing and the fields keep their text.
                 If serverresponse = "1" Then
@@ -145,8 +147,8 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
-            ' This is the only server call in the form that shows the exception text. The others
-            ' end silently in an empty Catch.
+            ' This and the sub category add are the only server calls in the form that show the
+            ' exception text. The others end silently in their Catch.
             MsgBox(ex.Message)
         End Try
 
@@ -586,6 +588,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategory = serverresponse
+                serverreply.Close()
                 If serverresponse = "1" Then
                     MsgBox("This Category name already exists", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "duplicate category")
                     Exit Sub
@@ -1060,6 +1063,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim strreply As String = reader.ReadToEnd()
                 serverresponse = strreply
+                serverreply.Close()
                 If strreply = "1" Then
 
                     Exit Function
@@ -1146,6 +1150,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategory = serverresponse
+                serverreply.Close()
                 ' Reply codes for op 17 are "1" for a duplicate, "2" for not added and "3" for
                 ' added. The edit group's sub category combo is not refreshed here. It reloads
                 ' when cbomaincat1name's selection changes.
@@ -1177,6 +1182,7 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -1289,6 +1295,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                serverreply.Close()
                 If serverresponse = "1" Then
                     MsgBox("This SubCategory name already exists", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "add sub category")
                     Exit Sub
@@ -1384,6 +1391,7 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
+            Me.strcategory = ""
         End Try
         fill_subcategory()
     End Sub
@@ -1534,7 +1542,7 @@ Public Class frmcategory
     End Sub
 
     ''' <summary>
-    ''' Returns True only on a reply of "2". A reply of "1", any other reply, an exception, or no
+    ''' Returns True on a reply of "2" or an exception. A reply of "1", any other reply, or no
     ''' network all leave the default False.
     ''' </summary>
     Private Function check_question_existsin_thiscategory() As Boolean
@@ -1565,6 +1573,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                serverreply.Close()
                 If serverresponse = "1" Then
                     check_question_existsin_thiscategory = False
 
@@ -1587,6 +1596,7 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
+            check_question_existsin_thiscategory = True
         End Try
 
     End Function
@@ -1625,6 +1635,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                serverreply.Close()
                 If serverresponse = "1" Then
 
                     check_question_existsin_thissubcategory = False
@@ -1648,6 +1659,7 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
+            check_question_existsin_thissubcategory = True
         End Try
 
     End Function
@@ -1748,6 +1760,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategoryscore = serverresponse
+                serverreply.Close()
                 If serverresponse = "1" Then
 
                     Exit Sub
@@ -1878,7 +1891,7 @@ Public Class frmcategory
         Dim request As Net.HttpWebRequest = DirectCast(Net.WebRequest.Create(filename), Net.HttpWebRequest)
         Try
 
-            Dim response As Net.HttpWebResponse = DirectCast(request.GetResponse, Net.HttpWebResponse)
+            Using response As Net.HttpWebResponse = DirectCast(request.GetResponse, Net.HttpWebResponse)
             Dim rs As IO.Stream = response.GetResponseStream
 
             ' The array holds 1,000,001 bytes because the upper bound is 1000000. The loop fills
@@ -1905,7 +1918,7 @@ Public Class frmcategory
 
             ' OpenOrCreate leaves any existing bytes past offset in place, so callers delete the
             ' target first and the file then holds only this download.
-            Dim fs As New FileStream(newFile,
+            Using fs As New FileStream(newFile,
                                     FileMode.OpenOrCreate,
                                     FileAccess.Write)
 
@@ -1915,6 +1928,8 @@ Public Class frmcategory
 
             rs.Close()
             fs.Close()
+            End Using
+            End Using
 
             Return True
 
@@ -1960,6 +1975,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strsubcategoryscore = serverresponse
+                serverreply.Close()
 
                 If serverresponse = "1" Then
 
@@ -2045,6 +2061,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategoryscore = serverresponse
+                serverreply.Close()
                 If serverresponse = "0" Then
 
                     Exit Sub
@@ -2065,6 +2082,9 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
+            ' With the totals unread, the total is taken as the exam max so that no larger max
+            ' score passes the total check.
+            inttotcatmaxscore = intadminmaxscore
         End Try
 
     End Sub
@@ -2142,6 +2162,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strsubcategoryscore = serverresponse
+                serverreply.Close()
                 If serverresponse = "0" Then
 
                     Exit Sub
@@ -2162,6 +2183,7 @@ Public Class frmcategory
             End If
 
         Catch ex As Exception
+            inttotsubcatmaxscore = intadminmaxscore
         End Try
 
 
