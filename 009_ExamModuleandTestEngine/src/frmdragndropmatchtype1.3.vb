@@ -511,6 +511,8 @@ anslbl:
         End If
 ans:
         shtans = Val(cmdval) + intansnextbox
+        If shtans > UBound(txtans) Then shtans = UBound(txtans)
+        If shtques > UBound(txtques) Then shtques = UBound(txtques)
 
         ' Each question box is shown together with the correct-answer check box of the same index.
         For shtcommandval = 0 To shtques - 1
