@@ -423,7 +423,7 @@ Partial Public Class frmdragndropmatchtype1
                 stream1 = request.GetRequestStream
                 stream1.Write(arrByte1, 0, arrByte1.Length)
                 stream1.Close()
-                Dim myHttpWebResponse As System.Net.WebResponse = request.GetResponse()
+                Using myHttpWebResponse As System.Net.WebResponse = request.GetResponse()
                 stream1 = myHttpWebResponse.GetResponseStream()
 
                 Dim Reader1 As StreamReader = New StreamReader(stream1)
@@ -440,6 +440,7 @@ Partial Public Class frmdragndropmatchtype1
                     Call stream1.Close()
                     Call myHttpWebResponse.Close()
                 End If
+                End Using
 
             Else
 
@@ -515,7 +516,7 @@ Partial Public Class frmdragndropmatchtype1
                 stream1 = request.GetRequestStream
                 stream1.Write(arrByte1, 0, arrByte1.Length)
                 stream1.Close()
-                Dim myHttpWebResponse As System.Net.WebResponse = request.GetResponse()
+                Using myHttpWebResponse As System.Net.WebResponse = request.GetResponse()
                 stream1 = myHttpWebResponse.GetResponseStream()
 
                 Dim Reader1 As StreamReader = New StreamReader(stream1)
@@ -531,6 +532,7 @@ Partial Public Class frmdragndropmatchtype1
                     Call stream1.Close()
                     Call myHttpWebResponse.Close()
                 End If
+                End Using
             Else
                 MsgBox("You need internet connection to use this feature", vbInformation, "No internet connection")
                 Exit Sub
