@@ -86,8 +86,8 @@ Public Class frmeditdeleteexamdet
         Dim strresponse As String
         Dim strop As String
         strop = "2" 'check op sent to server
-        ' On any exception no message is shown and strexams keeps its earlier value, so the grid
-        ' is refilled from the previous list.
+        ' strexams is emptied first, so on any failure the grid fill leaves the grid empty.
+        strexams = ""
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() = True Then
                 ' SystemDefault lets the operating system choose the TLS version for the HTTPS
@@ -116,10 +116,13 @@ Public Class frmeditdeleteexamdet
                 Dim response As System.Net.WebResponse = request.GetResponse
                 Dim rstream As IO.Stream = response.GetResponseStream
                 Dim sr As New System.IO.StreamReader(rstream)
-                strrespmsg = sr.ReadToEnd
-                ' strexams takes the raw reply before the status codes are checked, so any reply
-                ' other than "2" reaches the grid fill as it is.
-                strexams = strrespmsg
+                Try
+                    strrespmsg = sr.ReadToEnd
+                Finally
+                    sr.Close()
+                    rstream.Close()
+                    response.Close()
+                End Try
                 If strrespmsg = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Edit/Delete Exam - QB")
                     Exit Sub
@@ -129,15 +132,15 @@ Public Class frmeditdeleteexamdet
                     strexams = ""
                     Exit Sub
                 End If
-                sr.Close()
-                rstream.Close()
-                response.Close()
+                ' strexams takes the raw reply only after the status codes are checked, so any
+                ' reply other than "1" or "2" reaches the grid fill as it is.
+                strexams = strrespmsg
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MsgBox("Could not fetch the exam list", MsgBoxStyle.Information, "Edit/Delete Exam - QB")
         End Try
     End Sub
     Private Sub procto_fill_examdetails_ingrid()
@@ -339,7 +342,7 @@ Public Class frmeditdeleteexamdet
                 posturi = New Uri(gserverurl & "/AuthorCreatedb.php") 'url to server
                 request = System.Net.HttpWebRequest.Create(posturi)
                 Dim pstrData As String = ""
-                pstrData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strexamname
+                pstrData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strexamname)
                 Dim pByte() As Byte = System.Text.Encoding.UTF8.GetBytes(pstrData)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -349,7 +352,13 @@ Public Class frmeditdeleteexamdet
                 Dim response As System.Net.WebResponse = request.GetResponse
                 Dim rstream As IO.Stream = response.GetResponseStream
                 Dim sr As New System.IO.StreamReader(rstream)
-                strrespmsg = sr.ReadToEnd
+                Try
+                    strrespmsg = sr.ReadToEnd
+                Finally
+                    sr.Close()
+                    rstream.Close()
+                    response.Close()
+                End Try
                 If strrespmsg = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Edit/Delete Exam - QB")
                     Exit Sub
@@ -363,9 +372,6 @@ Public Class frmeditdeleteexamdet
                     MsgBox("Exam deleted", MsgBoxStyle.Information, "Edit/Delete Exam - QB")
                     dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
                 End If
-                sr.Close()
-                rstream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -428,6 +434,7 @@ Public Class frmeditdeleteexamdet
             consql.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
         ' Jet binds "?" parameters by position, so the parameter name is ignored. "delete * from"
         ' is Access SQL syntax.
@@ -487,7 +494,7 @@ Public Class frmeditdeleteexamdet
                 posturi = New Uri(gserverurl & "/PaperExamScripts.php") 'url to server
                 request = System.Net.HttpWebRequest.Create(posturi)
                 Dim pstrData As String = ""
-                pstrData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strexamname
+                pstrData = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & Uri.EscapeDataString(strexamname)
                 Dim pByte() As Byte = System.Text.Encoding.UTF8.GetBytes(pstrData)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -497,7 +504,13 @@ Public Class frmeditdeleteexamdet
                 Dim response As System.Net.WebResponse = request.GetResponse
                 Dim rstream As IO.Stream = response.GetResponseStream
                 Dim sr As New System.IO.StreamReader(rstream)
-                strrespmsg = sr.ReadToEnd
+                Try
+                    strrespmsg = sr.ReadToEnd
+                Finally
+                    sr.Close()
+                    rstream.Close()
+                    response.Close()
+                End Try
                 If strrespmsg = "1" Then
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Edit/Delete Exam - QB")
                     Exit Sub
@@ -511,9 +524,6 @@ Public Class frmeditdeleteexamdet
                     MsgBox("Exam deleted", MsgBoxStyle.Information, "Edit/Delete Exam - QB")
                     dgeditreuseract.Rows.Remove(dgeditreuseract.CurrentRow)
                 End If
-                sr.Close()
-                rstream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
