@@ -101,6 +101,10 @@ Public Class frmeditexam
                 Dim reader As New System.IO.StreamReader(newStream)
                 Dim str1 As String = reader.ReadToEnd()
                 strexams = str1
+                reader.Close()
+
+                newStream.Close()
+                oExamDetailsResponse.Close()
 
                 ' A reply of "1" or "2" leaves through Exit Sub, so the combo is not rebuilt. The
                 ' radio handlers have already cleared it for that case.
@@ -109,12 +113,6 @@ Public Class frmeditexam
                 ElseIf str1 = "2" Then
                     Exit Sub
                 End If
-
-
-                reader.Close()
-
-                newStream.Close()
-                oExamDetailsResponse.Close()
             Else
                 ' Without a network the combo stays empty, and butok_Click will then ask for a
                 ' selection.
@@ -122,7 +120,7 @@ Public Class frmeditexam
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strexams = ""
         End Try
         procto_populate_exams_incombo()
 
@@ -165,6 +163,9 @@ Public Class frmeditexam
                 Dim reader As New System.IO.StreamReader(newStream)
                 Dim str1 As String = reader.ReadToEnd()
                 strexams = str1
+                reader.Close()
+                newStream.Close()
+                oExamDetailsResponse.Close()
 
                 ' "1" skips the rebuild. "2" falls through, and since it contains no "*", the
                 ' populate step only clears the combo and the arrays.
@@ -172,16 +173,12 @@ Public Class frmeditexam
                     Exit Sub
                 ElseIf str1 = "2" Then
                 End If
-
-                reader.Close()
-                newStream.Close()
-                oExamDetailsResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
-
+            strexams = ""
         End Try
         procto_populate_exams_incombo()
 
@@ -649,8 +646,9 @@ Public Class frmeditexam
         ' Nothing converts to False for a Boolean result.
         GetFile = Nothing
         Dim objwebrequest As HttpWebRequest = WebRequest.Create(filename)
+        Dim objwebResponse As HttpWebResponse = Nothing
         Try
-            Dim objwebResponse As HttpWebResponse = objwebrequest.GetResponse()
+            objwebResponse = objwebrequest.GetResponse()
             Dim myStreamIncoming As System.IO.Stream = objwebResponse.GetResponseStream
             Dim svcontent(1000000) As Byte
             Dim contentLength As Int32 = svcontent.Length
@@ -672,6 +670,8 @@ Public Class frmeditexam
             myStream.Close()
             GetFile = True
         Catch ex As Exception
+            If myStream IsNot Nothing Then myStream.Close()
+            If objwebResponse IsNot Nothing Then objwebResponse.Close()
             GetFile = False
         End Try
     End Function
