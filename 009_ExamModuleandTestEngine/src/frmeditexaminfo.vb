@@ -235,10 +235,10 @@ Public Class frmeditexaminfo
 
                 Dim datastringnewquestion As String = ""
 
-                ' Values are joined as typed, without URL encoding. Exam and author names have
+                ' Form values are URL encoded before they are joined. Exam and author names have
                 ' passed validate_examname, so they hold only letters, digits, hyphen and space.
                 ' The exam number is not checked.
-                datastringnewquestion = "&op=" & stroperation & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Me.strexname & "&examnamenew=" & Me.txtexamname.Text & "&examnumber=" & Me.txtexamnumber.Text & "&authname=" & Me.txtauthorname.Text
+                datastringnewquestion = "&op=" & stroperation & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Uri.EscapeDataString(Me.strexname) & "&examnamenew=" & Uri.EscapeDataString(Me.txtexamname.Text) & "&examnumber=" & Uri.EscapeDataString(Me.txtexamnumber.Text) & "&authname=" & Uri.EscapeDataString(Me.txtauthorname.Text)
 
                 Dim bytedataNewQuestion As Byte() = System.Text.Encoding.UTF8.GetBytes(datastringnewquestion)
 
@@ -261,6 +261,12 @@ Public Class frmeditexaminfo
                 Dim serverResponsee As String
 
                 serverResponsee = readStreamm.ReadToEnd()
+
+                readStreamm.Close()
+
+                postStreamm.Close()
+
+                responsee.Close()
 
                 ' The server answers with a single code from 1 to 5. Any other reply shows no
                 ' message.
@@ -295,12 +301,6 @@ Public Class frmeditexaminfo
 
                 End If
 
-                readStreamm.Close()
-
-                postStreamm.Close()
-
-                responsee.Close()
-
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -311,6 +311,8 @@ Public Class frmeditexaminfo
             End If
 
         Catch ex As Exception
+
+            MsgBox("Could not update the exam: " & ex.Message, MsgBoxStyle.Information, "Edit exam")
 
         End Try
 
@@ -530,7 +532,7 @@ Public Class frmeditexaminfo
 
                 Dim datastringnewquestion As String = ""
 
-                datastringnewquestion = "&op=" & stroperation & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Me.strexname & "&examnamenew=" & Me.txtexamname.Text & "&examnumber=" & Me.txtexamnumber.Text & "&authname=" & Me.txtauthorname.Text
+                datastringnewquestion = "&op=" & stroperation & "&candidateid=" & Modcon.gstrcandid & "&examname=" & Uri.EscapeDataString(Me.strexname) & "&examnamenew=" & Uri.EscapeDataString(Me.txtexamname.Text) & "&examnumber=" & Uri.EscapeDataString(Me.txtexamnumber.Text) & "&authname=" & Uri.EscapeDataString(Me.txtauthorname.Text)
 
 
                 Dim bytedataNewQuestion As Byte() = System.Text.Encoding.UTF8.GetBytes(datastringnewquestion)
@@ -555,6 +557,11 @@ Public Class frmeditexaminfo
 
                 serverResponsee = readStreamm.ReadToEnd()
 
+                readStreamm.Close()
+
+                postStreamm.Close()
+
+                responsee.Close()
 
                 If serverResponsee = "1" Then
 
@@ -587,13 +594,6 @@ Public Class frmeditexaminfo
 
                 End If
 
-
-                readStreamm.Close()
-
-                postStreamm.Close()
-
-                responsee.Close()
-
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -604,6 +604,8 @@ Public Class frmeditexaminfo
             End If
 
         Catch ex As Exception
+
+            MsgBox("Could not update the exam: " & ex.Message, MsgBoxStyle.Information, "Edit exam")
 
         End Try
 
