@@ -131,7 +131,7 @@ Public Class frmexamgrouplink1
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -206,27 +206,31 @@ Public Class frmexamgrouplink1
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.SystemDefault
         Dim File As HttpWebRequest = WebRequest.Create(filename)
+        Dim GetResponse As HttpWebResponse = Nothing
+        Dim LocalFile As FileStream = Nothing
         Try
-            Dim GetResponse As HttpWebResponse = File.GetResponse()
+            GetResponse = File.GetResponse()
             Dim ResponseStream As Stream = GetResponse.GetResponseStream()
             Dim buffer(1000000) As Byte
             Dim BytesToRead As Integer = buffer.Length
             Dim BytesRead As Integer = 0
+            LocalFile = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             While (BytesToRead > 0)
-                Dim N As Integer = ResponseStream.Read(buffer, BytesRead, BytesToRead)
+                Dim N As Integer = ResponseStream.Read(buffer, 0, BytesToRead)
                 If (N = 0) Then
                     Exit While
                 End If
+                LocalFile.Write(buffer, 0, N)
                 BytesRead += N
-                BytesToRead -= N
             End While
-            Dim LocalFile As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
-            LocalFile.Write(buffer, 0, BytesRead)
             ResponseStream.Close()
             LocalFile.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If LocalFile IsNot Nothing Then LocalFile.Close()
+            If GetResponse IsNot Nothing Then GetResponse.Close()
         End Try
     End Function
     Private Sub butok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butok.Click
@@ -331,6 +335,7 @@ Public Class frmexamgrouplink1
             newcon.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Return nresult
         End Try
 
         Dim cmd1 As New OleDbCommand("SELECT * from Tbl_Examgrouplink where typeid='" & strtypeid & "' and groupname=?", newcon)
@@ -438,7 +443,7 @@ Public Class frmexamgrouplink1
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         Return blt
     End Function
@@ -507,8 +512,8 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&typeid=" & typeid & "&examname=" & gfoldername & "&groupname=" & strclassname & "&as=" & gstrmode & "&adminid=" & gstradminid _
-                      & "&subtest=" & strsubtest & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&typeid=" & typeid & "&examname=" & WebUtility.UrlEncode(gfoldername) & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&as=" & gstrmode & "&adminid=" & gstradminid _
+                      & "&subtest=" & WebUtility.UrlEncode(strsubtest) & "&sectionname=" & WebUtility.UrlEncode(strsectionname) & "&subsectionname=" & WebUtility.UrlEncode(strgrpname)
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
 
@@ -550,7 +555,7 @@ Public Class frmexamgrouplink1
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         Return blt
     End Function
@@ -586,8 +591,8 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&typeid=" & typeid & "&examname=" & gfoldername & "&groupname=" & strclassname & "&as=" & gstrmode & "&adminid=" & gstradminid _
-                    & "&subtest=" & strsubtest & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&typeid=" & typeid & "&examname=" & WebUtility.UrlEncode(gfoldername) & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&as=" & gstrmode & "&adminid=" & gstradminid _
+                    & "&subtest=" & WebUtility.UrlEncode(strsubtest) & "&sectionname=" & WebUtility.UrlEncode(strsectionname) & "&subsectionname=" & WebUtility.UrlEncode(strgrpname)
 
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
@@ -684,10 +689,14 @@ Public Class frmexamgrouplink1
                 If responseFromServer = "1" Then
                     MsgBox("No classes found", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""
+                    reader.Close()
+                    response.Close()
                     Exit Sub
                 ElseIf responseFromServer = "2" Then
                     MsgBox("No class associated with this account", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""
+                    reader.Close()
+                    response.Close()
                     Exit Sub
                 End If
 
@@ -785,6 +794,8 @@ Public Class frmexamgrouplink1
 
                 If responseFromServer = "1" Then
                     strgrpsname = ""
+                    reader.Close()
+                    response.Close()
                     Exit Sub
                 End If
 
@@ -806,6 +817,7 @@ Public Class frmexamgrouplink1
         Dim i As Integer = 0
 
         If strgrpsname = "" Then
+            dggroupdetails.Rows.Clear()
             Exit Sub
         End If
 
