@@ -132,10 +132,9 @@ Public Class frmexaminfo
                 uri = New Uri(gserverurl & "/AuthorCreatedb.php")
                 request = WebRequest.Create(uri)
                 Dim strsendata As String = ""
-                ' The body is built by plain concatenation with no encoding. The names are limited
-                ' to letters, digits, hyphen and space by validatedata, but the exam number is
-                ' sent as typed.
-                strsendata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strexamname & "&examnumber=" & txtexamnumber.Text & "&authname=" & txtauthorname.Text
+                ' The body is built by concatenation, with the typed values form-encoded. The names
+                ' are limited to letters, digits, hyphen and space by validatedata.
+                strsendata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & WebUtility.UrlEncode(strexamname) & "&examnumber=" & WebUtility.UrlEncode(txtexamnumber.Text) & "&authname=" & WebUtility.UrlEncode(txtauthorname.Text)
                 ' Convert the POST data to a byte array.
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(strsendata)
 
@@ -157,19 +156,21 @@ Public Class frmexaminfo
                 reader = New StreamReader(dataStream)
                 ' Read the content.
                 Dim responseFromServer As String = reader.ReadToEnd()
+                ' Clean up the streams.
+                reader.Close()
+                dataStream.Close()
+                res.Close()
                 ' The reply is a single code: 1 name taken, 2 created, 3 email lookup failed, 4
-                ' table creation failed, 5 weblink insert failed. Any other reply shows nothing
-                ' and falls through to closing the streams.
+                ' table creation failed, 5 weblink insert failed. Any other reply shows nothing.
                 If responseFromServer = "1" Then ''exam already exists
                     MsgBox("Exam with this name already exists,give different name")
                     Exit Sub
                 ElseIf responseFromServer = "2" Then  ' exam added to server
                     MsgBox("Exam added sucessfully, you can start entering the questions")
-                    ' The server got the trimmed name, but these globals take the box text as
-                    ' typed.
-                    gfoldername = txtexamname.Text
+                    ' These globals take the same trimmed name that the server got.
+                    gfoldername = strexamname
                     ' Example: exam "Physics" with gstradminname "adm" gives "Physics_adm".
-                    gstrexamfoldername = txtexamname.Text & "_" & gstradminname
+                    gstrexamfoldername = strexamname & "_" & gstradminname
                     ' An empty exam number is carried as "0".
                     If txtexamnumber.Text = "" Then
                         gstrexamnumber = "0"
@@ -192,10 +193,6 @@ Public Class frmexaminfo
                     Exit Sub
                 End If
 
-                ' Clean up the streams.
-                reader.Close()
-                dataStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return
@@ -225,7 +222,7 @@ Public Class frmexaminfo
                 uri = New Uri(gserverurl & "/PaperExamScripts.php")
                 request = WebRequest.Create(uri)
                 Dim strsendata As String = ""
-                strsendata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & strexamname & "&examnumber=" & txtexamnumber.Text & "&authname=" & txtauthorname.Text
+                strsendata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & WebUtility.UrlEncode(strexamname) & "&examnumber=" & WebUtility.UrlEncode(txtexamnumber.Text) & "&authname=" & WebUtility.UrlEncode(txtauthorname.Text)
                 ' Convert the POST data to a byte array.
                 Dim byteArray As Byte() = Encoding.UTF8.GetBytes(strsendata)
 
@@ -247,13 +244,17 @@ Public Class frmexaminfo
                 reader = New StreamReader(dataStream)
                 ' Read the content.
                 Dim responseFromServer As String = reader.ReadToEnd()
+                ' Clean up the streams.
+                reader.Close()
+                dataStream.Close()
+                res.Close()
                 If responseFromServer = "1" Then ''exam already exists
                     MsgBox("Exam with this name already exists,give different name", MsgBoxStyle.Information, "exam name exist")
                     Exit Sub
                 ElseIf responseFromServer = "2" Then  ' exam added to server
                     MsgBox("Exam added sucessfully, you can start entering the questions", MsgBoxStyle.Information, "add new exam")
-                    gfoldername = txtexamname.Text
-                    gstrexamfoldername = txtexamname.Text & "_" & gstradminname
+                    gfoldername = strexamname
+                    gstrexamfoldername = strexamname & "_" & gstradminname
                     If txtexamnumber.Text = "" Then
                         gstrexamnumber = "0"
                     Else
@@ -274,10 +275,6 @@ Public Class frmexaminfo
                     Exit Sub
                 End If
 
-                ' Clean up the streams.
-                reader.Close()
-                dataStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return
@@ -584,6 +581,7 @@ Public Class frmexaminfo
             con.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
         Dim cmd As OleDbCommand = New OleDbCommand("select * from Cand_Details", con)
         Dim res As OleDbDataReader
@@ -679,6 +677,10 @@ Public Class frmexaminfo
                 reader = New StreamReader(dataStream)
                 ' Read the content.
                 Dim responseFromServer As String = reader.ReadToEnd()
+                ' Clean up the streams.
+                reader.Close()
+                dataStream.Close()
+                res.Close()
                 ' A reply of "2" clears the list. Any other reply, including "1", is kept as the
                 ' raw list text for procto_fill_examdetails.
                 strexams = responseFromServer
@@ -688,10 +690,6 @@ Public Class frmexaminfo
                     strexams = ""
                     Exit Sub
                 End If
-                ' Clean up the streams.
-                reader.Close()
-                dataStream.Close()
-                res.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return
