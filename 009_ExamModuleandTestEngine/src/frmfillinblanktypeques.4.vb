@@ -370,6 +370,9 @@ Partial Public Class Frmfillinblanktypeques
                 ' '#'-separated list.
                 If tmpstr = "1" Then
                     MsgBox("No categories found", MsgBoxStyle.Information, "category")
+                    reader.Close()
+                    newStream.Close()
+                    response.Close()
                     Exit Sub
                 End If
 
@@ -432,7 +435,7 @@ Partial Public Class Frmfillinblanktypeques
 
                 Dim vstrrequest As String = ""
 
-                vstrrequest = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&as=" + gstrmode + "&category=" + strcategory
+                vstrrequest = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&as=" + gstrmode + "&category=" + Uri.EscapeDataString(strcategory)
                 Dim vbytrequest() As Byte = System.Text.Encoding.UTF8.GetBytes(vstrrequest)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
@@ -449,6 +452,9 @@ Partial Public Class Frmfillinblanktypeques
                 If tmpstr = "1" Then
                     cbosubcategory.Text = ""
                     cbosubcategory.Items.Clear()
+                    reader.Close()
+                    newStream.Close()
+                    response.Close()
                     Exit Sub
                 End If
 
@@ -540,6 +546,9 @@ Partial Public Class Frmfillinblanktypeques
                 strtmpquesids = tmpstr
                 If tmpstr = "1" Then
                     strtmpquesids = ""
+                    reader.Close()
+                    newStream.Close()
+                    response.Close()
                     Exit Sub
                 End If
 
@@ -729,6 +738,9 @@ Partial Public Class Frmfillinblanktypeques
                     Exit Sub
                 End If
                 If tmpstr = "4" Then
+                    reader.Close()
+                    newStream.Close()
+                    response.Close()
                     Call procto_download_quesdetfile()
                     Exit Sub
                 End If
