@@ -28,9 +28,9 @@ Public Class frmforgotpass
                Or System.Net.SecurityProtocolType.Tls12)
                 Dim req As System.Net.HttpWebRequest
                 Dim uri As System.Uri
-                Dim response As System.Net.WebResponse
+                Dim response As System.Net.WebResponse = Nothing
                 Dim stream As System.IO.Stream = Nothing
-                Dim reader As System.IO.StreamReader
+                Dim reader As System.IO.StreamReader = Nothing
                 uri = New System.Uri("https://www.recovery.example/authorpwdrecovery.php")
                 req = CType(System.Net.WebRequest.Create(uri), System.Net.HttpWebRequest)
                 Dim data As String = ""
@@ -42,27 +42,29 @@ Public Class frmforgotpass
                 req.Method = "POST"
                 req.ContentType = "application/x-www-form-urlencoded"
 
-                stream = req.GetRequestStream()
-                stream.Write(bytes, 0, bytes.Length)
-                stream.Close()
+                Try
+                    stream = req.GetRequestStream()
+                    stream.Write(bytes, 0, bytes.Length)
+                    stream.Close()
 
-                response = req.GetResponse()
-                stream = response.GetResponseStream()
-                reader = New System.IO.StreamReader(stream)
+                    response = req.GetResponse()
+                    stream = response.GetResponseStream()
+                    reader = New System.IO.StreamReader(stream)
 
-                Dim website_html As String = reader.ReadToEnd()
+                    Dim website_html As String = reader.ReadToEnd()
 
-                MsgBox("Password has been send to your email id", MsgBoxStyle.Information, "Password sent")
-
-                reader.Close()
-                stream.Close()
-                response.Close()
+                    MsgBox("Password has been send to your email id", MsgBoxStyle.Information, "Password sent")
+                Finally
+                    If reader IsNot Nothing Then reader.Close()
+                    If stream IsNot Nothing Then stream.Close()
+                    If response IsNot Nothing Then response.Close()
+                End Try
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Return
             End If
         Catch ex As Exception
-
+            MsgBox("Password could not be sent to your email id: " & ex.Message, MsgBoxStyle.Exclamation, "Password not sent")
         End Try
         Me.Close()
     End Sub
