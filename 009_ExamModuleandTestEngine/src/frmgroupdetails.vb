@@ -117,6 +117,9 @@ Public Class frmgroupdetails
                 dataStream = httpResponse.GetResponseStream
                 Dim reader As New IO.StreamReader(dataStream)
                 Dim responseFromServer As String = reader.ReadToEnd()
+                reader.Close()
+                dataStream.Close()
+                httpResponse.Close()
                 ' The server replies "1" for a duplicate name, "2" for a failed insert and "3" for
                 ' success. Any other reply falls through and returns False without a message.
                 If responseFromServer = "1" Then
@@ -134,9 +137,6 @@ Public Class frmgroupdetails
                     save_groupdetails_toserver = True
                     Exit Function
                 End If
-                reader.Close()
-                dataStream.Close()
-                httpResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -174,6 +174,9 @@ Public Class frmgroupdetails
                 dataStream = httpResponse.GetResponseStream
                 Dim reader As New IO.StreamReader(dataStream)
                 Dim responseFromServer As String = reader.ReadToEnd()
+                reader.Close()
+                dataStream.Close()
+                httpResponse.Close()
                 ' Only reply "3" returns True and lets the dialog close. Other replies, no network
                 ' and exceptions all return False, and the dialog stays open.
                 If responseFromServer = "1" Then
@@ -191,14 +194,12 @@ Public Class frmgroupdetails
                     update_groupdetails_toserver = True
                     Exit Function
                 End If
-                reader.Close()
-                dataStream.Close()
-                httpResponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Function
     Private Function check_groupexists() As Boolean
