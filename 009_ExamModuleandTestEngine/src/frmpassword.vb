@@ -296,14 +296,13 @@ Public Class frmpassword
                     System.IO.Compression.ZipFile.ExtractToDirectory(strnewdirectory, strfilename1)
 
                     check_table_exists_indatabse(strexamfoldername)
-                    System.IO.Compression.ZipFile.ExtractToDirectory(strnewdirectory, strfilename1)
-
-                    check_table_exists_indatabse(strexamfoldername)
                     rename_zippedfile(strnewdirectory)
                     MsgBox("Imported successfully")
                 Else
                     If MsgBox("Exam is already exist , Do you want to replace? ", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         procto_delete_folder(strfilename1)
+                        System.IO.Compression.ZipFile.ExtractToDirectory(strnewdirectory, strfilename1)
+                        check_table_exists_indatabse(strexamfoldername)
                         rename_zippedfile(strnewdirectory)
                         MsgBox("Imported successfully")
                     Else
@@ -562,9 +561,10 @@ Public Class frmpassword
             'check exam file name contains version number
             strsplit = Split(strexicttvname, "_")
             'for backwards compat
-            If UBound(strsplit) > 0 Then
+            If UBound(strsplit) >= 2 Then
                 strtvname = strsplit(0) & "_" & strsplit(1) & "_" & strsplit(2) & "_v" & expversnum
-
+            Else
+                strtvname = gfoldername & "_v" & expversnum
             End If
             objtfile.WriteLine(strtvname)
             objtfile.Close()
@@ -683,6 +683,7 @@ Public Class frmpassword
             ocon.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
 
         ocmd = New OleDbCommand("SELECT * from Cand_Details order by candid", ocon)
@@ -825,6 +826,7 @@ Public Class frmpassword
             ocon.Open()
         Catch ex As Exception
             MsgBox("Connection failed")
+            Return False
         End Try
         'check whether groups exist
         ocmd = New OleDbCommand("select * from group_details", ocon)
@@ -857,7 +859,7 @@ Public Class frmpassword
             ordr.Close()
         Else
             check_candidatedetails_added = False
-
+            ordr.Close()
         End If
     End Function
 
