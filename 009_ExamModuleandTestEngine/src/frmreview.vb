@@ -134,9 +134,11 @@ Public Class frmreview
         ' later request in the application.
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim temprequest As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
+        Dim myWebResponse As HttpWebResponse = Nothing
+        Dim outStream As FileStream = Nothing
         Try
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-            Dim myWebResponse As HttpWebResponse = CType(temprequest.GetResponse(), HttpWebResponse)
+            myWebResponse = CType(temprequest.GetResponse(), HttpWebResponse)
             Dim instream As Stream = myWebResponse.GetResponseStream()
             ' VB array bounds are inclusive, so this holds 5,000,001 bytes. The loop stops when
             ' the buffer is full or the stream ends, and nothing past the buffer size is read.
@@ -152,13 +154,20 @@ Public Class frmreview
                 currentCount += byteCount
                 completeCount -= byteCount
             End While
-            Dim outStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            outStream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             outStream.Write(buffer, 0, currentCount)
             instream.Close()
             outStream.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If outStream IsNot Nothing Then
+                outStream.Close()
+            End If
+            If myWebResponse IsNot Nothing Then
+                myWebResponse.Close()
+            End If
         End Try
     End Function
     Private Sub display_quesdet_ongrid(ByVal strqid As String, ByVal strques As String, ByVal intind As Integer)
@@ -223,7 +232,7 @@ Public Class frmreview
     End Sub
     ''' <summary>
     ''' Sends op "10" to the script for this exam type. Reply codes 1 to 4 are failures and 5 is
-    ''' success. Any other reply, or an exception, ends without a message.
+    ''' success. Any other reply ends without a message, and an exception shows its message.
     ''' </summary>
     Private Sub procto_sendqid_fordelete(intqid As Integer)
         Dim strresponse As String
@@ -237,13 +246,13 @@ Public Class frmreview
         ' The question type is fetched before the delete request, because the server receives it
         ' with the id.
         Dim strqtype As String = fetch_qtypefor_qid(CStr(intqid))
+        Dim myresponse As WebResponse = Nothing
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 Dim stremr As IO.Stream = Nothing
                 Dim uritemp As New Uri(gserverurl + "/" + strdeletescript)
                 Dim myrequest As HttpWebRequest
-                Dim myresponse As WebResponse
                 myrequest = CType(HttpWebRequest.Create(uritemp), HttpWebRequest)
                 Dim postdata2 As String
                 postdata2 = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&startqid=" + CStr(intqid) + "&as=" + gstrmode + "&qtype=" + strqtype
@@ -282,6 +291,11 @@ Public Class frmreview
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Delete question")
+        Finally
+            If myresponse IsNot Nothing Then
+                myresponse.Close()
+            End If
         End Try
     End Sub
     Private Sub procto_delete_fillinblanktype1ques(ByVal intqid As Integer)
@@ -388,13 +402,13 @@ Public Class frmreview
     Private Sub procto_deleteall_quesfromreview()
         Dim strresponse As String = ""
         Dim strop As String = "13"
+        Dim myresponse As WebResponse = Nothing
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 Dim stremr As IO.Stream = Nothing
                 Dim uritemp As New Uri(gserverurl + "/AuthorExamOperations.php")
                 Dim myrequest As HttpWebRequest
-                Dim myresponse As WebResponse
                 myrequest = CType(HttpWebRequest.Create(uritemp), HttpWebRequest)
                 Dim postdata2 As String
                 postdata2 = "&op=" + strop + "&candidateid=" + gstrcandid + "&examname=" + gfoldername + "&as=" + gstrmode
@@ -438,6 +452,11 @@ Public Class frmreview
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Delete all question")
+        Finally
+            If myresponse IsNot Nothing Then
+                myresponse.Close()
+            End If
         End Try
     End Sub
 
@@ -449,6 +468,9 @@ Public Class frmreview
         Dim intqid As Integer
         Dim strqtype As String
         Dim strevent As String
+        If dgreview.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
         intqid = dgreview.CurrentRow.Cells(0).Value
         strqtype = fetch_qtypefor_qid(CStr(intqid))
         gstrqtype = strqtype
@@ -517,13 +539,13 @@ Public Class frmreview
         Dim strresponse As String
         Dim strop As String = "15"
         Dim strqtype As String = ""
+        Dim myresponse As WebResponse = Nothing
         Try
             If NetworkInterface.GetIsNetworkAvailable() = True Then
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 Dim stremr As IO.Stream = Nothing
                 Dim uritemp As New Uri(gserverurl + "/AuthorExamOperations.php")
                 Dim myrequest As HttpWebRequest
-                Dim myresponse As WebResponse
                 myrequest = CType(HttpWebRequest.Create(uritemp), HttpWebRequest)
                 Dim postdata2 As String
                 ' Values are joined without URL encoding, so ids and the exam name must not
@@ -555,6 +577,10 @@ Public Class frmreview
                 Exit Function
             End If
         Catch ex As Exception
+        Finally
+            If myresponse IsNot Nothing Then
+                myresponse.Close()
+            End If
         End Try
     End Function
     Private Sub procto_delete_dragimagetypeques(ByVal intqid As Integer)
