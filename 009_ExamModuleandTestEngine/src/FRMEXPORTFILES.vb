@@ -1811,8 +1811,10 @@ Public Class frmexportfiles
         System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
 
         Dim request As HttpWebRequest = DirectCast(System.Net.HttpWebRequest.Create(filename), System.Net.HttpWebRequest)
+        Dim response As System.Net.WebResponse = Nothing
+        Dim fs As System.IO.FileStream = Nothing
         Try
-            Dim response As System.Net.WebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+            response = DirectCast(request.GetResponse(), HttpWebResponse)
             Dim rStream As IO.Stream = response.GetResponseStream()
 
             ' New Byte(5000000) has an upper bound of 5000000, so the buffer holds 5,000,001
@@ -1834,13 +1836,16 @@ Public Class frmexportfiles
             ' FileMode.OpenOrCreate does not truncate. If newFile already exists and is longer
             ' than the download, its old tail stays after the new bytes. procto_download_subtests
             ' deletes the target before calling, which keeps that from happening.
-            Dim fs As New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
+            fs = New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
             fs.Write(buffer, 0, currentDataSize)
 
             rStream.Close()
             fs.Close()
         Catch ex As Exception
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
 
         Return True
