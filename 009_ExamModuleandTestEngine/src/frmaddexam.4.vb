@@ -182,8 +182,10 @@ Partial Public Class frmaddexam
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
         Dim loc As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create(filename), System.Net.HttpWebRequest)
+        Dim rsp As System.Net.HttpWebResponse = Nothing
+        Dim fstr As System.IO.FileStream = Nothing
         Try
-            Dim rsp As System.Net.HttpWebResponse = CType(loc.GetResponse, System.Net.HttpWebResponse)
+            rsp = CType(loc.GetResponse, System.Net.HttpWebResponse)
             Dim IOStr As System.IO.Stream = rsp.GetResponseStream()
             Dim bArray(20000000) As Byte ' 20 megs max
             Dim size As Integer = bArray.Length
@@ -194,13 +196,16 @@ Partial Public Class frmaddexam
                 pos += n
                 size -= n
             Loop
-            Dim fstr As New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
+            fstr = New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
             fstr.Write(bArray, 0, pos)
             IOStr.Close()
             fstr.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fstr IsNot Nothing Then fstr.Close()
+            If rsp IsNot Nothing Then rsp.Close()
         End Try
 
     End Function
