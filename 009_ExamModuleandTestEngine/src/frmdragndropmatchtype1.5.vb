@@ -135,8 +135,10 @@ Partial Public Class frmdragndropmatchtype1
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim request As HttpWebRequest = WebRequest.Create(filename)
+        Dim response As HttpWebResponse = Nothing
+        Dim fstream As FileStream = Nothing
         Try
-            Dim response As HttpWebResponse = request.GetResponse()
+            response = request.GetResponse()
             Dim sourceStream As Stream = response.GetResponseStream()
             Dim responseFromServerData(20000000) As Byte
             Dim bytesToRead As Integer
@@ -148,13 +150,16 @@ Partial Public Class frmdragndropmatchtype1
                 intcurcnt += n
                 bytesToRead -= n
             End While
-            Dim fstream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            fstream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fstream.Write(responseFromServerData, 0, intcurcnt)
             sourceStream.Close()
             fstream.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fstream IsNot Nothing Then fstream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
     Private Sub displayques_enterandeditedby()
