@@ -1121,9 +1121,11 @@ TryPreviousQuestion:
     Private Function GetFile(filename As String, ByVal newFile As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Ssl3 Or Net.SecurityProtocolType.Tls Or Net.SecurityProtocolType.Tls11 Or Net.SecurityProtocolType.Tls12
         Dim request As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(filename)
+        Dim response As System.Net.HttpWebResponse = Nothing
+        Dim strmwrite As IO.FileStream = Nothing
         Try
 
-            Dim response As System.Net.HttpWebResponse = request.GetResponse()
+            response = request.GetResponse()
             Dim fileStream As IO.Stream = response.GetResponseStream()
 
             Dim buffer As Byte() = New Byte(20000000) {}
@@ -1141,13 +1143,16 @@ TryPreviousQuestion:
 
 
 
-            Dim strmwrite As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            strmwrite = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             strmwrite.Write(buffer, 0, totalBytesReadinBuff)
             fileStream.Close()
             strmwrite.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If strmwrite IsNot Nothing Then strmwrite.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
 
     End Function
