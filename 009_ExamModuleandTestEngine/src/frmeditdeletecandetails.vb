@@ -162,9 +162,11 @@ Public Class frmeditdeletecandetails
         ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
         Dim request As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(filename)
 
+        Dim response As System.Net.HttpWebResponse = Nothing
+        Dim fs As FileStream = Nothing
         Try
             'Get response from the server and save as file
-            Dim response As System.Net.HttpWebResponse = request.GetResponse
+            response = request.GetResponse
             Dim responseStream As System.IO.Stream = response.GetResponseStream()
             Dim bytBuffer(1000000) As Byte
             Dim iBytesRead As Integer
@@ -186,7 +188,7 @@ Public Class frmeditdeletecandetails
 
             End While
 
-            Dim fs As FileStream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            fs = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fs.Write(bytBuffer, 0, iTotalBytesRead)
             responseStream.Close()
             fs.Close()
@@ -194,6 +196,9 @@ Public Class frmeditdeletecandetails
         Catch ex As Exception
 
             Return (False)
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
 
     End Function
