@@ -333,6 +333,7 @@ Public Class frmexamgrouplink
 
         Dim response As Net.HttpWebResponse = Nothing
         Dim request As Net.HttpWebRequest = Net.WebRequest.Create(filename)
+        Dim fsNewFile As IO.FileStream = Nothing
         Try
             response = request.GetResponse()
             Dim ResponseStream As IO.Stream = response.GetResponseStream()
@@ -351,13 +352,16 @@ Public Class frmexamgrouplink
                     nRemaining = Buffer.Length - nAddpos
                 End If
             End While
-            Dim fsNewFile As New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            fsNewFile = New IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             fsNewFile.Write(Buffer, 0, nAddpos)
             ResponseStream.Close()
             fsNewFile.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fsNewFile IsNot Nothing Then fsNewFile.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
     Private Sub add_checkbox_column(ByVal strgroupname As String, ByVal j As Integer, ByVal intgrpid As Integer)
