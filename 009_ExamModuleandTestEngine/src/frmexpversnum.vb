@@ -516,8 +516,10 @@ Public Class frmexpversnum
         ' Create the security protocals that the web request will use
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim rq As HttpWebRequest = WebRequest.Create(filename)
+        Dim rp As HttpWebResponse = Nothing
+        Dim fs As FileStream = Nothing
         Try
-            Dim rp As HttpWebResponse = rq.GetResponse
+            rp = rq.GetResponse
             Dim sm As IO.Stream = rp.GetResponseStream
             Dim buffer(5 * 1000 * 1000) As Byte ' your download must be less than this value (in bytes)
             Dim blk As Integer = buffer.Length
@@ -528,13 +530,16 @@ Public Class frmexpversnum
                 count += b
                 blk -= b
             Loop
-            Dim fs As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            fs = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fs.Write(buffer, 0, count)
             sm.Close()
             fs.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If rp IsNot Nothing Then rp.Close()
         End Try
     End Function
     Private Function checkfor_fileexists(ByVal strfname As String) As Boolean
