@@ -1638,9 +1638,11 @@ Public Class frmhotspot
         System.Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.SystemDefault
         Dim req As Net.HttpWebRequest = Net.HttpWebRequest.Create(filename)
 
+        Dim response As Net.HttpWebResponse = Nothing
+        Dim fs As System.IO.FileStream = Nothing
         Try
 
-            Dim response As Net.HttpWebResponse = req.GetResponse
+            response = req.GetResponse
             Dim strm As System.IO.Stream = response.GetResponseStream
 
             Dim byteArray(20000000) As Byte
@@ -1665,7 +1667,7 @@ Public Class frmhotspot
 
             End While
 
-            Dim fs As New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            fs = New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
 
             fs.Write(byteArray, 0, size)
             ' Saving it on the HDD
@@ -1680,6 +1682,9 @@ Public Class frmhotspot
 
             Return False
 
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
 
     End Function
