@@ -1859,8 +1859,10 @@ loop1:
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Ssl3
 
         Dim MyRequest As HttpWebRequest = CType(WebRequest.Create(filename), HttpWebRequest)
+        Dim MyResponse As HttpWebResponse = Nothing
+        Dim MyStreamWriter As FileStream = Nothing
         Try
-            Dim MyResponse As HttpWebResponse = CType(MyRequest.GetResponse(), HttpWebResponse)
+            MyResponse = CType(MyRequest.GetResponse(), HttpWebResponse)
             Dim MyStream As Stream = MyResponse.GetResponseStream()
             Dim bytBuffer(20000000) As Byte  'size 20 MB
             Dim intLength As Integer = bytBuffer.Length
@@ -1871,7 +1873,7 @@ loop1:
                 offset += read
                 intLength -= read
             Loop
-            Dim MyStreamWriter As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            MyStreamWriter = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             MyStreamWriter.Write(bytBuffer, 0, offset)
             MyStream.Close()
             MyStreamWriter.Close()
@@ -1881,6 +1883,9 @@ loop1:
 
             Return False
 
+        Finally
+            If MyStreamWriter IsNot Nothing Then MyStreamWriter.Close()
+            If MyResponse IsNot Nothing Then MyResponse.Close()
         End Try
 
     End Function
