@@ -1412,8 +1412,10 @@ Public Class frmuserlogin
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
         Dim SrcReq As HttpWebRequest = WebRequest.Create(filename)
+        Dim SrcResp As HttpWebResponse = Nothing
+        Dim NewPic As FileStream = Nothing
         Try
-            Dim SrcResp As HttpWebResponse = SrcReq.GetResponse
+            SrcResp = SrcReq.GetResponse
             Dim PicStream As Stream = SrcResp.GetResponseStream
             Dim MyData(1000000) As Byte
             Dim SizeDown As Integer = MyData.Length
@@ -1426,13 +1428,16 @@ Public Class frmuserlogin
                 SizeDown = SizeDown - Loaded
             Loop
             ' Write the retrieved data to disk
-            Dim NewPic As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            NewPic = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             NewPic.Write(MyData, 0, OffSet)
             PicStream.Close()
             NewPic.Close()
             GetFile = True
         Catch ex As Exception
             GetFile = False
+        Finally
+            If NewPic IsNot Nothing Then NewPic.Close()
+            If SrcResp IsNot Nothing Then SrcResp.Close()
         End Try
     End Function
   
