@@ -158,4 +158,47 @@ Public Class AdminTests
         Assert.Equal("0", Post("AuthorCandOperations.php", "&op=16" & link & "&typeid=pg"))
         Assert.Equal("1", Post("AuthorCandOperations.php", "&op=16" & link & "&typeid=eg"))
     End Sub
+
+    <Fact>
+    Public Sub Candidate_added_with_a_password_whose_code_holds_a_plus_keeps_it()
+        Dim email As String = "b" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@test.example"
+        Post("desktop_login_standard.php", "&op=4&uemail=" & email & "&pwd=adm123&fname=Bo&lname=Li&type=demo&ptype=enterprise")
+        gstrcandid = Post("AuthorCreatedb.php", "&op=5&uemail=" & email)
+        Try
+            Post("AuthorCandOperations.php", "&op=9&candidateid=" & gstrcandid & "&as=1&adminid=0&groupname=ClassB")
+            Post("AuthorOpScript.php", "&op=1&candidateid=" & gstrcandid & "&as=1&adminid=0&groupname=ClassB&sectionname=SecB")
+            Use(New frmcandidatedetails("cr", "cr"), Sub(f)
+                                                         f.txtcandname.Text = "Ada Moss"
+                                                         f.txtpassword.Text = "apple>"
+                                                         f.txtemailid.Text = "ada@test.example"
+                                                         f.txtuserid.Text = "ada"
+                                                         f.butok.PerformClick()
+                                                     End Sub)
+            Dim cand() As String = Split(Post("AuthorCandOperations.php", "&op=4&candidateid=" & gstrcandid & "&candidatemailid=ada@test.example"), "#")
+            Assert.Equal(base64Encode("apple>"), cand(3))
+        Finally
+            gstrcandid = "1"
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Exam_group_grids_empty_on_a_class_without_sections()
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=ClassG")
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=ClassN")
+        Post("AuthorOpScript.php", "&op=1&candidateid=1&as=1&adminid=0&groupname=ClassG&sectionname=SecG")
+        Post("AuthorOpScript.php", "&op=2&candidateid=1&as=1&adminid=0&groupname=ClassG&sectionname=SecG&subsectionname=GrpG")
+        Post("AuthorCandOperations.php", "&op=1&candidateid=1&as=1&adminid=0&candname=Gil&candemailid=gil@test.example&candpasswd=" & base64Encode("secret1") & "&userid=gil&candprofpic=NA&class=ClassG&section=SecG&group=GrpG")
+        Dim candid As String = Post("AuthorCandOperations.php", "&op=3&candidateid=1&as=1&adminid=0&candidatemailid=gil@test.example")
+        Post("AuthorCandOperations.php", "&op=2&candidateid=1&as=1&adminid=0&candid=" & candid & "&groupname=ClassG&sectionname=SecG&subsectionname=GrpG&typeid=cg")
+        ' The assign form of the dashboard and its copy in the export flow.
+        For Each frm As Form In New Form() {New frmexamgrouplink, New frmexamgrouplink1("eg")}
+            Use(frm, Sub(f)
+                         Dim grid As DataGridView = CType(f.Controls.Find("dggroupdetails", True)(0), DataGridView)
+                         f.Controls.Find("cboclassname", True)(0).Text = "ClassG"
+                         Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) CStr(r.Cells(1).Value) = "GrpG"))
+                         f.Controls.Find("cboclassname", True)(0).Text = "ClassN"
+                         Assert.Equal(0, grid.Rows.Count)
+                     End Sub)
+        Next
+    End Sub
 End Class
