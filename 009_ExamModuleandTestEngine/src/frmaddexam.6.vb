@@ -198,7 +198,7 @@ Partial Public Class frmaddexam
                     objportaluri = New Uri(gserverurl & "/AuthorCandOperations.php")
                     objhttprequest = DirectCast(HttpWebRequest.Create(objportaluri), HttpWebRequest)
                     strserdata = ""
-                    strserdata = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&candname=" & strcandname & "&candemailid=" & strcandemailid & "&candpasswd=" & base64Encode(strcandpasswd) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & strusrid & "&candprofpic=" & strprofpic
+                    strserdata = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&candname=" & strcandname & "&candemailid=" & strcandemailid & "&candpasswd=" & WebUtility.UrlEncode(base64Encode(strcandpasswd)) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & strusrid & "&candprofpic=" & strprofpic
                     objencoding = System.Text.Encoding.UTF8
                     bytedata = objencoding.GetBytes(strserdata)
                     objhttprequest.Method = "POST"
@@ -323,7 +323,7 @@ Partial Public Class frmaddexam
                     objportaluri = New Uri(gserverurl & "/AuthorCandOperations.php")
                     objhttprequest = DirectCast(HttpWebRequest.Create(objportaluri), HttpWebRequest)
                     strserdata = ""
-                    strserdata = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&candname=" & strcandname & "&candemailid=" & strcandemailid & "&candpasswd=" & base64Encode(strcandpasswd) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & strusrid & "&candprofpic=" & strprofpic
+                    strserdata = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&candname=" & strcandname & "&candemailid=" & strcandemailid & "&candpasswd=" & WebUtility.UrlEncode(base64Encode(strcandpasswd)) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&userid=" & strusrid & "&candprofpic=" & strprofpic
                     objencoding = System.Text.Encoding.UTF8
                     bytedata = objencoding.GetBytes(strserdata)
                     objhttprequest.Method = "POST"
