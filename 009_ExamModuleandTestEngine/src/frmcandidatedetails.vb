@@ -1389,9 +1389,11 @@ Public Class frmcandidatedetails
 
         ' Initialize the WebRequest.
         Dim myRequest As HttpWebRequest = DirectCast(WebRequest.Create(filename), HttpWebRequest)
+        Dim myResponse As HttpWebResponse = Nothing
+        Dim myFileStream As FileStream = Nothing
         ' Return the response.
         Try
-            Dim myResponse As HttpWebResponse = DirectCast(myRequest.GetResponse(), HttpWebResponse)
+            myResponse = DirectCast(myRequest.GetResponse(), HttpWebResponse)
 
 
             ' Initialize the Stream object.
@@ -1411,7 +1413,7 @@ Public Class frmcandidatedetails
                 byteArrayLength -= bytesread
             End While
             ' Initialize the FileStream object.
-            Dim myFileStream As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            myFileStream = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             ' Writing bytes read from buffer using write method.
             myFileStream.Write(buf, 0, totalbytesread)
             ' Close the response Stream objects.
@@ -1423,6 +1425,9 @@ Public Class frmcandidatedetails
             MsgBox(ex.Message, MsgBoxStyle.Information, "download candidate profile picture")
             GetFile = False
             Exit Function
+        Finally
+            If myFileStream IsNot Nothing Then myFileStream.Close()
+            If myResponse IsNot Nothing Then myResponse.Close()
         End Try
 
     End Function
