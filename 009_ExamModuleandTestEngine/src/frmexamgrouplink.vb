@@ -606,7 +606,7 @@ Public Class frmexamgrouplink
                     Dim mystream As IO.Stream = Nothing
                     myreq = System.Net.WebRequest.Create(myuri)
                     Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&typeid=" & strexamtypeid & "&examname=" & gfoldername & "&groupname=" & strclassname & "&as=" & gstrmode & "&adminid=" & gstradminid & "&subtest=" & subtestname & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&typeid=" & strexamtypeid & "&examname=" & WebUtility.UrlEncode(gfoldername) & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&subtest=" & WebUtility.UrlEncode(subtestname) & "&sectionname=" & WebUtility.UrlEncode(strsectionname) & "&subsectionname=" & WebUtility.UrlEncode(strgrpname)
                     Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                     myreq.Method = "POST"
                     myreq.ContentType = "application/x-www-form-urlencoded"
@@ -663,7 +663,7 @@ Public Class frmexamgrouplink
                 Dim mystream As IO.Stream = Nothing
                 myreq = System.Net.WebRequest.Create(myuri)
                 Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&typeid=" & strexamtypeid & "&examname=" & gfoldername & "&groupname=" & strclassname & "&as=" & gstrmode & "&adminid=" & gstradminid & "&subtest=" & subtestname & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&typeid=" & strexamtypeid & "&examname=" & WebUtility.UrlEncode(gfoldername) & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&as=" & gstrmode & "&adminid=" & gstradminid & "&subtest=" & WebUtility.UrlEncode(subtestname) & "&sectionname=" & WebUtility.UrlEncode(strsectionname) & "&subsectionname=" & WebUtility.UrlEncode(strgrpname)
                 Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                 myreq.Method = "POST"
                 myreq.ContentType = "application/x-www-form-urlencoded"
@@ -1303,6 +1303,8 @@ Public Class frmexamgrouplink
                 strgrpsname = ostrmsg
                 If ostrmsg = "1" Then
                     strgrpsname = ""
+                    sr.Close()
+                    myresp.Close()
                     Exit Sub
                 End If
                 sr.Close()
@@ -1326,6 +1328,8 @@ Public Class frmexamgrouplink
             ElseIf UBound(arr_grps) = 0 Then
                 cbosectioname.Items.Add(arr_grps(0))
             End If
+        Else
+            dggroupdetails.Rows.Clear()
         End If
         If cbosectioname.Items.Count > 0 Then
             cbosectioname.SelectedIndex = 0
