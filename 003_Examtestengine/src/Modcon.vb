@@ -1174,8 +1174,10 @@ Module modcon
     Private Function GetFile(ByVal filename As String, ByVal newFile As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
         Dim request As HttpWebRequest = CType(HttpWebRequest.Create(filename), HttpWebRequest)
+        Dim response As HttpWebResponse = Nothing
+        Dim fs As FileStream = Nothing
         Try
-            Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
+            response = CType(request.GetResponse(), HttpWebResponse)
             Dim readStream As Stream = response.GetResponseStream()
             Dim bytesBuffer(20000000) As Byte
             Dim byteCnt As Integer = bytesBuffer.Length
@@ -1188,13 +1190,16 @@ Module modcon
                 totalBytesRead += bytesRead
                 byteCnt -= bytesRead
             Loop
-            Dim fs As New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
+            fs = New FileStream(newFile, FileMode.OpenOrCreate, FileAccess.Write)
             fs.Write(bytesBuffer, 0, totalBytesRead)
             readStream.Close()
             fs.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
 
