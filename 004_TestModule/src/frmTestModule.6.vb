@@ -334,8 +334,10 @@ Partial Public Class frmTestModule
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
 
         Dim request As HttpWebRequest = HttpWebRequest.Create(filename)
+        Dim response As HttpWebResponse = Nothing
+        Dim newStream As System.IO.FileStream = Nothing
         Try
-            Dim response As HttpWebResponse = request.GetResponse
+            response = request.GetResponse
             Dim stream As Stream = response.GetResponseStream
             Dim buf(1000000) As Byte
             Dim toRead As Integer = buf.Length
@@ -348,13 +350,16 @@ Partial Public Class frmTestModule
                 totalread += read
                 toRead -= read
             Loop
-            Dim newStream As New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
+            newStream = New System.IO.FileStream(newFile, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
             newStream.Write(buf, 0, totalread)
             stream.Close()
             newStream.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If newStream IsNot Nothing Then newStream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
 
