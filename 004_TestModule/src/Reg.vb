@@ -496,8 +496,10 @@ Public Class Reg
     Public Function GetFile(filename As String, newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim request As HttpWebRequest = WebRequest.Create(filename)
+        Dim response As HttpWebResponse = Nothing
+        Dim output As FileStream = Nothing
         Try
-            Dim response As HttpWebResponse = request.GetResponse()
+            response = request.GetResponse()
             Dim responseStream As IO.Stream = response.GetResponseStream()
 
             Dim buffer(1000000) As Byte
@@ -515,13 +517,16 @@ Public Class Reg
                 count -= read
             Loop
 
-            Dim output As New FileStream(newFile, FileMode.Create, FileAccess.Write)
+            output = New FileStream(newFile, FileMode.Create, FileAccess.Write)
             output.Write(buffer, 0, offset)
             responseStream.Close()
             output.Close()
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If output IsNot Nothing Then output.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Function
 
