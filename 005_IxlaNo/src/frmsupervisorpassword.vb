@@ -217,9 +217,11 @@ Public Class frmsupervisorpassword
     Private Function GetFile(filename As String, newFile As String) As Boolean
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim req As HttpWebRequest = DirectCast(WebRequest.Create(filename), HttpWebRequest)
+        Dim resp As Net.HttpWebResponse = Nothing
+        Dim fs As System.IO.FileStream = Nothing
 
         Try
-            Dim resp As Net.HttpWebResponse = DirectCast(req.GetResponse, HttpWebResponse)
+            resp = DirectCast(req.GetResponse, HttpWebResponse)
             Dim ss As System.IO.Stream = resp.GetResponseStream
             ' New Byte(1000000) holds 1,000,001 bytes; it is doubled below whenever it fills.
             Dim bytes As Byte() = New Byte(1000000) {}
@@ -237,7 +239,7 @@ Public Class frmsupervisorpassword
                     noBytes = bytes.Length - bytesShort
                 End If
             End While
-            Dim fs As New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            fs = New System.IO.FileStream(newFile, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
             fs.Write(bytes, 0, bytesShort)
             ss.Close()
             fs.Close()
@@ -246,6 +248,9 @@ Public Class frmsupervisorpassword
             ' Any failure returns False, and the caller then leaves the supervisor arrays
             ' unchanged.
             Return False
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If resp IsNot Nothing Then resp.Close()
         End Try
     End Function
     ''' <summary>
