@@ -67,10 +67,11 @@ Partial Public Class frmdragndropmatchtype1
             FTP.Method = "STOR"
             ' The whole file is read into memory and written in one call.
             Dim b() As Byte = File.ReadAllBytes(strexhibitpathonftp)
-            Dim s As Stream = FTP.GetRequestStream()
-            s.Write(b, 0, b.Length)
-            s.Close()
-            s.Dispose()
+            Using s As Stream = FTP.GetRequestStream()
+                s.Write(b, 0, b.Length)
+                s.Close()
+                s.Dispose()
+            End Using
             strexmessage = ""
             Me.Cursor = Cursors.Default
         Catch wex As WebException
@@ -136,6 +137,9 @@ Partial Public Class frmdragndropmatchtype1
                 Dim objReader As StreamReader = New StreamReader(_ReceiveStream)
                 Dim strResp As String
                 strResp = objReader.ReadToEnd()
+                objReader.Close()
+                _ReceiveStream.Close()
+                objWebResp.Close()
 
                 ' Replies "1" to "4" name the step that failed and "5" is success. Any other reply
                 ' shows no message.
@@ -388,6 +392,9 @@ Partial Public Class frmdragndropmatchtype1
                 Dim objReader As StreamReader = New StreamReader(_ReceiveStream)
                 Dim strResp As String
                 strResp = objReader.ReadToEnd()
+                objReader.Close()
+                _ReceiveStream.Close()
+                objWebResp.Close()
 
                 ' Same reply codes as the add path, plus "4" for an unknown category.
                 If strResp = "1" Then
@@ -518,6 +525,9 @@ Partial Public Class frmdragndropmatchtype1
                 Dim objReader As StreamReader = New StreamReader(_ReceiveStream)
                 Dim strResp As String
                 strResp = objReader.ReadToEnd()
+                objReader.Close()
+                _ReceiveStream.Close()
+                objWebResp.Close()
 
                 ' Replies are "1" for a failed question row, "2" for a failed answer row and "3"
                 ' for saved. Any other reply shows no message and falls through to close the
