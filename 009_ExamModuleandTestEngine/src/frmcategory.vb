@@ -679,6 +679,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategory = serverresponse
+                serverreply.Close()
                 ' A reply of "1" returns before fill_category, so the combos stay empty. After an
                 ' exception, fill_category still runs on whatever strcategory holds.
                 If serverresponse = "1" Then
@@ -1374,6 +1375,7 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                serverreply.Close()
                 ' "1" means the category has no sub categories, so the combo is emptied.
                 If serverresponse = "1" Then
                     cbosubcatname.Items.Clear()
