@@ -416,7 +416,7 @@ Partial Public Class frmdragndropmatchtype1
                 Dim request As Net.HttpWebRequest = DirectCast(Net.HttpWebRequest.Create(serveruri), Net.HttpWebRequest)
                 Dim arrByte1() As Byte
                 Dim str As String = ""
-                str = "&op=" & op & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strcategoryname
+                str = "&op=" & op & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & Uri.EscapeDataString(strcategoryname)
                 arrByte1 = System.Text.Encoding.UTF8.GetBytes(str)
                 request.Method = "POST"
                 request.ContentType = "application/x-www-form-urlencoded"
