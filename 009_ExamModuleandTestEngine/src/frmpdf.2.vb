@@ -352,6 +352,9 @@ Partial Public Class frmpdf
                 responsestream = objresponse.GetResponseStream()
                 objreader = New System.IO.StreamReader(responsestream)
                 strresponse = objreader.ReadToEnd()
+                objreader.Close()
+                responsestream.Close()
+                objresponse.Close()
 
                 If strresponse = "1" Then
                     itempmsg = "Could not enter question"
@@ -452,6 +455,9 @@ Partial Public Class frmpdf
                 responsestream = objresponse.GetResponseStream()
                 objreader = New System.IO.StreamReader(responsestream)
                 strresponse = objreader.ReadToEnd()
+                objreader.Close()
+                responsestream.Close()
+                objresponse.Close()
 
                 If strresponse = "1" Then
                     itempmsg = "Could not update question"
@@ -685,6 +691,9 @@ Partial Public Class frmpdf
                 responsestream = objresponse.GetResponseStream()
                 objreader = New System.IO.StreamReader(responsestream)
                 strresponse = objreader.ReadToEnd()
+                objreader.Close()
+                responsestream.Close()
+                objresponse.Close()
 
                 If strresponse = "1" Then
                     itempmsg = "Could not delete data from Questions table"
