@@ -50,6 +50,8 @@ Partial Public Class Frmauthor
                 strresponse = webresponset.GetResponseStream()
                 Dim strserverresponse As New StreamReader(strresponse)
                 Dim readstr As String = strserverresponse.ReadToEnd()
+                strserverresponse.Close()
+                webresponset.Close()
                 If readstr = "1" Then
                     Exit Sub
                 ElseIf readstr = "2" Then
