@@ -131,6 +131,19 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Fill_in_blank_lists_the_sub_categories_of_a_category_named_with_an_ampersand()
+        gfoldername = "Amp" & Now.ToString("HHmmssfff")
+        Post("AuthorCreatedb.php", "&op=1&candidateid=1&examname=" & gfoldername & "&examnumber=1&authname=Ann")
+        Post("AuthorExamOperations.php", "&op=1&candidateid=1&as=1&examname=" & gfoldername & "&category=R%26D&categorymin=50&categorypass=20&categorymust=0")
+        Post("AuthorExamOperations.php", "&op=17&candidateid=1&as=1&examname=" & gfoldername & "&category=R%26D&subcategory=Lab&subcategorymin=0&subcategorypass=0&subcategorymust=0")
+        gstrqtype = "FB1" : gstrevent = "a"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            Assert.Equal("R&D", f.cboCategory.Text)
+                                            Assert.Equal("Lab", f.cbosubcategory.Text)
+                                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Deleting_a_fill_in_blank_question_shows_its_neighbour()
         For Each q As String In {"FB1|fb one", "S|choice", "FB1|fb two", "FB1|fb three"}
             Post("AuthorExamOperations.php", "&op=29&candidateid=1&as=1&examname=" & Exam & "&qname=" & q.Split("|"c)(1) & "&difflevel=E&qtype=" & q.Split("|"c)(0) & "&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ans1=x&c1=1")
