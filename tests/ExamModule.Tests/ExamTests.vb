@@ -50,6 +50,38 @@ Public Class ExamTests
         End Using
     End Sub
 
+    ''' <summary>The exam's number as the server holds it (op 2: names#..#*authors#..#*numbers#..#).</summary>
+    Private Function StoredNumber(type As String, exam As String) As String
+        Dim parts() As String = Post("AuthorCreatedb.php", "&op=2&candidateid=1&examtype=" & type).Split("*"c)
+        Return parts(2).Split("#"c)(Array.IndexOf(parts(0).Split("#"c), exam))
+    End Function
+
+    <Fact>
+    Public Sub Exam_typed_with_spaces_around_its_name_is_kept_under_the_stored_name_and_its_number_keeps_a_plus()
+        Using mb As New MsgBoxes
+            For Each type As String In {"Online", "PPE"}
+                LoginAdmin()
+                Dim exam As String = "Sp" & Now.ToString("HHmmssfff")
+                Dim frm As New frmexaminfo("a")
+                frm.Show()
+                Ctl(Of RadioButton)(frm, If(type = "PPE", "rdooffline", "rdoonline")).Checked = True
+                Ctl(Of TextBox)(frm, "txtexamname").Text = " " & exam & " "
+                Ctl(Of TextBox)(frm, "txtexamnumber").Text = "N+1"
+                Ctl(Of TextBox)(frm, "txtauthorname").Text = "Ann"
+                Run(frm, "butok_Click")
+                Assert.Equal(exam, gfoldername)
+                Assert.Equal("N+1", StoredNumber(type, exam))
+                CloseAll()
+                Dim edit As New frmeditexaminfo(exam, "Ann", "N+1", type)
+                edit.Show()
+                Ctl(Of TextBox)(edit, "txtexamnumber").Text = "N+2"
+                Run(edit, "butok_Click")
+                Assert.Equal("N+2", StoredNumber(type, exam))
+                CloseAll()
+            Next
+        End Using
+    End Sub
+
     ''' <summary>The category and subcategory scores the server holds (op 41: x#max#pass#must; op 28 for a subcategory).</summary>
     Private Function Scores(op As String, fields As String) As String
         Return functo_posttoserver("AuthorExamOperations.php", "&op=" & op & "&candidateid=1&as=1&examname=" & gfoldername & fields)
