@@ -1263,8 +1263,8 @@ Public Class frmexportfiles
 
         Dim check_completedformfun As String
         check_completedformfun = "5"
-        ' Errors are swallowed. Parsing still runs afterwards on whatever strexams holds, which is
-        ' the previous reply if this request failed.
+        ' Errors are swallowed. Parsing still runs afterwards on an empty strexams if this request
+        ' failed.
         Try
 
             If (NetworkInterface.GetIsNetworkAvailable() = True) Then
@@ -1308,16 +1308,6 @@ Public Class frmexportfiles
                 tmpstrresponse = rdr.ReadToEnd()
                 strexams = tmpstrresponse
 
-                ' Reply "1" means no exams: the combo is cleared and parsing is skipped.
-                If tmpstrresponse = "1" Then
-
-                    cboexamname.Items.Clear()
-                    cboexamname.Text = ""
-                    Exit Sub
-                ElseIf tmpstrresponse = "2" Then
-
-                End If
-
                 ' Close the Response Stream.
                 rdr.Close()
 
@@ -1328,11 +1318,22 @@ Public Class frmexportfiles
                 ' Close the Response.
                 HttpWResp.Close()
 
+                ' Reply "1" means no exams: the combo is cleared and parsing is skipped.
+                If tmpstrresponse = "1" Then
+
+                    cboexamname.Items.Clear()
+                    cboexamname.Text = ""
+                    Exit Sub
+                ElseIf tmpstrresponse = "2" Then
+
+                End If
+
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexams = ""
         End Try
         ' now the we split the content received and put in variables
         Call procto_populate_exams_incombo()
@@ -1389,6 +1390,16 @@ Public Class frmexportfiles
                 tmpstrresponse = rdr.ReadToEnd()
                 strexams = tmpstrresponse
 
+                ' Close the Response Stream.
+                rdr.Close()
+
+                ' Close the Request Stream.
+
+                Stream.Close()
+
+                ' Close the Response.
+                HttpWResp.Close()
+
                 If tmpstrresponse = "1" Then
 
                     MsgBox("Error in fetching Email-id", MsgBoxStyle.Information, "Export exam-QB")
@@ -1400,21 +1411,12 @@ Public Class frmexportfiles
 
                 End If
 
-                ' Close the Response Stream.
-                rdr.Close()
-
-                ' Close the Request Stream.
-
-                Stream.Close()
-
-                ' Close the Response.
-                HttpWResp.Close()
-
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexams = ""
         End Try
         ' now the we split the content received and put in variables
         Call procto_populate_exams_incombo()
