@@ -69,19 +69,20 @@ Public Class frmexamgrouplink
                 Dim sr As New System.IO.StreamReader(mystream)
                 Dim ostrmsg As String = sr.ReadToEnd()
                 strexamnames = ostrmsg
+                sr.Close()
+                mystream.Close()
+                myresp.Close()
                 If ostrmsg = "1" Then
                     Exit Sub
                 ElseIf ostrmsg = "2" Then
                     Exit Sub
                 End If
-                sr.Close()
-                mystream.Close()
-                myresp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexamnames = ""
         End Try
         procto_populate_exams_incombo()
     End Sub
@@ -110,18 +111,19 @@ Public Class frmexamgrouplink
                 Dim sr As New System.IO.StreamReader(mystream)
                 Dim ostrmsg As String = sr.ReadToEnd()
                 strexamnames = ostrmsg
+                sr.Close()
+                mystream.Close()
+                myresp.Close()
                 If ostrmsg = "1" Then
                     Exit Sub
                 ElseIf ostrmsg = "2" Then
                 End If
-                sr.Close()
-                mystream.Close()
-                myresp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
             End If
         Catch ex As Exception
+            strexamnames = ""
         End Try
         procto_populate_exams_incombo()
     End Sub
