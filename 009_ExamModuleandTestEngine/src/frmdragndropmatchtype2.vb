@@ -86,6 +86,8 @@ Partial Public Class frmdragndropmatchtype2
 
 
         intans = Val(strentry) + intcans
+        If intans > UBound(txtans) Then intans = UBound(txtans)
+        If intqa > UBound(txtques) Then intqa = UBound(txtques)
 
         For inti = 0 To intqa - 1
 
@@ -940,6 +942,9 @@ TryPreviousQuestion:
                 strcategory = strresponse
                 If strresponse = "1" Then
                     MsgBox("No categories found")
+                    strmreader.Close()
+                    responseStream.Close()
+                    responsehw.Close()
                     Exit Sub
                 End If
                 strmreader.Close()
@@ -1018,6 +1023,9 @@ TryPreviousQuestion:
                 strtmpquesids = strresponse
                 If strresponse = "1" Then
                     strtmpquesids = ""
+                    strmreader.Close()
+                    responseStream.Close()
+                    responsehw.Close()
                     Exit Sub
                 End If
                 strmreader.Close()
@@ -1338,6 +1346,9 @@ TryPreviousQuestion:
                     MsgBox("could not fetch answers")
                     Exit Sub
                 ElseIf strresponse = "4" Then
+                    strmreader.Close()
+                    responseStream.Close()
+                    responsehw.Close()
                     procto_download_quesdetfile()
                     Exit Sub
                 End If
@@ -1437,7 +1448,7 @@ TryPreviousQuestion:
                 uri = New System.Uri(gserverurl & "/AuthorExamOperations.php")
                 objhttprequest = System.Net.WebRequest.Create(uri)
                 strposts = ""
-                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strstatement
+                strposts = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & Net.WebUtility.UrlEncode(strstatement)
                 Dim encoding As New System.Text.UTF8Encoding
                 Dim postdata() As Byte = encoding.GetBytes(strposts)
                 objhttprequest.Method = "POST"
@@ -1453,6 +1464,9 @@ TryPreviousQuestion:
                 If stresponse = "1" Then
                     cbosubcategory.Text = ""
                     cbosubcategory.Items.Clear()
+                    strmreader.Close()
+                    responseStream.Close()
+                    responsehw.Close()
                     Exit Sub
                 End If
                 strmreader.Close()
@@ -1862,6 +1876,9 @@ TryUploadFtp:
                 responseStream = responsehw.GetResponseStream()
                 Dim strmreader As New IO.StreamReader(responseStream)
                 Dim strresponse As String = strmreader.ReadToEnd()
+                strmreader.Close()
+                responseStream.Close()
+                responsehw.Close()
                 If strresponse = "1" Then
 
                     MsgBox("Could not update question")
@@ -1928,6 +1945,9 @@ TryUploadFtp:
                 responseStream = responsehw.GetResponseStream()
                 Dim strmreader As New IO.StreamReader(responseStream)
                 Dim strresponse As String = strmreader.ReadToEnd()
+                strmreader.Close()
+                responseStream.Close()
+                responsehw.Close()
                 If strresponse = "1" Then
 
                     MsgBox("Could not enter question")
@@ -1986,6 +2006,9 @@ TryUploadFtp:
                 responseStream = responsehw.GetResponseStream()
                 Dim strmreader As New IO.StreamReader(responseStream)
                 Dim strresponse As String = strmreader.ReadToEnd()
+                strmreader.Close()
+                responseStream.Close()
+                responsehw.Close()
                 If strresponse = "1" Then
 
                     MsgBox("Could not delete data from Questions table")
