@@ -247,4 +247,25 @@ Public Class EditorTests
                                      End Sub)
         Assert.Equal(0, Count())
     End Sub
+
+    <Fact>
+    Public Sub Match_editor_enter_on_a_loaded_question_shows_at_most_twelve_pairs()
+        Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=match&difflevel=B&qtype=DT3&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ques1=a&ans1=1&ques2=b&ans2=2&ques3=c&ans3=3")
+        Dim answerer As New Timer With {.Interval = 100}
+        AddHandler answerer.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType() Is GetType(Form)).ToList()
+                                          f.Controls.OfType(Of TextBox)().Single().Text = "12"
+                                          f.DialogResult = DialogResult.OK
+                                      Next
+                                  End Sub
+        gstrqtype = "DT3" : gstrevent = "e"
+        Use(New frmdragndropmatchtype2, Sub(f)
+                                            Dim boxes = f.panelquesans.Controls.OfType(Of TextBox)()
+                                            Assert.Equal(6, boxes.Count(Function(b) b.Visible))
+                                            answerer.Start()
+                                            f.butenter.PerformClick()
+                                            answerer.Stop()
+                                            Assert.Equal(24, boxes.Count(Function(b) b.Visible))
+                                        End Sub)
+    End Sub
 End Class
