@@ -707,6 +707,9 @@ Public Class frmhotspot
 
                 '*** Point to access our response via the stream reader'
                 Dim _responseStr As String = _strmReader.ReadToEnd()
+                _strmReader.Close()
+                _HttpWStrm.Close()
+                _WebResp.Close()
                 If _responseStr = "1" Then
                     MsgBox("Could not update question")
                     Exit Sub
@@ -1087,6 +1090,9 @@ Public Class frmhotspot
                 strcategory = _responseStr
                 If _responseStr = "1" Then
                     MsgBox("No categories found")
+                    _strmReader.Close()
+                    _HttpWStrm.Close()
+                    _WebResp.Close()
                     Exit Sub
 
 
@@ -1198,6 +1204,9 @@ Public Class frmhotspot
 
                 If _responseStr = "1" Then
                     strtmpquesids = ""
+                    _strmReader.Close()
+                    _HttpWStrm.Close()
+                    _WebResp.Close()
                     Exit Sub
                 End If
                 '*** Close the streams'
@@ -1347,6 +1356,9 @@ Public Class frmhotspot
                     MsgBox("could not fetch answers")
                     Exit Sub
                 ElseIf _responseStr = "4" Then
+                    _strmReader.Close()
+                    _HttpWStrm.Close()
+                    _WebResp.Close()
                     procto_download_quesdetfile()
 
                     Exit Sub
@@ -1979,6 +1991,9 @@ Public Class frmhotspot
 
                 '*** Point to access our response via the stream reader'
                 Dim _responseStr As String = _strmReader.ReadToEnd()
+                _strmReader.Close()
+                _HttpWStrm.Close()
+                _WebResp.Close()
                 If _responseStr = "1" Then
                     MsgBox("Could not enter question")
                     Exit Sub
@@ -2141,6 +2156,9 @@ Public Class frmhotspot
 
                 '*** Point to access our response via the stream reader'
                 Dim _responseStr As String = _strmReader.ReadToEnd()
+                _strmReader.Close()
+                _HttpWStrm.Close()
+                _WebResp.Close()
                 If _responseStr = "1" Then
                     MsgBox("Could not delete data from Questions table")
                     Exit Sub
@@ -2249,7 +2267,7 @@ Public Class frmhotspot
                 Dim _encoding As System.Text.UTF8Encoding = New System.Text.UTF8Encoding
 
 
-                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strcatname
+                _postStr = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & Net.WebUtility.UrlEncode(strcatname)
 
                 ' ------ end ----'
 
@@ -2274,6 +2292,9 @@ Public Class frmhotspot
 
                     cbosubcategory.Text = ""
                     cbosubcategory.Items.Clear()
+                    _strmReader.Close()
+                    _HttpWStrm.Close()
+                    _WebResp.Close()
                     Exit Sub
 
                 End If
