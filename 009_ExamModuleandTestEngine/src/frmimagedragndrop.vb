@@ -1148,6 +1148,9 @@ loop1:
                 Dim reader As New StreamReader(datastream)
 
                 strmessage = reader.ReadToEnd
+                reader.Close()
+                datastream.Close()
+                response.Close()
 
                 If strmessage = "1" Then
                     MsgBox("Could not update question")
@@ -1379,7 +1382,7 @@ loop1:
 
                 requri = New Uri(gserverurl & "/AuthorExamOperations.php")
                 request = HttpWebRequest.Create(requri)
-                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & strbatch
+                strpostdata = "&op=" & strop & "&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&as=" & gstrmode & "&category=" & Net.WebUtility.UrlEncode(strbatch)
 
                 ' Convert the posting string to a byte array
                 bytes = System.Text.Encoding.UTF8.GetBytes(strpostdata)
@@ -1401,6 +1404,9 @@ loop1:
                 If strmessage = "1" Then
                     cbosubcategory.Text = ""
                     cbosubcategory.Items.Clear()
+                    reader.Close()
+                    datastream.Close()
+                    response.Close()
 
                     Return
                 End If
@@ -1502,6 +1508,9 @@ loop1:
                 strcategory = strmessage
                 If strmessage = "1" Then
                     MsgBox("No categories found")
+                    reader.Close()
+                    datastream.Close()
+                    response.Close()
                     Return
                 End If
 
@@ -1604,6 +1613,9 @@ loop1:
                 strtmpquesids = strmessage
                 If strmessage = "1" Then
                     strtmpquesids = ""
+                    reader.Close()
+                    datastream.Close()
+                    response.Close()
                     Return
                 End If
 
@@ -1725,6 +1737,9 @@ loop1:
                             Return
                         Else
                             If strmessage = "4" Then
+                                reader.Close()
+                                datastream.Close()
+                                response.Close()
                                 procto_download_quesdetfile()
                                 Return
                             End If
@@ -2284,6 +2299,9 @@ loop1:
                 Dim reader As New StreamReader(datastream)
 
                 strmessage = reader.ReadToEnd
+                reader.Close()
+                datastream.Close()
+                response.Close()
 
                 If strmessage = "1" Then
                     MsgBox("Could not enter question")
@@ -2550,6 +2568,9 @@ ext1:
                 Dim reader As New StreamReader(datastream)
 
                 tmpintmessage = reader.ReadToEnd
+                reader.Close()
+                datastream.Close()
+                response.Close()
                 If tmpintmessage = "1" Then
                     MsgBox("Could not delete data from Questions table")
                     Return
