@@ -44,6 +44,9 @@ Partial Public Class frmdragndropmatchtype1
                 If strval = "1" Then
                     'error - could not fetch 
                     strtmpquesids = ""
+                    objStreamReader.Close()
+                    readStream.Close()
+                    objResponse.Close()
                 Else
                     objStreamReader.Close()
                     readStream.Close()
@@ -352,6 +355,9 @@ Partial Public Class frmdragndropmatchtype1
                     MsgBox("could not fetch answers", MsgBoxStyle.Information, "add questions")
                     Exit Sub
                 ElseIf strval = "4" Then
+                    objStreamReader.Close()
+                    readStream.Close()
+                    objResponse.Close()
                     procto_download_quesdetfile()
                 Else
                     objStreamReader.Close()
