@@ -1094,8 +1094,10 @@ Public Class frmexportfiles
             ' This text is added only if the file exists.
             Dim tw As New IO.StreamWriter(strdestfile, True)
             strrwfd = Microsoft.VisualBasic.Split(strstrfread, "_")
-            If UBound(strrwfd) > 0 Then
+            If UBound(strrwfd) >= 2 Then
                 tmpmsg = strrwfd(0) & "_" & strrwfd(1) & "_" & strrwfd(2) & "_v" & expversnum
+            Else
+                tmpmsg = gfoldername & "_v" & expversnum
             End If
 
             tw.WriteLine(tmpmsg)
@@ -1194,6 +1196,7 @@ Public Class frmexportfiles
 
         Catch ex As Exception
             MsgBox("Connection failed")
+            Exit Sub
         End Try
 
 
