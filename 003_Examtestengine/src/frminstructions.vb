@@ -1112,6 +1112,7 @@ L1:
                 Dim srreader As StreamReader = New StreamReader(serveroutput)
                 Dim serveroutput1 As String = srreader.ReadToEnd()
                 srreader.Close()
+                serveroutput.Close()
                 response.Close()
                 If serveroutput1 = "0" Then 'then the exam has not been given by the candidate yet
                     returnval = False
@@ -1123,9 +1124,6 @@ L1:
                     Return returnval
                 End If
 
-                srreader.Close()
-                serveroutput.Close()
-                response.Close()
             Else
                 Exit Function
             End If

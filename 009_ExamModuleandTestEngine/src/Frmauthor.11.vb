@@ -51,6 +51,7 @@ Partial Public Class Frmauthor
                 Dim strserverresponse As New StreamReader(strresponse)
                 Dim readstr As String = strserverresponse.ReadToEnd()
                 strserverresponse.Close()
+                strresponse.Close()
                 webresponset.Close()
                 If readstr = "1" Then
                     Exit Sub
@@ -83,9 +84,6 @@ Partial Public Class Frmauthor
                 ElseIf readstr = "4" Then
                     Exit Sub
                 End If
-                strserverresponse.Close()
-                strresponse.Close()
-                webresponset.Close()
             Else
                 ' No request is sent while offline.
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")

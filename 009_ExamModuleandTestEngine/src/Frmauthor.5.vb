@@ -60,6 +60,7 @@ Partial Public Class Frmauthor
                 Dim result As String
                 result = reader.ReadToEnd()
                 reader.Close()
+                responseStream.Close()
                 response.Close()
                 strcategory = result
                 ' Replies "1" and "3" count as success and "2" as failure. Any other reply leaves
@@ -74,9 +75,6 @@ Partial Public Class Frmauthor
                     procto_add_category = True
                     Exit Function
                 End If
-                reader.Close()
-                responseStream.Close()
-                response.Close()
             Else
                 procto_add_category = False
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -128,6 +126,7 @@ Partial Public Class Frmauthor
                 Dim reader As New StreamReader(responseStream)
                 Dim strresult As String = reader.ReadToEnd()
                 reader.Close()
+                responseStream.Close()
                 response.Close()
                 strcategory = strresult
                 If strresult = "1" Then
@@ -137,9 +136,6 @@ Partial Public Class Frmauthor
                 ElseIf strresult = "3" Then
                     Exit Sub
                 End If
-                reader.Close()
-                responseStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -179,6 +175,7 @@ Partial Public Class Frmauthor
                 Dim reader As New StreamReader(responseStream)
                 Dim strresult As String = reader.ReadToEnd()
                 reader.Close()
+                responseStream.Close()
                 response.Close()
                 If strresult = "1" Then
                     MsgBox("Could not enter question", MsgBoxStyle.Information, "insert questions")
@@ -215,9 +212,6 @@ Partial Public Class Frmauthor
                         Exit Sub
                     End If
                 End If
-                reader.Close()
-                responseStream.Close()
-                response.Close()
 
 
             Else
@@ -265,6 +259,7 @@ Partial Public Class Frmauthor
                 Dim reader As New StreamReader(responseStream)
                 Dim strresult As String = reader.ReadToEnd()
                 reader.Close()
+                responseStream.Close()
                 response.Close()
                 ' Replies "1" and "2" end without any message, unlike
                 ' save_question_detailsto_server, which reports them.
@@ -284,9 +279,6 @@ Partial Public Class Frmauthor
                         Exit Sub
                     End If
                 End If
-                reader.Close()
-                responseStream.Close()
-                response.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

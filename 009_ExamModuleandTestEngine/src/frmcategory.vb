@@ -588,6 +588,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "1" Then
                     MsgBox("This Category name already exists", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "duplicate category")
@@ -623,10 +625,6 @@ Public Class frmcategory
 
                     Exit Sub
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -679,6 +677,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 ' A reply of "1" returns before fill_category, so the combos stay empty. After an
                 ' exception, fill_category still runs on whatever strcategory holds.
@@ -686,10 +686,6 @@ Public Class frmcategory
                     Exit Sub
 
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1064,16 +1060,14 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim strreply As String = reader.ReadToEnd()
                 serverresponse = strreply
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If strreply = "1" Then
 
                     Exit Function
 
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1151,6 +1145,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 ' Reply codes for op 17 are "1" for a duplicate, "2" for not added and "3" for
                 ' added. The edit group's sub category combo is not refreshed here. It reloads
@@ -1172,10 +1168,6 @@ Public Class frmcategory
 
                     Exit Sub
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1296,6 +1288,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "1" Then
                     MsgBox("This SubCategory name already exists", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "add sub category")
@@ -1321,10 +1315,6 @@ Public Class frmcategory
                     End If
                     Exit Sub
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1375,6 +1365,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 ' "1" means the category has no sub categories, so the combo is emptied.
                 If serverresponse = "1" Then
@@ -1382,10 +1374,6 @@ Public Class frmcategory
                     cbosubcatname.Text = ""
                     Exit Sub
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1575,6 +1563,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "1" Then
                     check_question_existsin_thiscategory = False
@@ -1586,10 +1576,6 @@ Public Class frmcategory
                     Exit Function
 
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1637,6 +1623,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 Me.strcategory = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "1" Then
 
@@ -1649,10 +1637,6 @@ Public Class frmcategory
                     Exit Function
 
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1762,16 +1746,14 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategoryscore = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "1" Then
 
                     Exit Sub
 
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -1977,6 +1959,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strsubcategoryscore = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
 
                 If serverresponse = "1" Then
@@ -1984,10 +1968,6 @@ Public Class frmcategory
                     Exit Sub
 
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -2063,6 +2043,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strcategoryscore = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "0" Then
 
@@ -2073,10 +2055,6 @@ Public Class frmcategory
 
                     Exit Sub
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
@@ -2164,6 +2142,8 @@ Public Class frmcategory
                 Dim reader As New IO.StreamReader(serverdatastream)
                 Dim serverresponse As String = reader.ReadToEnd()
                 strsubcategoryscore = serverresponse
+                reader.Close()
+                serverdatastream.Close()
                 serverreply.Close()
                 If serverresponse = "0" Then
 
@@ -2174,10 +2154,6 @@ Public Class frmcategory
                     fetch_subcategoryscorefromxmlfile()
                     Exit Sub
                 End If
-
-                reader.Close()
-                serverdatastream.Close()
-                serverreply.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")

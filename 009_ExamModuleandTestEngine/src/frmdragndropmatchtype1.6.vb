@@ -70,7 +70,6 @@ Partial Public Class frmdragndropmatchtype1
             Using s As Stream = FTP.GetRequestStream()
                 s.Write(b, 0, b.Length)
                 s.Close()
-                s.Dispose()
             End Using
             strexmessage = ""
             Me.Cursor = Cursors.Default
@@ -159,9 +158,6 @@ Partial Public Class frmdragndropmatchtype1
                     MsgBox("Question deleted successfully", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "delete questions")
                     Exit Sub
                 End If
-                objReader.Close()
-                _ReceiveStream.Close()
-                objWebResp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
                 Exit Sub
@@ -420,9 +416,6 @@ Partial Public Class frmdragndropmatchtype1
                     Exit Sub
                 End If
 
-                objReader.Close()
-                _ReceiveStream.Close()
-                objWebResp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
                 Exit Sub
@@ -530,8 +523,7 @@ Partial Public Class frmdragndropmatchtype1
                 objWebResp.Close()
 
                 ' Replies are "1" for a failed question row, "2" for a failed answer row and "3"
-                ' for saved. Any other reply shows no message and falls through to close the
-                ' streams.
+                ' for saved. Any other reply shows no message.
                 If strResp = "1" Then
                     MsgBox("Could not enter question", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "add questions")
                     Exit Sub
@@ -554,9 +546,6 @@ Partial Public Class frmdragndropmatchtype1
 
                 End If
 
-                objReader.Close()
-                _ReceiveStream.Close()
-                objWebResp.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No internet connection")
                 Exit Sub

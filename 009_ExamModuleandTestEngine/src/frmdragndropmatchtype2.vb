@@ -1902,9 +1902,6 @@ TryUploadFtp:
                     Exit Sub
                 End If
 
-                strmreader.Close()
-                responseStream.Close()
-                responsehw.Close()
             Else
 
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
@@ -1970,9 +1967,6 @@ TryUploadFtp:
                 End If
 
 
-                strmreader.Close()
-                responseStream.Close()
-                responsehw.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -2028,9 +2022,6 @@ TryUploadFtp:
                     Exit Sub
                 End If
 
-                strmreader.Close()
-                responseStream.Close()
-                responsehw.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub

@@ -707,6 +707,7 @@ Public Class frmhotspot
 
                 '*** Point to access our response via the stream reader'
                 Dim _responseStr As String = _strmReader.ReadToEnd()
+                '*** Close the streams'
                 _strmReader.Close()
                 _HttpWStrm.Close()
                 _WebResp.Close()
@@ -735,10 +736,6 @@ Public Class frmhotspot
                     Exit Sub
 
                 End If
-                '*** Close the streams'
-                _strmReader.Close()
-                _HttpWStrm.Close()
-                _WebResp.Close()
 
             Else
 
@@ -1991,6 +1988,7 @@ Public Class frmhotspot
 
                 '*** Point to access our response via the stream reader'
                 Dim _responseStr As String = _strmReader.ReadToEnd()
+                '*** Close the streams'
                 _strmReader.Close()
                 _HttpWStrm.Close()
                 _WebResp.Close()
@@ -2016,10 +2014,6 @@ Public Class frmhotspot
                     End If
 
                 End If
-                '*** Close the streams'
-                _strmReader.Close()
-                _HttpWStrm.Close()
-                _WebResp.Close()
 
             Else
 
@@ -2156,6 +2150,7 @@ Public Class frmhotspot
 
                 '*** Point to access our response via the stream reader'
                 Dim _responseStr As String = _strmReader.ReadToEnd()
+                '*** Close the streams'
                 _strmReader.Close()
                 _HttpWStrm.Close()
                 _WebResp.Close()
@@ -2179,10 +2174,6 @@ Public Class frmhotspot
                     Exit Sub
 
                 End If
-                '*** Close the streams'
-                _strmReader.Close()
-                _HttpWStrm.Close()
-                _WebResp.Close()
 
             Else
 

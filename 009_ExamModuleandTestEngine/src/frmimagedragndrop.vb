@@ -1180,10 +1180,6 @@ loop1:
                     End If
                 End If
 
-                reader.Close()
-                datastream.Close()
-                response.Close()
-
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -2329,10 +2325,6 @@ loop1:
                     End If
                 End If
 
-                reader.Close()
-                datastream.Close()
-                response.Close()
-
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -2596,10 +2588,6 @@ ext1:
                     End If
                 End If
 
-
-                reader.Close()
-                datastream.Close()
-                response.Close()
 
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")

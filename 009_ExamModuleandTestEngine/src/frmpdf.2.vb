@@ -386,9 +386,6 @@ Partial Public Class frmpdf
                     End If
                 End If
 
-                objreader.Close()
-                responsestream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -487,9 +484,6 @@ Partial Public Class frmpdf
                     Exit Sub
                 End If
 
-                objreader.Close()
-                responsestream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
@@ -717,9 +711,6 @@ Partial Public Class frmpdf
                     Exit Sub
                 End If
 
-                objreader.Close()
-                responsestream.Close()
-                objresponse.Close()
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Sub
