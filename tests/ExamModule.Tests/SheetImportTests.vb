@@ -4,12 +4,12 @@ Imports ExamModuleandTestEngine
 Imports Xunit
 
 ''' <summary>
-''' Issue 19 (items 6-8), on the main server stand-in: the sample sheets the links put on the desktop
+''' On the main server stand-in: the sample sheets the links put on the desktop
 ''' import back once a row is filled in; candidates import into an account that has none, with their
 ''' passwords stored as the candidate form stores them.
 ''' </summary>
 <Collection("ui")>
-Public Class Issue19bTests
+Public Class SheetImportTests
     Implements IDisposable
     Private ReadOnly stamp As String = Now.ToString("HHmmssfff")
     Private WithEvents errorlog As New Timer With {.Interval = 200, .Enabled = True}

@@ -2,14 +2,14 @@ Imports System.IO
 Imports ExamModuleandTestEngine
 Imports Xunit
 
-''' <summary>Issue 19: help links, PDF editor Previous, exam configuration's return, .csv import media.</summary>
+''' <summary>Help links, PDF editor Previous, exam configuration's return, .csv import media.</summary>
 <Collection("ui")>
-Public Class Issue19aTests
+Public Class HelpLinkAndAuthoringTests
 
     <Fact>
     Public Sub Help_links_are_handed_to_xdg_open()
         ' An xdg-open first in PATH that notes each URL it is given.
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "xdg19a" & Now.Ticks)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "xdg" & Now.Ticks)
         Directory.CreateDirectory(dir)
         File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> " & dir & "/urls" & vbLf)
         Process.Start("chmod", "+x " & dir & "/xdg-open").WaitForExit()
@@ -50,7 +50,7 @@ Public Class Issue19aTests
                                        Throw New Exception(mb.ToString())
                                    End Sub
             guard.Start()
-            ' Issue 23: Previous with no PDF question saved yet tells the user once.
+            ' Previous with no PDF question saved yet tells the user once.
             Run(f, "butprevious_Click")
             Assert.Equal(1, mb.Shown.Count)
             Assert.True(f.butprevious.Enabled)
@@ -87,15 +87,15 @@ Public Class Issue19aTests
 
     <Fact>
     Public Sub Csv_import_takes_the_picture_beside_the_sheet()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "csv19a" & Now.Ticks)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "csvimport" & Now.Ticks)
         Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(dir, "q.csv"), "QType,Question,Expln,ExhibitPath,Explnavpath,Qusavpath" & vbLf & "S,Two?,NA,pic19a.png,NA,NA" & vbLf)
-        File.WriteAllText(Path.Combine(dir, "pic19a.png"), "picture")
+        File.WriteAllText(Path.Combine(dir, "q.csv"), "QType,Question,Expln,ExhibitPath,Explnavpath,Qusavpath" & vbLf & "S,Two?,NA,picture.png,NA,NA" & vbLf)
+        File.WriteAllText(Path.Combine(dir, "picture.png"), "picture")
         Dim dest As String = Path.Combine(App_path(), "import_questions")
         Directory.CreateDirectory(dest)
-        File.Delete(Path.Combine(dest, "pic19a.png"))
+        File.Delete(Path.Combine(dest, "picture.png"))
         Run(New Frmauthor, "copyfilesfromfoldertoanotherfolder", Path.Combine(dir, "q.csv"))
-        Assert.True(File.Exists(Path.Combine(dest, "pic19a.png")))
+        Assert.True(File.Exists(Path.Combine(dest, "picture.png")))
         Directory.Delete(dir, True)
     End Sub
 End Class
