@@ -1,7 +1,7 @@
 Imports ExamModuleandTestEngine
 Imports Xunit
 
-''' <summary>Correcting a paper-pen exam (issue 14) on a result the paper engine posted, on EditorSeed's server.</summary>
+''' <summary>Correcting a paper-pen exam on a result the paper engine posted, on EditorSeed's server.</summary>
 <Collection("ui")>
 Public Class CorrectionTests
 

@@ -1,7 +1,7 @@
 Imports ExamModuleandTestEngine
 Imports Xunit
 
-''' <summary>Exams and categories from the dashboard and the authoring screen (issue 11), on EditorSeed's server.</summary>
+''' <summary>Exams and categories from the dashboard and the authoring screen, on EditorSeed's server.</summary>
 <Collection("ui")>
 Public Class ExamTests
 

@@ -3,7 +3,7 @@ Imports ExamModuleandTestEngine
 Imports Xunit
 
 ''' <summary>
-''' Export of an exam package (issue 14): the steps frmexportfiles runs, in its order, on an exam the
+''' Export of an exam package: the steps frmexportfiles runs, in its order, on an exam the
 ''' server stand-in holds; and the rules the package rests on.
 ''' </summary>
 <Collection("ui")>

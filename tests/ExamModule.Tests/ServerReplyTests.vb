@@ -1,7 +1,7 @@
 Imports ExamModuleandTestEngine
 Imports Xunit
 
-''' <summary>Jobs that rest on what the server stand-in replies and on the settings the setup installs (issue 19).</summary>
+''' <summary>Jobs that rest on what the server stand-in replies and on the settings the setup installs.</summary>
 <Collection("ui")>
 Public Class ServerReplyTests
 

@@ -3,7 +3,7 @@ Imports ExamModuleandTestEngine
 Imports Xunit
 
 ''' <summary>
-''' The program from its start (issue 11), on the main server stand-in that the settings files in
+''' The program from its start, on the main server stand-in that the settings files in
 ''' CommonApplicationData point at: trial, login, dashboard, passwords, server and exam configuration.
 ''' </summary>
 <Collection("ui")>
