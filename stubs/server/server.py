@@ -2076,7 +2076,7 @@ def serve(http_port=80, https_port=443, ftp_port=21, tls_dir=None):
         auth.add_user(FTP_USER, FTP_PASS, FILES, perm="elradfmwMT")
         # 009's frmexamgrouplink checks files by FTP with the account named in its code: read-only here.
         auth.add_user("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER", FILES, perm="elr")
-        class Handler_(FTPHandler):
+        class SuiteFTPHandler(FTPHandler):
             """The real server keeps each account's folder tree (status/, results/, user_video/, ...) ready;
             here a folder is made on the first upload into it."""
             def ftp_STOR(self, file, mode="w"):
@@ -2092,9 +2092,9 @@ def serve(http_port=80, https_port=443, ftp_port=21, tls_dir=None):
                 finally:
                     self._current_type = kept
 
-        Handler_.authorizer = auth
-        Handler_.passive_ports = range(30000, 30100)
-        ftp = FTPServer(("127.0.0.1", ftp_port), Handler_)
+        SuiteFTPHandler.authorizer = auth
+        SuiteFTPHandler.passive_ports = range(30000, 30100)
+        ftp = FTPServer(("127.0.0.1", ftp_port), SuiteFTPHandler)
         print("server stand-in: http %s https %s ftp %s, data %s" % (http_port, https_port, ftp_port, DATA),
               flush=True)
         ftp.serve_forever()
