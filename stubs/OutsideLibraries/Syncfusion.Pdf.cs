@@ -363,16 +363,15 @@ namespace Syncfusion.Pdf.Graphics
             var bf = font.BaseFont;
             float size = font.Size;
             Color? fill = brush?.FillColor;
-            PdfPen stroke = pen;
             operations.Add(cb =>
             {
                 cb.BeginText();
                 cb.SetFontAndSize(bf, size);
                 if (fill.HasValue) cb.SetColorFill(new iTextSharp.text.BaseColor(fill.Value.R, fill.Value.G, fill.Value.B));
-                if (stroke != null)
+                if (pen != null)
                 {
-                    cb.SetColorStroke(new iTextSharp.text.BaseColor(stroke.Color.R, stroke.Color.G, stroke.Color.B));
-                    cb.SetLineWidth(stroke.Width * 0.5f);
+                    cb.SetColorStroke(new iTextSharp.text.BaseColor(pen.Color.R, pen.Color.G, pen.Color.B));
+                    cb.SetLineWidth(pen.Width * 0.5f);
                     cb.SetTextRenderingMode(fill.HasValue ? PdfContentByte.TEXT_RENDER_MODE_FILL_STROKE : PdfContentByte.TEXT_RENDER_MODE_STROKE);
                 }
                 else cb.SetTextRenderingMode(PdfContentByte.TEXT_RENDER_MODE_FILL);
