@@ -36,8 +36,8 @@ Me.rdolearnmode = New System.Windows.Forms.RadioButton()
 Me.rdoexammode = New System.Windows.Forms.RadioButton()
 Me.lblrepconf = New System.Windows.Forms.Label()
 Me.Panel1 = New System.Windows.Forms.Panel()
-Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
-Me.Button1 = New System.Windows.Forms.Button()
+Me.lblhelp = New System.Windows.Forms.LinkLabel()
+Me.butcandresults = New System.Windows.Forms.Button()
 Me.buthelp = New System.Windows.Forms.Button()
 Me.butexit = New System.Windows.Forms.Button()
 Me.butnext = New System.Windows.Forms.Button()
@@ -206,8 +206,8 @@ Me.lblrepconf.Visible = False
 '
 'Panel1
 '
-Me.Panel1.Controls.Add(Me.LinkLabel1)
-Me.Panel1.Controls.Add(Me.Button1)
+Me.Panel1.Controls.Add(Me.lblhelp)
+Me.Panel1.Controls.Add(Me.butcandresults)
 Me.Panel1.Controls.Add(Me.buthelp)
 Me.Panel1.Controls.Add(Me.butexit)
 Me.Panel1.Controls.Add(Me.butnext)
@@ -217,27 +217,27 @@ Me.Panel1.Name = "Panel1"
 Me.Panel1.Size = New System.Drawing.Size(748, 38)
 Me.Panel1.TabIndex = 8
 '
-'LinkLabel1
+'lblhelp
 '
-Me.LinkLabel1.AutoSize = True
-Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-Me.LinkLabel1.Location = New System.Drawing.Point(3, 17)
-Me.LinkLabel1.Name = "LinkLabel1"
-Me.LinkLabel1.Size = New System.Drawing.Size(35, 17)
-Me.LinkLabel1.TabIndex = 11
-Me.LinkLabel1.TabStop = True
-Me.LinkLabel1.Text = "Help"
+Me.lblhelp.AutoSize = True
+Me.lblhelp.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+Me.lblhelp.Location = New System.Drawing.Point(3, 17)
+Me.lblhelp.Name = "lblhelp"
+Me.lblhelp.Size = New System.Drawing.Size(35, 17)
+Me.lblhelp.TabIndex = 11
+Me.lblhelp.TabStop = True
+Me.lblhelp.Text = "Help"
 '
-'Button1
+'butcandresults
 '
-Me.Button1.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-Me.Button1.Location = New System.Drawing.Point(290, 7)
-Me.Button1.Name = "Button1"
-Me.Button1.Size = New System.Drawing.Size(77, 25)
-Me.Button1.TabIndex = 12
-Me.Button1.Text = "Button1"
-Me.Button1.UseVisualStyleBackColor = True
-Me.Button1.Visible = False
+Me.butcandresults.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+Me.butcandresults.Location = New System.Drawing.Point(290, 7)
+Me.butcandresults.Name = "butcandresults"
+Me.butcandresults.Size = New System.Drawing.Size(77, 25)
+Me.butcandresults.TabIndex = 12
+Me.butcandresults.Text = "Button1"
+Me.butcandresults.UseVisualStyleBackColor = True
+Me.butcandresults.Visible = False
 '
 'buthelp
 '
@@ -332,8 +332,8 @@ End Sub
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents lblrepconf As System.Windows.Forms.Label
     Friend WithEvents buthelp As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents butcandresults As System.Windows.Forms.Button
+    Friend WithEvents lblhelp As System.Windows.Forms.LinkLabel
     Friend WithEvents lblversion As System.Windows.Forms.Label
 
 End Class

@@ -957,7 +957,7 @@ Public Class frmmode
 
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs)
+    Private Sub butexamproperties_Click(sender As Object, e As EventArgs)
         Dim frmexampro As New frmexamproperties
         frmexampro.Show()
     End Sub
@@ -967,12 +967,12 @@ Public Class frmmode
         Help.ShowHelp(Me.ParentForm, helpFile, HelpNavigator.TableOfContents)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub butcandresults_Click(sender As Object, e As EventArgs) Handles butcandresults.Click
         Dim frmcres As New frmcandresults
         frmcres.Show()
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lblhelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         System.Diagnostics.Process.Start("xdg-open", "https://www.ellerix.example/BRAVAVIO/Help/engine-modes.html")
     End Sub
 
