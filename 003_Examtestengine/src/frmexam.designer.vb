@@ -13,15 +13,15 @@ Partial Class frmexam
         Dim TextSearchSettings1 As Syncfusion.Windows.Forms.PdfViewer.TextSearchSettings = New Syncfusion.Windows.Forms.PdfViewer.TextSearchSettings()
         Dim TextShadower1 As gCursorLib.TextShadower = New gCursorLib.TextShadower()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lblhelp = New System.Windows.Forms.LinkLabel()
         Me.lblexamtitle = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
         Me.qusbutpanel = New System.Windows.Forms.Panel()
         Me.panelques = New System.Windows.Forms.Panel()
-        Me.PdfViewerControl1 = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
+        Me.pdfvwques = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
         Me.WebBrowser2 = New System.Windows.Forms.WebBrowser()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.webques = New System.Windows.Forms.WebBrowser()
         Me.lblcaption = New System.Windows.Forms.Label()
         Me.pichsclk = New System.Windows.Forms.PictureBox()
         Me.picdragdropcorans1 = New System.Windows.Forms.PictureBox()
@@ -38,7 +38,7 @@ Partial Class frmexam
         Me.lblansstatus = New System.Windows.Forms.Label()
         Me.lblquestionid = New System.Windows.Forms.Label()
         Me.panelfontsize = New System.Windows.Forms.Panel()
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.picdeffont = New System.Windows.Forms.PictureBox()
         Me.butfont14 = New System.Windows.Forms.Button()
         Me.butfont12 = New System.Windows.Forms.Button()
         Me.butfont10 = New System.Windows.Forms.Button()
@@ -80,7 +80,7 @@ Partial Class frmexam
         Me.Panel2.SuspendLayout()
         Me.TableLayoutPanel3.SuspendLayout()
         Me.panelfontsize.SuspendLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picdeffont, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.panelincorstatus.SuspendLayout()
         Me.Panel3.SuspendLayout()
         CType(Me.pictogglecolor, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -95,7 +95,7 @@ Partial Class frmexam
         Me.TableLayoutPanel1.ColumnCount = 2
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 41.24366!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 58.75634!))
-        Me.TableLayoutPanel1.Controls.Add(Me.LinkLabel1, 0, 4)
+        Me.TableLayoutPanel1.Controls.Add(Me.lblhelp, 0, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.lblexamtitle, 1, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.Panel1, 0, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.Panel2, 0, 1)
@@ -113,16 +113,16 @@ Partial Class frmexam
         Me.TableLayoutPanel1.Size = New System.Drawing.Size(828, 529)
         Me.TableLayoutPanel1.TabIndex = 17
         '
-        'LinkLabel1
+        'lblhelp
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(3, 506)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(35, 17)
-        Me.LinkLabel1.TabIndex = 33
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
+        Me.lblhelp.AutoSize = True
+        Me.lblhelp.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblhelp.Location = New System.Drawing.Point(3, 506)
+        Me.lblhelp.Name = "lblhelp"
+        Me.lblhelp.Size = New System.Drawing.Size(35, 17)
+        Me.lblhelp.TabIndex = 33
+        Me.lblhelp.TabStop = True
+        Me.lblhelp.Text = "Help"
         '
         'lblexamtitle
         '
@@ -177,9 +177,9 @@ Partial Class frmexam
         '
         Me.panelques.AutoScroll = True
         Me.panelques.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.panelques.Controls.Add(Me.PdfViewerControl1)
+        Me.panelques.Controls.Add(Me.pdfvwques)
         Me.panelques.Controls.Add(Me.WebBrowser2)
-        Me.panelques.Controls.Add(Me.WebBrowser1)
+        Me.panelques.Controls.Add(Me.webques)
         Me.panelques.Controls.Add(Me.lblcaption)
         Me.panelques.Controls.Add(Me.pichsclk)
         Me.panelques.Controls.Add(Me.picdragdropcorans1)
@@ -191,43 +191,43 @@ Partial Class frmexam
         Me.panelques.Size = New System.Drawing.Size(662, 116)
         Me.panelques.TabIndex = 0
         '
-        'PdfViewerControl1
+        'pdfvwques
         '
-        Me.PdfViewerControl1.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
-        Me.PdfViewerControl1.EnableContextMenu = True
-        Me.PdfViewerControl1.EnableNotificationBar = True
-        Me.PdfViewerControl1.HorizontalScrollOffset = 0
-        Me.PdfViewerControl1.IsBookmarkEnabled = True
-        Me.PdfViewerControl1.IsTextSearchEnabled = True
-        Me.PdfViewerControl1.IsTextSelectionEnabled = True
-        Me.PdfViewerControl1.Location = New System.Drawing.Point(515, 80)
+        Me.pdfvwques.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
+        Me.pdfvwques.EnableContextMenu = True
+        Me.pdfvwques.EnableNotificationBar = True
+        Me.pdfvwques.HorizontalScrollOffset = 0
+        Me.pdfvwques.IsBookmarkEnabled = True
+        Me.pdfvwques.IsTextSearchEnabled = True
+        Me.pdfvwques.IsTextSelectionEnabled = True
+        Me.pdfvwques.Location = New System.Drawing.Point(515, 80)
         MessageBoxSettings1.EnableNotification = True
-        Me.PdfViewerControl1.MessageBoxSettings = MessageBoxSettings1
-        Me.PdfViewerControl1.MinimumZoomPercentage = 50
-        Me.PdfViewerControl1.Name = "PdfViewerControl1"
-        Me.PdfViewerControl1.PageBorderThickness = 1
+        Me.pdfvwques.MessageBoxSettings = MessageBoxSettings1
+        Me.pdfvwques.MinimumZoomPercentage = 50
+        Me.pdfvwques.Name = "pdfvwques"
+        Me.pdfvwques.PageBorderThickness = 1
         PdfViewerPrinterSettings1.PageOrientation = Syncfusion.Windows.PdfViewer.PdfViewerPrintOrientation.Auto
         PdfViewerPrinterSettings1.PageSize = Syncfusion.Windows.PdfViewer.PdfViewerPrintSize.ActualSize
         PdfViewerPrinterSettings1.PrintLocation = CType(resources.GetObject("PdfViewerPrinterSettings1.PrintLocation"), System.Drawing.PointF)
         PdfViewerPrinterSettings1.ShowPrintStatusDialog = True
-        Me.PdfViewerControl1.PrinterSettings = PdfViewerPrinterSettings1
-        Me.PdfViewerControl1.ReferencePath = Nothing
-        Me.PdfViewerControl1.ScrollDisplacementValue = 0
-        Me.PdfViewerControl1.ShowHorizontalScrollBar = True
-        Me.PdfViewerControl1.ShowToolBar = True
-        Me.PdfViewerControl1.ShowVerticalScrollBar = True
-        Me.PdfViewerControl1.Size = New System.Drawing.Size(77, 46)
-        Me.PdfViewerControl1.SpaceBetweenPages = 8
-        Me.PdfViewerControl1.TabIndex = 14
-        Me.PdfViewerControl1.Text = "PdfViewerControl1"
+        Me.pdfvwques.PrinterSettings = PdfViewerPrinterSettings1
+        Me.pdfvwques.ReferencePath = Nothing
+        Me.pdfvwques.ScrollDisplacementValue = 0
+        Me.pdfvwques.ShowHorizontalScrollBar = True
+        Me.pdfvwques.ShowToolBar = True
+        Me.pdfvwques.ShowVerticalScrollBar = True
+        Me.pdfvwques.Size = New System.Drawing.Size(77, 46)
+        Me.pdfvwques.SpaceBetweenPages = 8
+        Me.pdfvwques.TabIndex = 14
+        Me.pdfvwques.Text = "PdfViewerControl1"
         TextSearchSettings1.CurrentInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(171, Byte), Integer), CType(CType(64, Byte), Integer))
         TextSearchSettings1.HighlightAllInstance = True
         TextSearchSettings1.OtherInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.PdfViewerControl1.TextSearchSettings = TextSearchSettings1
-        Me.PdfViewerControl1.ThemeName = "Default"
-        Me.PdfViewerControl1.VerticalScrollOffset = 0
-        Me.PdfViewerControl1.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.[Default]
-        Me.PdfViewerControl1.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.[Default]
+        Me.pdfvwques.TextSearchSettings = TextSearchSettings1
+        Me.pdfvwques.ThemeName = "Default"
+        Me.pdfvwques.VerticalScrollOffset = 0
+        Me.pdfvwques.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.[Default]
+        Me.pdfvwques.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.[Default]
         '
         'WebBrowser2
         '
@@ -237,13 +237,13 @@ Partial Class frmexam
         Me.WebBrowser2.Size = New System.Drawing.Size(54, 37)
         Me.WebBrowser2.TabIndex = 13
         '
-        'WebBrowser1
+        'webques
         '
-        Me.WebBrowser1.Location = New System.Drawing.Point(345, 98)
-        Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.Size = New System.Drawing.Size(51, 29)
-        Me.WebBrowser1.TabIndex = 12
+        Me.webques.Location = New System.Drawing.Point(345, 98)
+        Me.webques.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.webques.Name = "webques"
+        Me.webques.Size = New System.Drawing.Size(51, 29)
+        Me.webques.TabIndex = 12
         '
         'lblcaption
         '
@@ -437,7 +437,7 @@ Partial Class frmexam
         '
         'panelfontsize
         '
-        Me.panelfontsize.Controls.Add(Me.PictureBox1)
+        Me.panelfontsize.Controls.Add(Me.picdeffont)
         Me.panelfontsize.Controls.Add(Me.butfont14)
         Me.panelfontsize.Controls.Add(Me.butfont12)
         Me.panelfontsize.Controls.Add(Me.butfont10)
@@ -447,16 +447,16 @@ Partial Class frmexam
         Me.panelfontsize.Size = New System.Drawing.Size(116, 45)
         Me.panelfontsize.TabIndex = 11
         '
-        'PictureBox1
+        'picdeffont
         '
-        Me.PictureBox1.Image = CType(resources.GetObject("PictureBox1.Image"), System.Drawing.Image)
-        Me.PictureBox1.Location = New System.Drawing.Point(6, 13)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(23, 20)
-        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
-        Me.PictureBox1.TabIndex = 3
-        Me.PictureBox1.TabStop = False
-        Me.ToolTip1.SetToolTip(Me.PictureBox1, "Sets a Default Font (12)")
+        Me.picdeffont.Image = CType(resources.GetObject("picdeffont.Image"), System.Drawing.Image)
+        Me.picdeffont.Location = New System.Drawing.Point(6, 13)
+        Me.picdeffont.Name = "picdeffont"
+        Me.picdeffont.Size = New System.Drawing.Size(23, 20)
+        Me.picdeffont.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.picdeffont.TabIndex = 3
+        Me.picdeffont.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.picdeffont, "Sets a Default Font (12)")
         '
         'butfont14
         '
@@ -887,7 +887,7 @@ Partial Class frmexam
         Me.TableLayoutPanel3.PerformLayout()
         Me.panelfontsize.ResumeLayout(False)
         Me.panelfontsize.PerformLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picdeffont, System.ComponentModel.ISupportInitialize).EndInit()
         Me.panelincorstatus.ResumeLayout(False)
         Me.panelincorstatus.PerformLayout()
         Me.Panel3.ResumeLayout(False)

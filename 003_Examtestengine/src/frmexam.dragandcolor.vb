@@ -274,13 +274,13 @@ Partial Public Class frmexam
         picdragdropcorans.Visible = False
         straudvidfile = ""
         straudvidexpln = ""
-        WebBrowser1.Visible = False
+        webques.Visible = False
         WebBrowser2.Visible = False
-        PdfViewerControl1.Visible = False
+        pdfvwques.Visible = False
         ' Document is Nothing until the browser has loaded a page, hence the check before reading
         ' its input elements.
-        If WebBrowser1.Document IsNot Nothing Then
-            Dim hec As HtmlElementCollection = WebBrowser1.Document.GetElementsByTagName("input")
+        If webques.Document IsNot Nothing Then
+            Dim hec As HtmlElementCollection = webques.Document.GetElementsByTagName("input")
             If hec IsNot Nothing Then
                 For Each element As HtmlElement In hec
                     element.SetAttribute("id", "off")

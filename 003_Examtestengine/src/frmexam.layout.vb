@@ -61,7 +61,7 @@ Partial Public Class frmexam
 
                         ' Web questions have no arranged controls; docking to Fill makes the
                         ' browser follow the new size.
-                        WebBrowser1.Dock = DockStyle.Fill
+                        webques.Dock = DockStyle.Fill
 
                     Case "PDF"
                         setscreenfor_pdftypeques()
@@ -85,7 +85,7 @@ Partial Public Class frmexam
                         setscreenfor_fillinblanktypeques()
                     Case "HT"
 
-                        WebBrowser1.Dock = DockStyle.Fill
+                        webques.Dock = DockStyle.Fill
 
                     Case "PDF"
                         setscreenfor_pdftypeques()
@@ -107,7 +107,7 @@ Partial Public Class frmexam
         proctoset_tablepanellayoutforotherques()
         panelques.Dock = DockStyle.Fill
         panelansoption.Dock = DockStyle.Fill
-        PdfViewerControl1.Dock = DockStyle.Fill
+        pdfvwques.Dock = DockStyle.Fill
 
         If strsubquestype = "S" Then
 

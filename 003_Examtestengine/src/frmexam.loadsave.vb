@@ -484,8 +484,8 @@ Partial Public Class frmexam
 
     ''' <summary>HT question: the options checked in the page go to AnsSelected.</summary>
     Private Sub save_HTMLtypequsans()
-        If WebBrowser1.Document Is Nothing Then Exit Sub
-        Dim hec As HtmlElementCollection = WebBrowser1.Document.GetElementsByTagName("input")
+        If webques.Document Is Nothing Then Exit Sub
+        Dim hec As HtmlElementCollection = webques.Document.GetElementsByTagName("input")
         If hec Is Nothing Then Exit Sub
         Dim cmd As New OleDbCommand("delete from AnsSelected where QId=?", con)
         cmd.Parameters.AddWithValue("@QId", CInt(gintqid))

@@ -173,7 +173,7 @@ Partial Public Class frmexam
     End Sub
 
     Private Sub mnusetdeffont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' 11 is the default size and 12 is the largest size (see PictureBox1_Click). Both the
+        ' 11 is the default size and 12 is the largest size (see picdeffont_Click). Both the
         ' current and previous size are set, so no change is pending.
         strsize = 11
         prevstrsize = strsize
@@ -577,7 +577,7 @@ Partial Public Class frmexam
         End Try
         Application.Exit()
     End Sub
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click 'This is for applying the highest font size
+    Private Sub picdeffont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picdeffont.Click 'This is for applying the highest font size
         strsize = 12
         prevstrsize = strsize
         gintfontsize = strsize
@@ -605,7 +605,7 @@ Partial Public Class frmexam
         End Select
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         Dim linkad As String
         linkad = "https://www.examhelp.example/BRAVAVIO/Help/engine-exam-screen.html"
         System.Diagnostics.Process.Start("xdg-open", linkad) 'Open the help page

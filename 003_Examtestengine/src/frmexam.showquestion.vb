@@ -300,11 +300,11 @@ Partial Public Class frmexam
         panelques.Visible = True
         panelques.VerticalScroll.Value = 0
         Call proctoset_tablepanellayoutdef()
-        WebBrowser1.Visible = True
-        WebBrowser1.Dock = DockStyle.Fill
-        RemoveHandler WebBrowser1.DocumentCompleted, AddressOf procto_colordoc_oncompleted
-        AddHandler WebBrowser1.DocumentCompleted, AddressOf procto_colordoc_oncompleted
-        WebBrowser1.Navigate(strfilename)
+        webques.Visible = True
+        webques.Dock = DockStyle.Fill
+        RemoveHandler webques.DocumentCompleted, AddressOf procto_colordoc_oncompleted
+        AddHandler webques.DocumentCompleted, AddressOf procto_colordoc_oncompleted
+        webques.Navigate(strfilename)
         ' Button colouring only runs in exam mode. Review and results modes colour buttons in
         ' procto_dispstatus or procto_dispbutstatus_inrevmode.
         If gblnResOpen = False And gblnrevbutclk = False Then
@@ -312,13 +312,13 @@ Partial Public Class frmexam
         End If
     End Sub
     Private Sub procto_colordoc_oncompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs)
-        RemoveHandler WebBrowser1.DocumentCompleted, AddressOf procto_colordoc_oncompleted
+        RemoveHandler webques.DocumentCompleted, AddressOf procto_colordoc_oncompleted
         Call proctochange_colorforhtmltypeques()
     End Sub
     Private Sub proctochange_colorforhtmltypeques()
         Dim objwebdoc As HtmlDocument
 
-        objwebdoc = WebBrowser1.Document
+        objwebdoc = webques.Document
         ' Without a loaded page (Mono's browser loads none) there is nothing to colour.
         If objwebdoc Is Nothing Then Exit Sub
         ' Only "black" and "white" are recognised. Any other value leaves the document colours
@@ -417,10 +417,10 @@ Partial Public Class frmexam
         panelques.Visible = True
 
 
-        PdfViewerControl1.Visible = True
-        PdfViewerControl1.Dock = DockStyle.Fill
-        PdfViewerControl1.Load(IO.Path.GetFullPath(App_path & "\" & strtmpques))
-        PdfViewerControl1.ShowToolBar = False
+        pdfvwques.Visible = True
+        pdfvwques.Dock = DockStyle.Fill
+        pdfvwques.Load(IO.Path.GetFullPath(App_path & "\" & strtmpques))
+        pdfvwques.ShowToolBar = False
         panelansoption.Visible = True
 
         panelansoption.Dock = DockStyle.Fill

@@ -66,14 +66,14 @@ Partial Public Class frmexam
     Friend WithEvents picdragdropcorans1 As System.Windows.Forms.PictureBox
     Friend WithEvents picdragdropcorans As System.Windows.Forms.PictureBox
     Friend WithEvents lblcaption As System.Windows.Forms.Label
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents picdeffont As System.Windows.Forms.PictureBox
+    Friend WithEvents lblhelp As System.Windows.Forms.LinkLabel
     Friend WithEvents qusbutpanel As System.Windows.Forms.Panel
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents webques As System.Windows.Forms.WebBrowser
     Friend WithEvents butaudflashcard As System.Windows.Forms.Button
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents WebBrowser2 As System.Windows.Forms.WebBrowser
-    Friend WithEvents PdfViewerControl1 As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
+    Friend WithEvents pdfvwques As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
 
 #Region "Decalare public constants"
 

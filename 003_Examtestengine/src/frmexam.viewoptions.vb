@@ -138,12 +138,12 @@ Partial Public Class frmexam
             Next
         ElseIf strqtype = "PDF" Then
             WebBrowser2.Visible = False
-            If PdfViewerControl1 IsNot Nothing Then
+            If pdfvwques IsNot Nothing Then
                 ' The loaded document is unloaded before the viewer is hidden, so it is released
                 ' and not just covered.
-                PdfViewerControl1.Unload()
+                pdfvwques.Unload()
 
-                PdfViewerControl1.Visible = False
+                pdfvwques.Visible = False
             End If
             If strsubquestype = "S" Then
                 For intCounter = 0 To UBound(rdomcsa)
@@ -361,19 +361,19 @@ Partial Public Class frmexam
     End Sub
 
     ''' <summary>
-    ''' WebBrowser1 must already have a loaded document, because Document is Nothing before that.
+    ''' webques must already have a loaded document, because Document is Nothing before that.
     ''' </summary>
     Private Sub change_browsercolorto_white()
-        If WebBrowser1.Document Is Nothing Then Exit Sub
-        With WebBrowser1.Document
+        If webques.Document Is Nothing Then Exit Sub
+        With webques.Document
             .BackColor = Color.White
             .ForeColor = Color.Black
         End With
     End Sub
 
     Private Sub change_browsercolorto_black()
-        If WebBrowser1.Document Is Nothing Then Exit Sub
-        With WebBrowser1.Document
+        If webques.Document Is Nothing Then Exit Sub
+        With webques.Document
             .BackColor = Color.Black
             .ForeColor = Color.White
         End With
