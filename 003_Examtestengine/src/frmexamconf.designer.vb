@@ -71,7 +71,7 @@ Partial Class frmexamconf
         Me.chkotp = New System.Windows.Forms.CheckBox()
         Me.chkgeoloc = New System.Windows.Forms.CheckBox()
         Me.lbltemptext = New System.Windows.Forms.Label()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lblhelp = New System.Windows.Forms.LinkLabel()
         Me.grppermbut.SuspendLayout()
         Me.grpexammode.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
@@ -621,16 +621,16 @@ Partial Class frmexamconf
         Me.lbltemptext.TabIndex = 36
         Me.lbltemptext.Text = "Exam Configuration"
         '
-        'LinkLabel1
+        'lblhelp
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(26, 522)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(35, 17)
-        Me.LinkLabel1.TabIndex = 38
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
+        Me.lblhelp.AutoSize = True
+        Me.lblhelp.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblhelp.Location = New System.Drawing.Point(26, 522)
+        Me.lblhelp.Name = "lblhelp"
+        Me.lblhelp.Size = New System.Drawing.Size(35, 17)
+        Me.lblhelp.TabIndex = 38
+        Me.lblhelp.TabStop = True
+        Me.lblhelp.Text = "Help"
         '
         'frmexamconf
         '
@@ -641,7 +641,7 @@ Partial Class frmexamconf
         Me.Controls.Add(Me.chknumexams)
         Me.Controls.Add(Me.chkcustomiseexam)
         Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.lblhelp)
         Me.Controls.Add(Me.lbltemptext)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.butcancel)
@@ -719,5 +719,5 @@ Partial Class frmexamconf
     Friend WithEvents chkgeoloc As System.Windows.Forms.CheckBox
     Friend WithEvents lbltemptext As System.Windows.Forms.Label
     Friend WithEvents chkviewcatscore As System.Windows.Forms.CheckBox
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblhelp As System.Windows.Forms.LinkLabel
 End Class

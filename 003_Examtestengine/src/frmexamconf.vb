@@ -1019,7 +1019,7 @@ Public Class frmexamconf
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lblhelp_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         Process.Start("xdg-open", "https://docs.example/Help/engine-exam-config.html")
     End Sub
 

@@ -53,7 +53,7 @@ Partial Class frmgrade
         Me.lblcatwisescoring = New System.Windows.Forms.Label()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lblhelp = New System.Windows.Forms.LinkLabel()
         Me.butclose = New System.Windows.Forms.Button()
         Me.butrevincorques = New System.Windows.Forms.Button()
         Me.butsaveas = New System.Windows.Forms.Button()
@@ -469,7 +469,7 @@ Partial Class frmgrade
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 24.23119!))
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 24.95242!))
         Me.TableLayoutPanel4.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 16.9388!))
-        Me.TableLayoutPanel4.Controls.Add(Me.LinkLabel1, 0, 1)
+        Me.TableLayoutPanel4.Controls.Add(Me.lblhelp, 0, 1)
         Me.TableLayoutPanel4.Controls.Add(Me.butclose, 4, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.butrevincorques, 3, 0)
         Me.TableLayoutPanel4.Controls.Add(Me.butsaveas, 1, 0)
@@ -484,16 +484,16 @@ Partial Class frmgrade
         Me.TableLayoutPanel4.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 16.0!))
         Me.TableLayoutPanel4.Size = New System.Drawing.Size(798, 51)
         Me.TableLayoutPanel4.TabIndex = 0
-        'LinkLabel1
-        Me.LinkLabel1.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(3, 35)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(35, 16)
-        Me.LinkLabel1.TabIndex = 33
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
+        'lblhelp
+        Me.lblhelp.Anchor = System.Windows.Forms.AnchorStyles.Left
+        Me.lblhelp.AutoSize = True
+        Me.lblhelp.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblhelp.Location = New System.Drawing.Point(3, 35)
+        Me.lblhelp.Name = "lblhelp"
+        Me.lblhelp.Size = New System.Drawing.Size(35, 16)
+        Me.lblhelp.TabIndex = 33
+        Me.lblhelp.TabStop = True
+        Me.lblhelp.Text = "Help"
         'butclose
         Me.butclose.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.butclose.BackColor = System.Drawing.SystemColors.Control

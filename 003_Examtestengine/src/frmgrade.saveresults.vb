@@ -325,7 +325,7 @@ Partial Public Class frmgrade
         End If
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lblhelp_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblhelp.LinkClicked
         System.Diagnostics.Process.Start("xdg-open", "https://www.ellerix.com/BRAVAVIO/Help/engine-grade.html")
     End Sub
     Private Sub procto_upload_filetoserver(ByVal strfilename As String)

@@ -71,7 +71,7 @@ Partial Public Class frmgrade
     Friend WithEvents lblpassscore As System.Windows.Forms.Label
     Friend WithEvents lblscoreobt As System.Windows.Forms.Label
     Friend WithEvents butsaveas As System.Windows.Forms.Button
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblhelp As System.Windows.Forms.LinkLabel
     Friend WithEvents lblshowcategoryscore As System.Windows.Forms.LinkLabel
     Friend WithEvents TableLayoutPanel7 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents dgsubcatwisescore As System.Windows.Forms.DataGridView
