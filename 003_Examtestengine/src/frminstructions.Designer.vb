@@ -43,7 +43,7 @@ Partial Class frminstructions
         Me.Label3 = New System.Windows.Forms.Label()
         Me.lbltime1 = New System.Windows.Forms.Label()
         Me.lbltime = New System.Windows.Forms.Label()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrcountdown = New System.Windows.Forms.Timer(Me.components)
         Me.Panel1.SuspendLayout()
         CType(Me.profpic, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -267,9 +267,9 @@ Partial Class frminstructions
         Me.lbltime.Text = "Label14"
         Me.lbltime.Visible = False
         '
-        'Timer1
+        'tmrcountdown
         '
-        Me.Timer1.Interval = 1000
+        Me.tmrcountdown.Interval = 1000
         '
         'frminstructions
         '
@@ -310,7 +310,7 @@ Partial Class frminstructions
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents lbltime1 As System.Windows.Forms.Label
     Friend WithEvents lbltime As System.Windows.Forms.Label
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tmrcountdown As System.Windows.Forms.Timer
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents lblenvideo As System.Windows.Forms.Label
     Friend WithEvents lblrollnocont As System.Windows.Forms.Label

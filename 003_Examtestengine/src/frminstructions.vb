@@ -57,7 +57,7 @@ Public Class frminstructions
         ' Cleared on every load so that a folder name from an earlier exam is not reused.
         gstruservidfoldename = ""
         fetchuserphoto_fromdatabase()
-        Timer1.Enabled = False
+        tmrcountdown.Enabled = False
         lblenvideo.Visible = False
         lblinst.Visible = False
         chkinst.Visible = False
@@ -109,7 +109,7 @@ Public Class frminstructions
 
     End Sub
 
-    Private Sub Label13_MouseHover(sender As System.Object, e As System.EventArgs) Handles lblstartexam.MouseHover
+    Private Sub lblstartexam_MouseHover(sender As System.Object, e As System.EventArgs) Handles lblstartexam.MouseHover
 
         Me.Cursor = Cursors.Hand
 
@@ -184,8 +184,8 @@ Public Class frminstructions
                             ' without a countdown.
                             If gintexstarttime <> 0 Then
 
-                                Timer1.Enabled = True
-                                Timer1.Start()
+                                tmrcountdown.Enabled = True
+                                tmrcountdown.Start()
 
                                 calulate_timeleft(gintexstarttime) ' present time is less than the start time
                             Else
@@ -524,14 +524,14 @@ L1:
     ''' 01:00:00 becomes 00:59:59. When the hours would go below zero, the timer stops and the exam
     ''' opens.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
+    Private Sub tmrcountdown_Tick(sender As System.Object, e As System.EventArgs) Handles tmrcountdown.Tick
         mintExamSec = mintExamSec - 1
         If mintExamSec < 0 Then
             mintExamMins = mintExamMins - 1
             If mintExamMins < 0 Then
                 mintExamHrs = mintExamHrs - 1
                 If mintExamHrs < 0 Then
-                    Timer1.Enabled = False
+                    tmrcountdown.Enabled = False
                     MsgBox("The exam will begin in few seconds", MsgBoxStyle.Information, "Exam Time")
                     proctocheck_examcond()
                 Else
@@ -589,8 +589,8 @@ L1:
                     ' Minutes is only the minutes part of the difference, not the total. Times 1
                     ' hour 5 minutes apart give 5.
                     intminutegap = date1.Subtract(date2).Minutes
-                    Timer1.Enabled = True
-                    Timer1.Start()
+                    tmrcountdown.Enabled = True
+                    tmrcountdown.Start()
 
                     calulate_timeleft(intminutegap) ' present time is less than the start time
                 ElseIf DateTime.Compare(date1, date2) = 0 Then 'time is set for the same time as the current time
