@@ -30,9 +30,9 @@ Partial Class frmcaptureimage
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.picques = New System.Windows.Forms.PictureBox()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.PdfViewerControl1 = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
+        Me.webques = New System.Windows.Forms.WebBrowser()
+        Me.tmrcapture = New System.Windows.Forms.Timer(Me.components)
+        Me.pdfvwques = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.Panel1.SuspendLayout()
         CType(Me.picques, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -54,9 +54,9 @@ Partial Class frmcaptureimage
         'Panel1
         '
         Me.Panel1.BackColor = System.Drawing.SystemColors.Window
-        Me.Panel1.Controls.Add(Me.PdfViewerControl1)
+        Me.Panel1.Controls.Add(Me.pdfvwques)
         Me.Panel1.Controls.Add(Me.picques)
-        Me.Panel1.Controls.Add(Me.WebBrowser1)
+        Me.Panel1.Controls.Add(Me.webques)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(3, 3)
         Me.Panel1.Name = "Panel1"
@@ -73,56 +73,56 @@ Partial Class frmcaptureimage
         Me.picques.TabStop = False
         Me.picques.Visible = False
         '
-        'WebBrowser1
+        'webques
         '
-        Me.WebBrowser1.Location = New System.Drawing.Point(9, 9)
-        Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.Size = New System.Drawing.Size(110, 77)
-        Me.WebBrowser1.TabIndex = 0
-        Me.WebBrowser1.Visible = False
+        Me.webques.Location = New System.Drawing.Point(9, 9)
+        Me.webques.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.webques.Name = "webques"
+        Me.webques.Size = New System.Drawing.Size(110, 77)
+        Me.webques.TabIndex = 0
+        Me.webques.Visible = False
         '
-        'Timer1
+        'tmrcapture
         '
-        Me.Timer1.Interval = 2000
+        Me.tmrcapture.Interval = 2000
         '
-        'PdfViewerControl1
+        'pdfvwques
         '
-        Me.PdfViewerControl1.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
-        Me.PdfViewerControl1.EnableContextMenu = True
-        Me.PdfViewerControl1.EnableNotificationBar = True
-        Me.PdfViewerControl1.HorizontalScrollOffset = 0
-        Me.PdfViewerControl1.IsBookmarkEnabled = True
-        Me.PdfViewerControl1.IsTextSearchEnabled = True
-        Me.PdfViewerControl1.IsTextSelectionEnabled = True
-        Me.PdfViewerControl1.Location = New System.Drawing.Point(19, 116)
+        Me.pdfvwques.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
+        Me.pdfvwques.EnableContextMenu = True
+        Me.pdfvwques.EnableNotificationBar = True
+        Me.pdfvwques.HorizontalScrollOffset = 0
+        Me.pdfvwques.IsBookmarkEnabled = True
+        Me.pdfvwques.IsTextSearchEnabled = True
+        Me.pdfvwques.IsTextSelectionEnabled = True
+        Me.pdfvwques.Location = New System.Drawing.Point(19, 116)
         MessageBoxSettings1.EnableNotification = True
-        Me.PdfViewerControl1.MessageBoxSettings = MessageBoxSettings1
-        Me.PdfViewerControl1.MinimumZoomPercentage = 50
-        Me.PdfViewerControl1.Name = "PdfViewerControl1"
-        Me.PdfViewerControl1.PageBorderThickness = 1
+        Me.pdfvwques.MessageBoxSettings = MessageBoxSettings1
+        Me.pdfvwques.MinimumZoomPercentage = 50
+        Me.pdfvwques.Name = "pdfvwques"
+        Me.pdfvwques.PageBorderThickness = 1
         PdfViewerPrinterSettings1.PageOrientation = Syncfusion.Windows.PdfViewer.PdfViewerPrintOrientation.Auto
         PdfViewerPrinterSettings1.PageSize = Syncfusion.Windows.PdfViewer.PdfViewerPrintSize.ActualSize
         PdfViewerPrinterSettings1.PrintLocation = CType(resources.GetObject("PdfViewerPrinterSettings1.PrintLocation"), System.Drawing.PointF)
         PdfViewerPrinterSettings1.ShowPrintStatusDialog = True
-        Me.PdfViewerControl1.PrinterSettings = PdfViewerPrinterSettings1
-        Me.PdfViewerControl1.ReferencePath = Nothing
-        Me.PdfViewerControl1.ScrollDisplacementValue = 0
-        Me.PdfViewerControl1.ShowHorizontalScrollBar = True
-        Me.PdfViewerControl1.ShowToolBar = False
-        Me.PdfViewerControl1.ShowVerticalScrollBar = True
-        Me.PdfViewerControl1.Size = New System.Drawing.Size(100, 68)
-        Me.PdfViewerControl1.SpaceBetweenPages = 8
-        Me.PdfViewerControl1.TabIndex = 3
-        Me.PdfViewerControl1.Text = "PdfViewerControl1"
+        Me.pdfvwques.PrinterSettings = PdfViewerPrinterSettings1
+        Me.pdfvwques.ReferencePath = Nothing
+        Me.pdfvwques.ScrollDisplacementValue = 0
+        Me.pdfvwques.ShowHorizontalScrollBar = True
+        Me.pdfvwques.ShowToolBar = False
+        Me.pdfvwques.ShowVerticalScrollBar = True
+        Me.pdfvwques.Size = New System.Drawing.Size(100, 68)
+        Me.pdfvwques.SpaceBetweenPages = 8
+        Me.pdfvwques.TabIndex = 3
+        Me.pdfvwques.Text = "PdfViewerControl1"
         TextSearchSettings1.CurrentInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(171, Byte), Integer), CType(CType(64, Byte), Integer))
         TextSearchSettings1.HighlightAllInstance = True
         TextSearchSettings1.OtherInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.PdfViewerControl1.TextSearchSettings = TextSearchSettings1
-        Me.PdfViewerControl1.VerticalScrollOffset = 0
-        Me.PdfViewerControl1.Visible = False
-        Me.PdfViewerControl1.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.Default
-        Me.PdfViewerControl1.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.Default
+        Me.pdfvwques.TextSearchSettings = TextSearchSettings1
+        Me.pdfvwques.VerticalScrollOffset = 0
+        Me.pdfvwques.Visible = False
+        Me.pdfvwques.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.Default
+        Me.pdfvwques.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.Default
         '
         'frmcaptureimage
         '
@@ -148,8 +148,8 @@ Partial Class frmcaptureimage
 
     Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
     Friend WithEvents Panel1 As Panel
-    Friend WithEvents WebBrowser1 As WebBrowser
-    Friend WithEvents Timer1 As Timer
+    Friend WithEvents webques As WebBrowser
+    Friend WithEvents tmrcapture As Timer
     Friend WithEvents picques As PictureBox
-    Friend WithEvents PdfViewerControl1 As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
+    Friend WithEvents pdfvwques As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
 End Class

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports System.IO
 ''' <summary>
-''' Shows one question, chosen by type code, and saves the window as a JPEG once Timer1 fires (2000
+''' Shows one question, chosen by type code, and saves the window as a JPEG once tmrcapture fires (2000
 ''' ms interval set in the designer). Then the form closes.
 ''' </summary>
 Public Class frmcaptureimage
@@ -60,8 +60,8 @@ Public Class frmcaptureimage
         End If
         ' The timer starts only after the content is built, so the capture happens at least two
         ' seconds after Load finishes.
-        Timer1.Enabled = True
-        Timer1.Start()
+        tmrcapture.Enabled = True
+        tmrcapture.Start()
 
     End Sub
 
@@ -443,19 +443,19 @@ Public Class frmcaptureimage
     End Sub
 
     Private Sub display_webbrowser()
-        WebBrowser1.Visible = True
-        WebBrowser1.Dock = DockStyle.Fill
+        webques.Visible = True
+        webques.Dock = DockStyle.Fill
 
 
         ' strfilepath is resolved relative to App_path().
-        WebBrowser1.Navigate(App_path() & "\" & strfilepath)
+        webques.Navigate(App_path() & "\" & strfilepath)
 
     End Sub
 
     Private Sub display_pdfques()
-        PdfViewerControl1.Visible = True
-        PdfViewerControl1.Dock = DockStyle.Fill
-        PdfViewerControl1.Load(IO.Path.GetFullPath(App_path() & "\" & strfilepath))
+        pdfvwques.Visible = True
+        pdfvwques.Dock = DockStyle.Fill
+        pdfvwques.Load(IO.Path.GetFullPath(App_path() & "\" & strfilepath))
         ' This blocks the UI thread for one second before Load continues. The two-second timer
         ' starts only afterwards.
         Threading.Thread.Sleep(1000)
@@ -465,8 +465,8 @@ Public Class frmcaptureimage
     ''' The timer stops first so the capture runs only once. The capture comes before
     ''' remove_controls so the drag labels appear in the image.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        Timer1.Stop()
+    Private Sub tmrcapture_Tick(sender As Object, e As EventArgs) Handles tmrcapture.Tick
+        tmrcapture.Stop()
         capture_screen()
         If strqtype = "DT2" Then
             ' Only the DT2 path creates the arrays this sub indexes.
@@ -644,10 +644,10 @@ Public Class frmcaptureimage
             Panel1.Controls.Remove(lbldragtype2ans(i))
         Next
 
-        If PdfViewerControl1 IsNot Nothing Then
-            PdfViewerControl1.Visible = False
-            PdfViewerControl1.Unload()
-            PdfViewerControl1.Dispose()
+        If pdfvwques IsNot Nothing Then
+            pdfvwques.Visible = False
+            pdfvwques.Unload()
+            pdfvwques.Dispose()
         End If
 
     End Sub
