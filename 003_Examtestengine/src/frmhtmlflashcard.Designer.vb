@@ -26,7 +26,7 @@ Partial Class frmhtmlflashcard
     Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmhtmlflashcard))
     Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
     Me.butclose = New System.Windows.Forms.Button()
-    Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+    Me.webexpln = New System.Windows.Forms.WebBrowser()
     Me.popupmenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
     Me.mnuhighlightext = New System.Windows.Forms.ToolStripMenuItem()
     Me.mnuremovehighlights = New System.Windows.Forms.ToolStripMenuItem()
@@ -39,7 +39,7 @@ Partial Class frmhtmlflashcard
     Me.TableLayoutPanel1.ColumnCount = 1
     Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
     Me.TableLayoutPanel1.Controls.Add(Me.butclose, 0, 1)
-    Me.TableLayoutPanel1.Controls.Add(Me.WebBrowser1, 0, 0)
+    Me.TableLayoutPanel1.Controls.Add(Me.webexpln, 0, 0)
     Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
     Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
     Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
@@ -61,22 +61,22 @@ Partial Class frmhtmlflashcard
     Me.butclose.Text = "&Close"
     Me.butclose.UseVisualStyleBackColor = False
     '
-    'WebBrowser1
+    'webexpln
     '
-    Me.WebBrowser1.ContextMenuStrip = Me.popupmenu
-    Me.WebBrowser1.Dock = System.Windows.Forms.DockStyle.Fill
-    Me.WebBrowser1.IsWebBrowserContextMenuEnabled = False
-    Me.WebBrowser1.Location = New System.Drawing.Point(3, 3)
-    Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-    Me.WebBrowser1.Name = "WebBrowser1"
-    Me.WebBrowser1.ScriptErrorsSuppressed = True
-    Me.WebBrowser1.Size = New System.Drawing.Size(690, 443)
-    Me.WebBrowser1.TabIndex = 5
+    Me.webexpln.ContextMenuStrip = Me.popupmenu
+    Me.webexpln.Dock = System.Windows.Forms.DockStyle.Fill
+    Me.webexpln.IsWebBrowserContextMenuEnabled = False
+    Me.webexpln.Location = New System.Drawing.Point(3, 3)
+    Me.webexpln.MinimumSize = New System.Drawing.Size(20, 20)
+    Me.webexpln.Name = "webexpln"
+    Me.webexpln.ScriptErrorsSuppressed = True
+    Me.webexpln.Size = New System.Drawing.Size(690, 443)
+    Me.webexpln.TabIndex = 5
     '
     'popupmenu
     '
     Me.popupmenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuhighlightext, Me.mnuremovehighlights})
-    Me.popupmenu.Name = "ContextMenuStrip1"
+    Me.popupmenu.Name = "popupmenu"
     Me.popupmenu.Size = New System.Drawing.Size(173, 48)
     '
     'mnuhighlightext
@@ -111,7 +111,7 @@ Partial Class frmhtmlflashcard
   End Sub
   Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
   Friend WithEvents butclose As System.Windows.Forms.Button
-  Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+  Friend WithEvents webexpln As System.Windows.Forms.WebBrowser
   Friend WithEvents popupmenu As System.Windows.Forms.ContextMenuStrip
   Friend WithEvents mnuhighlightext As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents mnuremovehighlights As System.Windows.Forms.ToolStripMenuItem

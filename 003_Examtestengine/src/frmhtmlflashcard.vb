@@ -58,8 +58,8 @@ Public Class frmhtmlflashcard
         wfile.Write(strhtml)
         wfile.Close()
       End If
-      WebBrowser1.Refresh()
-      WebBrowser1.Navigate(App_path() & "\testexpln.html")
+      webexpln.Refresh()
+      webexpln.Navigate(App_path() & "\testexpln.html")
     End If
 
   End Sub
@@ -69,17 +69,17 @@ Public Class frmhtmlflashcard
     Dim wfile As New System.IO.StreamWriter(strpath)
     wfile.Write(strhtml)
     wfile.Close()
-    WebBrowser1.Navigate(App_path() & "\tempexpln.html")
+    webexpln.Navigate(App_path() & "\tempexpln.html")
 
   End Sub
-  Private Sub WebBrowser1_click(ByVal sender As Object, ByVal e As HtmlElementEventArgs)
+  Private Sub webexpln_click(ByVal sender As Object, ByVal e As HtmlElementEventArgs)
 
 
     ' The page's own menu is turned off, so a right-click shows this menu at a fixed point, not at
     ' the cursor.
     If e.MouseButtonsPressed = Windows.Forms.MouseButtons.Right Then
       Dim pt As Point = New Point(20, 20)
-      popupmenu.Show(WebBrowser1, pt)
+      popupmenu.Show(webexpln, pt)
     End If
   End Sub
   Private Function fetch_explnfromtblhtmlpathtable() As String
@@ -97,7 +97,7 @@ Public Class frmhtmlflashcard
     Return strexpln
   End Function
   Private Sub save_userhighlightedhtmlfile()
-    Dim strhtml As String = WebBrowser1.Document.GetElementsByTagName("HTML")(0).OuterHtml
+    Dim strhtml As String = webexpln.Document.GetElementsByTagName("HTML")(0).OuterHtml
     ' The count decides between insert and update, so each question keeps one stored page.
     Dim cmd As New OleDbCommand("select count(*) from tblhtmlfilepath where qid=" & gintqid, con)
     Dim rs As OleDbDataReader = cmd.ExecuteReader
@@ -119,12 +119,12 @@ Public Class frmhtmlflashcard
     Dim Strcolor = "#FFFF00" 'yellow
     ' BackColor acts on the current selection; Unselect then clears it so the yellow highlight is
     ' visible.
-    WebBrowser1.Document.ExecCommand("BackColor", False, Strcolor)
-    WebBrowser1.Document.ExecCommand("Unselect", False, "null")
+    webexpln.Document.ExecCommand("BackColor", False, Strcolor)
+    webexpln.Document.ExecCommand("Unselect", False, "null")
 
     ' The whole page, including the new highlight markup, is stored so the highlights show when
     ' the page is next opened.
-    Dim strhtml As String = WebBrowser1.Document.GetElementsByTagName("HTML")(0).OuterHtml
+    Dim strhtml As String = webexpln.Document.GetElementsByTagName("HTML")(0).OuterHtml
 
     Dim cmd As New OleDbCommand("select count(*) from tblhtmlfilepath where qid=" & gintqid, con)
     Dim rs As OleDbDataReader = cmd.ExecuteReader
@@ -147,14 +147,14 @@ Public Class frmhtmlflashcard
     Dim Strcolor = "#00ffffff"
 
     ' Removing highlights is not saved here; it is stored only when the user closes the form.
-    WebBrowser1.Document.ExecCommand("BackColor", False, Strcolor)
-    WebBrowser1.Document.ExecCommand("Unselect", False, "null")
+    webexpln.Document.ExecCommand("BackColor", False, Strcolor)
+    webexpln.Document.ExecCommand("Unselect", False, "null")
   End Sub
 
-  Private Sub WebBrowser1_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
-    Dim html As HtmlDocument = WebBrowser1.Document
-    RemoveHandler html.Click, AddressOf WebBrowser1_click
-    AddHandler html.Click, AddressOf WebBrowser1_click
+  Private Sub webexpln_DocumentCompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles webexpln.DocumentCompleted
+    Dim html As HtmlDocument = webexpln.Document
+    RemoveHandler html.Click, AddressOf webexpln_click
+    AddHandler html.Click, AddressOf webexpln_click
     ' Any other theme value leaves the page's own colours.
     If gstrfontcolor = "black" Then
       html.BackColor = Drawing.Color.Black
