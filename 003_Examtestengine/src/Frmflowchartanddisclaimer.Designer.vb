@@ -23,17 +23,17 @@ Partial Class Frmflowchartanddisclaimer
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frmflowchartanddisclaimer))
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.webpage = New System.Windows.Forms.WebBrowser()
         Me.SuspendLayout()
         '
-        'WebBrowser1
+        'webpage
         '
-        Me.WebBrowser1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.WebBrowser1.Location = New System.Drawing.Point(0, 0)
-        Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.Size = New System.Drawing.Size(790, 529)
-        Me.WebBrowser1.TabIndex = 0
+        Me.webpage.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.webpage.Location = New System.Drawing.Point(0, 0)
+        Me.webpage.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.webpage.Name = "webpage"
+        Me.webpage.Size = New System.Drawing.Size(790, 529)
+        Me.webpage.TabIndex = 0
         '
         'Frmflowchartanddisclaimer
         '
@@ -41,7 +41,7 @@ Partial Class Frmflowchartanddisclaimer
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
         Me.ClientSize = New System.Drawing.Size(790, 529)
-        Me.Controls.Add(Me.WebBrowser1)
+        Me.Controls.Add(Me.webpage)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MinimizeBox = False
         Me.Name = "Frmflowchartanddisclaimer"
@@ -51,5 +51,5 @@ Partial Class Frmflowchartanddisclaimer
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents webpage As System.Windows.Forms.WebBrowser
 End Class

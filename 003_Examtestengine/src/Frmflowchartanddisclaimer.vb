@@ -11,10 +11,10 @@ Public Class Frmflowchartanddisclaimer
     ''' </summary>
     Private Sub Frmflowchartanddisclaimer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If strtext = "f" Then
-            WebBrowser1.Navigate(My.Application.Info.DirectoryPath & "\flowchart.html")
+            webpage.Navigate(My.Application.Info.DirectoryPath & "\flowchart.html")
             Me.Text = "Flow Chart"
         ElseIf strtext = "d" Then
-            WebBrowser1.Navigate(My.Application.Info.DirectoryPath & "\EULA.html")
+            webpage.Navigate(My.Application.Info.DirectoryPath & "\EULA.html")
             Me.Text = "Disclaimer"
         End If
     End Sub
