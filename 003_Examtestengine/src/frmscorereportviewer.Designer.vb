@@ -23,7 +23,7 @@ Partial Class frmscorereportviewer
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmscorereportviewer))
-        Me.RichTextBox1 = New System.Windows.Forms.RichTextBox()
+        Me.rtxtreport = New System.Windows.Forms.RichTextBox()
         Me.lblmaxscore = New System.Windows.Forms.Label()
         Me.lblgrade = New System.Windows.Forms.Label()
         Me.lblscoreobt = New System.Windows.Forms.Label()
@@ -51,14 +51,14 @@ Partial Class frmscorereportviewer
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
-        'RichTextBox1
+        'rtxtreport
         '
-        Me.RichTextBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RichTextBox1.Location = New System.Drawing.Point(12, 303)
-        Me.RichTextBox1.Name = "RichTextBox1"
-        Me.RichTextBox1.Size = New System.Drawing.Size(650, 249)
-        Me.RichTextBox1.TabIndex = 55
-        Me.RichTextBox1.Text = "                   Examination Score Report"
+        Me.rtxtreport.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.rtxtreport.Location = New System.Drawing.Point(12, 303)
+        Me.rtxtreport.Name = "rtxtreport"
+        Me.rtxtreport.Size = New System.Drawing.Size(650, 249)
+        Me.rtxtreport.TabIndex = 55
+        Me.rtxtreport.Text = "                   Examination Score Report"
         '
         'lblmaxscore
         '
@@ -334,7 +334,7 @@ Partial Class frmscorereportviewer
         Me.Controls.Add(Me.lblexnum)
         Me.Controls.Add(Me.lbldt)
         Me.Controls.Add(Me.lblcname)
-        Me.Controls.Add(Me.RichTextBox1)
+        Me.Controls.Add(Me.rtxtreport)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
@@ -348,7 +348,7 @@ Partial Class frmscorereportviewer
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents rtxtreport As System.Windows.Forms.RichTextBox
     Friend WithEvents lblmaxscore As System.Windows.Forms.Label
     Friend WithEvents lblgrade As System.Windows.Forms.Label
     Friend WithEvents lblscoreobt As System.Windows.Forms.Label

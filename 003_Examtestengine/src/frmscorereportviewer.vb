@@ -53,34 +53,34 @@ Public Class frmscorereportviewer
                 lblmaxscore.Text & lblmaxscore1.Text & Space(whitespacelen - lensum7) & lblpassscore.Text & lblpassscore1.Text & vbCrLf & vbCrLf & lblscoreobt.Text & lblscoreobt1.Text & Space(whitespacelen - lensum8) & lblgrd.Text & lblgrade.Text & vbCrLf & vbCrLf
             Dim fntboldf As Font = New Font("segoe ui", 14, FontStyle.Bold)
             ' Start offset is read before AppendText so Select covers exactly the appended text.
-            Dim startpos As Integer = Len(RichTextBox1.Text)
+            Dim startpos As Integer = Len(rtxtreport.Text)
             Dim numchar As Integer = Len(strexnm)
 
-            RichTextBox1.AppendText(strexnm)
-            RichTextBox1.Select(startpos, numchar)
-            RichTextBox1.SelectionFont = fntboldf
+            rtxtreport.AppendText(strexnm)
+            rtxtreport.Select(startpos, numchar)
+            rtxtreport.SelectionFont = fntboldf
 
-            Dim startpos1 As Integer = Len(RichTextBox1.Text)
+            Dim startpos1 As Integer = Len(rtxtreport.Text)
             Dim numchar1 As Integer = Len(strval)
 
-            RichTextBox1.AppendText(strval)
-            RichTextBox1.Select(startpos1, numchar1)
+            rtxtreport.AppendText(strval)
+            rtxtreport.Select(startpos1, numchar1)
 
             ' Space padding only lines up the columns because Courier New is monospaced.
             Dim fntboldf1 As Font = New Font("Courier New", 12, FontStyle.Bold)
-            RichTextBox1.SelectionFont = fntboldf1
+            rtxtreport.SelectionFont = fntboldf1
 
             ' Must run after strval is appended. Each IndexOf takes the first match, and a caption
             ' that is not found gives -1, which Select rejects.
             proctochange_fontinrichtextbox()
             save_image()
             ' Caret goes to the end first so Paste inserts the scale image after the text.
-            RichTextBox1.SelectionStart = Len(RichTextBox1.Text)
-            RichTextBox1.SelectionLength = 0
+            rtxtreport.SelectionStart = Len(rtxtreport.Text)
+            rtxtreport.SelectionLength = 0
             Dim images As Image = Image.FromFile(IO.Path.GetFullPath(App_path() & "\percscale.png"))
             ' Replaces whatever the user had on the clipboard.
             Clipboard.SetImage(images)
-            RichTextBox1.Paste()
+            rtxtreport.Paste()
             display_category_score()
             saveto_rtffile()
         End If
@@ -103,7 +103,7 @@ Public Class frmscorereportviewer
             SaveFile = sfd.FileName
             ' The file is written only when the user confirms and a name is present.
             If SaveFile <> "" Then
-                RichTextBox1.SaveFile(SaveFile)
+                rtxtreport.SaveFile(SaveFile)
             End If
         End If
     End Sub
@@ -115,12 +115,12 @@ Public Class frmscorereportviewer
         Dim strcatres As String = vbCrLf & vbCrLf & "Category wise scores"
         Dim fntboldf3 As Font = New Font("segoe ui", 12, FontStyle.Bold)
         Dim lencatspace As Integer = functionto_retcatlength()
-        Dim startpos2 As Integer = Len(RichTextBox1.Text)
+        Dim startpos2 As Integer = Len(rtxtreport.Text)
         Dim numchar2 As Integer = Len(strcatres)
 
-        RichTextBox1.AppendText(strcatres)
-        RichTextBox1.Select(startpos2, numchar2)
-        RichTextBox1.SelectionFont = fntboldf3
+        rtxtreport.AppendText(strcatres)
+        rtxtreport.Select(startpos2, numchar2)
+        rtxtreport.SelectionFont = fntboldf3
 
         Dim strcaterg As String = vbCrLf & vbCrLf & "S.No  Category" & Space(lencatspace - 8) & "Score Obtained"
         ' Loop stops one short of UBound, so the final element of strcatscore is never shown.
@@ -131,14 +131,14 @@ Public Class frmscorereportviewer
             ' negative and throws.
             strcaterg = strcaterg & vbCrLf & vbCrLf & strscores(0) & Space(6 - Len(strscores(0))) & strscores(1) & Space(lencatspace - lencat) & strscores(2) & vbCrLf & vbCrLf
         Next
-        Dim startpos3 As Integer = Len(RichTextBox1.Text)
+        Dim startpos3 As Integer = Len(rtxtreport.Text)
         Dim numchar3 As Integer = Len(strcaterg)
 
-        RichTextBox1.AppendText(strcaterg)
-        RichTextBox1.Select(startpos3, numchar3)
+        rtxtreport.AppendText(strcaterg)
+        rtxtreport.Select(startpos3, numchar3)
 
         Dim fntboldf3_regular As Font = New Font("Courier New", 12, FontStyle.Regular)
-        RichTextBox1.SelectionFont = fntboldf3_regular
+        rtxtreport.SelectionFont = fntboldf3_regular
     End Sub
     ''' <summary>
     ''' Longest category name plus 2, or 17 when there are no names or the longest is under 8. A
@@ -168,22 +168,22 @@ Public Class frmscorereportviewer
     End Function
     Private Sub proctochange_fontinrichtextbox()
         Dim smallfnt As Font = New Font("Courier New", 12, FontStyle.Regular)
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Date:"), "Date:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Exam Number:"), "Exam Number:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Time:"), "Time:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Max Score:"), "Max Score:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Pass Score:"), "Pass Score:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Score Obtained:"), "Score Obtained:".Length)
-        RichTextBox1.SelectionFont = smallfnt
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Grade:"), "Grade:".Length)
-        RichTextBox1.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Date:"), "Date:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Exam Number:"), "Exam Number:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Time:"), "Time:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Max Score:"), "Max Score:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Pass Score:"), "Pass Score:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Score Obtained:"), "Score Obtained:".Length)
+        rtxtreport.SelectionFont = smallfnt
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Grade:"), "Grade:".Length)
+        rtxtreport.SelectionFont = smallfnt
     End Sub
     Private Sub save_image()
         Try
