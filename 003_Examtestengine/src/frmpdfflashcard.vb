@@ -7,14 +7,14 @@ Imports System.Data.OleDb
 Public Class frmpdfflashcard
     Inherits Form
 
-    Private PdfViewerControl1 As New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
+    Private pdfvwexpln As New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
 
     Public Sub New()
         Me.Text = "Flash Card"
         Me.StartPosition = FormStartPosition.CenterParent
         Me.Size = New Size(640, 480)
-        PdfViewerControl1.Dock = DockStyle.Fill
-        Controls.Add(PdfViewerControl1)
+        pdfvwexpln.Dock = DockStyle.Fill
+        Controls.Add(pdfvwexpln)
     End Sub
 
     Private Sub frmpdfflashcard_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -25,7 +25,7 @@ Public Class frmpdfflashcard
             MsgBox("Explanation is not available for this question", MsgBoxStyle.Information, "Flash Card")
             Exit Sub
         End If
-        PdfViewerControl1.Load(IO.Path.GetFullPath(App_path() & "\" & strexpln))
+        pdfvwexpln.Load(IO.Path.GetFullPath(App_path() & "\" & strexpln))
     End Sub
 
 End Class

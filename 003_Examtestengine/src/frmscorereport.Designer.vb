@@ -28,7 +28,7 @@ Partial Class frmscorereport
         Dim TextSearchSettings4 As Syncfusion.Windows.Forms.PdfViewer.TextSearchSettings = New Syncfusion.Windows.Forms.PdfViewer.TextSearchSettings()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.PdfViewerControl1 = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
+        Me.pdfvwgradesheet = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
         Me.Panel3 = New System.Windows.Forms.Panel()
         Me.piclogo = New System.Windows.Forms.PictureBox()
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -65,51 +65,51 @@ Partial Class frmscorereport
         'Panel1
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel1.Controls.Add(Me.PdfViewerControl1)
+        Me.Panel1.Controls.Add(Me.pdfvwgradesheet)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(3, 3)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(1112, 376)
         Me.Panel1.TabIndex = 39
         '
-        'PdfViewerControl1
+        'pdfvwgradesheet
         '
-        Me.PdfViewerControl1.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
-        Me.PdfViewerControl1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PdfViewerControl1.EnableContextMenu = True
-        Me.PdfViewerControl1.EnableNotificationBar = True
-        Me.PdfViewerControl1.HorizontalScrollOffset = 0
-        Me.PdfViewerControl1.IsBookmarkEnabled = True
-        Me.PdfViewerControl1.IsTextSearchEnabled = True
-        Me.PdfViewerControl1.IsTextSelectionEnabled = True
-        Me.PdfViewerControl1.Location = New System.Drawing.Point(0, 0)
+        Me.pdfvwgradesheet.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
+        Me.pdfvwgradesheet.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pdfvwgradesheet.EnableContextMenu = True
+        Me.pdfvwgradesheet.EnableNotificationBar = True
+        Me.pdfvwgradesheet.HorizontalScrollOffset = 0
+        Me.pdfvwgradesheet.IsBookmarkEnabled = True
+        Me.pdfvwgradesheet.IsTextSearchEnabled = True
+        Me.pdfvwgradesheet.IsTextSelectionEnabled = True
+        Me.pdfvwgradesheet.Location = New System.Drawing.Point(0, 0)
         MessageBoxSettings1.EnableNotification = True
-        Me.PdfViewerControl1.MessageBoxSettings = MessageBoxSettings1
-        Me.PdfViewerControl1.MinimumZoomPercentage = 50
-        Me.PdfViewerControl1.Name = "PdfViewerControl1"
-        Me.PdfViewerControl1.PageBorderThickness = 1
+        Me.pdfvwgradesheet.MessageBoxSettings = MessageBoxSettings1
+        Me.pdfvwgradesheet.MinimumZoomPercentage = 50
+        Me.pdfvwgradesheet.Name = "pdfvwgradesheet"
+        Me.pdfvwgradesheet.PageBorderThickness = 1
         PdfViewerPrinterSettings1.PageOrientation = Syncfusion.Windows.PdfViewer.PdfViewerPrintOrientation.Auto
         PdfViewerPrinterSettings1.PageSize = Syncfusion.Windows.PdfViewer.PdfViewerPrintSize.ActualSize
         PdfViewerPrinterSettings1.PrintLocation = CType(resources.GetObject("PdfViewerPrinterSettings1.PrintLocation"), System.Drawing.PointF)
         PdfViewerPrinterSettings1.ShowPrintStatusDialog = True
-        Me.PdfViewerControl1.PrinterSettings = PdfViewerPrinterSettings1
-        Me.PdfViewerControl1.ReferencePath = Nothing
-        Me.PdfViewerControl1.ScrollDisplacementValue = 0
-        Me.PdfViewerControl1.ShowHorizontalScrollBar = True
-        Me.PdfViewerControl1.ShowToolBar = True
-        Me.PdfViewerControl1.ShowVerticalScrollBar = True
-        Me.PdfViewerControl1.Size = New System.Drawing.Size(1110, 374)
-        Me.PdfViewerControl1.SpaceBetweenPages = 8
-        Me.PdfViewerControl1.TabIndex = 0
-        Me.PdfViewerControl1.Text = "PdfViewerControl1"
+        Me.pdfvwgradesheet.PrinterSettings = PdfViewerPrinterSettings1
+        Me.pdfvwgradesheet.ReferencePath = Nothing
+        Me.pdfvwgradesheet.ScrollDisplacementValue = 0
+        Me.pdfvwgradesheet.ShowHorizontalScrollBar = True
+        Me.pdfvwgradesheet.ShowToolBar = True
+        Me.pdfvwgradesheet.ShowVerticalScrollBar = True
+        Me.pdfvwgradesheet.Size = New System.Drawing.Size(1110, 374)
+        Me.pdfvwgradesheet.SpaceBetweenPages = 8
+        Me.pdfvwgradesheet.TabIndex = 0
+        Me.pdfvwgradesheet.Text = "PdfViewerControl1"
         TextSearchSettings4.CurrentInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(171, Byte), Integer), CType(CType(64, Byte), Integer))
         TextSearchSettings4.HighlightAllInstance = True
         TextSearchSettings4.OtherInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.PdfViewerControl1.TextSearchSettings = TextSearchSettings4
-        Me.PdfViewerControl1.ThemeName = "Default"
-        Me.PdfViewerControl1.VerticalScrollOffset = 0
-        Me.PdfViewerControl1.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.Default
-        Me.PdfViewerControl1.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.Default
+        Me.pdfvwgradesheet.TextSearchSettings = TextSearchSettings4
+        Me.pdfvwgradesheet.ThemeName = "Default"
+        Me.pdfvwgradesheet.VerticalScrollOffset = 0
+        Me.pdfvwgradesheet.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.Default
+        Me.pdfvwgradesheet.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.Default
         '
         'Panel3
         '
@@ -219,7 +219,7 @@ Partial Class frmscorereport
     End Sub
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents PdfViewerControl1 As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
+    Friend WithEvents pdfvwgradesheet As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents piclogo As System.Windows.Forms.PictureBox
     Friend WithEvents Panel2 As System.Windows.Forms.Panel

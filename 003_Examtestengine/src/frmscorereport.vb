@@ -39,7 +39,7 @@ Public Class frmscorereport
         ' Hides rows 1 and 2 so the viewer fills the form. Any earlier call would leave Panel3
         ' with zero height, and the logo capture would fail.
         proctoset_tablepanellayoutdef()
-        PdfViewerControl1.Load(IO.Path.GetFullPath(modcon.App_path() & "\gradesheet.pdf"))
+        pdfvwgradesheet.Load(IO.Path.GetFullPath(modcon.App_path() & "\gradesheet.pdf"))
     End Sub
 
 
