@@ -179,9 +179,7 @@ Module Modrecordvideo
     End Function
 
     Public Function functoretfinalftppath() As String
-        Dim strftppath As String = ""
-        strftppath = "ftp://ellerix.example/Laasdemo"
-        Return strftppath
+        Return "ftp://ellerix.example/Laasdemo"
     End Function
 
     Private Function check_ipaddress_inurl() As Boolean
@@ -591,9 +589,7 @@ Module Modrecordvideo
         Dim inthrs, intmin As Int16
         inthrs = gintExamTime \ 60
         intmin = gintExamTime Mod 60
-        Dim strreturn As String
-        strreturn = inthrs & "." & intmin
-        Return strreturn
+        Return inthrs & "." & intmin
     End Function
     Private Sub fetch_candidandgroupname()
         Dim strtestname As String = ""
@@ -816,8 +812,7 @@ Module Modrecordvideo
             ' Convert to other encoding (Base 64)
             Dim encData_byte((sData.Length - 1)) As Byte
             encData_byte = System.Text.Encoding.UTF8.GetBytes(sData)
-            Dim encodedData As String = Convert.ToBase64String(encData_byte)
-            Return encodedData
+            Return Convert.ToBase64String(encData_byte)
         Catch ex As Exception
             Throw New Exception("Error is base64Encode" & ex.Message)
         End Try

@@ -223,14 +223,10 @@ Partial Public Class frmgrade
         pnlmain.Dispose()
     End Sub
     Private Function fetch_allresultdetails() As String
-        Dim strtosendtoreportsize As String = ""
-        strtosendtoreportsize = lblcname.Text & "#" & lbldate.Text & "#" & lbltime.Text & "#" & gstrexamcode & "#" & lblresult.Text & "#" & mintScoreObt & "#" & mintMaxScore & "#" & mintPassScore & "#" & mintPerObt & "#" & mstres & "#" & mintpasspercentage & "#" & lblexamtitle.Text
-        Return strtosendtoreportsize
+        Return lblcname.Text & "#" & lbldate.Text & "#" & lbltime.Text & "#" & gstrexamcode & "#" & lblresult.Text & "#" & mintScoreObt & "#" & mintMaxScore & "#" & mintPassScore & "#" & mintPerObt & "#" & mstres & "#" & mintpasspercentage & "#" & lblexamtitle.Text
     End Function
     Private Function fetch_allresultdetails_forprint() As String
-        Dim strtosendtoreportsize As String = ""
-        strtosendtoreportsize = lblcname.Text & "#" & lbldate.Text & "#" & lbltime.Text & "#" & gstrexamcode & "#" & lblresult.Text & "#" & lblscoreobt.Text & "#" & lblmaxscore.Text & "#" & lblpassscore.Text & "#" & mintPerObt & "#" & mstres & "#" & mintpasspercentage & "#" & lblexamtitle.Text
-        Return strtosendtoreportsize
+        Return lblcname.Text & "#" & lbldate.Text & "#" & lbltime.Text & "#" & gstrexamcode & "#" & lblresult.Text & "#" & lblscoreobt.Text & "#" & lblmaxscore.Text & "#" & lblpassscore.Text & "#" & mintPerObt & "#" & mstres & "#" & mintpasspercentage & "#" & lblexamtitle.Text
     End Function
 
     Private Function fetch_category_score() As String()

@@ -268,7 +268,6 @@ Partial Public Class frmgrade
         Dim strqans As String = ""
         Dim tmpcmd As OleDbCommand
         Dim tmprs As OleDbDataReader
-        Dim strans2 As String = ""
 
         tmpcmd = New OleDbCommand("select AnsSrno,AnsRand,AnsSel from DragNDrop where Qid=? and AnsCtlvisible=yes order by AnsSrno", con)
         tmpcmd.Parameters.AddWithValue("@Qid", shqid)
@@ -307,8 +306,7 @@ Partial Public Class frmgrade
         End If
         ' The layout result joins both lists with a bare "@". Serials 1 and 2 with AnsRand 3 and
         ' 0, and AnsSel 5 and 0, give "3 @ 2 @1 @ 0 ".
-        strans2 = strqans & "@" & strans
-        Return strans2
+        Return strqans & "@" & strans
     End Function
     Private Function functo_ret_topicwisescore()
         Dim strtwsd As String = ""
@@ -432,7 +430,6 @@ Partial Public Class frmgrade
     End Function
     Private Function calculate_avg_time(ByVal inttmptotques As Integer, ByVal inttottime As Integer) As String
         Dim inttmpavg As Integer = 0
-        Dim strtmpvg As String = ""
         If inttmptotques = 0 Then
             inttmpavg = 0
         Else
@@ -442,8 +439,7 @@ Partial Public Class frmgrade
             inttmpavg = inttottime / inttmptotques
         End If
 
-        strtmpvg = inttmpavg & " secs"
-        Return strtmpvg
+        Return inttmpavg & " secs"
     End Function
     Private Function check_qid_existsin_questids(ByVal inttmpqid As Integer) As Boolean
         Dim tmpcmd As OleDbCommand

@@ -1303,12 +1303,10 @@ Public Class frmrevqusreport
         strintind = ""
         strretrecans = ""
         strletttmp = ""
-        Dim strfinalanstag As String = ""
         strtablestart = "<tr><td><table class=""table1"">" + ControlChars.CrLf
         strtableend = "</table></td></tr>"
         strfinaltable = functoretanstagforprevresmode(inthtqid)
-        strfinalanstag = strtablestart & strfinaltable & strtableend
-        Return strfinalanstag
+        Return strtablestart & strfinaltable & strtableend
     End Function
     ''' <summary>
     ''' Returns the letter and text of one answer, for example index 2 with text

@@ -967,15 +967,13 @@ Public Class frmsavedres
     ''' </summary>
     Private Function calculate_avg_time(ByVal inttmptotques As Integer, ByVal inttottime As Integer) As String
         Dim inttmp As Integer = 0
-        Dim strtime As String = ""
         If inttmptotques = 0 Then
             inttmp = 0
         Else
             inttmp = inttottime / inttmptotques
         End If
 
-        strtime = inttmp & " secs"
-        Return strtime
+        Return inttmp & " secs"
     End Function
     ''' <summary>
     ''' True only if the question appears in the loaded result file.

@@ -449,7 +449,6 @@ Module moduploadresults
         Dim dtrgets As OleDbDataReader
         Dim strques As String = ""
         Dim strmarksobt As String
-        Dim strfinlques As String
         Dim shqid As Short
         Dim shqst As Short = 0
         Dim inttimetakentoansques As Integer = 0
@@ -562,8 +561,7 @@ Module moduploadresults
         ' Min is always reported as 0.
         strmarksobt = "MarksObt - " & mintScoreObt & vbNewLine & "Max - " & mintMaxScore & vbNewLine & "Min - 0" & vbNewLine & "PassScore - " & mintPassScore & vbNewLine & "Percentage - " & mintPerObt & vbNewLine & "Result - " & mstres
 
-        strfinlques = strques & vbNewLine & strexamtime & vbNewLine & strcatscore & vbNewLine & strmarksobt
-        Return strfinlques
+        Return strques & vbNewLine & strexamtime & vbNewLine & strcatscore & vbNewLine & strmarksobt
     End Function
     Private Function fetchansidanssel_fors(ByVal shqid As Short) As String
 
@@ -761,14 +759,12 @@ Module moduploadresults
     ''' </summary>
     Private Function calculate_avg_time(ByVal inttmptotques As Integer, ByVal inttottime As Integer) As String
         Dim inttmpavg As Integer = 0
-        Dim strtmp As String = ""
         If inttmptotques = 0 Then
             inttmpavg = 0
         Else
             inttmpavg = inttottime / inttmptotques
         End If
-        strtmp = inttmpavg & " " & "secs"
-        Return strtmp
+        Return inttmpavg & " " & "secs"
     End Function
     Private Function check_qid_existsin_questids(ByVal inttmpqid As Integer) As Boolean
         Dim bret As Boolean
