@@ -32,14 +32,14 @@ Partial Public Class frmexam
 
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' 5 is WM_SIZE. Its WParam is 0 when restored, 1 when minimized and 2 when maximized.
+        ' The WParam of WM_SIZE is 0 when restored, 1 when minimized and 2 when maximized.
         ' Minimizing causes no re-layout, and every message still reaches MyBase.WndProc at the
         ' end.
-        If m.Msg = 5 Then
+        If m.Msg = WM_SIZE Then
 
-            If (m.WParam.ToInt64 = 1) Then
+            If (m.WParam.ToInt64 = SIZE_MINIMIZED) Then
 
-            ElseIf (m.WParam.ToInt64 = 2) Then
+            ElseIf (m.WParam.ToInt64 = SIZE_MAXIMIZED) Then
 
                 ' Control tops inside a scrolled panel are offset by the scroll position.
                 ' Scrolling back to the top first makes the tops computed below relative to the
