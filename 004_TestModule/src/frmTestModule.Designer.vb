@@ -14,14 +14,14 @@ Partial Class frmTestModule
         Me.cmdExit = New System.Windows.Forms.Button()
         Me.lblcopyright = New System.Windows.Forms.Label()
         Me.lblVersion = New System.Windows.Forms.Label()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lnkHelp = New System.Windows.Forms.LinkLabel()
         Me.Panel5 = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
         Me.cmdFullscreen = New System.Windows.Forms.Button()
         Me.cmdLogin = New System.Windows.Forms.Button()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
-        Me.TabPage1 = New System.Windows.Forms.TabPage()
+        Me.tabLessons = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel5 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.table2 = New System.Windows.Forms.TableLayoutPanel()
@@ -32,7 +32,7 @@ Partial Class frmTestModule
         Me.lblTitle = New System.Windows.Forms.Label()
         Me.cmdAddLessonLocal = New System.Windows.Forms.Button()
         Me.cmdAddLessonUrl = New System.Windows.Forms.Button()
-        Me.TabPage2 = New System.Windows.Forms.TabPage()
+        Me.tabTests = New System.Windows.Forms.TabPage()
         Me.Panel6 = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel6 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel7 = New System.Windows.Forms.Panel()
@@ -42,7 +42,7 @@ Partial Class frmTestModule
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cmdImportTest = New System.Windows.Forms.Button()
         Me.cmdImportTestUrl = New System.Windows.Forms.Button()
-        Me.TabPage3 = New System.Windows.Forms.TabPage()
+        Me.tabCollab = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel8 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel11 = New System.Windows.Forms.Panel()
         Me.Panel12 = New System.Windows.Forms.Panel()
@@ -52,7 +52,7 @@ Partial Class frmTestModule
         Me.cmdJoinJitsi = New System.Windows.Forms.Button()
         Me.txtURLMeet = New System.Windows.Forms.TextBox()
         Me.lblJitsi = New System.Windows.Forms.Label()
-        Me.TabPage4 = New System.Windows.Forms.TabPage()
+        Me.tabPaperPen = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel9 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel10 = New System.Windows.Forms.Panel()
         Me.TableLayoutPanel10 = New System.Windows.Forms.TableLayoutPanel()
@@ -61,10 +61,10 @@ Partial Class frmTestModule
         Me.Label4 = New System.Windows.Forms.Label()
         Me.PanelQPaperTitle = New System.Windows.Forms.Panel()
         Me.PanelQuestionPaper = New System.Windows.Forms.Panel()
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.picBanner = New System.Windows.Forms.PictureBox()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LoginAsAuthorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LessonsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddLessonUrlToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AddLessonLocalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -81,7 +81,7 @@ Partial Class frmTestModule
         Me.ToolStripMenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImportLessonURLToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ImportLessonLocalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TestAssessmentToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OptionsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.PropertiesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -100,9 +100,9 @@ Partial Class frmTestModule
         Me.LoginAsAuthorToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FlowChartToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DisclaimerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ViewHelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.VersionHistoryToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CheckForUpdatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.toolnormal = New System.Windows.Forms.ToolStripMenuItem()
@@ -116,26 +116,26 @@ Partial Class frmTestModule
         Me.Panel5.SuspendLayout()
         Me.TableLayoutPanel4.SuspendLayout()
         Me.TabControl1.SuspendLayout()
-        Me.TabPage1.SuspendLayout()
+        Me.tabLessons.SuspendLayout()
         Me.TableLayoutPanel5.SuspendLayout()
         Me.Panel1.SuspendLayout()
         Me.table2.SuspendLayout()
         Me.Panel4.SuspendLayout()
         Me.TableLayoutPanel3.SuspendLayout()
-        Me.TabPage2.SuspendLayout()
+        Me.tabTests.SuspendLayout()
         Me.Panel6.SuspendLayout()
         Me.TableLayoutPanel6.SuspendLayout()
         Me.Panel8.SuspendLayout()
         Me.TableLayoutPanel7.SuspendLayout()
-        Me.TabPage3.SuspendLayout()
+        Me.tabCollab.SuspendLayout()
         Me.TableLayoutPanel8.SuspendLayout()
         Me.Panel12.SuspendLayout()
         Me.Panel13.SuspendLayout()
-        Me.TabPage4.SuspendLayout()
+        Me.tabPaperPen.SuspendLayout()
         Me.TableLayoutPanel9.SuspendLayout()
         Me.Panel10.SuspendLayout()
         Me.TableLayoutPanel10.SuspendLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picBanner, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MenuStrip1.SuspendLayout()
         Me.ContextMenuStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -150,7 +150,7 @@ Partial Class frmTestModule
         Me.TableLayoutPanel1.Controls.Add(Me.Panel3, 0, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.Panel5, 0, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.TabControl1, 0, 2)
-        Me.TableLayoutPanel1.Controls.Add(Me.PictureBox1, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.picBanner, 0, 0)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 25)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
@@ -187,7 +187,7 @@ Partial Class frmTestModule
         Me.TableLayoutPanel2.Controls.Add(Me.cmdExit, 3, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.lblcopyright, 2, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.lblVersion, 1, 0)
-        Me.TableLayoutPanel2.Controls.Add(Me.LinkLabel1, 0, 0)
+        Me.TableLayoutPanel2.Controls.Add(Me.lnkHelp, 0, 0)
         Me.TableLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel2.Location = New System.Drawing.Point(0, 0)
         Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
@@ -230,18 +230,18 @@ Partial Class frmTestModule
         Me.lblVersion.TabIndex = 2
         Me.lblVersion.Text = "lblVersion"
         '
-        'LinkLabel1
+        'lnkHelp
         '
-        Me.LinkLabel1.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(18, 11)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(41, 20)
-        Me.LinkLabel1.TabIndex = 5
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
-        Me.ToolTip1.SetToolTip(Me.LinkLabel1, "Open Web Help")
+        Me.lnkHelp.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.lnkHelp.AutoSize = True
+        Me.lnkHelp.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkHelp.Location = New System.Drawing.Point(18, 11)
+        Me.lnkHelp.Name = "lnkHelp"
+        Me.lnkHelp.Size = New System.Drawing.Size(41, 20)
+        Me.lnkHelp.TabIndex = 5
+        Me.lnkHelp.TabStop = True
+        Me.lnkHelp.Text = "Help"
+        Me.ToolTip1.SetToolTip(Me.lnkHelp, "Open Web Help")
         '
         'Panel5
         '
@@ -318,10 +318,10 @@ Partial Class frmTestModule
         'TabControl1
         '
         Me.TableLayoutPanel1.SetColumnSpan(Me.TabControl1, 3)
-        Me.TabControl1.Controls.Add(Me.TabPage1)
-        Me.TabControl1.Controls.Add(Me.TabPage2)
-        Me.TabControl1.Controls.Add(Me.TabPage3)
-        Me.TabControl1.Controls.Add(Me.TabPage4)
+        Me.TabControl1.Controls.Add(Me.tabLessons)
+        Me.TabControl1.Controls.Add(Me.tabTests)
+        Me.TabControl1.Controls.Add(Me.tabCollab)
+        Me.TabControl1.Controls.Add(Me.tabPaperPen)
         Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TabControl1.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TabControl1.ItemSize = New System.Drawing.Size(150, 30)
@@ -333,18 +333,18 @@ Partial Class frmTestModule
         Me.TabControl1.SizeMode = System.Windows.Forms.TabSizeMode.Fixed
         Me.TabControl1.TabIndex = 10
         '
-        'TabPage1
+        'tabLessons
         '
-        Me.TabPage1.BackColor = System.Drawing.Color.GhostWhite
-        Me.TabPage1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TabPage1.Controls.Add(Me.TableLayoutPanel5)
-        Me.TabPage1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TabPage1.Location = New System.Drawing.Point(4, 34)
-        Me.TabPage1.Name = "TabPage1"
-        Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage1.Size = New System.Drawing.Size(981, 341)
-        Me.TabPage1.TabIndex = 0
-        Me.TabPage1.Text = "Lessons"
+        Me.tabLessons.BackColor = System.Drawing.Color.GhostWhite
+        Me.tabLessons.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.tabLessons.Controls.Add(Me.TableLayoutPanel5)
+        Me.tabLessons.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tabLessons.Location = New System.Drawing.Point(4, 34)
+        Me.tabLessons.Name = "tabLessons"
+        Me.tabLessons.Padding = New System.Windows.Forms.Padding(3)
+        Me.tabLessons.Size = New System.Drawing.Size(981, 341)
+        Me.tabLessons.TabIndex = 0
+        Me.tabLessons.Text = "Lessons"
         '
         'TableLayoutPanel5
         '
@@ -480,18 +480,18 @@ Partial Class frmTestModule
         "ion.")
         Me.cmdAddLessonUrl.UseVisualStyleBackColor = True
         '
-        'TabPage2
+        'tabTests
         '
-        Me.TabPage2.BackColor = System.Drawing.Color.GhostWhite
-        Me.TabPage2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TabPage2.Controls.Add(Me.Panel6)
-        Me.TabPage2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TabPage2.Location = New System.Drawing.Point(4, 34)
-        Me.TabPage2.Name = "TabPage2"
-        Me.TabPage2.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage2.Size = New System.Drawing.Size(981, 341)
-        Me.TabPage2.TabIndex = 1
-        Me.TabPage2.Text = "Test & Assessment"
+        Me.tabTests.BackColor = System.Drawing.Color.GhostWhite
+        Me.tabTests.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.tabTests.Controls.Add(Me.Panel6)
+        Me.tabTests.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tabTests.Location = New System.Drawing.Point(4, 34)
+        Me.tabTests.Name = "tabTests"
+        Me.tabTests.Padding = New System.Windows.Forms.Padding(3)
+        Me.tabTests.Size = New System.Drawing.Size(981, 341)
+        Me.tabTests.TabIndex = 1
+        Me.tabTests.Text = "Test & Assessment"
         '
         'Panel6
         '
@@ -607,16 +607,16 @@ Partial Class frmTestModule
         "xtension.")
         Me.cmdImportTestUrl.UseVisualStyleBackColor = True
         '
-        'TabPage3
+        'tabCollab
         '
-        Me.TabPage3.Controls.Add(Me.TableLayoutPanel8)
-        Me.TabPage3.Location = New System.Drawing.Point(4, 34)
-        Me.TabPage3.Name = "TabPage3"
-        Me.TabPage3.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage3.Size = New System.Drawing.Size(981, 341)
-        Me.TabPage3.TabIndex = 2
-        Me.TabPage3.Text = "Collab"
-        Me.TabPage3.UseVisualStyleBackColor = True
+        Me.tabCollab.Controls.Add(Me.TableLayoutPanel8)
+        Me.tabCollab.Location = New System.Drawing.Point(4, 34)
+        Me.tabCollab.Name = "tabCollab"
+        Me.tabCollab.Padding = New System.Windows.Forms.Padding(3)
+        Me.tabCollab.Size = New System.Drawing.Size(981, 341)
+        Me.tabCollab.TabIndex = 2
+        Me.tabCollab.Text = "Collab"
+        Me.tabCollab.UseVisualStyleBackColor = True
         '
         'TableLayoutPanel8
         '
@@ -725,16 +725,16 @@ Partial Class frmTestModule
         Me.lblJitsi.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.ToolTip1.SetToolTip(Me.lblJitsi, "Please enter the Jitsi meeting URL received in your email to jion the meeting.")
         '
-        'TabPage4
+        'tabPaperPen
         '
-        Me.TabPage4.Controls.Add(Me.TableLayoutPanel9)
-        Me.TabPage4.Location = New System.Drawing.Point(4, 34)
-        Me.TabPage4.Name = "TabPage4"
-        Me.TabPage4.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPage4.Size = New System.Drawing.Size(981, 341)
-        Me.TabPage4.TabIndex = 3
-        Me.TabPage4.Text = "Paper Pen Test"
-        Me.TabPage4.UseVisualStyleBackColor = True
+        Me.tabPaperPen.Controls.Add(Me.TableLayoutPanel9)
+        Me.tabPaperPen.Location = New System.Drawing.Point(4, 34)
+        Me.tabPaperPen.Name = "tabPaperPen"
+        Me.tabPaperPen.Padding = New System.Windows.Forms.Padding(3)
+        Me.tabPaperPen.Size = New System.Drawing.Size(981, 341)
+        Me.tabPaperPen.TabIndex = 3
+        Me.tabPaperPen.Text = "Paper Pen Test"
+        Me.tabPaperPen.UseVisualStyleBackColor = True
         '
         'TableLayoutPanel9
         '
@@ -841,24 +841,24 @@ Partial Class frmTestModule
         Me.PanelQuestionPaper.Size = New System.Drawing.Size(969, 231)
         Me.PanelQuestionPaper.TabIndex = 3
         '
-        'PictureBox1
+        'picBanner
         '
-        Me.PictureBox1.BackColor = System.Drawing.SystemColors.ButtonHighlight
-        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.TableLayoutPanel1.SetColumnSpan(Me.PictureBox1, 3)
-        Me.PictureBox1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PictureBox1.Image = CType(resources.GetObject("PictureBox1.Image"), System.Drawing.Image)
-        Me.PictureBox1.Location = New System.Drawing.Point(3, 3)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(989, 82)
-        Me.PictureBox1.TabIndex = 11
-        Me.PictureBox1.TabStop = False
+        Me.picBanner.BackColor = System.Drawing.SystemColors.ButtonHighlight
+        Me.picBanner.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.TableLayoutPanel1.SetColumnSpan(Me.picBanner, 3)
+        Me.picBanner.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.picBanner.Image = CType(resources.GetObject("picBanner.Image"), System.Drawing.Image)
+        Me.picBanner.Location = New System.Drawing.Point(3, 3)
+        Me.picBanner.Name = "picBanner"
+        Me.picBanner.Size = New System.Drawing.Size(989, 82)
+        Me.picBanner.TabIndex = 11
+        Me.picBanner.TabStop = False
         '
         'MenuStrip1
         '
         Me.MenuStrip1.BackColor = System.Drawing.SystemColors.ControlLightLight
         Me.MenuStrip1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ToolStripMenuItem9, Me.ToolStripMenuItem3, Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.HelpToolStripMenuItem, Me.toolnormal})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ToolStripMenuItem9, Me.TestAssessmentToolStripMenuItem, Me.ToolStripMenuItem5, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.HelpToolStripMenuItem, Me.toolnormal})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(995, 25)
@@ -867,18 +867,18 @@ Partial Class frmTestModule
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem4, Me.LessonsToolStripMenuItem, Me.TestModuleToolStripMenuItem, Me.ToolStripMenuItem8, Me.ExitToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LoginAsAuthorToolStripMenuItem, Me.LessonsToolStripMenuItem, Me.TestModuleToolStripMenuItem, Me.ToolStripMenuItem8, Me.ExitToolStripMenuItem})
         Me.FileToolStripMenuItem.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Size = New System.Drawing.Size(39, 21)
         Me.FileToolStripMenuItem.Text = "File"
         '
-        'ToolStripMenuItem4
+        'LoginAsAuthorToolStripMenuItem
         '
-        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
-        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(179, 22)
-        Me.ToolStripMenuItem4.Text = "Login As Author"
-        Me.ToolStripMenuItem4.ToolTipText = "Login as an Author/Admin to use the Author module."
+        Me.LoginAsAuthorToolStripMenuItem.Name = "LoginAsAuthorToolStripMenuItem"
+        Me.LoginAsAuthorToolStripMenuItem.Size = New System.Drawing.Size(179, 22)
+        Me.LoginAsAuthorToolStripMenuItem.Text = "Login As Author"
+        Me.LoginAsAuthorToolStripMenuItem.ToolTipText = "Login as an Author/Admin to use the Author module."
         '
         'LessonsToolStripMenuItem
         '
@@ -995,13 +995,13 @@ Partial Class frmTestModule
         Me.ImportLessonLocalToolStripMenuItem.Size = New System.Drawing.Size(197, 22)
         Me.ImportLessonLocalToolStripMenuItem.Text = "Import Lesson(Local)"
         '
-        'ToolStripMenuItem3
+        'TestAssessmentToolStripMenuItem
         '
-        Me.ToolStripMenuItem3.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OptionsToolStripMenuItem1, Me.PropertiesToolStripMenuItem, Me.StaToolStripMenuItem, Me.SyncResultsWithServerToolStripMenuItem})
-        Me.ToolStripMenuItem3.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
-        Me.ToolStripMenuItem3.Size = New System.Drawing.Size(129, 21)
-        Me.ToolStripMenuItem3.Text = "Test && Assessment"
+        Me.TestAssessmentToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OptionsToolStripMenuItem1, Me.PropertiesToolStripMenuItem, Me.StaToolStripMenuItem, Me.SyncResultsWithServerToolStripMenuItem})
+        Me.TestAssessmentToolStripMenuItem.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TestAssessmentToolStripMenuItem.Name = "TestAssessmentToolStripMenuItem"
+        Me.TestAssessmentToolStripMenuItem.Size = New System.Drawing.Size(129, 21)
+        Me.TestAssessmentToolStripMenuItem.Text = "Test && Assessment"
         '
         'OptionsToolStripMenuItem1
         '
@@ -1129,7 +1129,7 @@ Partial Class frmTestModule
         '
         'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FlowChartToolStripMenuItem, Me.ToolStripMenuItem1, Me.ViewHelpToolStripMenuItem, Me.ToolStripMenuItem2, Me.CheckForUpdatesToolStripMenuItem, Me.AboutToolStripMenuItem})
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FlowChartToolStripMenuItem, Me.DisclaimerToolStripMenuItem, Me.ViewHelpToolStripMenuItem, Me.VersionHistoryToolStripMenuItem, Me.CheckForUpdatesToolStripMenuItem, Me.AboutToolStripMenuItem})
         Me.HelpToolStripMenuItem.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
         Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(47, 21)
@@ -1141,11 +1141,11 @@ Partial Class frmTestModule
         Me.FlowChartToolStripMenuItem.Size = New System.Drawing.Size(186, 22)
         Me.FlowChartToolStripMenuItem.Text = "Quick Start"
         '
-        'ToolStripMenuItem1
+        'DisclaimerToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(186, 22)
-        Me.ToolStripMenuItem1.Text = "Disclaimer"
+        Me.DisclaimerToolStripMenuItem.Name = "DisclaimerToolStripMenuItem"
+        Me.DisclaimerToolStripMenuItem.Size = New System.Drawing.Size(186, 22)
+        Me.DisclaimerToolStripMenuItem.Text = "Disclaimer"
         '
         'ViewHelpToolStripMenuItem
         '
@@ -1153,11 +1153,11 @@ Partial Class frmTestModule
         Me.ViewHelpToolStripMenuItem.Size = New System.Drawing.Size(186, 22)
         Me.ViewHelpToolStripMenuItem.Text = "View Help"
         '
-        'ToolStripMenuItem2
+        'VersionHistoryToolStripMenuItem
         '
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(186, 22)
-        Me.ToolStripMenuItem2.Text = "Version History"
+        Me.VersionHistoryToolStripMenuItem.Name = "VersionHistoryToolStripMenuItem"
+        Me.VersionHistoryToolStripMenuItem.Size = New System.Drawing.Size(186, 22)
+        Me.VersionHistoryToolStripMenuItem.Text = "Version History"
         '
         'CheckForUpdatesToolStripMenuItem
         '
@@ -1226,30 +1226,30 @@ Partial Class frmTestModule
         Me.Panel5.ResumeLayout(False)
         Me.TableLayoutPanel4.ResumeLayout(False)
         Me.TabControl1.ResumeLayout(False)
-        Me.TabPage1.ResumeLayout(False)
+        Me.tabLessons.ResumeLayout(False)
         Me.TableLayoutPanel5.ResumeLayout(False)
         Me.Panel1.ResumeLayout(False)
         Me.table2.ResumeLayout(False)
         Me.Panel4.ResumeLayout(False)
         Me.TableLayoutPanel3.ResumeLayout(False)
         Me.TableLayoutPanel3.PerformLayout()
-        Me.TabPage2.ResumeLayout(False)
+        Me.tabTests.ResumeLayout(False)
         Me.Panel6.ResumeLayout(False)
         Me.TableLayoutPanel6.ResumeLayout(False)
         Me.Panel8.ResumeLayout(False)
         Me.TableLayoutPanel7.ResumeLayout(False)
         Me.TableLayoutPanel7.PerformLayout()
-        Me.TabPage3.ResumeLayout(False)
+        Me.tabCollab.ResumeLayout(False)
         Me.TableLayoutPanel8.ResumeLayout(False)
         Me.Panel12.ResumeLayout(False)
         Me.Panel13.ResumeLayout(False)
         Me.Panel13.PerformLayout()
-        Me.TabPage4.ResumeLayout(False)
+        Me.tabPaperPen.ResumeLayout(False)
         Me.TableLayoutPanel9.ResumeLayout(False)
         Me.Panel10.ResumeLayout(False)
         Me.TableLayoutPanel10.ResumeLayout(False)
         Me.TableLayoutPanel10.PerformLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picBanner, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
         Me.ContextMenuStrip1.ResumeLayout(False)

@@ -15,9 +15,9 @@ Partial Class frmTestModule
     Friend WithEvents ViewHelpToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents CheckForUpdatesToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents DisclaimerToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents VersionHistoryToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TestAssessmentToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents OptionsToolStripMenuItem1 As ToolStripMenuItem
     Friend WithEvents PropertiesToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents StaToolStripMenuItem As ToolStripMenuItem
@@ -28,7 +28,7 @@ Partial Class frmTestModule
     Friend WithEvents ResetToDefaultLogoToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents LoginAsAuthorToolStripMenuItem1 As ToolStripMenuItem
     Friend WithEvents TableLayoutPanel4 As TableLayoutPanel
-    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents lnkHelp As LinkLabel
     Friend WithEvents TestModuleToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents AddTestModuleLocalToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents AddTestModuleUrlToolStripMenuItem As ToolStripMenuItem
@@ -38,8 +38,8 @@ Partial Class frmTestModule
     Friend WithEvents AddLessonLocalToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents RemoveLessonToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ExitToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
-    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents LoginAsAuthorToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents picBanner As PictureBox
     Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
     Friend WithEvents ChangeLogoToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents SetToToolStripMenuItem As ToolStripMenuItem

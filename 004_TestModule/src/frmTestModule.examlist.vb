@@ -43,7 +43,7 @@ Partial Public Class frmTestModule
         Return System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BravavioEnterprise"
     End Function
 
-    Private Sub PictureBox1_MouseDown(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseDown
+    Private Sub picBanner_MouseDown(sender As Object, e As MouseEventArgs) Handles picBanner.MouseDown
         If e.Button = MouseButtons.Right Then
             ContextMenuStrip1.Show(Me.PointToScreen(e.Location))
         End If

@@ -33,12 +33,12 @@ Partial Public Class frmTestModule
                 bmp2.Dispose()
                 bmp3.Save(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
                 bmp3.Dispose()
-                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
-                PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+                picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
+                picBanner.SizeMode = PictureBoxSizeMode.Normal
             End If
         Else
             MsgBox("Customize Logo operation cancelled.", MsgBoxStyle.Information, "Customize Logo")
-            PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+            picBanner.SizeMode = PictureBoxSizeMode.Normal
         End If
     End Sub
 
@@ -47,8 +47,8 @@ Partial Public Class frmTestModule
     ''' File.Delete does not throw when the file is already absent.
     ''' </summary>
     Private Sub ResetTToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
-        PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+        picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
+        picBanner.SizeMode = PictureBoxSizeMode.Normal
         File.Delete(My.Application.Info.DirectoryPath & "\custombanner.png")
     End Sub
 
@@ -109,9 +109,9 @@ Partial Public Class frmTestModule
             f2.ShowDialog()
             ' A custom banner takes precedence over banner.png whenever it exists.
             If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
+                picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
             Else
-                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
+                picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
             End If
             RemoveControls()
             LoadFormControls()
@@ -212,12 +212,12 @@ Partial Public Class frmTestModule
                 bmp2.Dispose()
                 bmp3.Save(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
                 bmp3.Dispose()
-                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
-                PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+                picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
+                picBanner.SizeMode = PictureBoxSizeMode.Normal
             End If
         Else
             MsgBox("Customize Logo operation cancelled.", MsgBoxStyle.Information, "Customize Logo")
-            PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+            picBanner.SizeMode = PictureBoxSizeMode.Normal
         End If
     End Sub
 
@@ -227,8 +227,8 @@ Partial Public Class frmTestModule
     ''' </summary>
     Private Sub ResetToDefaultLogoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetToDefaultLogoToolStripMenuItem.Click
         BackToNormal()
-        PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
-        PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+        picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
+        picBanner.SizeMode = PictureBoxSizeMode.Normal
         File.Delete(My.Application.Info.DirectoryPath & "\custombanner.png")
     End Sub
 
@@ -237,10 +237,10 @@ Partial Public Class frmTestModule
         CallAuthModule()
     End Sub
 
-    Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub TestAssessmentToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TestAssessmentToolStripMenuItem.Click
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkHelp.LinkClicked
         If CheckForInternetConnection() Then
             Dim sURL As String
             sURL = "https://www.ellerix.com/BRAVAVIO/Help/engine-import-test-local.html"

@@ -480,7 +480,7 @@ Partial Public Class frmTestModule
 
 #Region "License Menu"
 
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub DisclaimerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DisclaimerToolStripMenuItem.Click
         BackToNormal()
         Dim objEula = New EULA
         objEula.ShowDialog()
@@ -488,7 +488,7 @@ Partial Public Class frmTestModule
 #End Region
 
 #Region "Version Updates Menu"
-    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub VersionHistoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VersionHistoryToolStripMenuItem.Click
         BackToNormal()
         Dim url As String
         If CheckForInternetConnection() = True Then

@@ -258,9 +258,9 @@ Partial Public Class frmTestModule
     Private Sub frmTestModule_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A custombanner.png next to the executable takes precedence over the default banner.
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
+            picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
         Else
-            PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
+            picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
         End If
         lblVersion.Text = "Version : " & "2.0.0"
         lblcopyright.Text = "Copyright © 2023 Ellerix.com"
@@ -282,23 +282,23 @@ Partial Public Class frmTestModule
     End Sub
 
     ''' <summary>
-    ''' The fullscreen label, button and menu items are available only while TabPage3 is active.
+    ''' The fullscreen label, button and menu items are available only while tabCollab is active.
     ''' </summary>
-    Private Sub TabPage1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage1.Enter
+    Private Sub tabLessons_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabLessons.Enter
         Label3.Visible = False
         cmdFullscreen.Visible = False
         FullSceenModeToolStripMenuItem.Enabled = False
         NormalScreenModeToolStripMenuItem.Enabled = False
     End Sub
 
-    Private Sub TabPage2_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage2.Enter
+    Private Sub tabTests_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabTests.Enter
         Label3.Visible = False
         cmdFullscreen.Visible = False
         FullSceenModeToolStripMenuItem.Enabled = False
         NormalScreenModeToolStripMenuItem.Enabled = False
     End Sub
 
-    Private Sub TabPage3_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage3.Enter
+    Private Sub tabCollab_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabCollab.Enter
         Label3.Visible = True
         cmdFullscreen.Visible = True
         FullSceenModeToolStripMenuItem.Enabled = True

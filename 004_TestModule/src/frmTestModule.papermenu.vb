@@ -21,7 +21,7 @@ Partial Public Class frmTestModule
 
     End Sub
 
-    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub LoginAsAuthorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LoginAsAuthorToolStripMenuItem.Click
         BackToNormal()
         CallAuthModule()
     End Sub
@@ -53,18 +53,18 @@ Partial Public Class frmTestModule
                 ' item deletes that file to fall back to banner.png.
                 saveImage.Save(IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png"))
                 saveImage.Dispose()
-                PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
-                PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+                picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\custombanner.png")
+                picBanner.SizeMode = PictureBoxSizeMode.Normal
             End If
         Else
             MsgBox("Customize Logo operation cancelled.", vbInformation Or vbOKOnly, "Customize Logo")
-            PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+            picBanner.SizeMode = PictureBoxSizeMode.Normal
         End If
 
     End Sub
     Private Sub SetToToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetToToolStripMenuItem.Click
-        PictureBox1.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
-        PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+        picBanner.ImageLocation = IO.Path.GetFullPath(My.Application.Info.DirectoryPath & "\banner.png")
+        picBanner.SizeMode = PictureBoxSizeMode.Normal
         ' File.Delete does not throw when custombanner.png is already gone, so resetting twice is
         ' harmless.
         File.Delete(My.Application.Info.DirectoryPath & "\custombanner.png")

@@ -45,7 +45,7 @@ Partial Public Class frmTestModule
     Friend WithEvents ExamDetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ViewPreviousResultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
-    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents tabLessons As System.Windows.Forms.TabPage
     Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents table2 As System.Windows.Forms.TableLayoutPanel
@@ -54,7 +54,7 @@ Partial Public Class frmTestModule
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents cmdAddLessonLocal As System.Windows.Forms.Button
-    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents tabTests As System.Windows.Forms.TabPage
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
@@ -63,7 +63,7 @@ Partial Public Class frmTestModule
     Friend WithEvents TableLayoutPanel7 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents cmdImportTest As System.Windows.Forms.Button
     Friend WithEvents cmdImportTestUrl As System.Windows.Forms.Button
-    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents tabCollab As System.Windows.Forms.TabPage
     Friend WithEvents TableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel11 As System.Windows.Forms.Panel
     Friend WithEvents Panel12 As System.Windows.Forms.Panel
@@ -73,7 +73,7 @@ Partial Public Class frmTestModule
     Friend WithEvents cmdJoinJitsi As System.Windows.Forms.Button
     Friend WithEvents txtURLMeet As System.Windows.Forms.TextBox
     Friend WithEvents lblJitsi As System.Windows.Forms.Label
-    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents tabPaperPen As System.Windows.Forms.TabPage
     Friend WithEvents TableLayoutPanel9 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel10 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel10 As System.Windows.Forms.TableLayoutPanel

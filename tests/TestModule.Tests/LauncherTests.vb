@@ -212,7 +212,7 @@ Public Class LauncherTests
         Dim f As frmTestModule = Seed.Launcher()
         Dialogs.Watch()
         f.AboutToolStripMenuItem.PerformClick()
-        f.ToolStripMenuItem1.PerformClick()
+        f.DisclaimerToolStripMenuItem.PerformClick()
         Assert.Equal("About|EULA", Dialogs.All())
         Dim d As New EULA
         d.Show()
@@ -245,10 +245,10 @@ Public Class LauncherTests
         Using img As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(strbanner)))
             Assert.Equal(New Size(1242, 97), img.Size)
         End Using
-        Assert.EndsWith("custombanner.png", f.PictureBox1.ImageLocation)
+        Assert.EndsWith("custombanner.png", f.picBanner.ImageLocation)
         f.ResetToDefaultLogoToolStripMenuItem.PerformClick()
         Assert.False(File.Exists(strbanner))
-        Assert.EndsWith("banner.png", f.PictureBox1.ImageLocation)
+        Assert.EndsWith("banner.png", f.picBanner.ImageLocation)
         Seed.CloseAll()
     End Sub
 End Class
