@@ -24,9 +24,9 @@ Partial Class frmDownloadLesson
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDownloadLesson))
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.lnkHelp = New System.Windows.Forms.LinkLabel()
+        Me.cmdCancel = New System.Windows.Forms.Button()
+        Me.cmdDownload = New System.Windows.Forms.Button()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.lblProgress1 = New System.Windows.Forms.Label()
@@ -42,9 +42,9 @@ Partial Class frmDownloadLesson
         'Panel1
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel1.Controls.Add(Me.LinkLabel1)
-        Me.Panel1.Controls.Add(Me.Button2)
-        Me.Panel1.Controls.Add(Me.Button1)
+        Me.Panel1.Controls.Add(Me.lnkHelp)
+        Me.Panel1.Controls.Add(Me.cmdCancel)
+        Me.Panel1.Controls.Add(Me.cmdDownload)
         Me.Panel1.Controls.Add(Me.Panel2)
         Me.Panel1.Controls.Add(Me.Label1)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -53,36 +53,36 @@ Partial Class frmDownloadLesson
         Me.Panel1.Size = New System.Drawing.Size(660, 342)
         Me.Panel1.TabIndex = 0
         '
-        'LinkLabel1
+        'lnkHelp
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(24, 306)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(42, 21)
-        Me.LinkLabel1.TabIndex = 4
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
+        Me.lnkHelp.AutoSize = True
+        Me.lnkHelp.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkHelp.Location = New System.Drawing.Point(24, 306)
+        Me.lnkHelp.Name = "lnkHelp"
+        Me.lnkHelp.Size = New System.Drawing.Size(42, 21)
+        Me.lnkHelp.TabIndex = 4
+        Me.lnkHelp.TabStop = True
+        Me.lnkHelp.Text = "Help"
         '
-        'Button2
+        'cmdCancel
         '
-        Me.Button2.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button2.Location = New System.Drawing.Point(370, 297)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(120, 32)
-        Me.Button2.TabIndex = 3
-        Me.Button2.Text = "Close"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.cmdCancel.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdCancel.Location = New System.Drawing.Point(370, 297)
+        Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.Size = New System.Drawing.Size(120, 32)
+        Me.cmdCancel.TabIndex = 3
+        Me.cmdCancel.Text = "Close"
+        Me.cmdCancel.UseVisualStyleBackColor = True
         '
-        'Button1
+        'cmdDownload
         '
-        Me.Button1.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Location = New System.Drawing.Point(527, 297)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(120, 32)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = "Add"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.cmdDownload.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cmdDownload.Location = New System.Drawing.Point(527, 297)
+        Me.cmdDownload.Name = "cmdDownload"
+        Me.cmdDownload.Size = New System.Drawing.Size(120, 32)
+        Me.cmdDownload.TabIndex = 2
+        Me.cmdDownload.Text = "Add"
+        Me.cmdDownload.UseVisualStyleBackColor = True
         '
         'Panel2
         '
@@ -187,14 +187,14 @@ Partial Class frmDownloadLesson
     End Sub
     Friend WithEvents Panel1 As Panel
     Friend WithEvents Label1 As Label
-    Friend WithEvents Button1 As Button
+    Friend WithEvents cmdDownload As Button
     Friend WithEvents Panel2 As Panel
-    Friend WithEvents Button2 As Button
+    Friend WithEvents cmdCancel As Button
     Friend WithEvents Label2 As Label
     Friend WithEvents Label3 As Label
     Friend WithEvents txtURLLesson As TextBox
     Friend WithEvents ProgressBar1 As ProgressBar
     Friend WithEvents lblProgress1 As Label
     Friend WithEvents Label4 As Label
-    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents lnkHelp As LinkLabel
 End Class

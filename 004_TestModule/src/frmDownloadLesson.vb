@@ -52,9 +52,9 @@ Partial Public Class frmDownloadLesson
     Private Sub _Downloader_AmountDownloadedChanged(ByVal iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged
         ProgressBar1.Value = Convert.ToInt32(iNewProgress)
         lblProgress1.Text = WebFileDownloader.FormatFileSize(iNewProgress) & " of " & WebFileDownloader.FormatFileSize(ProgressBar1.Maximum) & " downloaded"
-        Button1.Enabled = False
+        cmdDownload.Enabled = False
         Application.DoEvents()
-        Button1.Enabled = True
+        cmdDownload.Enabled = True
     End Sub
 
     Private Function Update_sechduled_table() As String
@@ -253,7 +253,7 @@ Partial Public Class frmDownloadLesson
         Return result
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub cmdDownload_Click(sender As Object, e As EventArgs) Handles cmdDownload.Click
         If txtURLLesson.Text = "" Then
             MsgBox("Please enter the url.", MsgBoxStyle.Information, "Download URL Empty")
             Exit Sub
@@ -894,7 +894,7 @@ Partial Public Class frmDownloadLesson
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         DwCancel = True
         Me.Close()
     End Sub
@@ -913,7 +913,7 @@ Partial Public Class frmDownloadLesson
         MyBase.Dispose()
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkHelp.LinkClicked
         If CheckForInternetConnection() Then
             Dim sURL As String
             sURL = "https://www.ellerix.com/BRAVAVIO/Help/engine-import-lesson-url.html"

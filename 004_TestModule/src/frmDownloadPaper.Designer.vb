@@ -26,7 +26,7 @@ Partial Class frmDownloadPaper
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.cmdDownload = New System.Windows.Forms.Button()
         Me.cmdCancel = New System.Windows.Forms.Button()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lnkHelp = New System.Windows.Forms.LinkLabel()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.lblprogress = New System.Windows.Forms.Label()
         Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
@@ -45,7 +45,7 @@ Partial Class frmDownloadPaper
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel1.Controls.Add(Me.cmdDownload)
         Me.Panel1.Controls.Add(Me.cmdCancel)
-        Me.Panel1.Controls.Add(Me.LinkLabel1)
+        Me.Panel1.Controls.Add(Me.lnkHelp)
         Me.Panel1.Controls.Add(Me.Panel2)
         Me.Panel1.Controls.Add(Me.Label1)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
@@ -74,16 +74,16 @@ Partial Class frmDownloadPaper
         Me.cmdCancel.Text = "Close"
         Me.cmdCancel.UseVisualStyleBackColor = True
         '
-        'LinkLabel1
+        'lnkHelp
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(11, 302)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(42, 21)
-        Me.LinkLabel1.TabIndex = 2
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
+        Me.lnkHelp.AutoSize = True
+        Me.lnkHelp.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkHelp.Location = New System.Drawing.Point(11, 302)
+        Me.lnkHelp.Name = "lnkHelp"
+        Me.lnkHelp.Size = New System.Drawing.Size(42, 21)
+        Me.lnkHelp.TabIndex = 2
+        Me.lnkHelp.TabStop = True
+        Me.lnkHelp.Text = "Help"
         '
         'Panel2
         '
@@ -194,6 +194,6 @@ Partial Class frmDownloadPaper
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents lblprogress As System.Windows.Forms.Label
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkHelp As System.Windows.Forms.LinkLabel
     Friend WithEvents cmdDownload As System.Windows.Forms.Button
 End Class

@@ -1144,7 +1144,7 @@ Public Class frmDownloadPaper
         End Try
     End Function
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkHelp.LinkClicked
 
 
         If (CheckForInternetConnection() = True) Then

@@ -23,7 +23,7 @@ Partial Class frmDownloadTest
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDownloadTest))
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lnkHelp = New System.Windows.Forms.LinkLabel()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -42,7 +42,7 @@ Partial Class frmDownloadTest
         '
         Me.Panel1.BackColor = System.Drawing.SystemColors.Window
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel1.Controls.Add(Me.LinkLabel1)
+        Me.Panel1.Controls.Add(Me.lnkHelp)
         Me.Panel1.Controls.Add(Me.Panel2)
         Me.Panel1.Controls.Add(Me.Label2)
         Me.Panel1.Controls.Add(Me.cmdDownload)
@@ -53,16 +53,16 @@ Partial Class frmDownloadTest
         Me.Panel1.Size = New System.Drawing.Size(660, 342)
         Me.Panel1.TabIndex = 0
         '
-        'LinkLabel1
+        'lnkHelp
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(20, 297)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(42, 21)
-        Me.LinkLabel1.TabIndex = 9
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Help"
+        Me.lnkHelp.AutoSize = True
+        Me.lnkHelp.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkHelp.Location = New System.Drawing.Point(20, 297)
+        Me.lnkHelp.Name = "lnkHelp"
+        Me.lnkHelp.Size = New System.Drawing.Size(42, 21)
+        Me.lnkHelp.TabIndex = 9
+        Me.lnkHelp.TabStop = True
+        Me.lnkHelp.Text = "Help"
         '
         'Panel2
         '
@@ -196,5 +196,5 @@ Partial Class frmDownloadTest
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Panel2 As Panel
     Friend WithEvents Label4 As Label
-    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents lnkHelp As LinkLabel
 End Class

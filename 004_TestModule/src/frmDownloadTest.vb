@@ -1055,7 +1055,7 @@ Public Class frmDownloadTest
             Return False
         End Try
     End Function
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkHelp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkHelp.LinkClicked
         If CheckForInternetConnection() Then
             Dim target As String = "https://help.example/BRAVAVIO/Help/engine-import-test-url.html"
             Process.Start("xdg-open", target)

@@ -163,7 +163,7 @@ Public Class LauncherTests
                 Case "exam.enc"
                     Dim d As New frmDownloadTest : d.Show() : d.txtUrl.Text = strurl : d.cmdDownload.PerformClick()
                 Case "notes.enc"
-                    Dim d As New frmDownloadLesson : d.Show() : d.txtURLLesson.Text = strurl : d.Button1.PerformClick()
+                    Dim d As New frmDownloadLesson : d.Show() : d.txtURLLesson.Text = strurl : d.cmdDownload.PerformClick()
                 Case Else
                     Dim d As New frmDownloadPaper : d.Show() : d.txtURL.Text = strurl : d.cmdDownload.PerformClick()
             End Select
