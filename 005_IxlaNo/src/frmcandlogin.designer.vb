@@ -35,8 +35,8 @@ Partial Class frmcandlogin
         Me.butenter = New System.Windows.Forms.Button()
         Me.lblusername = New System.Windows.Forms.Label()
         Me.butexit = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.butresultslogin = New System.Windows.Forms.Button()
+        Me.tmrcountdown = New System.Windows.Forms.Timer(Me.components)
         Me.lbltime = New System.Windows.Forms.Label()
         Me.lbltime1 = New System.Windows.Forms.Label()
         CType(Me.piclogo, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -161,20 +161,20 @@ Partial Class frmcandlogin
         Me.butexit.Text = "E&xit"
         Me.butexit.UseVisualStyleBackColor = False
         '
-        'Button1
+        'butresultslogin
         '
-        Me.Button1.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Location = New System.Drawing.Point(24, 339)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(76, 26)
-        Me.Button1.TabIndex = 12
-        Me.Button1.Text = "Button1"
-        Me.Button1.UseVisualStyleBackColor = True
-        Me.Button1.Visible = False
+        Me.butresultslogin.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.butresultslogin.Location = New System.Drawing.Point(24, 339)
+        Me.butresultslogin.Name = "butresultslogin"
+        Me.butresultslogin.Size = New System.Drawing.Size(76, 26)
+        Me.butresultslogin.TabIndex = 12
+        Me.butresultslogin.Text = "Button1"
+        Me.butresultslogin.UseVisualStyleBackColor = True
+        Me.butresultslogin.Visible = False
         '
-        'Timer1
+        'tmrcountdown
         '
-        Me.Timer1.Interval = 1000
+        Me.tmrcountdown.Interval = 1000
         '
         'lbltime
         '
@@ -206,7 +206,7 @@ Partial Class frmcandlogin
         Me.ClientSize = New System.Drawing.Size(564, 390)
         Me.Controls.Add(Me.lbltime1)
         Me.Controls.Add(Me.lbltime)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.butresultslogin)
         Me.Controls.Add(Me.butexit)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.piclogo)
@@ -235,8 +235,8 @@ Partial Class frmcandlogin
     Friend WithEvents butenter As System.Windows.Forms.Button
     Friend WithEvents lblusername As System.Windows.Forms.Label
     Friend WithEvents butexit As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents butresultslogin As System.Windows.Forms.Button
+    Friend WithEvents tmrcountdown As System.Windows.Forms.Timer
     Friend WithEvents lbltime As System.Windows.Forms.Label
     Friend WithEvents lbltime1 As System.Windows.Forms.Label
 End Class

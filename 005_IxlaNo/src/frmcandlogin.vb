@@ -132,8 +132,8 @@ Public Class frmcandlogin
                             If check_candidate_alreadyloggedin_othersystem() = False Then
                                 gblnsch = True
                                 'display timer value
-                                Timer1.Enabled = True
-                                Timer1.Start()
+                                tmrcountdown.Enabled = True
+                                tmrcountdown.Start()
                                 butenter.Enabled = False
                                 calulate_timeleft(gintexstarttime)
                             Else
@@ -756,7 +756,7 @@ Public Class frmcandlogin
 
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub butresultslogin_Click(sender As Object, e As EventArgs) Handles butresultslogin.Click
         Dim frmobj As New frmresultslogin
         frmobj.Show()
         Me.Dispose()
@@ -944,14 +944,14 @@ Public Class frmcandlogin
     End Sub
 
     'timer-based exam to track the time constraint in real-time to allocate and monitor candidate's exam,to start as soon as the start-time gets elapsed on the start date of the exam
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+    Private Sub tmrcountdown_Tick(sender As Object, e As EventArgs) Handles tmrcountdown.Tick
         mintExamSec = mintExamSec - 1
         If mintExamSec < 0 Then
             mintExamMins = mintExamMins - 1
             If mintExamMins < 0 Then
                 mintExamHrs = mintExamHrs - 1
                 If mintExamHrs < 0 Then
-                    Timer1.Enabled = False
+                    tmrcountdown.Enabled = False
                     MsgBox("The exam will begin in few seconds", MsgBoxStyle.Information, "Exam Time...")
                     Dim frmobj As New frmstartexam
                     frmobj.Show()

@@ -120,7 +120,7 @@ Public Class CandidateTests
             Assert.Matches("^00:0[234]:59$", Ctl(Of Label)(frm, "lbltime").Text)
             Dim ticks As Integer = 0 ' the form's timer ticks once a second
             Do While OpenForm(Of frmstartexam)() Is Nothing AndAlso ticks < 5 * 60
-                Run(frm, "Timer1_Tick")
+                Run(frm, "tmrcountdown_Tick")
                 ticks += 1
             Loop
             Assert.InRange(ticks, left - 1, left + 60)
@@ -134,7 +134,7 @@ Public Class CandidateTests
             frm.Show()
             Run(frm, "calulate_timeleft", 60) ' 01:00:59
             For i As Integer = 1 To 61
-                Run(frm, "Timer1_Tick")
+                Run(frm, "tmrcountdown_Tick")
             Next
             Assert.Equal("00:59:58", Ctl(Of Label)(frm, "lbltime").Text)
         End Using
