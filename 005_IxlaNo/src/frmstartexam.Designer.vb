@@ -30,7 +30,7 @@ Partial Class frmstartexam
         Me.butprevious = New System.Windows.Forms.Button()
         Me.butnext = New System.Windows.Forms.Button()
         Me.butfinish = New System.Windows.Forms.Button()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrexamtime = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
         'lblexamname
@@ -120,9 +120,9 @@ Partial Class frmstartexam
         Me.butfinish.TabIndex = 9
         Me.butfinish.Text = "&Finish Exam"
         '
-        'Timer1
+        'tmrexamtime
         '
-        Me.Timer1.Interval = 1000
+        Me.tmrexamtime.Interval = 1000
         '
         'frmstartexam
         '
@@ -158,5 +158,5 @@ Partial Class frmstartexam
     Friend WithEvents butprevious As System.Windows.Forms.Button
     Friend WithEvents butnext As System.Windows.Forms.Button
     Friend WithEvents butfinish As System.Windows.Forms.Button
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tmrexamtime As System.Windows.Forms.Timer
 End Class

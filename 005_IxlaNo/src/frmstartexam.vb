@@ -41,7 +41,7 @@ Public Class frmstartexam
         lblstatus.Text = "Write your answers on the answer sheet. " & IIf(intmintime > 0, "You can finish after " & intmintime & " min.", "") & vbCrLf & strstatus
         intsecleft = intmaxtime * 60
         show_timeleft()
-        Timer1.Start()
+        tmrexamtime.Start()
     End Sub
 
     'exam time (maxtime) and forced time (mintime) in minutes, from exampaperconf.xml, else AdminConfig
@@ -111,7 +111,7 @@ Public Class frmstartexam
         lbltime.Text = (intsecleft \ 3600).ToString("00") & ":" & ((intsecleft Mod 3600) \ 60).ToString("00") & ":" & (intsecleft Mod 60).ToString("00")
     End Sub
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+    Private Sub tmrexamtime_Tick(sender As Object, e As EventArgs) Handles tmrexamtime.Tick
         intsecleft = intsecleft - 1
         If intsecleft <= 0 Then
             intsecleft = 0
@@ -133,7 +133,7 @@ Public Class frmstartexam
     End Sub
 
     Private Sub procto_endexam(strmessage As String)
-        Timer1.Stop()
+        tmrexamtime.Stop()
         blnfinished = True
         save_examrecord_toserver()
         MsgBox(strmessage, vbOKOnly + vbInformation, "Exam over")

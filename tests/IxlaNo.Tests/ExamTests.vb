@@ -37,7 +37,7 @@ Public Class ExamTests
             Assert.Contains(mb.Shown, Function(s) s.StartsWith("Finish exam: You can finish the exam only after 2 minutes"))
             Assert.False(exam.IsDisposed)
             For i As Integer = 1 To 120
-                Run(exam, "Timer1_Tick")
+                Run(exam, "tmrexamtime_Tick")
             Next
             Run(exam, "butfinish_Click")
             Assert.Contains(mb.Shown, Function(s) s.StartsWith("Exam over: Your exam is over"))
@@ -52,7 +52,7 @@ Public Class ExamTests
         Using mb As New MsgBoxes
             Dim exam As frmstartexam = StartExam("maxtime=1")
             For i As Integer = 1 To 60
-                Run(exam, "Timer1_Tick")
+                Run(exam, "tmrexamtime_Tick")
             Next
             Assert.Contains(mb.Shown, Function(s) s.StartsWith("Exam over: The exam time is over"))
             Assert.NotNull(ServerResult(modcon.gstruservidfoldename & ".pdf"))
