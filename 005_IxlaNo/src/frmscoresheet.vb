@@ -8,7 +8,7 @@ Public Class frmscoresheet
     Dim inttotques, intscoreobt, mintPerObt, mintpassperc As Integer
     Dim mstres As String
     Dim bmp As Bitmap
-    Dim printdocument1 As New PrintDocument()
+    Dim docscoresheet As New PrintDocument()
     Dim strfilename As String = ""
     Dim dtscore As DataTable
 
@@ -17,9 +17,9 @@ Public Class frmscoresheet
         ' This must be set before the details are read, because rows are matched against it.
         strfilename = modcon.gstranssheetfilename
         procto_display_candidatedetails()
-        AddHandler printdocument1.PrintPage, AddressOf printDocument1_PrintPage
-        AddHandler printdocument1.QueryPageSettings, AddressOf printDocument1_QueryPageSettings
-        printdocument1.DefaultPageSettings.Landscape = True
+        AddHandler docscoresheet.PrintPage, AddressOf docscoresheet_PrintPage
+        AddHandler docscoresheet.QueryPageSettings, AddressOf docscoresheet_QueryPageSettings
+        docscoresheet.DefaultPageSettings.Landscape = True
     End Sub
 
     Private Sub procto_display_candidatedetails()
@@ -146,10 +146,10 @@ Public Class frmscoresheet
     Private Sub butprint_Click(sender As Object, e As EventArgs) Handles butprint.Click
         ' The capture must come first, because PrintPage draws the bitmap it fills.
         CaptureScreen()
-        printdocument1.Print()
+        docscoresheet.Print()
     End Sub
 
-    Private Sub printDocument1_PrintPage(sender As Object, e As PrintPageEventArgs)
+    Private Sub docscoresheet_PrintPage(sender As Object, e As PrintPageEventArgs)
         Dim res As Single = 1.0F
         ' Res starts at 1, so the image can shrink to fit the margins but is never enlarged. The
         ' aspect ratio is kept.
@@ -160,7 +160,7 @@ Public Class frmscoresheet
         e.Graphics.DrawImage(bmp, 0, 0)
     End Sub
 
-    Private Sub printDocument1_QueryPageSettings(sender As Object, e As System.Drawing.Printing.QueryPageSettingsEventArgs)
+    Private Sub docscoresheet_QueryPageSettings(sender As Object, e As System.Drawing.Printing.QueryPageSettingsEventArgs)
         e.PageSettings.Landscape = True
     End Sub
 

@@ -91,7 +91,7 @@ Public Class ResultsTests
         Using mb As New MsgBoxes
             Dim sheet As frmscoresheet = OpenScoreSheet()
             Dim printed As Boolean
-            Dim doc As Drawing.Printing.PrintDocument = CType(Field(sheet, "printdocument1"), Drawing.Printing.PrintDocument)
+            Dim doc As Drawing.Printing.PrintDocument = CType(Field(sheet, "docscoresheet"), Drawing.Printing.PrintDocument)
             'Mono makes the job's page from the document's default page settings, before any QueryPageSettings
             Dim landscape As Boolean
             AddHandler doc.EndPrint, Sub() printed = True
