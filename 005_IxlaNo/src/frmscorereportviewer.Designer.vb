@@ -22,7 +22,7 @@ Partial Class frmscorereportviewer
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.RichTextBox1 = New System.Windows.Forms.RichTextBox()
+        Me.rtxtreport = New System.Windows.Forms.RichTextBox()
         Me.lblmaxscore = New System.Windows.Forms.Label()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.rtxtnum = New System.Windows.Forms.TextBox()
@@ -46,14 +46,14 @@ Partial Class frmscorereportviewer
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
-        'RichTextBox1
+        'rtxtreport
         '
-        Me.RichTextBox1.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RichTextBox1.Location = New System.Drawing.Point(7, 259)
-        Me.RichTextBox1.Name = "RichTextBox1"
-        Me.RichTextBox1.Size = New System.Drawing.Size(650, 249)
-        Me.RichTextBox1.TabIndex = 55
-        Me.RichTextBox1.Text = "                   Examination Score Report"
+        Me.rtxtreport.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.rtxtreport.Location = New System.Drawing.Point(7, 259)
+        Me.rtxtreport.Name = "rtxtreport"
+        Me.rtxtreport.Size = New System.Drawing.Size(650, 249)
+        Me.rtxtreport.TabIndex = 55
+        Me.rtxtreport.Text = "                   Examination Score Report"
         '
         'lblmaxscore
         '
@@ -268,7 +268,7 @@ Partial Class frmscorereportviewer
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
         Me.ClientSize = New System.Drawing.Size(762, 520)
-        Me.Controls.Add(Me.RichTextBox1)
+        Me.Controls.Add(Me.rtxtreport)
         Me.Controls.Add(Me.lblmaxscore)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.lblgrade)
@@ -296,7 +296,7 @@ Partial Class frmscorereportviewer
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents rtxtreport As System.Windows.Forms.RichTextBox
     Friend WithEvents lblmaxscore As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents rtxtnum As System.Windows.Forms.TextBox

@@ -58,18 +58,18 @@ Public Class frmscorereportviewer
 
             ' Each block is styled by selecting from the old text length for the appended length,
             ' so only the newly added text takes the font.
-            Dim intst As Integer = Len(RichTextBox1.Text)
+            Dim intst As Integer = Len(rtxtreport.Text)
             Dim intend As Integer = Len(strttlmesg)
-            RichTextBox1.AppendText(strttlmesg)
-            RichTextBox1.Select(intst, intend)
-            RichTextBox1.SelectionFont = font_name
+            rtxtreport.AppendText(strttlmesg)
+            rtxtreport.Select(intst, intend)
+            rtxtreport.SelectionFont = font_name
 
-            Dim intsg As Integer = Len(RichTextBox1.Text)
+            Dim intsg As Integer = Len(rtxtreport.Text)
             Dim intendd As Integer = Len(strmesg)
-            RichTextBox1.AppendText(strmesg)
-            RichTextBox1.Select(intsg, intendd)
+            rtxtreport.AppendText(strmesg)
+            rtxtreport.Select(intsg, intendd)
             Dim font_name1 As New Font("segoe ui", 10, FontStyle.Bold)
-            RichTextBox1.SelectionFont = font_name1
+            rtxtreport.SelectionFont = font_name1
 
             ' This runs after both blocks are appended so the captions exist, and it restyles only
             ' the first occurrence of each caption.
@@ -78,8 +78,8 @@ Public Class frmscorereportviewer
             save_image()
             ' The caret moves to the end so Paste inserts the bar after the text instead of
             ' replacing a selection.
-            RichTextBox1.SelectionStart = Len(RichTextBox1.Text)
-            RichTextBox1.SelectionLength = 0
+            rtxtreport.SelectionStart = Len(rtxtreport.Text)
+            rtxtreport.SelectionLength = 0
 
 
             Using img As Image = Image.FromFile(app_path() + "\percscale.png")
@@ -87,7 +87,7 @@ Public Class frmscorereportviewer
                 ' copied.
                 Clipboard.SetImage(img)
 
-                RichTextBox1.Paste()
+                rtxtreport.Paste()
             End Using
 
             saveto_rtffile()
@@ -113,7 +113,7 @@ Public Class frmscorereportviewer
             strsavepath = strsave.FileName
             If strsavepath <> "" Then
 
-                RichTextBox1.SaveFile(strsavepath)
+                rtxtreport.SaveFile(strsavepath)
             End If
 
         End If
@@ -128,11 +128,11 @@ Public Class frmscorereportviewer
         Dim strsx As Integer
         Dim intcatlength As Integer = CInt(functionto_retcatlength())
 
-        strsx = Len(RichTextBox1.Text)
+        strsx = Len(rtxtreport.Text)
         Dim intines As Integer = Len(strscoredspl)
-        RichTextBox1.AppendText(strscoredspl)
-        RichTextBox1.Select(strsx, intines)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.AppendText(strscoredspl)
+        rtxtreport.Select(strsx, intines)
+        rtxtreport.SelectionFont = font_name
 
 
         ' "Category" is 8 characters, so padding by intcatlength - 8 puts "Score Obtained" in the
@@ -150,12 +150,12 @@ Public Class frmscorereportviewer
 
         Next
 
-        Dim startr As Integer = Len(RichTextBox1.Text)
+        Dim startr As Integer = Len(rtxtreport.Text)
         Dim endr As Integer = Len(strheader)
-        RichTextBox1.AppendText(strheader)
-        RichTextBox1.Select(startr, endr)
+        rtxtreport.AppendText(strheader)
+        rtxtreport.Select(startr, endr)
         Dim font_nam As New Font("Courier New", 10, FontStyle.Regular)
-        RichTextBox1.SelectionFont = font_nam
+        rtxtreport.SelectionFont = font_nam
 
 
     End Sub
@@ -194,29 +194,29 @@ Public Class frmscorereportviewer
 
     Private Sub proctochange_fontinrichtextbox()
         Dim font_name As New Font("segoe ui", 10, FontStyle.Regular)
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Date:"), "Date:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Date:"), "Date:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Exam Name:"), "Exam Name:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Exam Name:"), "Exam Name:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Time:"), "Time:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Time:"), "Time:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Max Score:"), "Max Score:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Max Score:"), "Max Score:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Pass Score:"), "Pass Score:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Pass Score:"), "Pass Score:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Score Obtained:"), "Score Obtained:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Score Obtained:"), "Score Obtained:".Length)
+        rtxtreport.SelectionFont = font_name
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Grade:"), "Grade:".Length)
-        RichTextBox1.SelectionFont = font_name
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Grade:"), "Grade:".Length)
+        rtxtreport.SelectionFont = font_name
 
 
     End Sub

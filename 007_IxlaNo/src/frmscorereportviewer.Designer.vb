@@ -42,7 +42,7 @@ Partial Class frmscorereportviewer
         Me.lblperc = New System.Windows.Forms.Label()
         Me.txtpassscale = New System.Windows.Forms.TextBox()
         Me.lblmaxscore = New System.Windows.Forms.Label()
-        Me.RichTextBox1 = New System.Windows.Forms.RichTextBox()
+        Me.rtxtreport = New System.Windows.Forms.RichTextBox()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -253,14 +253,14 @@ Partial Class frmscorereportviewer
         Me.lblmaxscore.TabIndex = 38
         Me.lblmaxscore.Text = "Max Score:"
         '
-        'RichTextBox1
+        'rtxtreport
         '
-        Me.RichTextBox1.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.RichTextBox1.Location = New System.Drawing.Point(12, 259)
-        Me.RichTextBox1.Name = "RichTextBox1"
-        Me.RichTextBox1.Size = New System.Drawing.Size(650, 249)
-        Me.RichTextBox1.TabIndex = 39
-        Me.RichTextBox1.Text = "                   Examination Score Report"
+        Me.rtxtreport.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.rtxtreport.Location = New System.Drawing.Point(12, 259)
+        Me.rtxtreport.Name = "rtxtreport"
+        Me.rtxtreport.Size = New System.Drawing.Size(650, 249)
+        Me.rtxtreport.TabIndex = 39
+        Me.rtxtreport.Text = "                   Examination Score Report"
         '
         'frmscorereportviewer
         '
@@ -268,7 +268,7 @@ Partial Class frmscorereportviewer
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
         Me.ClientSize = New System.Drawing.Size(762, 520)
-        Me.Controls.Add(Me.RichTextBox1)
+        Me.Controls.Add(Me.rtxtreport)
         Me.Controls.Add(Me.lblmaxscore)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.lblgrade)
@@ -313,7 +313,7 @@ Partial Class frmscorereportviewer
     Friend WithEvents lblperc As System.Windows.Forms.Label
     Friend WithEvents txtpassscale As System.Windows.Forms.TextBox
     Friend WithEvents lblmaxscore As System.Windows.Forms.Label
-    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents rtxtreport As System.Windows.Forms.RichTextBox
     Friend WithEvents rtxtres As System.Windows.Forms.TextBox
     Friend WithEvents rtxtscale As System.Windows.Forms.TextBox
     Friend WithEvents rtxtnum As System.Windows.Forms.TextBox

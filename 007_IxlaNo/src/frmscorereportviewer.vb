@@ -50,22 +50,22 @@ Public Class frmscorereportviewer
 
             strshow = vbCrLf & vbCrLf & lblcname.Text & Space(2) & lblcandname.Text & Space(8) & lblexnum.Text & Space(2) & lblexamnum.Text & vbCrLf & vbCrLf & lbldt.Text & Space(2) & lbldate.Text & Space(30) & lbltm.Text & Space(2) & lbltime.Text & vbCrLf & vbCrLf & lblmaxscore.Text & Space(37) & lblpassscore.Text & vbCrLf & vbCrLf & lblscoreobt.Text & Space(31) & lblgrd.Text & Space(2) & lblgrade.Text & vbCrLf & vbCrLf
             Dim newFont As New Drawing.Font("segoe ui", 14, FontStyle.Bold)
-            With RichTextBox1
+            With rtxtreport
                 Dim start As Integer
                 Dim lenghtofstr As Integer
                 ' The start is read before appending so the selection begins at the new text and
                 ' the earlier heading keeps its font.
-                start = Len(RichTextBox1.Text)
+                start = Len(rtxtreport.Text)
                 lenghtofstr = Len(stmseheading)
                 .AppendText(stmseheading)
                 .Select(start, lenghtofstr)
                 .SelectionFont = newFont
             End With
 
-            With RichTextBox1
+            With rtxtreport
                 Dim start As Integer
                 Dim lenghtofstr As Integer
-                start = Len(RichTextBox1.Text)
+                start = Len(rtxtreport.Text)
                 lenghtofstr = Len(strshow)
                 .AppendText(strshow)
                 .Select(start, lenghtofstr)
@@ -79,14 +79,14 @@ Public Class frmscorereportviewer
             ' display_percentagescale has run.
             save_image()
             ' The caret goes to the end so the pasted picture lands after the text.
-            RichTextBox1.SelectionStart = Len(RichTextBox1.Text)
-            RichTextBox1.SelectionLength = 0
+            rtxtreport.SelectionStart = Len(rtxtreport.Text)
+            rtxtreport.SelectionLength = 0
             Dim fromImage As Image
             fromImage = Image.FromFile(IO.Path.Combine(app_path(), "percscale.png"))
             ' The picture reaches the rich text box through the clipboard, replacing whatever the
             ' clipboard held.
             Clipboard.SetImage(fromImage)
-            RichTextBox1.Paste()
+            rtxtreport.Paste()
             ' Image.FromFile keeps the file locked until disposed, so this lets the next
             ' save_image overwrite it.
             fromImage.Dispose()
@@ -110,7 +110,7 @@ Public Class frmscorereportviewer
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 strpath = .FileName
                 If strpath <> "" Then
-                    RichTextBox1.SaveFile(strpath)
+                    rtxtreport.SaveFile(strpath)
                 End If
             End If
         End With
@@ -125,11 +125,11 @@ Public Class frmscorereportviewer
         strdisplay = vbCrLf & vbCrLf & "Category wise scores"
         Dim heading1 As New Drawing.Font("segoe ui", 12, FontStyle.Bold)
 
-        With RichTextBox1
+        With rtxtreport
             Dim start As Integer
             Dim lenghtofstr As Integer
             maxlenght = functionto_retcatlength()
-            start = Len(RichTextBox1.Text)
+            start = Len(rtxtreport.Text)
             lenghtofstr = Len(strdisplay)
             .AppendText(strdisplay)
             .Select(start, lenghtofstr)
@@ -144,11 +144,11 @@ Public Class frmscorereportviewer
             tmplen = Len(strarr(1))
             catdisplay = catdisplay & vbCrLf & vbCrLf & strarr(0) & Space(6 - Len(strarr(0))) & strarr(1) & Space(maxlenght - tmplen) & strarr(2) & vbCrLf & vbCrLf
         Next
-        With RichTextBox1
+        With rtxtreport
             Dim start As Integer
             Dim lenghtofstr As Integer
 
-            start = Len(RichTextBox1.Text)
+            start = Len(rtxtreport.Text)
 
             lenghtofstr = Len(catdisplay)
 
@@ -191,29 +191,29 @@ Public Class frmscorereportviewer
 
         Dim newFont As New Drawing.Font("segoe ui", 10, FontStyle.Regular)
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Date:"), "Date:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Date:"), "Date:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Candidate Name:"), "Candidate Name:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Exam Number:"), "Exam Number:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Exam Number:"), "Exam Number:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Time:"), "Time:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Time:"), "Time:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Max Score:"), "Max Score:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Max Score:"), "Max Score:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Pass Score:"), "Pass Score:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Pass Score:"), "Pass Score:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Score Obtained:"), "Score Obtained:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Score Obtained:"), "Score Obtained:".Length)
+        rtxtreport.SelectionFont = newFont
 
-        RichTextBox1.Select(RichTextBox1.Text.IndexOf("Grade:"), "Grade:".Length)
-        RichTextBox1.SelectionFont = newFont
+        rtxtreport.Select(rtxtreport.Text.IndexOf("Grade:"), "Grade:".Length)
+        rtxtreport.SelectionFont = newFont
     End Sub
     Private Sub save_image()
         Try
