@@ -55,8 +55,8 @@ Partial Public Class frmTestModule
         notesCon.Close()
 
         Dim result As MsgBoxResult = New MsgBoxResult
-        ' Style 1 is OK/Cancel, and only OK goes on to the delete.
-        result = MsgBox("All files for the selected lesson will be removed premanently. Do you want to remove " & noteTitle & "? ", 1, "Remove Lesson")
+        ' Only OK goes on to the delete.
+        result = MsgBox("All files for the selected lesson will be removed premanently. Do you want to remove " & noteTitle & "? ", MsgBoxStyle.OkCancel, "Remove Lesson")
         If (result = MsgBoxResult.Ok) Then
             Try
                 ' Recursive delete removes the whole lesson folder with its subfolders. A failure
