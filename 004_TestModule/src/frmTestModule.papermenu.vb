@@ -41,7 +41,7 @@ Partial Public Class frmTestModule
                 Dim bmp1 As New Bitmap(ResizedImage)
                 LoadedImage.Dispose()
                 ResizedImage.Dispose()
-                Dim bmp2 As New Bitmap(CType(bmp1, Image))
+                Dim bmp2 As New Bitmap(bmp1)
 
                 bmp1.Dispose()
 
