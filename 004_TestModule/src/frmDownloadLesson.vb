@@ -249,8 +249,7 @@ Partial Public Class frmDownloadLesson
         Dim charCount As Integer = utf8Decode.GetCharCount(todecode_byte, 0, todecode_byte.Length)
         Dim decoded_char() As Char = New Char(charCount - 1) {}
         utf8Decode.GetChars(todecode_byte, 0, todecode_byte.Length, decoded_char, 0)
-        Dim result As New String(decoded_char)
-        Return result
+        Return New String(decoded_char)
     End Function
 
     Private Sub cmdDownload_Click(sender As Object, e As EventArgs) Handles cmdDownload.Click

@@ -1117,8 +1117,7 @@ Public Class frmDownloadPaper
         Dim charCount As Integer = utf8Decode.GetCharCount(todecode_byte, 0, todecode_byte.Length)
         Dim decoded_char(charCount - 1) As Char
         utf8Decode.GetChars(todecode_byte, 0, todecode_byte.Length, decoded_char, 0)
-        Dim result As New String(decoded_char)
-        Return result
+        Return New String(decoded_char)
     End Function
 
     Private Sub frmDownloadPaper_Load(sender As Object, e As EventArgs) Handles MyBase.Load

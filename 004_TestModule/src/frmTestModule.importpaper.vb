@@ -295,8 +295,7 @@ Partial Public Class frmTestModule
             graphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             graphic.DrawImage(image, 0, 0, newWidth, newHeight)
         End Using
-        Dim bmp As New Bitmap(thumbnail)
-        Return bmp
+        Return New Bitmap(thumbnail)
     End Function
 
 #End Region
