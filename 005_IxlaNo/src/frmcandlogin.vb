@@ -652,12 +652,10 @@ Public Class frmcandlogin
     'to generate the random text value to be sent as email OTP
     Private Function functo_getrandomnum() As String
         Dim strotp As String = "0123456789"
-        Dim strreturnotp As String = ""
         Dim rng As RandomNumberGenerator = RandomNumberGenerator.Create()
 
         Dim finalString As String = New String(Enumerable.Repeat(strotp, 6).Select(Function(s) s(functo_getsecureindex(rng, s.Length))).ToArray())
-        strreturnotp = finalString.ToString()
-        Return strreturnotp
+        Return finalString
     End Function
 
     'returns a random index from 0 to intmax - 1
