@@ -119,7 +119,7 @@ Partial Public Class frmTestModule
         Me.TabControl1.SelectTab(2)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdJoinJitsi.Click
+    Private Sub cmdJoinJitsi_Click(sender As Object, e As EventArgs) Handles cmdJoinJitsi.Click
         Dim meetingUrl As String = txtURLMeet.Text
         If meetingUrl = "" Then
             MsgBox("Please enter a meeting url.", MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Join Jitsi Meeting")
