@@ -857,7 +857,7 @@ Public Class frmDownloadPaper
         'Check Internet Connectivity
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
-                ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim objPostStream As Stream = Nothing
                 Dim objHttpWebRequest As HttpWebRequest
                 Dim objUri As Uri
@@ -915,7 +915,7 @@ Public Class frmDownloadPaper
 
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
-                ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim objPostStream As Stream = Nothing
                 Dim objHttpWebRequest As HttpWebRequest
                 Dim objUri As Uri
@@ -972,7 +972,7 @@ Public Class frmDownloadPaper
         'Check Internet Connectivity
         Try
             If NetworkInterface.GetIsNetworkAvailable() Then
-                ServicePointManager.SecurityProtocol = CType(48 Or 192 Or 768 Or 3072, SecurityProtocolType)
+                ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                 Dim objPostStream As Stream = Nothing
                 Dim objHttpWebRequest As HttpWebRequest
                 Dim objUri As Uri
