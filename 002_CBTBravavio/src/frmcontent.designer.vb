@@ -34,9 +34,9 @@ Partial Class frmcontent
         Me.lblviewedgreen = New System.Windows.Forms.Label()
         Me.panelcontent = New System.Windows.Forms.Panel()
         Me.lblcontext = New System.Windows.Forms.TextBox()
-        Me.PdfViewerControl1 = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
+        Me.pdfvwcontent = New Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl()
         Me.AxWindowsMediaPlayer1 = New AxWMPLib.AxWindowsMediaPlayer()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.webcontent = New System.Windows.Forms.WebBrowser()
         Me.piccontent = New System.Windows.Forms.PictureBox()
         Me.rtbcontent = New System.Windows.Forms.RichTextBox()
         Me.paneltrview = New System.Windows.Forms.Panel()
@@ -262,9 +262,9 @@ Partial Class frmcontent
         Me.panelcontent.AutoScroll = True
         Me.panelcontent.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.panelcontent.Controls.Add(Me.lblcontext)
-        Me.panelcontent.Controls.Add(Me.PdfViewerControl1)
+        Me.panelcontent.Controls.Add(Me.pdfvwcontent)
         Me.panelcontent.Controls.Add(Me.AxWindowsMediaPlayer1)
-        Me.panelcontent.Controls.Add(Me.WebBrowser1)
+        Me.panelcontent.Controls.Add(Me.webcontent)
         Me.panelcontent.Controls.Add(Me.piccontent)
         Me.panelcontent.Controls.Add(Me.rtbcontent)
         Me.panelcontent.Dock = System.Windows.Forms.DockStyle.Fill
@@ -286,43 +286,43 @@ Partial Class frmcontent
         Me.lblcontext.TabIndex = 15
         Me.lblcontext.Text = resources.GetString("lblcontext.Text")
         '
-        'PdfViewerControl1
+        'pdfvwcontent
         '
-        Me.PdfViewerControl1.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
-        Me.PdfViewerControl1.EnableContextMenu = True
-        Me.PdfViewerControl1.EnableNotificationBar = True
-        Me.PdfViewerControl1.HorizontalScrollOffset = 0
-        Me.PdfViewerControl1.IsBookmarkEnabled = True
-        Me.PdfViewerControl1.IsTextSearchEnabled = True
-        Me.PdfViewerControl1.IsTextSelectionEnabled = True
-        Me.PdfViewerControl1.Location = New System.Drawing.Point(316, 124)
+        Me.pdfvwcontent.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool
+        Me.pdfvwcontent.EnableContextMenu = True
+        Me.pdfvwcontent.EnableNotificationBar = True
+        Me.pdfvwcontent.HorizontalScrollOffset = 0
+        Me.pdfvwcontent.IsBookmarkEnabled = True
+        Me.pdfvwcontent.IsTextSearchEnabled = True
+        Me.pdfvwcontent.IsTextSelectionEnabled = True
+        Me.pdfvwcontent.Location = New System.Drawing.Point(316, 124)
         MessageBoxSettings1.EnableNotification = True
-        Me.PdfViewerControl1.MessageBoxSettings = MessageBoxSettings1
-        Me.PdfViewerControl1.MinimumZoomPercentage = 50
-        Me.PdfViewerControl1.Name = "PdfViewerControl1"
-        Me.PdfViewerControl1.PageBorderThickness = 1
+        Me.pdfvwcontent.MessageBoxSettings = MessageBoxSettings1
+        Me.pdfvwcontent.MinimumZoomPercentage = 50
+        Me.pdfvwcontent.Name = "pdfvwcontent"
+        Me.pdfvwcontent.PageBorderThickness = 1
         PdfViewerPrinterSettings1.PageOrientation = Syncfusion.Windows.PdfViewer.PdfViewerPrintOrientation.[Auto]
         PdfViewerPrinterSettings1.PageSize = Syncfusion.Windows.PdfViewer.PdfViewerPrintSize.ActualSize
         PdfViewerPrinterSettings1.PrintLocation = CType(resources.GetObject("PdfViewerPrinterSettings1.PrintLocation"), System.Drawing.PointF)
         PdfViewerPrinterSettings1.ShowPrintStatusDialog = True
-        Me.PdfViewerControl1.PrinterSettings = PdfViewerPrinterSettings1
-        Me.PdfViewerControl1.ReferencePath = Nothing
-        Me.PdfViewerControl1.ScrollDisplacementValue = 0
-        Me.PdfViewerControl1.ShowHorizontalScrollBar = True
-        Me.PdfViewerControl1.ShowToolBar = True
-        Me.PdfViewerControl1.ShowVerticalScrollBar = True
-        Me.PdfViewerControl1.Size = New System.Drawing.Size(54, 53)
-        Me.PdfViewerControl1.SpaceBetweenPages = 8
-        Me.PdfViewerControl1.TabIndex = 13
-        Me.PdfViewerControl1.Text = "PdfViewerControl1"
+        Me.pdfvwcontent.PrinterSettings = PdfViewerPrinterSettings1
+        Me.pdfvwcontent.ReferencePath = Nothing
+        Me.pdfvwcontent.ScrollDisplacementValue = 0
+        Me.pdfvwcontent.ShowHorizontalScrollBar = True
+        Me.pdfvwcontent.ShowToolBar = True
+        Me.pdfvwcontent.ShowVerticalScrollBar = True
+        Me.pdfvwcontent.Size = New System.Drawing.Size(54, 53)
+        Me.pdfvwcontent.SpaceBetweenPages = 8
+        Me.pdfvwcontent.TabIndex = 13
+        Me.pdfvwcontent.Text = "PdfViewerControl1"
         TextSearchSettings1.CurrentInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(171, Byte), Integer), CType(CType(64, Byte), Integer))
         TextSearchSettings1.HighlightAllInstance = True
         TextSearchSettings1.OtherInstanceColor = System.Drawing.Color.FromArgb(CType(CType(127, Byte), Integer), CType(CType(254, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.PdfViewerControl1.TextSearchSettings = TextSearchSettings1
-        Me.PdfViewerControl1.ThemeName = "Default"
-        Me.PdfViewerControl1.VerticalScrollOffset = 0
-        Me.PdfViewerControl1.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.[Default]
-        Me.PdfViewerControl1.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.[Default]
+        Me.pdfvwcontent.TextSearchSettings = TextSearchSettings1
+        Me.pdfvwcontent.ThemeName = "Default"
+        Me.pdfvwcontent.VerticalScrollOffset = 0
+        Me.pdfvwcontent.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.[Default]
+        Me.pdfvwcontent.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.[Default]
         '
         'AxWindowsMediaPlayer1
         '
@@ -333,13 +333,13 @@ Partial Class frmcontent
         Me.AxWindowsMediaPlayer1.Size = New System.Drawing.Size(128, 64)
         Me.AxWindowsMediaPlayer1.TabIndex = 12
         '
-        'WebBrowser1
+        'webcontent
         '
-        Me.WebBrowser1.Location = New System.Drawing.Point(176, 134)
-        Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.Size = New System.Drawing.Size(83, 52)
-        Me.WebBrowser1.TabIndex = 11
+        Me.webcontent.Location = New System.Drawing.Point(176, 134)
+        Me.webcontent.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.webcontent.Name = "webcontent"
+        Me.webcontent.Size = New System.Drawing.Size(83, 52)
+        Me.webcontent.TabIndex = 11
         '
         'piccontent
         '

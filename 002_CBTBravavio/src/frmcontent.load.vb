@@ -53,17 +53,17 @@ Partial Public Class frmcontent
             AxWindowsMediaPlayer1.close()
         End If
         ' Navigating away unloads the page, so any video still playing in it stops.
-        If Not WebBrowser1.Document Is Nothing Then
-            WebBrowser1.Document.InvokeScript("stop")
-            WebBrowser1.Navigate("about:blank")
-            WebBrowser1.Navigate("")
+        If Not webcontent.Document Is Nothing Then
+            webcontent.Document.InvokeScript("stop")
+            webcontent.Navigate("about:blank")
+            webcontent.Navigate("")
         End If
-        If Not PdfViewerControl1 Is Nothing Then
-            PdfViewerControl1.Visible = False
-            PdfViewerControl1.Unload()
+        If Not pdfvwcontent Is Nothing Then
+            pdfvwcontent.Visible = False
+            pdfvwcontent.Unload()
         End If
         rtbcontent.Visible = False
-        WebBrowser1.Visible = False
+        webcontent.Visible = False
         lblcontext.Visible = True
         lblcontext.Text = "The contents section supports various kinds of file formats. These include reading from remote URL, text, html, PDF, image, video, and YouTube content. Please note that Office files such as MS WORD open in their default applications in a separate window."
         lblcontext.Dock = DockStyle.Fill
@@ -325,9 +325,9 @@ Partial Public Class frmcontent
             AxWindowsMediaPlayer1.Visible = False
             AxWindowsMediaPlayer1.close()
         End If
-        If Not PdfViewerControl1 Is Nothing Then
-            PdfViewerControl1.Unload()
-            PdfViewerControl1.Dispose()
+        If Not pdfvwcontent Is Nothing Then
+            pdfvwcontent.Unload()
+            pdfvwcontent.Dispose()
         End If
     End Sub
 
@@ -384,14 +384,14 @@ Partial Public Class frmcontent
     Private Sub display_urlcontent()
         Me.Cursor = Cursors.WaitCursor
         'Make the controls visible and use WebBrowser control to display URL content
-        WebBrowser1.Visible = True
-        WebBrowser1.ScriptErrorsSuppressed = True
-        WebBrowser1.Dock = DockStyle.Fill
+        webcontent.Visible = True
+        webcontent.ScriptErrorsSuppressed = True
+        webcontent.Dock = DockStyle.Fill
         ' InStr is 1-based and returns 0 when the text is not found.
         If InStr(strnotesvalue, "youtube.com") > 0 Then
             Call proctodisplay_youtubevideo()
         Else
-            WebBrowser1.Navigate(strnotesvalue)
+            webcontent.Navigate(strnotesvalue)
         End If
 
         Me.Cursor = Cursors.Default
@@ -411,7 +411,7 @@ Partial Public Class frmcontent
                         "src= 'https://www.youtube.com/embed/{0}' width='100%' height='100%' " + _
                         "frameborder='0' allowfullscreen></iframe>" + _
                         "</body></html>"
-        WebBrowser1.DocumentText = String.Format(strhtml, videoid.Split("=")(1).Split("&")(0))
+        webcontent.DocumentText = String.Format(strhtml, videoid.Split("=")(1).Split("&")(0))
     End Sub
 
 

@@ -15,13 +15,13 @@ Partial Public Class frmcontent
     Friend WithEvents lblviewed As Label
     Friend WithEvents lblviewedgreen As Label
     Friend WithEvents panelcontent As Panel
-    Friend WithEvents WebBrowser1 As WebBrowser
+    Friend WithEvents webcontent As WebBrowser
     Friend WithEvents piccontent As PictureBox
     Friend WithEvents rtbcontent As RichTextBox
     Friend WithEvents paneltrview As Panel
     Friend WithEvents tvwdevices As TreeView
     Friend WithEvents lblversion As Label
-    Friend WithEvents PdfViewerControl1 As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
+    Friend WithEvents pdfvwcontent As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
     Friend WithEvents lblcontext As TextBox
 
     Dim dtnodedtls As New DataTable

@@ -27,9 +27,9 @@ Partial Public Class frmcontent
 
     Private Sub procto_visinviscontrols()
         ' Navigating to about:blank unloads the previous page before the browser is hidden.
-        WebBrowser1.Navigate("about:blank")
-        WebBrowser1.Visible = False
-        PdfViewerControl1.Visible = False
+        webcontent.Navigate("about:blank")
+        webcontent.Visible = False
+        pdfvwcontent.Visible = False
         If AxWindowsMediaPlayer1 IsNot Nothing Then
             AxWindowsMediaPlayer1.Visible = False
         End If
@@ -43,16 +43,16 @@ Partial Public Class frmcontent
             Me.Cursor = Cursors.WaitCursor
             panelcontent.Visible = True
             panelcontent.Dock = DockStyle.Fill
-            PdfViewerControl1.Visible = True
+            pdfvwcontent.Visible = True
 
-            PdfViewerControl1.Dock = DockStyle.Fill
+            pdfvwcontent.Dock = DockStyle.Fill
 
             ' Save, open and print are turned off before the file loads, so the notes can only be
             ' viewed.
-            PdfViewerControl1.ToolbarSettings.SaveButton.IsEnabled = False
-            PdfViewerControl1.ToolbarSettings.OpenButton.IsEnabled = False
-            PdfViewerControl1.ToolbarSettings.PrintButton.IsEnabled = False
-            PdfViewerControl1.Load((App_path() & "\" & strnotesvalue))
+            pdfvwcontent.ToolbarSettings.SaveButton.IsEnabled = False
+            pdfvwcontent.ToolbarSettings.OpenButton.IsEnabled = False
+            pdfvwcontent.ToolbarSettings.PrintButton.IsEnabled = False
+            pdfvwcontent.Load((App_path() & "\" & strnotesvalue))
 
             Me.Cursor = Cursors.Default
         Catch ex As Exception
@@ -85,13 +85,13 @@ Partial Public Class frmcontent
         If File.Exists(App_path() & "\" & strnotesvalue) = True Then
             Me.Cursor = Cursors.WaitCursor
             Dim strfilepath As String = App_path() & "\" & strnotesvalue
-            WebBrowser1.Visible = True
-            WebBrowser1.Dock = DockStyle.Fill
-            WebBrowser1.Navigate(strfilepath)
+            webcontent.Visible = True
+            webcontent.Dock = DockStyle.Fill
+            webcontent.Navigate(strfilepath)
             Me.Cursor = Cursors.Default
         Else
             MsgBox("HTML file doesnot exist,please check", MsgBoxStyle.Information, "HTML file")
-            WebBrowser1.Visible = False
+            webcontent.Visible = False
             Me.Cursor = Cursors.Default
             lblcontext.Visible = True
         End If

@@ -41,9 +41,9 @@ namespace CBT_Bravavio
             panelcontent = new System.Windows.Forms.Panel();
             AxWindowsMediaPlayer1 = new AxWMPLib.AxWindowsMediaPlayer();
             lblcontext = new System.Windows.Forms.TextBox();
-            PdfViewerControl1 = new Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl();
+            pdfvwcontent = new Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl();
             piccontent = new System.Windows.Forms.PictureBox();
-            WebBrowser1 = new System.Windows.Forms.WebBrowser();
+            webcontent = new System.Windows.Forms.WebBrowser();
             rtbcontent = new System.Windows.Forms.RichTextBox();
             popupmenu = new System.Windows.Forms.ContextMenuStrip(this.components);
             mnuresetlabs = new System.Windows.Forms.ToolStripMenuItem();
@@ -234,10 +234,10 @@ namespace CBT_Bravavio
             panelcontent.AutoScroll = true;
             panelcontent.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             panelcontent.Controls.Add(lblcontext);
-            panelcontent.Controls.Add(PdfViewerControl1);
+            panelcontent.Controls.Add(pdfvwcontent);
             panelcontent.Controls.Add(AxWindowsMediaPlayer1);
             panelcontent.Controls.Add(piccontent);
-            panelcontent.Controls.Add(WebBrowser1);
+            panelcontent.Controls.Add(webcontent);
             panelcontent.Controls.Add(rtbcontent);
             panelcontent.Dock = System.Windows.Forms.DockStyle.Fill;
             panelcontent.Location = new System.Drawing.Point(263, 238);
@@ -258,43 +258,43 @@ namespace CBT_Bravavio
             lblcontext.TabIndex = 14;
             lblcontext.Text = resources.GetString("lblcontext.Text");
             // 
-            // PdfViewerControl1
+            // pdfvwcontent
             // 
-            PdfViewerControl1.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool;
-            PdfViewerControl1.EnableContextMenu = true;
-            PdfViewerControl1.EnableNotificationBar = true;
-            PdfViewerControl1.HorizontalScrollOffset = 0;
-            PdfViewerControl1.IsBookmarkEnabled = true;
-            PdfViewerControl1.IsTextSearchEnabled = true;
-            PdfViewerControl1.IsTextSelectionEnabled = true;
-            this.PdfViewerControl1.Location = new System.Drawing.Point(344, 91);
+            pdfvwcontent.CursorMode = Syncfusion.Windows.Forms.PdfViewer.PdfViewerCursorMode.SelectTool;
+            pdfvwcontent.EnableContextMenu = true;
+            pdfvwcontent.EnableNotificationBar = true;
+            pdfvwcontent.HorizontalScrollOffset = 0;
+            pdfvwcontent.IsBookmarkEnabled = true;
+            pdfvwcontent.IsTextSearchEnabled = true;
+            pdfvwcontent.IsTextSelectionEnabled = true;
+            this.pdfvwcontent.Location = new System.Drawing.Point(344, 91);
             MessageBoxSettings1.EnableNotification = true;
-            this.PdfViewerControl1.MessageBoxSettings = MessageBoxSettings1;
-            this.PdfViewerControl1.MinimumZoomPercentage = 50;
-            this.PdfViewerControl1.Name = "PdfViewerControl1";
-            this.PdfViewerControl1.PageBorderThickness = 1;
+            this.pdfvwcontent.MessageBoxSettings = MessageBoxSettings1;
+            this.pdfvwcontent.MinimumZoomPercentage = 50;
+            this.pdfvwcontent.Name = "pdfvwcontent";
+            this.pdfvwcontent.PageBorderThickness = 1;
             PdfViewerPrinterSettings1.PageOrientation = Syncfusion.Windows.PdfViewer.PdfViewerPrintOrientation.Auto;
             PdfViewerPrinterSettings1.PageSize = Syncfusion.Windows.PdfViewer.PdfViewerPrintSize.ActualSize;
             PdfViewerPrinterSettings1.PrintLocation = (PointF)(resources.GetObject("PdfViewerPrinterSettings5.PrintLocation") != null ? resources.GetObject("PdfViewerPrinterSettings5.PrintLocation") : new System.Drawing.PointF()) ;
             PdfViewerPrinterSettings1.ShowPrintStatusDialog = true;
-            this.PdfViewerControl1.PrinterSettings = PdfViewerPrinterSettings1;
-            this.PdfViewerControl1.ReferencePath = null;
-            this.PdfViewerControl1.ScrollDisplacementValue = 100;
-            this.PdfViewerControl1.ShowHorizontalScrollBar = true;
-            this.PdfViewerControl1.ShowToolBar = true;
-            this.PdfViewerControl1.ShowVerticalScrollBar = true;
-            this.PdfViewerControl1.Size = new System.Drawing.Size(84, 71);
-            this.PdfViewerControl1.SpaceBetweenPages = 8;
-            this.PdfViewerControl1.TabIndex = 13;
-            this.PdfViewerControl1.Text = "PdfViewerControl1";
+            this.pdfvwcontent.PrinterSettings = PdfViewerPrinterSettings1;
+            this.pdfvwcontent.ReferencePath = null;
+            this.pdfvwcontent.ScrollDisplacementValue = 100;
+            this.pdfvwcontent.ShowHorizontalScrollBar = true;
+            this.pdfvwcontent.ShowToolBar = true;
+            this.pdfvwcontent.ShowVerticalScrollBar = true;
+            this.pdfvwcontent.Size = new System.Drawing.Size(84, 71);
+            this.pdfvwcontent.SpaceBetweenPages = 8;
+            this.pdfvwcontent.TabIndex = 13;
+            this.pdfvwcontent.Text = "PdfViewerControl1";
             TextSearchSettings1.CurrentInstanceColor = System.Drawing.Color.FromArgb(127, 255, 171, 64);
             TextSearchSettings1.HighlightAllInstance = true;
             TextSearchSettings1.OtherInstanceColor = System.Drawing.Color.FromArgb(127, 254, 255, 0);
-            this.PdfViewerControl1.TextSearchSettings = TextSearchSettings1;
-            this.PdfViewerControl1.ThemeName = "Default";
-            this.PdfViewerControl1.VerticalScrollOffset = 10;
-            this.PdfViewerControl1.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.Default;
-            this.PdfViewerControl1.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.Default;
+            this.pdfvwcontent.TextSearchSettings = TextSearchSettings1;
+            this.pdfvwcontent.ThemeName = "Default";
+            this.pdfvwcontent.VerticalScrollOffset = 10;
+            this.pdfvwcontent.VisualStyle = Syncfusion.Windows.Forms.PdfViewer.VisualStyle.Default;
+            this.pdfvwcontent.ZoomMode = Syncfusion.Windows.Forms.PdfViewer.ZoomMode.Default;
             // 
             // AxWindowsMediaPlayer1
             // 
@@ -314,13 +314,13 @@ namespace CBT_Bravavio
             this.piccontent.TabIndex = 11;
             this.piccontent.TabStop = false;
             // 
-            // WebBrowser1
+            // webcontent
             // 
-            this.WebBrowser1.Location = new System.Drawing.Point(211, 74);
-            this.WebBrowser1.MinimumSize = new System.Drawing.Size(20, 20);
-            this.WebBrowser1.Name = "WebBrowser1";
-            this.WebBrowser1.Size = new System.Drawing.Size(83, 52);
-            this.WebBrowser1.TabIndex = 10;
+            this.webcontent.Location = new System.Drawing.Point(211, 74);
+            this.webcontent.MinimumSize = new System.Drawing.Size(20, 20);
+            this.webcontent.Name = "webcontent";
+            this.webcontent.Size = new System.Drawing.Size(83, 52);
+            this.webcontent.TabIndex = 10;
             // 
             // rtbcontent
             // 
@@ -663,16 +663,16 @@ namespace CBT_Bravavio
                 _piccontent = value;
             }
         }
-        internal virtual WebBrowser WebBrowser1
+        internal virtual WebBrowser webcontent
         {
             get
             {
-                return _WebBrowser1;
+                return _webcontent;
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
-                _WebBrowser1 = value;
+                _webcontent = value;
             }
         }
         internal virtual RichTextBox rtbcontent
