@@ -203,7 +203,7 @@ Partial Public Class frmcontent
                 lnum = 1
                 dt.Rows.Clear()
                 l1catname = r2("notes_catname")
-                roman_no = Convert.ToString(CChar(ChrW(chnum))).ToUpper
+                roman_no = Convert.ToString(ChrW(chnum)).ToUpper
                 catnode = roman_no & ". " & l1catname
                 l2id = r2("notes_ind")
                 l2node = catnode1.Nodes.Add(catnode)
