@@ -374,9 +374,7 @@ Partial Public Class frmcontent
     Private Function functo_ret_examname() As String
         Dim strftppath As String = File.ReadAllText(App_path() & "\notes.enc")
         Dim strarr() As String = Split(strftppath, "_")
-        Dim stradmin_id As String
-        stradmin_id = strarr(0)
-        Return stradmin_id
+        Return strarr(0)
     End Function
     Private Sub procto_delete_filefromlocalpath(ByVal strfilepath As String)
         If File.Exists(strfilepath) Then

@@ -137,7 +137,6 @@ Public Class frmforgotpass
 
     Private Function functoretuserpass() As String
         Dim struserid As String = ""
-        Dim strreturseedstirng As String = ""
         functoretuserpass = ""
 
         struserid = txtemailid.Text
@@ -154,9 +153,7 @@ Public Class frmforgotpass
 
             candoleReader.Read()
 
-            strreturseedstirng = candoleReader.Item("candpassword")
-
-            functoretuserpass = strreturseedstirng
+            functoretuserpass = candoleReader.Item("candpassword")
 
         End If
 

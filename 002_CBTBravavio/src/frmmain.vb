@@ -9,12 +9,8 @@ Public Class frmmain
     End Sub
 
     Private Sub procto_exec_content()
-        Dim strerr As String = ""
-
         ' A folder typed in quotes (it holds a space) reaches Command() with its quotes on Mono.
-        strerr = Trim(Command()).Trim(""""c)
-
-        gstrexampath = strerr
+        gstrexampath = Trim(Command()).Trim(""""c)
 
 
         proctocheckfor_userconfigureddatabase()
