@@ -75,8 +75,8 @@ Partial Public Class frmcontent
 
     Private Function replace_doublequotes(ByVal strtmpstring As String)
         Dim strexistingsubstr, strreplacingsubstr As String
-        strexistingsubstr = Chr(34) & Chr(34)
-        strreplacingsubstr = Chr(34)
+        strexistingsubstr = ControlChars.Quote & ControlChars.Quote
+        strreplacingsubstr = ControlChars.Quote
         strtmpstring = Replace(strtmpstring, strexistingsubstr, strreplacingsubstr)
         Return strtmpstring
     End Function
