@@ -83,11 +83,11 @@ namespace dllConvertDB
             SQLiteConnection.CreateFile(fpathios);
             // The iOS schema uses EIndex where Android uses SrNo, and it has a QIndex key on the
             // drag-and-drop tables. So it needs its own builder and its own copy routine.
-            CreateTables1();
+            CreateTablesiOS();
 
 
             //Create Tables //and //Storing Data to respective tables
-            InsertData1();
+            InsertDataiOS();
             // iOS drops the same hidden and picture controls as Android.
             DeleteDataForiOS();
             //ios done
@@ -2029,7 +2029,7 @@ PRIMARY KEY(SrNo)
         /// EIndex, adds QIndex row keys to the drag-and-drop tables, and shifts the drag-and-drop
         /// names up by one.
         /// </summary>
-        public void CreateTables1()
+        public void CreateTablesiOS()
         {
             //ios
             string sqlStatementtwo = @"CREATE TABLE `AdminConfig` (
@@ -2419,7 +2419,7 @@ PRIMARY KEY(EIndex)
         /// mac-only tables and columns. It also seeds one Reviews row. Questions must still be
         /// copied before AdminConfig so that ind holds the question count.
         /// </summary>
-        private void InsertData1()
+        private void InsertDataiOS()
         {
             OleDbConnection conn;
 
