@@ -1252,7 +1252,7 @@ namespace dllConvertDB
                 // Exams is read with GetInt32, so source column 16 must be a non-null integer
                 // field. The Boolean reads below likewise need non-null Yes/No fields.
                 int exams = dr.GetInt32(16);
-                int nightmod = 0;
+                int defuser = 0;
                 if (dr.GetBoolean(8) == true)
                 {
                     lrn = 1;
@@ -1283,7 +1283,7 @@ namespace dllConvertDB
                 }
                 if (dr.GetBoolean(20) == true)
                 {
-                    nightmod = 1;
+                    defuser = 1;
                 }
                 if (dr.GetBoolean(21) == true)
                 {
@@ -1394,7 +1394,7 @@ namespace dllConvertDB
                 int exstatus = 0;
                 int vcatscr = 0;
                 int exams = dr.GetInt32(16);
-                int nightmod = 0;
+                int defuser = 0;
                 if (dr.GetBoolean(8) == true)
                 {
                     lrn = 1;
@@ -1425,7 +1425,7 @@ namespace dllConvertDB
                 }
                 if (dr.GetBoolean(20) == true)
                 {
-                    nightmod = 1;
+                    defuser = 1;
                 }
                 if (dr.GetBoolean(21) == true)
                 {
@@ -3038,7 +3038,7 @@ PRIMARY KEY(EIndex)
                 int vidcast = 0;
                 int exstatus = 0;
                 int vcatscr = 0;
-                int nightmod = 0;
+                int defuser = 0;
                 if (dr.GetBoolean(8) == true)
                 {
                     lrn = 1;
@@ -3065,7 +3065,7 @@ PRIMARY KEY(EIndex)
                 }
                 if (dr.GetBoolean(20) == true)
                 {
-                    nightmod = 1;
+                    defuser = 1;
                 }
                 if (dr.GetBoolean(21) == true)
                 {
@@ -3162,7 +3162,7 @@ PRIMARY KEY(EIndex)
                 int vidcast = 0;
                 int exstatus = 0;
                 int vcatscr = 0;
-                int nightmod = 0;
+                int defuser = 0;
                 if (dr.GetBoolean(8) == true)
                 {
                     lrn = 1;
@@ -3189,7 +3189,7 @@ PRIMARY KEY(EIndex)
                 }
                 if (dr.GetBoolean(20) == true)
                 {
-                    nightmod = 1;
+                    defuser = 1;
                 }
                 if (dr.GetBoolean(21) == true)
                 {
@@ -3888,7 +3888,7 @@ PRIMARY KEY(EIndex)
                 int vidcast = 0;
                 int exstatus = 0;
                 int vcatscr = 0;
-                int nightmod = 0;
+                int defuser = 0;
                 if (dr.GetBoolean(8) == true)
                 {
                     lrn = 1;
@@ -3915,7 +3915,7 @@ PRIMARY KEY(EIndex)
                 }
                 if (dr.GetBoolean(20) == true)
                 {
-                    nightmod = 1;
+                    defuser = 1;
                 }
                 if (dr.GetBoolean(21) == true)
                 {
@@ -4011,7 +4011,7 @@ PRIMARY KEY(EIndex)
                 int vidcast = 0;
                 int exstatus = 0;
                 int vcatscr = 0;
-                int nightmod = 0;
+                int defuser = 0;
                 if (dr.GetBoolean(8) == true)
                 {
                     lrn = 1;
@@ -4038,7 +4038,7 @@ PRIMARY KEY(EIndex)
                 }
                 if (dr.GetBoolean(20) == true)
                 {
-                    nightmod = 1;
+                    defuser = 1;
                 }
                 if (dr.GetBoolean(21) == true)
                 {
