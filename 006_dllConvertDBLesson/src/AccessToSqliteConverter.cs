@@ -384,66 +384,66 @@ namespace dllConvertDBLesson
             while (dr.Read())
             {
                 // TotalNofQues is always written as 1, whatever the source row holds. The source's
-                // column 4 goes to NofQuesPerExam through Earliertestques instead.
-                int Earlieramodes = 1;
+                // column 4 goes to NofQuesPerExam through exqsnp instead.
+                int exqs = 1;
                 
                 // GetInt32 throws if column 4 is DBNull or is not stored as a 32-bit integer, so
                 // one such AdminConfig row stops the whole conversion.
-                int Earliertestques = dr.GetInt32(4);
-                int Lmode = 0;
-                int Emode = 0;
-                int Slmode = 0;
-                int Bscore = 0;
-                int Iscore = 0;
-                int Escore = 0;
-                int Prev = 0;
-                int Rev = 0;
-                int Exam = 0;
-                int BD = 0;
-                int BT = 0;
-                int Fexam = 0;
-                int BDQ = 0;
-                int IQ = 0;
-                int CE = 0;
-                int EE = 0;
-                int LE = 0;
-                int NightMode = 0;
-                int FullScreen= 0;
+                int exqsnp = dr.GetInt32(4);
+                int lrn = 0;
+                int exm = 0;
+                int sim = 0;
+                int prv = 0;
+                int rvw = 0;
+                int defbkmrk = 0;
+                int deftimer = 0;
+                int finalexam = 0;
+                int bkmrkeques = 0;
+                int incorques = 0;
+                int usrslogin = 0;
+                int enablesch = 0;
+                int geo = 0;
+                int otp = 0;
+                int imgcast = 0;
+                int vidcast = 0;
+                int exstatus = 0;
+                int custexam = 0;
+                int vcatscr= 0;
                 // Column 16 is copied as an integer into Exams, not turned into a 0/1 flag, so any
                 // count it holds survives unchanged.
-                int ScoreBoard = dr.GetInt32(16);
-                int ViewCatScore = 0;
+                int exams = dr.GetInt32(16);
+                int defuser = 0;
 
                 // Source columns 8 to 35 are read by position as booleans, and each true becomes 1
                 // and each false 0. GetBoolean throws on DBNull. Columns 11, 12, 13, 17 and 29 are
                 // not read as flags, and 25, 27 and 29 are copied as text further down.
-                if (dr.GetBoolean(8)){Lmode = 1;}
-                if (dr.GetBoolean(9)) { Emode = 1; }
-                if (dr.GetBoolean(10)) { Slmode = 1; }
-                if (dr.GetBoolean(14)) { Bscore = 1; }
-                if (dr.GetBoolean(15)) { Iscore = 1; }
-                if (dr.GetBoolean(18)) { Escore = 1; }
-                if (dr.GetBoolean(19)) { Prev = 1; }
-                if (dr.GetBoolean(20)) { ViewCatScore = 1; }
+                if (dr.GetBoolean(8)){lrn = 1;}
+                if (dr.GetBoolean(9)) { exm = 1; }
+                if (dr.GetBoolean(10)) { sim = 1; }
+                if (dr.GetBoolean(14)) { prv = 1; }
+                if (dr.GetBoolean(15)) { rvw = 1; }
+                if (dr.GetBoolean(18)) { defbkmrk = 1; }
+                if (dr.GetBoolean(19)) { deftimer = 1; }
+                if (dr.GetBoolean(20)) { defuser = 1; }
 
-                if (dr.GetBoolean(21)) { Rev = 1; }
-                if (dr.GetBoolean(22)) { Exam = 1; }
-                if (dr.GetBoolean(23)) { BD = 1; }
-                if (dr.GetBoolean(24)) { NightMode= 1; }
-                if (dr.GetBoolean(26)) { BT = 1; }
-                if (dr.GetBoolean(28)) { Fexam = 1; }
-                if (dr.GetBoolean(30)) { BDQ = 1; }
-                if (dr.GetBoolean(31)) { IQ = 1; }
-                if (dr.GetBoolean(32)) { CE = 1; }
-                if (dr.GetBoolean(33)) { EE = 1; }
-                if (dr.GetBoolean(34)) { LE = 1; }
-                if (dr.GetBoolean(35)) { FullScreen = 1; }
+                if (dr.GetBoolean(21)) { finalexam = 1; }
+                if (dr.GetBoolean(22)) { bkmrkeques = 1; }
+                if (dr.GetBoolean(23)) { incorques = 1; }
+                if (dr.GetBoolean(24)) { custexam= 1; }
+                if (dr.GetBoolean(26)) { usrslogin = 1; }
+                if (dr.GetBoolean(28)) { enablesch = 1; }
+                if (dr.GetBoolean(30)) { geo = 1; }
+                if (dr.GetBoolean(31)) { otp = 1; }
+                if (dr.GetBoolean(32)) { imgcast = 1; }
+                if (dr.GetBoolean(33)) { vidcast = 1; }
+                if (dr.GetBoolean(34)) { exstatus = 1; }
+                if (dr.GetBoolean(35)) { vcatscr = 1; }
 
-                // tottime (0) fills Nightmode and FullScreen, and minTime (1) fills BeginScore,
+                // un (0) fills Nightmode and FullScreen, and def (1) fills BeginScore,
                 // IntScore and ExpScore. So these five columns always get fixed values, not source
                 // values.
-                int tottime = 0;
-                int minTime = 1;
+                int un = 0;
+                int def = 1;
 
                 using (SQLiteConnection fcon = new SQLiteConnection("data source=" + fpath))
                 {
@@ -464,45 +464,44 @@ namespace dllConvertDBLesson
                         fcmd.Parameters.AddWithValue("@enum", dr[1].ToString());
                         fcmd.Parameters.AddWithValue("@ename", dr[2].ToString());
                         fcmd.Parameters.AddWithValue("@etype", dr[3].ToString());
-                        fcmd.Parameters.AddWithValue("@totq", Earlieramodes.ToString());
-                        fcmd.Parameters.AddWithValue("@qpe", Earliertestques.ToString());
+                        fcmd.Parameters.AddWithValue("@totq", exqs.ToString());
+                        fcmd.Parameters.AddWithValue("@qpe", exqsnp.ToString());
                         fcmd.Parameters.AddWithValue("@passp", dr[5].ToString());
                         fcmd.Parameters.AddWithValue("@maxs", dr[6].ToString());
                         fcmd.Parameters.AddWithValue("@maxt", dr[7].ToString());
-                        fcmd.Parameters.AddWithValue("@lm", Lmode.ToString());
-                        fcmd.Parameters.AddWithValue("@em", Emode.ToString());
-                        fcmd.Parameters.AddWithValue("@sm", Slmode.ToString());
-                        fcmd.Parameters.AddWithValue("@bs", minTime.ToString());
-                        fcmd.Parameters.AddWithValue("@is", minTime.ToString());
-                        fcmd.Parameters.AddWithValue("@es", minTime.ToString());
-                        // From here the bindings follow the flag variables in the order they were
-                        // read, not their names. For example, Bscore (column 14) lands in Previous
-                        // and Escore (column 18) lands in BookmarkDef. Change either list only
-                        // together with the other.
-                        fcmd.Parameters.AddWithValue("@prev", Bscore.ToString());
-                        fcmd.Parameters.AddWithValue("@rev", Iscore.ToString());
-                        fcmd.Parameters.AddWithValue("@exams", ScoreBoard.ToString());
-                        fcmd.Parameters.AddWithValue("@bkd", Escore.ToString());
-                        fcmd.Parameters.AddWithValue("@ptd", Prev.ToString());
-                        fcmd.Parameters.AddWithValue("@fe", Rev.ToString());
-                        fcmd.Parameters.AddWithValue("@bkq", Exam.ToString());
-                        fcmd.Parameters.AddWithValue("@incq", BD.ToString());
-                        fcmd.Parameters.AddWithValue("@cust", NightMode.ToString());
+                        fcmd.Parameters.AddWithValue("@lm", lrn.ToString());
+                        fcmd.Parameters.AddWithValue("@em", exm.ToString());
+                        fcmd.Parameters.AddWithValue("@sm", sim.ToString());
+                        fcmd.Parameters.AddWithValue("@bs", def.ToString());
+                        fcmd.Parameters.AddWithValue("@is", def.ToString());
+                        fcmd.Parameters.AddWithValue("@es", def.ToString());
+                        // From here each flag fills the column it is named after, as in
+                        // dllConvertDB: prv (column 14) lands in Previous, defbkmrk (column 18) in
+                        // BookmarkDef.
+                        fcmd.Parameters.AddWithValue("@prev", prv.ToString());
+                        fcmd.Parameters.AddWithValue("@rev", rvw.ToString());
+                        fcmd.Parameters.AddWithValue("@exams", exams.ToString());
+                        fcmd.Parameters.AddWithValue("@bkd", defbkmrk.ToString());
+                        fcmd.Parameters.AddWithValue("@ptd", deftimer.ToString());
+                        fcmd.Parameters.AddWithValue("@fe", finalexam.ToString());
+                        fcmd.Parameters.AddWithValue("@bkq", bkmrkeques.ToString());
+                        fcmd.Parameters.AddWithValue("@incq", incorques.ToString());
+                        fcmd.Parameters.AddWithValue("@cust", custexam.ToString());
                         fcmd.Parameters.AddWithValue("@eenabled", dr[25].ToString());
-                        fcmd.Parameters.AddWithValue("@login", BT.ToString());
+                        fcmd.Parameters.AddWithValue("@login", usrslogin.ToString());
                         fcmd.Parameters.AddWithValue("@mint", dr[27].ToString());
-                        fcmd.Parameters.AddWithValue("@sched", Fexam.ToString());
+                        fcmd.Parameters.AddWithValue("@sched", enablesch.ToString());
                         fcmd.Parameters.AddWithValue("@start", dr[29].ToString());
-                        fcmd.Parameters.AddWithValue("@geo", BDQ.ToString());
-                        fcmd.Parameters.AddWithValue("@otp", IQ.ToString());
-                        fcmd.Parameters.AddWithValue("@img", CE.ToString());
-                        fcmd.Parameters.AddWithValue("@vid", EE.ToString());
-                        fcmd.Parameters.AddWithValue("@status", LE.ToString());
-                        fcmd.Parameters.AddWithValue("@night", tottime.ToString());
-                        fcmd.Parameters.AddWithValue("@full", tottime.ToString());
-                        // viewcatscore receives FullScreen (column 35). ViewCatScore (column 20)
-                        // is read above but not bound.
-                        fcmd.Parameters.AddWithValue("@vcs", FullScreen.ToString());
+                        fcmd.Parameters.AddWithValue("@geo", geo.ToString());
+                        fcmd.Parameters.AddWithValue("@otp", otp.ToString());
+                        fcmd.Parameters.AddWithValue("@img", imgcast.ToString());
+                        fcmd.Parameters.AddWithValue("@vid", vidcast.ToString());
+                        fcmd.Parameters.AddWithValue("@status", exstatus.ToString());
+                        fcmd.Parameters.AddWithValue("@night", un.ToString());
+                        fcmd.Parameters.AddWithValue("@full", un.ToString());
+                        // viewcatscore receives vcatscr (column 35). defuser (column 20,
+                        // default_user) is read above but not bound.
+                        fcmd.Parameters.AddWithValue("@vcs", vcatscr.ToString());
 
                         fcmd.ExecuteNonQuery();
 
