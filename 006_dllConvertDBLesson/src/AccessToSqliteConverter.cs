@@ -26,11 +26,11 @@ namespace dllConvertDBLesson
             // mdbFilepath is a folder, not a file. Both file names are appended to it, and
             // backslashes are turned into forward slashes, which SQLite and Windows file APIs both
             // accept.
-            string p1 = mdbFilepath + "/author_db.sqlite";
-            string p2 = mdbFilepath + "/author_db.mdb";
+            string SQLDBPath = mdbFilepath + "/author_db.sqlite";
+            string MDBPath = mdbFilepath + "/author_db.mdb";
 
-            fpath = p1.Replace("\\", "/");
-            mpath = p2.Replace("\\", "/");
+            fpath = SQLDBPath.Replace("\\", "/");
+            mpath = MDBPath.Replace("\\", "/");
 
             // Any existing target file is removed so the CREATE TABLE statements start from an
             // empty database. File.Delete throws if another process holds the file open.
