@@ -146,7 +146,7 @@ Partial Public Class frmcontent
 
     ''' <summary>
     ''' Restyles the tree to match a bookmark change: bold for "bk", regular for "cl". Top-level
-    ''' nodes are checked here and deeper levels through RecursiveSearch.
+    ''' nodes are checked here and deeper levels through RecursiveSearch_afterbookmark.
     ''' </summary>
     Private Sub update_nodefont_afterbookmark(ByVal strtmpstat As String)
 
@@ -233,14 +233,14 @@ Partial Public Class frmcontent
                     End If
 
                     ' Leaving here stops the scan of later top-level nodes and skips
-                    ' RecursiveSearch for this one.
+                    ' RecursiveSearch_afterbookmark for this one.
                     Exit For
                 End If
 
             End If
 
             ' Searches below each top-level node for a deeper node tagged with the parent name.
-            RecursiveSearch(cNode, strtmpstat)
+            RecursiveSearch_afterbookmark(cNode, strtmpstat)
 
         Next
 
@@ -252,7 +252,7 @@ Partial Public Class frmcontent
     ''' restyled. A whole-section match ends the loop for this level only, and the caller keeps
     ''' going.
     ''' </summary>
-    Private Sub RecursiveSearch(parentNode As TreeNode, ByVal strtmpstat As String)
+    Private Sub RecursiveSearch_afterbookmark(parentNode As TreeNode, ByVal strtmpstat As String)
         For Each cNode As TreeNode In parentNode.Nodes
             If cNode.Tag = strparentnode Then
                 If Not strchildnode = "" Then
@@ -304,7 +304,7 @@ Partial Public Class frmcontent
                 End If
 
             End If
-            RecursiveSearch(cNode, strtmpstat)
+            RecursiveSearch_afterbookmark(cNode, strtmpstat)
         Next
     End Sub
 

@@ -445,20 +445,20 @@ Partial Public Class frmcontent
                         tvwdevices.SelectedNode = Nothing
                     End If
                     ' Leaves the top-level scan once the section node has been handled, so
-                    ' RecursiveSearch2 is not run for the remaining siblings.
+                    ' RecursiveSearch_afterreset is not run for the remaining siblings.
                     Exit For
                 End If
             End If
             ' Searches deeper levels for the same tag. This runs for every top-level node visited
             ' before a match.
-            Call RecursiveSearch2(tnode)
+            Call RecursiveSearch_afterreset(tnode)
         Next
     End Sub
     ''' <summary>
     ''' Depth-first search below treeNode, applying the same recolouring as
     ''' update_nodefont_afterreset to any node whose tag equals strparentnode.
     ''' </summary>
-    Private Sub RecursiveSearch2(ByVal treeNode As TreeNode)
+    Private Sub RecursiveSearch_afterreset(ByVal treeNode As TreeNode)
         Dim tnode As TreeNode
         For Each tnode In treeNode.Nodes
             If (tnode.Tag = strparentnode) Then
@@ -506,7 +506,7 @@ Partial Public Class frmcontent
                     Exit For
                 End If
             End If
-            Call RecursiveSearch2(tnode)
+            Call RecursiveSearch_afterreset(tnode)
         Next
     End Sub
     ''' <summary>

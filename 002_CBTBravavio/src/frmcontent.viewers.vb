@@ -440,14 +440,14 @@ Partial Public Class frmcontent
                     If item.IsSelected = True Then
                         tvwdevices.SelectedNode = Nothing
                     End If
-                    ' Exit For ends the scan, so RecursiveSearch1 is skipped and deeper nodes with
+                    ' Exit For ends the scan, so RecursiveSearch_afterviewing is skipped and deeper nodes with
                     ' the same Tag are left alone.
                     Exit For
                 End If
             End If
             ' Every remaining top-level node is searched recursively, including one that already
             ' matched a child, so a parent tag repeated deeper is also recoloured.
-            RecursiveSearch1(item, strpnodename, strcnodename)
+            RecursiveSearch_afterviewing(item, strpnodename, strcnodename)
         Next
     End Sub
 
@@ -457,7 +457,7 @@ Partial Public Class frmcontent
     ''' descending into the match. Only the child and one level below it are recoloured here. A
     ''' parent with no child gets RGB 85,26,139, not the top-level 128,0,0.
     ''' </summary>
-    Private Sub RecursiveSearch1(ByVal treeNode As TreeNode, ByVal strpnodename As String, ByVal strcnodename As String)
+    Private Sub RecursiveSearch_afterviewing(ByVal treeNode As TreeNode, ByVal strpnodename As String, ByVal strcnodename As String)
         For Each tn As TreeNode In treeNode.Nodes
             If tn.Tag = strpnodename Then
 
@@ -501,7 +501,7 @@ Partial Public Class frmcontent
                 End If
                 Exit For
             End If
-            RecursiveSearch1(tn, strpnodename, strcnodename)
+            RecursiveSearch_afterviewing(tn, strpnodename, strcnodename)
         Next
     End Sub
 
