@@ -151,7 +151,7 @@ Partial Public Class frmcontent
     Private Sub update_nodefont_afterbookmark(ByVal strtmpstat As String)
 
         NodesThatMatch.Clear()
-        For Each cNode As TreeNode In tvwdevices.Nodes
+        For Each cNode As TreeNode In tvwnotes.Nodes
             If cNode.Tag = strparentnode Then
                 If Not strchildnode = "" Then
                     For Each z As TreeNode In cNode.Nodes
@@ -162,16 +162,16 @@ Partial Public Class frmcontent
 
 
                                 If strtmpstat = "cl" Then
-                                    tvwdevices.BeginUpdate()
+                                    tvwnotes.BeginUpdate()
                                     z.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                                    tvwdevices.EndUpdate()
+                                    tvwnotes.EndUpdate()
                                 ElseIf strtmpstat = "bk" Then
                                     ' Nodes tagged "disablenode" are never bolded, but "cl" still
                                     ' sets them to regular.
                                     If z.Tag <> "disablenode" Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         z.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     End If
                                 End If
 
@@ -179,14 +179,14 @@ Partial Public Class frmcontent
                             'checking for next subnode
                             For Each x As TreeNode In z.Nodes
                                 If strtmpstat = "cl" Then
-                                    tvwdevices.BeginUpdate()
+                                    tvwnotes.BeginUpdate()
                                     x.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                                    tvwdevices.EndUpdate()
+                                    tvwnotes.EndUpdate()
                                 ElseIf strtmpstat = "bk" Then
                                     If x.Tag <> "disablenode" Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         x.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     End If
                                 End If
 
@@ -194,16 +194,16 @@ Partial Public Class frmcontent
 
 
                                     If strtmpstat = "cl" Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         myChildNode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
 
 
                                     ElseIf strtmpstat = "bk" Then
                                         If myChildNode.Tag <> "disablenode" Then
-                                            tvwdevices.BeginUpdate()
+                                            tvwnotes.BeginUpdate()
                                             myChildNode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                            tvwdevices.EndUpdate()
+                                            tvwnotes.EndUpdate()
                                         End If
                                     End If
 
@@ -217,19 +217,19 @@ Partial Public Class frmcontent
                 Else
 
                     If strtmpstat = "cl" Then
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         cNode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                     ElseIf strtmpstat = "bk" Then
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         cNode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                     End If
                     ' A whole-section match expands the section and drops the selection if the
                     ' section was selected.
                     cNode.Expand()
                     If cNode.IsSelected = True Then
-                        tvwdevices.SelectedNode = Nothing
+                        tvwnotes.SelectedNode = Nothing
                     End If
 
                     ' Leaving here stops the scan of later top-level nodes and skips
@@ -263,9 +263,9 @@ Partial Public Class frmcontent
                                     z.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 ElseIf strtmpstat = "bk" Then
                                     If z.Tag <> "disablenode" Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         z.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     End If
                                 End If
 
@@ -277,9 +277,9 @@ Partial Public Class frmcontent
                                     x.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 ElseIf strtmpstat = "bk" Then
                                     If x.Tag <> "disablenode" Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         x.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     End If
                                 End If
 
@@ -292,13 +292,13 @@ Partial Public Class frmcontent
                     If strtmpstat = "cl" Then
                         cNode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                     ElseIf strtmpstat = "bk" Then
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         cNode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                     End If
                     cNode.Expand()
                     If cNode.IsSelected = True Then
-                        tvwdevices.SelectedNode = Nothing
+                        tvwnotes.SelectedNode = Nothing
                     End If
                     Exit For
                 End If
@@ -317,7 +317,7 @@ Partial Public Class frmcontent
         Dim tempstr As String = ""
         Dim tempstr2 As String = ""
         Dim found As Integer = 0
-        For Each sNode In tvwdevices.Nodes
+        For Each sNode In tvwnotes.Nodes
             If Trim(sNode.Tag) = Trim(strparentnode) Then
                 tempstr = sNode.Tag
                 tempstr = Trim(tempstr)
@@ -325,9 +325,9 @@ Partial Public Class frmcontent
                     tempstr2 = childnode.Tag
                     tempstr2 = Trim(tempstr2)
                     If tempstr2 <> "disablenode" Then
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                     End If
                     ' Expansion happens inside the child loops, so a section or child with no
                     ' children below it is not expanded.
@@ -336,9 +336,9 @@ Partial Public Class frmcontent
                         tempstr2 = cshildnode.Tag
                         tempstr2 = Trim(tempstr2)
                         If tempstr2 <> "disablenode" Then
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             cshildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
                         End If
                         childnode.Expand()
                         sNode.Expand()
@@ -346,9 +346,9 @@ Partial Public Class frmcontent
                             tempstr2 = ssortnode.Tag
                             tempstr2 = Trim(tempstr2)
                             If tempstr2 <> "disablenode" Then
-                                tvwdevices.BeginUpdate()
+                                tvwnotes.BeginUpdate()
                                 ssortnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                tvwdevices.EndUpdate()
+                                tvwnotes.EndUpdate()
                             End If
                             cshildnode.Expand()
                             childnode.Expand()
@@ -368,31 +368,31 @@ Partial Public Class frmcontent
         Dim tempstr As String = ""
         Dim tempstr2 As String = ""
         Dim found As Integer = 0
-        For Each sNode In tvwdevices.Nodes
+        For Each sNode In tvwnotes.Nodes
             If Trim(sNode.Tag) = Trim(strparentnode) Then
                 tempstr = sNode.Tag
                 tempstr = Trim(tempstr)
                 For Each childnode As TreeNode In sNode.Nodes
                     tempstr2 = childnode.Tag
                     tempstr2 = Trim(tempstr2)
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
                     sNode.Expand()
                     For Each cshildnode As TreeNode In childnode.Nodes
                         tempstr2 = cshildnode.Tag
                         tempstr2 = Trim(tempstr2)
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         cshildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                         childnode.Expand()
                         sNode.Expand()
                         For Each ssortnode As TreeNode In cshildnode.Nodes
                             tempstr2 = ssortnode.Tag
                             tempstr2 = Trim(tempstr2)
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             ssortnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
                             cshildnode.Expand()
                             childnode.Expand()
                             sNode.Expand()

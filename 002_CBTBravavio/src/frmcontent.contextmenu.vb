@@ -239,7 +239,7 @@ Partial Public Class frmcontent
         Dim intviewed As Integer = 0
         Dim blnvalue As Boolean
         blnvalue = False
-        For Each tvw In tvwdevices.Nodes
+        For Each tvw In tvwnotes.Nodes
             ' Both sides are trimmed, so tags that differ only by surrounding spaces still match.
             ' A Nothing tag trims to an empty string.
             If (Trim(tvw.Tag) = Trim(strparentnode)) Then
@@ -303,7 +303,7 @@ Partial Public Class frmcontent
         Dim strchildnodetag As String = ""
         Dim blnvalue As Boolean
         blnvalue = False
-        For Each tvw In tvwdevices.Nodes
+        For Each tvw In tvwnotes.Nodes
             If (Trim(tvw.Tag) = Trim(strparentnode)) Then
                 strnodename = tvw.Tag
                 strnodename = Trim(strnodename)
@@ -379,7 +379,7 @@ Partial Public Class frmcontent
     Private Sub update_nodefont_afterreset()
         Dim tnode As TreeNode
         NodesThatMatch.Clear()
-        For Each tnode In tvwdevices.Nodes
+        For Each tnode In tvwnotes.Nodes
             If (tnode.Tag = strparentnode) Then
                 If (strchildnode <> "") Then
                     For Each childnode As TreeNode In tnode.Nodes
@@ -395,9 +395,9 @@ Partial Public Class frmcontent
                             If check_notes_bookmarked(strchildnode) Then
                                 ' BeginUpdate and EndUpdate keep the tree from repainting while
                                 ' the font is swapped.
-                                tvwdevices.BeginUpdate()
+                                tvwnotes.BeginUpdate()
                                 childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                tvwdevices.EndUpdate()
+                                tvwnotes.EndUpdate()
                             Else
                                 childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                             End If
@@ -409,9 +409,9 @@ Partial Public Class frmcontent
                                 End If
                                 childsubnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 If check_notes_bookmarked(strchildnode) Then
-                                    tvwdevices.BeginUpdate()
+                                    tvwnotes.BeginUpdate()
                                     childsubnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                    tvwdevices.EndUpdate()
+                                    tvwnotes.EndUpdate()
                                 Else
                                     childsubnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 End If
@@ -423,9 +423,9 @@ Partial Public Class frmcontent
                                     End If
                                     lastchild.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                     If check_notes_bookmarked(strchildnode) Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         lastchild.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     Else
                                         lastchild.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                     End If
@@ -442,7 +442,7 @@ Partial Public Class frmcontent
                     End If
                     tnode.Expand()
                     If (tnode.IsSelected) Then
-                        tvwdevices.SelectedNode = Nothing
+                        tvwnotes.SelectedNode = Nothing
                     End If
                     ' Leaves the top-level scan once the section node has been handled, so
                     ' RecursiveSearch_afterreset is not run for the remaining siblings.
@@ -472,9 +472,9 @@ Partial Public Class frmcontent
                             End If
                             childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                             If check_notes_bookmarked(strchildnode) Then
-                                tvwdevices.BeginUpdate()
+                                tvwnotes.BeginUpdate()
                                 childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                tvwdevices.EndUpdate()
+                                tvwnotes.EndUpdate()
                             Else
                                 childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                             End If
@@ -486,9 +486,9 @@ Partial Public Class frmcontent
                                 End If
                                 childsubnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 If check_notes_bookmarked(strchildnode) Then
-                                    tvwdevices.BeginUpdate()
+                                    tvwnotes.BeginUpdate()
                                     childsubnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                    tvwdevices.EndUpdate()
+                                    tvwnotes.EndUpdate()
                                 Else
                                     childsubnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 End If
@@ -500,7 +500,7 @@ Partial Public Class frmcontent
                     tnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                     tnode.Expand()
                     If (tnode.IsSelected) Then
-                        tvwdevices.SelectedNode = Nothing
+                        tvwnotes.SelectedNode = Nothing
                     End If
                     ' Stops scanning this level once the section node is found.
                     Exit For

@@ -40,7 +40,7 @@ Partial Class frmcontent
         Me.piccontent = New System.Windows.Forms.PictureBox()
         Me.rtbcontent = New System.Windows.Forms.RichTextBox()
         Me.paneltrview = New System.Windows.Forms.Panel()
-        Me.tvwdevices = New System.Windows.Forms.TreeView()
+        Me.tvwnotes = New System.Windows.Forms.TreeView()
         Me.lblversion = New System.Windows.Forms.Label()
         Me.MenuStrip1.SuspendLayout()
         Me.popupmenu.SuspendLayout()
@@ -363,21 +363,21 @@ Partial Class frmcontent
         '
         Me.paneltrview.AutoScroll = True
         Me.paneltrview.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.paneltrview.Controls.Add(Me.tvwdevices)
+        Me.paneltrview.Controls.Add(Me.tvwnotes)
         Me.paneltrview.Dock = System.Windows.Forms.DockStyle.Fill
         Me.paneltrview.Location = New System.Drawing.Point(3, 216)
         Me.paneltrview.Name = "paneltrview"
         Me.paneltrview.Size = New System.Drawing.Size(254, 332)
         Me.paneltrview.TabIndex = 15
         '
-        'tvwdevices
+        'tvwnotes
         '
-        Me.tvwdevices.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.tvwdevices.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.tvwdevices.Location = New System.Drawing.Point(0, 0)
-        Me.tvwdevices.Name = "tvwdevices"
-        Me.tvwdevices.Size = New System.Drawing.Size(252, 330)
-        Me.tvwdevices.TabIndex = 2
+        Me.tvwnotes.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tvwnotes.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tvwnotes.Location = New System.Drawing.Point(0, 0)
+        Me.tvwnotes.Name = "tvwnotes"
+        Me.tvwnotes.Size = New System.Drawing.Size(252, 330)
+        Me.tvwnotes.TabIndex = 2
         '
         'lblversion
         '

@@ -141,7 +141,7 @@ Partial Public Class frmcontent
             roman_no = ToRoman(l1catrownum)
             catnode = roman_no & ". " & l1catname
             l1id = r1("notes_ind")
-            catnode1 = tvwdevices.Nodes.Add(catnode)
+            catnode1 = tvwnotes.Nodes.Add(catnode)
             catnode1.Tag = l1catname
             If l1catrownum > 3 Then
                 catnode1.Tag = "disablenode"

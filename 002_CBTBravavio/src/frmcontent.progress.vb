@@ -41,7 +41,7 @@ Partial Public Class frmcontent
             romanNumeral = ToRoman(lvl1num)
             romanNumeral = romanNumeral & ". " & strsubcat
             strind = CStr(dr.Item("notes_ind"))
-            Dim trchild As TreeNode = tvwdevices.Nodes.Add(romanNumeral)
+            Dim trchild As TreeNode = tvwnotes.Nodes.Add(romanNumeral)
             trchild.Tag = strsubcat
             dtnestedchild1.Rows.Clear()
             cmdsel = New OleDbCommand("select * from Tbl_Notes_Category where notes_type='" & level2 & "' and l1id=?", con)
@@ -167,7 +167,7 @@ Partial Public Class frmcontent
             lvl1num = lvl1num + 1
         Next
     End Sub
-    Private Sub tvwdevices_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvwdevices.NodeMouseClick
+    Private Sub tvwnotes_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles tvwnotes.NodeMouseClick
         procto_invisctls()
         Dim strchildvalue As String = ""
         mnuviewcontent.Visible = False
@@ -207,9 +207,9 @@ Partial Public Class frmcontent
                     previousparentnodevalue = ""
                     mnuviewcontent.Visible = False
                 End If
-                popupmenu.Show(tvwdevices, p)
-                tvwdevices.SelectedNode = e.Node
-                tvwdevices.Select()
+                popupmenu.Show(tvwnotes, p)
+                tvwnotes.SelectedNode = e.Node
+                tvwnotes.Select()
             ElseIf e.Node.Parent Is Nothing Then
                 previousparentnodevalue = ""
                 strparentnode = CStr(e.Node.Tag)
@@ -232,7 +232,7 @@ Partial Public Class frmcontent
                     Else
                         mnuresetlabs.Enabled = False
                     End If
-                    popupmenu.Show(tvwdevices, p)
+                    popupmenu.Show(tvwnotes, p)
                 End If
             End If
         ElseIf e.Button = System.Windows.Forms.MouseButtons.Left Then

@@ -57,7 +57,7 @@ Partial Public Class frmcontent
 
                 nodeind_l1 = drl1("notes_ind")
 
-                childnode_l1 = tvwdevices.Nodes.Add(strnodeindex)
+                childnode_l1 = tvwnotes.Nodes.Add(strnodeindex)
                 childnode_l1.Tag = strl1cname
                 If l1cnt > 3 Then
                     childnode_l1.Tag = "disablenode"

@@ -15,7 +15,7 @@ Partial Public Class frmcontent
         Dim countsubnodes As Integer = 0
 
 
-        For Each parentNode In tvwdevices.Nodes
+        For Each parentNode In tvwnotes.Nodes
 
             parentvalue = parentNode.Tag             'READ THE PARENT NODE'S VALUE
             parentvalue = Trim(parentvalue)
@@ -27,13 +27,13 @@ Partial Public Class frmcontent
 
                 If (check_notes_viewed(childvalue) = True) Then
 
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     childnode.ForeColor = Color.FromArgb(85, 26, 139)
                     childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
 
                 Else
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     ' This compares the untrimmed Tag, while the database lookup uses the trimmed
                     ' value, so a tag with surrounding spaces is looked up but not treated as
                     ' disabled.
@@ -43,7 +43,7 @@ Partial Public Class frmcontent
                         childnode.ForeColor = Color.DarkGray
                     End If
                     childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
                 End If
 
 
@@ -53,17 +53,17 @@ Partial Public Class frmcontent
                 If (check_notes_bookmarked(childvalue) = True) Then
 
 
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
 
                 Else
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
                 End If
 
-                ' Expand on a node tagged "disablenode" is cancelled by tvwdevices_BeforeExpand,
+                ' Expand on a node tagged "disablenode" is cancelled by tvwnotes_BeforeExpand,
                 ' so disabled branches stay collapsed here.
                 parentNode.Expand()
 
@@ -77,34 +77,34 @@ Partial Public Class frmcontent
 
                     If (check_notes_viewed(childvalue) = True) Then
 
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         schildnode.ForeColor = Color.FromArgb(85, 26, 139)
                         schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
 
                     Else
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         If (schildnode.Tag = "disablenode") = False Then
                             schildnode.ForeColor = Color.Black
                         Else
                             schildnode.ForeColor = Color.DarkGray
                         End If
                         schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                     End If
 
 
                     If (check_notes_bookmarked(childvalue) = True) Then
 
 
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
 
                     Else
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
                     End If
 
                     childnode.Expand()
@@ -120,34 +120,34 @@ Partial Public Class frmcontent
 
                         If (check_notes_viewed(childvalue) = True) Then
 
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             kchildnode.ForeColor = Color.FromArgb(85, 26, 139)
                             kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
 
                         Else
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             If (kchildnode.Tag = "disablenode") = False Then
                                 kchildnode.ForeColor = Color.Black
                             Else
                                 kchildnode.ForeColor = Color.DarkGray
                             End If
                             kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
                         End If
 
 
                         If (check_notes_bookmarked(childvalue) = True) Then
 
 
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
 
                         Else
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
                         End If
 
                         schildnode.Expand()
@@ -179,7 +179,7 @@ Partial Public Class frmcontent
         Dim countsubnodes As Integer = 0
 
 
-        For Each parentNode In tvwdevices.Nodes
+        For Each parentNode In tvwnotes.Nodes
 
             parentvalue = parentNode.Tag             'READ THE PARENT NODE'S VALUE
             parentvalue = Trim(parentvalue)
@@ -190,9 +190,9 @@ Partial Public Class frmcontent
                 childvalue = Trim(childvalue)
 
 
-                tvwdevices.BeginUpdate()
+                tvwnotes.BeginUpdate()
                 childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                tvwdevices.EndUpdate()
+                tvwnotes.EndUpdate()
                 parentNode.Expand()
 
                 '''''''''''SUB CHEKE MODE'''''''''''
@@ -202,9 +202,9 @@ Partial Public Class frmcontent
                     childvalue = schildnode.Tag
                     childvalue = Trim(childvalue)
 
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
 
                     childnode.Expand()
                     parentNode.Expand()
@@ -214,9 +214,9 @@ Partial Public Class frmcontent
                         childvalue = kchildnode.Tag
                         childvalue = Trim(childvalue)
 
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
 
                         schildnode.Expand()
                         childnode.Expand()
@@ -354,7 +354,7 @@ Partial Public Class frmcontent
         Dim childvalue As String = ""
         Dim countsubnodes As Integer = 0
 
-        For Each parentNode In tvwdevices.Nodes
+        For Each parentNode In tvwnotes.Nodes
 
             If Trim(parentNode.Tag) = Trim(strparentnode) Then
 
@@ -368,16 +368,16 @@ Partial Public Class frmcontent
 
                     If (check_notes_bookmarked(childvalue)) = True Then
 
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         childnode.ForeColor = Color.Black
                         childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
 
                     Else
-                        tvwdevices.BeginUpdate()
+                        tvwnotes.BeginUpdate()
                         childnode.ForeColor = Color.Black
                         childnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                        tvwdevices.EndUpdate()
+                        tvwnotes.EndUpdate()
 
                     End If
 
@@ -394,16 +394,16 @@ Partial Public Class frmcontent
 
                         If (check_notes_bookmarked(childvalue)) = True Then
 
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             schildnode.ForeColor = Color.Black
                             schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
 
                         Else
-                            tvwdevices.BeginUpdate()
+                            tvwnotes.BeginUpdate()
                             schildnode.ForeColor = Color.Black
                             schildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                            tvwdevices.EndUpdate()
+                            tvwnotes.EndUpdate()
                         End If
 
                         childnode.Expand()
@@ -416,16 +416,16 @@ Partial Public Class frmcontent
 
                             If (check_notes_bookmarked(childvalue)) = True Then
 
-                                tvwdevices.BeginUpdate()
+                                tvwnotes.BeginUpdate()
                                 kchildnode.ForeColor = Color.Black
                                 kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                tvwdevices.EndUpdate()
+                                tvwnotes.EndUpdate()
 
                             Else
-                                tvwdevices.BeginUpdate()
+                                tvwnotes.BeginUpdate()
                                 kchildnode.ForeColor = Color.Black
                                 kchildnode.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                                tvwdevices.EndUpdate()
+                                tvwnotes.EndUpdate()
                             End If
 
 
@@ -455,8 +455,8 @@ Partial Public Class frmcontent
         Dim childvalue As String = ""
         Dim countsubnodes As Integer = 0
 
-        tvwdevices.CollapseAll()
-        For Each parentNode In tvwdevices.Nodes
+        tvwnotes.CollapseAll()
+        For Each parentNode In tvwnotes.Nodes
 
             parentvalue = parentNode.Tag             'READ THE PARENT NODE'S VALUE
             parentvalue = Trim(parentvalue)
@@ -470,7 +470,7 @@ Partial Public Class frmcontent
 
                     ' Sets the root font to regular when any direct child is bookmarked; the
                     ' child's own font is not changed here.
-                    parentNode.NodeFont = New Font(tvwdevices.Font, FontStyle.Regular)
+                    parentNode.NodeFont = New Font(tvwnotes.Font, FontStyle.Regular)
                     parentNode.Expand()
 
                 End If
@@ -668,12 +668,12 @@ Partial Public Class frmcontent
 
     End Sub
 
-#Region "tvwdevices"
+#Region "tvwnotes"
     ''' <summary>
     ''' Nodes tagged exactly "disablenode" can never expand, including through the Expand calls made
     ''' in code. The Tag is compared without trimming.
     ''' </summary>
-    Private Sub tvwdevices_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles tvwdevices.BeforeExpand
+    Private Sub tvwnotes_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles tvwnotes.BeforeExpand
 
         If (e.Node.Tag = "disablenode") = True Then
             e.Cancel = True

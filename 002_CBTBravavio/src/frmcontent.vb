@@ -19,7 +19,7 @@ Partial Public Class frmcontent
     Friend WithEvents piccontent As PictureBox
     Friend WithEvents rtbcontent As RichTextBox
     Friend WithEvents paneltrview As Panel
-    Friend WithEvents tvwdevices As TreeView
+    Friend WithEvents tvwnotes As TreeView
     Friend WithEvents lblversion As Label
     Friend WithEvents pdfvwcontent As Syncfusion.Windows.Forms.PdfViewer.PdfViewerControl
     Friend WithEvents lblcontext As TextBox

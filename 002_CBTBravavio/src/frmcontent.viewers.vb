@@ -380,7 +380,7 @@ Partial Public Class frmcontent
         ' NodesThatMatch must already exist, since it is only cleared here.
         NodesThatMatch.Clear()
 
-        For Each item As TreeNode In tvwdevices.Nodes
+        For Each item As TreeNode In tvwnotes.Nodes
             If item.Tag = strpnodename Then
                 If strcnodename <> "" Then
                     For Each itemc As TreeNode In item.Nodes
@@ -389,9 +389,9 @@ Partial Public Class frmcontent
                                 itemc.ForeColor = Color.FromArgb(85, 26, 139)
                                 itemc.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 If check_notes_bookmarked(strcnodename) = True Then
-                                    tvwdevices.BeginUpdate()
+                                    tvwnotes.BeginUpdate()
                                     itemc.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                    tvwdevices.EndUpdate()
+                                    tvwnotes.EndUpdate()
                                 Else
                                     itemc.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 End If
@@ -404,9 +404,9 @@ Partial Public Class frmcontent
                                     itemd.ForeColor = Color.FromArgb(85, 26, 139)
                                     itemd.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                     If check_notes_bookmarked(strcnodename) = True Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         itemd.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     Else
                                         itemd.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                     End If
@@ -417,9 +417,9 @@ Partial Public Class frmcontent
                                         iteme.ForeColor = Color.FromArgb(85, 26, 139)
                                         iteme.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                         If check_notes_bookmarked(strcnodename) = True Then
-                                            tvwdevices.BeginUpdate()
+                                            tvwnotes.BeginUpdate()
                                             iteme.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                            tvwdevices.EndUpdate()
+                                            tvwnotes.EndUpdate()
                                         Else
                                             iteme.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                         End If
@@ -432,13 +432,13 @@ Partial Public Class frmcontent
                         End If
                     Next
                 Else
-                    tvwdevices.BeginUpdate()
+                    tvwnotes.BeginUpdate()
                     item.ForeColor = Color.FromArgb(128, 0, 0)
                     item.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
-                    tvwdevices.EndUpdate()
+                    tvwnotes.EndUpdate()
                     item.Expand()
                     If item.IsSelected = True Then
-                        tvwdevices.SelectedNode = Nothing
+                        tvwnotes.SelectedNode = Nothing
                     End If
                     ' Exit For ends the scan, so RecursiveSearch_afterviewing is skipped and deeper nodes with
                     ' the same Tag are left alone.
@@ -468,9 +468,9 @@ Partial Public Class frmcontent
                                 itemc.ForeColor = Color.FromArgb(85, 26, 139)
                                 itemc.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 If check_notes_bookmarked(strcnodename) = True Then
-                                    tvwdevices.BeginUpdate()
+                                    tvwnotes.BeginUpdate()
                                     itemc.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                    tvwdevices.EndUpdate()
+                                    tvwnotes.EndUpdate()
                                 Else
                                     itemc.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                 End If
@@ -481,9 +481,9 @@ Partial Public Class frmcontent
                                     itemd.ForeColor = Color.FromArgb(85, 26, 139)
                                     itemd.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                     If check_notes_bookmarked(strcnodename) = True Then
-                                        tvwdevices.BeginUpdate()
+                                        tvwnotes.BeginUpdate()
                                         itemd.NodeFont = New Font("Segoe UI", 11, FontStyle.Bold)
-                                        tvwdevices.EndUpdate()
+                                        tvwnotes.EndUpdate()
                                     Else
                                         itemd.NodeFont = New Font("Segoe UI", 11, FontStyle.Regular)
                                     End If
@@ -497,7 +497,7 @@ Partial Public Class frmcontent
                 End If
                 tn.Expand()
                 If tn.IsSelected = True Then
-                    tvwdevices.SelectedNode = Nothing
+                    tvwnotes.SelectedNode = Nothing
                 End If
                 Exit For
             End If

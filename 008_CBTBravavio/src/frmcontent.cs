@@ -13,7 +13,7 @@ namespace CBT_Bravavio
     public partial class frmcontent : System.Windows.Forms.Form
     {
         /// <summary>
-        /// Assigning tvwdevices and picfullscreen here goes through their property setters, which
+        /// Assigning tvwnotes and picfullscreen here goes through their property setters, which
         /// attach the click handlers. Assigning the backing fields directly would leave those
         /// controls with no handlers.
         /// </summary>
@@ -27,7 +27,7 @@ namespace CBT_Bravavio
             Syncfusion.Windows.Forms.PdfViewer.TextSearchSettings TextSearchSettings1 = new Syncfusion.Windows.Forms.PdfViewer.TextSearchSettings();
             TableLayoutPanel1 = new System.Windows.Forms.TableLayoutPanel();
             Panel2 = new System.Windows.Forms.Panel();
-            tvwdevices = new System.Windows.Forms.TreeView();
+            tvwnotes = new System.Windows.Forms.TreeView();
             TextBox1 = new System.Windows.Forms.TextBox();
             Panel1 = new System.Windows.Forms.Panel();
             picfullscreen = new System.Windows.Forms.PictureBox();
@@ -93,21 +93,21 @@ namespace CBT_Bravavio
             // 
             // Panel2
             // 
-            Panel2.Controls.Add(tvwdevices);
+            Panel2.Controls.Add(tvwnotes);
             Panel2.Dock = System.Windows.Forms.DockStyle.Fill;
             Panel2.Location = new System.Drawing.Point(3, 238);
             Panel2.Name = "Panel2";
             Panel2.Size = new System.Drawing.Size(254, 310);
             Panel2.TabIndex = 15;
             // 
-            // tvwdevices
+            // tvwnotes
             // 
-            tvwdevices.Dock = System.Windows.Forms.DockStyle.Fill;
-            tvwdevices.Font = new System.Drawing.Font("Segoe UI", 11.25f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
-            tvwdevices.Location = new System.Drawing.Point(0, 0);
-            tvwdevices.Name = "tvwdevices";
-            tvwdevices.Size = new System.Drawing.Size(254, 310);
-            tvwdevices.TabIndex = 14;
+            tvwnotes.Dock = System.Windows.Forms.DockStyle.Fill;
+            tvwnotes.Font = new System.Drawing.Font("Segoe UI", 11.25f, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+            tvwnotes.Location = new System.Drawing.Point(0, 0);
+            tvwnotes.Name = "tvwnotes";
+            tvwnotes.Size = new System.Drawing.Size(254, 310);
+            tvwnotes.TabIndex = 14;
             // 
             // TextBox1
             // 
@@ -459,36 +459,36 @@ namespace CBT_Bravavio
                 _TableLayoutPanel1 = value;
             }
         }
-        internal virtual TreeView tvwdevices
+        internal virtual TreeView tvwnotes
         {
             get
             {
-                return _tvwdevices;
+                return _tvwnotes;
             }
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
                 // A new delegate is built on each call. Removing it still detaches the earlier
                 // one, because delegates compare equal when they share a target and a method.
-                TreeNodeMouseClickEventHandler TreeNodeMouseClickEventHandler1 = new TreeNodeMouseClickEventHandler(tvwdevices_NodeMouseClick);
+                TreeNodeMouseClickEventHandler TreeNodeMouseClickEventHandler1 = new TreeNodeMouseClickEventHandler(tvwnotes_NodeMouseClick);
                 // Detach from the outgoing tree first, so a replaced TreeView no longer calls
-                // tvwdevices_NodeMouseClick. On the first assignment the field is null and this
+                // tvwnotes_NodeMouseClick. On the first assignment the field is null and this
                 // step is skipped.
-                if (_tvwdevices != null)
+                if (_tvwnotes != null)
                 {
-                    _tvwdevices.NodeMouseClick -= TreeNodeMouseClickEventHandler1;
+                    _tvwnotes.NodeMouseClick -= TreeNodeMouseClickEventHandler1;
                 }
 
                 // The field is swapped between detach and attach. The handler therefore follows
                 // whichever TreeView is current.
-                _tvwdevices = value;
+                _tvwnotes = value;
                 // Assigning null leaves the field empty with no handler attached, and later
                 // assignments still work.
-                if (_tvwdevices != null)
+                if (_tvwnotes != null)
                 {
                     // Each assignment attaches exactly one handler. Assigning the same tree twice
                     // detaches and then re-adds it, so it never fires twice.
-                    _tvwdevices.NodeMouseClick += TreeNodeMouseClickEventHandler1;
+                    _tvwnotes.NodeMouseClick += TreeNodeMouseClickEventHandler1;
                 }
             }
         }
@@ -537,7 +537,7 @@ namespace CBT_Bravavio
             [MethodImpl(MethodImplOptions.Synchronized)]
             set
             {
-                // This uses the same detach, swap and attach order as tvwdevices. The difference
+                // This uses the same detach, swap and attach order as tvwnotes. The difference
                 // is that Click uses a plain EventHandler.
                 EventHandler EventHandler1 = new EventHandler(picfullscreen_Click);
                 if (_picfullscreen != null)

@@ -121,13 +121,13 @@ Public Class ContentTests
     <Fact>
     Public Sub Outline_numbers_the_levels_and_locks_what_is_past_the_demo_limit()
         Dim f As frmcontent = Seed.Content("TOutline_Tester_01-01-24")
-        Dim roots = f.tvwdevices.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+        Dim roots = f.tvwnotes.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
         Assert.Equal({"I. Basics", "II. Media", "III. Documents", "IV. Extras"}, roots)
-        Assert.Equal("disablenode", f.tvwdevices.Nodes(3).Tag)
-        Dim basics = f.tvwdevices.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+        Assert.Equal("disablenode", f.tvwnotes.Nodes(3).Tag)
+        Dim basics = f.tvwnotes.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
         Assert.Equal({"i) Welcome text", "ii) Rich notes", "iii) Picture", "iv) Fourth note", "A. Numbers"}, basics)
-        Assert.Equal("disablenode", f.tvwdevices.Nodes(0).Nodes(3).Tag)
-        Assert.Equal("1. Integers", f.tvwdevices.Nodes(0).Nodes(4).Nodes(1).Text)
+        Assert.Equal("disablenode", f.tvwnotes.Nodes(0).Nodes(3).Tag)
+        Assert.Equal("1. Integers", f.tvwnotes.Nodes(0).Nodes(4).Nodes(1).Text)
         CloseAll()
     End Sub
 
@@ -138,20 +138,20 @@ Public Class ContentTests
         Modcon.gstrsuser = "ann@example.org" : Modcon.gstremailid = Modcon.gstrsuser
         Dim f As New frmcontent
         f.Show()
-        Assert.NotNull(Seed.Find(f.tvwdevices.Nodes(0).Nodes, "i) Welcome text"))
-        Assert.Null(Seed.Find(f.tvwdevices.Nodes, "ii) Rich notes"))
+        Assert.NotNull(Seed.Find(f.tvwnotes.Nodes(0).Nodes, "i) Welcome text"))
+        Assert.Null(Seed.Find(f.tvwnotes.Nodes, "ii) Rich notes"))
         ' Each section holds its own selected notes only: Documents, after Media, holds none.
-        Dim media = f.tvwdevices.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
+        Dim media = f.tvwnotes.Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
         Assert.Equal({"i) Clip"}, media)
-        Assert.Equal(0, f.tvwdevices.Nodes(2).Nodes.Count)
+        Assert.Equal(0, f.tvwnotes.Nodes(2).Nodes.Count)
         CloseAll()
     End Sub
 
     <Fact>
     Public Sub The_demo_lesson_has_no_demo_limit()
         Dim f As frmcontent = Seed.Content("Demo_Ellerix_27-09-21")
-        Assert.Equal(4, f.tvwdevices.Nodes.Count)
-        Assert.NotEqual("disablenode", CStr(f.tvwdevices.Nodes(3).Tag))
+        Assert.Equal(4, f.tvwnotes.Nodes.Count)
+        Assert.NotEqual("disablenode", CStr(f.tvwnotes.Nodes(3).Tag))
         CloseAll()
     End Sub
 
@@ -265,8 +265,8 @@ Public Class ContentTests
         Assert.False(Seed.Note("Picture", "bookmarked"))
         ' File › View bookmarked notes only opens the sections that hold bookmarks.
         f.mnuviewbookmerkednotes.PerformClick()
-        Assert.True(f.tvwdevices.Nodes(1).IsExpanded)
-        Assert.False(f.tvwdevices.Nodes(0).IsExpanded)
+        Assert.True(f.tvwnotes.Nodes(1).IsExpanded)
+        Assert.False(f.tvwnotes.Nodes(0).IsExpanded)
         f.mnuclearallbookmarks.PerformClick()
         Assert.Equal(0, CInt(Seed.Scalar("select count(*) from Tbl_Notes where bookmarked=True")))
         f.mnuresetallnotes.PerformClick()
@@ -275,7 +275,7 @@ Public Class ContentTests
     End Sub
 
     Private Shared Function Find(ByVal f As frmcontent, ByVal strtext As String) As TreeNode
-        Return Seed.Find(f.tvwdevices.Nodes, strtext)
+        Return Seed.Find(f.tvwnotes.Nodes, strtext)
     End Function
 
     <Fact>

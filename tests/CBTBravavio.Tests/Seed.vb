@@ -97,8 +97,8 @@ Public Module Seed
 
     ''' <summary>A click on the node whose text starts with the given text, anywhere in the tree.</summary>
     Public Sub Click(ByVal f As frmcontent, ByVal strtext As String, Optional ByVal btn As MouseButtons = MouseButtons.Left)
-        Dim n As TreeNode = Find(f.tvwdevices.Nodes, strtext)
-        Invoke(f, "tvwdevices_NodeMouseClick", f.tvwdevices, New TreeNodeMouseClickEventArgs(n, btn, 1, 0, 0))
+        Dim n As TreeNode = Find(f.tvwnotes.Nodes, strtext)
+        Invoke(f, "tvwnotes_NodeMouseClick", f.tvwnotes, New TreeNodeMouseClickEventArgs(n, btn, 1, 0, 0))
     End Sub
 
     Public Function Find(ByVal nodes As TreeNodeCollection, ByVal strtext As String) As TreeNode
