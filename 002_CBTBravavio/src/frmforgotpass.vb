@@ -215,13 +215,13 @@ Public Class frmforgotpass
             Dim AtPos As Integer, StopPos As Integer, SpacePos As Integer, LastAtPos As Integer
             Dim LastDotPos As Integer, DoubleDotPos As Integer, DotAtPos As Integer
 
-            SpacePos = InStr(1, Email, " ", 1) ' Check for any Blank spaces.
+            SpacePos = InStr(1, Email, " ", CompareMethod.Text) ' Check for any Blank spaces.
             LastAtPos = InStrRev(Email, "@", -1, CompareMethod.Text)
-            AtPos = InStr(1, Email, "@", 1) ' Check for '@'.
-            DoubleDotPos = InStr(AtPos + 2, Email, ".", 1) ' Check for '.'.
-            LastDotPos = InStr(AtPos + 2, Email, "..", 1) ' Check for '..'.
-            StopPos = InStr(1, Email, "@.", 1)
-            DotAtPos = InStr(1, Email, ".@", 1)
+            AtPos = InStr(1, Email, "@", CompareMethod.Text) ' Check for '@'.
+            DoubleDotPos = InStr(AtPos + 2, Email, ".", CompareMethod.Text) ' Check for '.'.
+            LastDotPos = InStr(AtPos + 2, Email, "..", CompareMethod.Text) ' Check for '..'.
+            StopPos = InStr(1, Email, "@.", CompareMethod.Text)
+            DotAtPos = InStr(1, Email, ".@", CompareMethod.Text)
             If (StopPos > 0) Or (DotAtPos > 0) Or (LastAtPos <> AtPos) Or SpacePos > 0 Or _
             AtPos = 0 Or DoubleDotPos = 0 Or LastDotPos > 0 Or Microsoft.VisualBasic.Right(Email, 1) = "." Then
                 IsValidEmail = False
