@@ -595,9 +595,7 @@ namespace dllConvertDB
                     correct = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -617,9 +615,7 @@ namespace dllConvertDB
             dr = cmd.ExecuteReader();
             while (dr.Read())
             {
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -656,9 +652,7 @@ namespace dllConvertDB
                 int j = 1;
                 while (dr.Read())
                 {
-                    string strSQLCon;
-                    strSQLCon = "data source=" + fpathmac;
-                    SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                    SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                     using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                     {
                         myconn.Open();
@@ -709,9 +703,7 @@ namespace dllConvertDB
                     cor = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -748,9 +740,7 @@ namespace dllConvertDB
                     ansvisible = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -780,9 +770,7 @@ namespace dllConvertDB
                 // Every copied row starts with nothing selected, whatever the source held.
                 int anssel = 0;
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -819,9 +807,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -852,9 +838,7 @@ namespace dllConvertDB
                 // The parent id becomes the new zero-based category EIndex through the mapping
                 // built while copying categories.
                 int mainid = Array.IndexOf(catids, dr.GetInt32(2), 0, srno);
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -885,9 +869,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -916,9 +898,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -941,9 +921,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -965,9 +943,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -990,9 +966,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1016,9 +990,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1056,9 +1028,7 @@ namespace dllConvertDB
                         crsid = maincatids[j];
                     }
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1098,9 +1068,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1145,9 +1113,7 @@ namespace dllConvertDB
                 {
                     anssel = 0;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1170,9 +1136,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1201,9 +1165,7 @@ namespace dllConvertDB
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1339,9 +1301,7 @@ namespace dllConvertDB
                 // source says.
                 int un = 0;
                 int def = 1;
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -1478,9 +1438,7 @@ namespace dllConvertDB
 
                 int un = 0;
                 int def = 1;
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathmac;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathmac);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2442,9 +2400,7 @@ PRIMARY KEY(EIndex)
                     correct = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2470,9 +2426,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2502,9 +2456,7 @@ PRIMARY KEY(EIndex)
             {
                 // The parent id is mapped to the new category EIndex, as in the mac copy.
                 int mainid = Array.IndexOf(catids, dr.GetInt32(2), 0, srno);
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2541,9 +2493,7 @@ PRIMARY KEY(EIndex)
                 int j = 1;
                 while (dr.Read())
                 {
-                    string strSQLCon;
-                    strSQLCon = "data source=" + fpathios;
-                    SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                    SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                     using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                     {
                         myconn.Open();
@@ -2592,9 +2542,7 @@ PRIMARY KEY(EIndex)
                     cor = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2629,9 +2577,7 @@ PRIMARY KEY(EIndex)
                     ansvisible = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2658,9 +2604,7 @@ PRIMARY KEY(EIndex)
             {
                 int anssel = 0;
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2685,9 +2629,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2714,9 +2656,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2747,9 +2687,7 @@ PRIMARY KEY(EIndex)
                         crsid = maincatids[j];
                     }
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2784,9 +2722,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2809,9 +2745,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2858,9 +2792,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2889,9 +2821,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2913,9 +2843,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2938,9 +2866,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2976,9 +2902,7 @@ PRIMARY KEY(EIndex)
                 {
                     anssel = 0;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -2998,9 +2922,7 @@ PRIMARY KEY(EIndex)
             dr = cmd.ExecuteReader();
             while (dr.Read())
             {
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3111,9 +3033,7 @@ PRIMARY KEY(EIndex)
                 {
                     vcatscr = 1;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3235,9 +3155,7 @@ PRIMARY KEY(EIndex)
                 {
                     vcatscr = 1;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpathios;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpathios);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3290,9 +3208,7 @@ PRIMARY KEY(EIndex)
                     correct = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3317,9 +3233,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3348,9 +3262,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
                 int mainid = Array.IndexOf(catids, dr.GetInt32(2), 0, srno);
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3393,9 +3305,7 @@ PRIMARY KEY(EIndex)
                     cor = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3432,9 +3342,7 @@ PRIMARY KEY(EIndex)
                     ansvisible = 1;
                 }
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3461,9 +3369,7 @@ PRIMARY KEY(EIndex)
             {
                 int anssel = 0;
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3496,9 +3402,7 @@ PRIMARY KEY(EIndex)
                 int j = 1;
                 while (dr.Read())
                 {
-                    string strSQLCon;
-                    strSQLCon = "data source=" + fpath;
-                    SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                    SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                     using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                     {
                         myconn.Open();
@@ -3529,9 +3433,7 @@ PRIMARY KEY(EIndex)
             dr = cmd.ExecuteReader();
             while (dr.Read())
             {
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3554,9 +3456,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3583,9 +3483,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3618,9 +3516,7 @@ PRIMARY KEY(EIndex)
                         crsid = maincatids[j];
                     }
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3655,9 +3551,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3694,9 +3588,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3725,9 +3617,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3749,9 +3639,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3774,9 +3662,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3800,9 +3686,7 @@ PRIMARY KEY(EIndex)
             while (dr.Read())
             {
 
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3847,9 +3731,7 @@ PRIMARY KEY(EIndex)
                 {
                     anssel = 0;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -3961,9 +3843,7 @@ PRIMARY KEY(EIndex)
                 {
                     vcatscr = 1;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
@@ -4084,9 +3964,7 @@ PRIMARY KEY(EIndex)
                 {
                     vcatscr = 1;
                 }
-                string strSQLCon;
-                strSQLCon = "data source=" + fpath;
-                SQLiteConnection myconn = new SQLiteConnection(strSQLCon);
+                SQLiteConnection myconn = new SQLiteConnection("data source=" + fpath);
                 using (SQLiteCommand mycomm = new SQLiteCommand(myconn))
                 {
                     myconn.Open();
