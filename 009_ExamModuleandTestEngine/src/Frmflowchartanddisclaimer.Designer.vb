@@ -22,17 +22,17 @@ Partial Class Frmflowchartanddisclaimer
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.webpage = New System.Windows.Forms.WebBrowser()
         Me.SuspendLayout()
         '
-        'WebBrowser1
+        'webpage
         '
-        Me.WebBrowser1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.WebBrowser1.Location = New System.Drawing.Point(0, 0)
-        Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.Size = New System.Drawing.Size(808, 529)
-        Me.WebBrowser1.TabIndex = 0
+        Me.webpage.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.webpage.Location = New System.Drawing.Point(0, 0)
+        Me.webpage.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.webpage.Name = "webpage"
+        Me.webpage.Size = New System.Drawing.Size(808, 529)
+        Me.webpage.TabIndex = 0
         '
         'Frmflowchartanddisclaimer
         '
@@ -40,7 +40,7 @@ Partial Class Frmflowchartanddisclaimer
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Snow
         Me.ClientSize = New System.Drawing.Size(808, 529)
-        Me.Controls.Add(Me.WebBrowser1)
+        Me.Controls.Add(Me.webpage)
         Me.MinimizeBox = False
         Me.Name = "Frmflowchartanddisclaimer"
         Me.ShowIcon = False
@@ -49,5 +49,5 @@ Partial Class Frmflowchartanddisclaimer
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents webpage As System.Windows.Forms.WebBrowser
 End Class

@@ -11,13 +11,13 @@ Public Class Frmflowchartanddisclaimer
     ''' </summary>
     Private Sub Frmflowchartanddisclaimer_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         If strtext = "f" Then
-            WebBrowser1.Navigate(My.Application.Info.DirectoryPath & "\flowchart.html")
+            webpage.Navigate(My.Application.Info.DirectoryPath & "\flowchart.html")
             Me.Text = "Flow Chart"
         ElseIf strtext = "d" Then
-            WebBrowser1.Navigate(My.Application.Info.DirectoryPath & "\EULA.html")
+            webpage.Navigate(My.Application.Info.DirectoryPath & "\EULA.html")
             Me.Text = "Disclaimer"
         ElseIf strtext = "h" Then
-            WebBrowser1.Navigate(My.Application.Info.DirectoryPath & "\checklist.html")
+            webpage.Navigate(My.Application.Info.DirectoryPath & "\checklist.html")
             Me.Text = "Checkhistory"
         End If
     End Sub
