@@ -26,7 +26,7 @@ Partial Class frmuserlogin
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmuserlogin))
         Me.Label1 = New System.Windows.Forms.Label
         Me.lbladminlogin = New System.Windows.Forms.Label
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.picbanner = New System.Windows.Forms.PictureBox
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.lblmsg = New System.Windows.Forms.Label
         Me.chkrememberpassword = New System.Windows.Forms.CheckBox
@@ -48,7 +48,7 @@ Partial Class frmuserlogin
         Me.butclose = New System.Windows.Forms.Button
         Me.lblcurserver = New System.Windows.Forms.Label
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.picbanner, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
         CType(Me.picshowpass, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -73,16 +73,16 @@ Partial Class frmuserlogin
         Me.lbladminlogin.TabIndex = 18
         Me.lbladminlogin.Text = "Login"
         '
-        'PictureBox1
+        'picbanner
         '
-        Me.PictureBox1.BackColor = System.Drawing.SystemColors.Window
-        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox1.Location = New System.Drawing.Point(1, 2)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(738, 110)
-        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
-        Me.PictureBox1.TabIndex = 17
-        Me.PictureBox1.TabStop = False
+        Me.picbanner.BackColor = System.Drawing.SystemColors.Window
+        Me.picbanner.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.picbanner.Location = New System.Drawing.Point(1, 2)
+        Me.picbanner.Name = "picbanner"
+        Me.picbanner.Size = New System.Drawing.Size(738, 110)
+        Me.picbanner.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.picbanner.TabIndex = 17
+        Me.picbanner.TabStop = False
         '
         'Panel1
         '
@@ -328,7 +328,7 @@ Partial Class frmuserlogin
         Me.Controls.Add(Me.butclose)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.lbladminlogin)
-        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.picbanner)
         Me.Controls.Add(Me.Panel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -337,7 +337,7 @@ Partial Class frmuserlogin
         Me.Name = "frmuserlogin"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Admin/Author Login"
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.picbanner, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Panel1.ResumeLayout(False)
         Me.Panel1.PerformLayout()
         CType(Me.picshowpass, System.ComponentModel.ISupportInitialize).EndInit()
@@ -347,7 +347,7 @@ Partial Class frmuserlogin
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents lbladminlogin As System.Windows.Forms.Label
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents picbanner As System.Windows.Forms.PictureBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents lblhelp As System.Windows.Forms.LinkLabel
     Friend WithEvents Label4 As System.Windows.Forms.Label

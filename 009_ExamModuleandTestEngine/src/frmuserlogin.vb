@@ -606,12 +606,12 @@ Public Class frmuserlogin
 
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "/custombanner.png"))
-            PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
+            picbanner.Image = Image.FromFile((My.Application.Info.DirectoryPath & "/custombanner.png"))
+            picbanner.SizeMode = PictureBoxSizeMode.StretchImage
 
         Else
-            PictureBox1.Image = Image.FromFile((My.Application.Info.DirectoryPath & "/banner.png"))
-            PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+            picbanner.Image = Image.FromFile((My.Application.Info.DirectoryPath & "/banner.png"))
+            picbanner.SizeMode = PictureBoxSizeMode.Normal
         End If
     End Sub
 
