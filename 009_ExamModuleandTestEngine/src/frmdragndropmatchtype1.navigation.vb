@@ -159,7 +159,7 @@ Partial Public Class frmdragndropmatchtype1
     End Sub
 
     Private Sub butprevious_Click(sender As Object, e As EventArgs) Handles butprevious.Click
-        Dim print As Boolean
+        Dim boolfound As Boolean
         Dim I As Integer
         Dim intqid As Integer
         Dim arrstring() As String
@@ -197,11 +197,11 @@ Partial Public Class frmdragndropmatchtype1
                 ' qid of the last entry scanned.
                 gintqid = intqid
                 If curqind = ind Then
-                    print = True
+                    boolfound = True
                     Exit For
                 End If
             Next
-            If print = True Then
+            If boolfound = True Then
                 Call PopulatequestionandAnswer()
                 Exit While
             Else
@@ -222,7 +222,7 @@ Partial Public Class frmdragndropmatchtype1
     End Sub
 
     Private Sub butnext_Click(sender As Object, e As EventArgs) Handles butnext.Click
-        Dim print As Boolean
+        Dim boolfound As Boolean
         Dim I As Integer
         Dim intqid As Integer
         Dim arrstring() As String
@@ -247,11 +247,11 @@ Partial Public Class frmdragndropmatchtype1
                 intqid = arrstring(1)
                 gintqid = intqid
                 If curqind = ind Then
-                    print = True
+                    boolfound = True
                     Exit For
                 End If
             Next
-            If print = True Then
+            If boolfound = True Then
                 Call PopulatequestionandAnswer()
                 Exit While
             Else
@@ -273,25 +273,25 @@ Partial Public Class frmdragndropmatchtype1
     End Sub
 
     Private Sub butexhibit_Click(sender As Object, e As EventArgs) Handles butexhibit.Click
-        Dim print As Boolean
-        Dim OpenFileDialog1 = New OpenFileDialog()
+        Dim blnvalidfile As Boolean
+        Dim openDialog = New OpenFileDialog()
         Dim picfilename As String = ""
         ' The button caption holds the add or remove state.
         If butexhibit.Text = "Add Exhibit" Then
 
-            OpenFileDialog1.Filter = "All Pictures|*.bmp;*.jpg;*.jpeg;*.gif;|Bitmaps (*.bmp;*.dib)|*.bmp;*.dib|GIF Images (*.gif)|*.gif|PNG Images (*.png)|*.png|JPEG Images (*.jpg;*.jpeg)|*.jpg;*.jpeg"
-            OpenFileDialog1.DefaultExt = ".jpg"
-            OpenFileDialog1.InitialDirectory = App_path()
-            If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-                picfilename = OpenFileDialog1.FileName
-                txtExhibitPath.Text = OpenFileDialog1.FileName
+            openDialog.Filter = "All Pictures|*.bmp;*.jpg;*.jpeg;*.gif;|Bitmaps (*.bmp;*.dib)|*.bmp;*.dib|GIF Images (*.gif)|*.gif|PNG Images (*.png)|*.png|JPEG Images (*.jpg;*.jpeg)|*.jpg;*.jpeg"
+            openDialog.DefaultExt = ".jpg"
+            openDialog.InitialDirectory = App_path()
+            If openDialog.ShowDialog() = DialogResult.OK Then
+                picfilename = openDialog.FileName
+                txtExhibitPath.Text = openDialog.FileName
                 ' Only the file name is kept. The picture is expected in App_path() under that
                 ' name.
                 txtExhibitPath.Text = Path.GetFileName(picfilename)
                 Dim strfile As String = Path.GetFileName(picfilename)
                 'only alphanumeric character,space,hyphen and underscore are allowed in image name
-                print = validate_imagefile(strfile)
-                If print = False Then
+                blnvalidfile = validate_imagefile(strfile)
+                If blnvalidfile = False Then
                     MsgBox("Select valid image file, only alphanumeric character,space,hyphen and underscore allowed in image file name", MsgBoxStyle.Information, "invalid image file")
                     butexhibit.Text = "Add Exhibit"
                     txtExhibitPath.Text = ""
