@@ -112,13 +112,13 @@ Partial Public Class frmdragndropmatchtype2
 
 
     Private Sub frmdragndropmatchtype2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim intCancel As Boolean = e.Cancel
+        Dim boolcanceled As Boolean = e.Cancel
         Dim CloseType As System.Windows.Forms.CloseReason = e.CloseReason
         If CloseType = CloseReason.UserClosing Then
             Dim frmauthentry = New Frmauthor()
             frmauthentry.Show()
             Me.Dispose()
-            e.Cancel = intCancel
+            e.Cancel = boolcanceled
         End If
     End Sub
 

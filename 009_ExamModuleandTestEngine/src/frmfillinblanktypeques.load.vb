@@ -31,8 +31,8 @@ Partial Public Class Frmfillinblanktypeques
     End Sub
 
     Private Sub Frmfillinblanktypeques_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim strans As Boolean
-        strans = e.Cancel
+        Dim boolcanceled As Boolean
+        boolcanceled = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
                 Dim objauth As New Frmauthor
@@ -43,7 +43,7 @@ Partial Public Class Frmfillinblanktypeques
                 MyBase.Dispose()
                 ' Puts back the Cancel value seen on entry, so disposing here never cancels the
                 ' close.
-                e.Cancel = strans
+                e.Cancel = boolcanceled
         End Select
     End Sub
     Private Sub Frmfillinblanktypeques_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

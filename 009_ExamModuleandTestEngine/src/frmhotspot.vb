@@ -31,13 +31,13 @@ Public Class frmhotspot
     Dim stradminname As String
     Dim strexmessage As String = ""
     Private Sub frmhotspot_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim intcancel As Boolean = e.Cancel
+        Dim boolcanceled As Boolean = e.Cancel
         Select Case e.CloseReason
             Case CloseReason.UserClosing
                 Dim fnew As Frmauthor = New Frmauthor()
                 fnew.Show()
                 Me.Dispose()
-                e.Cancel = intcancel
+                e.Cancel = boolcanceled
         End Select
 
     End Sub
