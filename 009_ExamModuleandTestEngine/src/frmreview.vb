@@ -479,8 +479,8 @@ Public Class frmreview
         gintqid = intqid
         If strexamtype = "online" Then
             If strqtype = "S" Or strqtype = "M" Then
-                Dim frmmcsa1 As New frmmcsa
-                frmmcsa1.Show()
+                Dim frmchoice As New frmmcsa
+                frmchoice.Show()
                 Me.Dispose()
             ElseIf strqtype = "HT" Then
                 Dim frmhtmlmcsa As New frmmcsahtmleditor
@@ -514,12 +514,12 @@ Public Class frmreview
         ElseIf strexamtype = "PPE" Then
             ' Paper exams only open editors for S, HT and PDF.
             If strqtype = "S" Then
-                Dim frmmcsa As New frmmcsa2
-                frmmcsa.Show()
+                Dim frmpaperchoice As New frmmcsa2
+                frmpaperchoice.Show()
                 Me.Dispose()
             ElseIf strqtype = "HT" Then
-                Dim frmmcsa As New frmmcsa1
-                frmmcsa.Show()
+                Dim frmpaperhtml As New frmmcsa1
+                frmpaperhtml.Show()
                 Me.Dispose()
             ElseIf strqtype = "PDF" Then
                 Dim pdf1 As New frmpdf1
