@@ -906,7 +906,7 @@ TryPreviousQuestion:
     End Sub
 
     Private Sub cboCategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboCategory.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1415,7 +1415,7 @@ TryPreviousQuestion:
     End Sub
     Private Sub cbosubcategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosubcategory.KeyPress
 
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
         Else
             e.Handled = True

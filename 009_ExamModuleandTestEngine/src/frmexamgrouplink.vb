@@ -408,7 +408,7 @@ Public Class frmexamgrouplink
         selcmd.ExecuteNonQuery()
     End Sub
     Private Sub cboexamname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboexamname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1404,7 +1404,7 @@ Public Class frmexamgrouplink
         End Try
     End Sub
     Private Sub cboclassname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboclassname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1416,7 +1416,7 @@ Public Class frmexamgrouplink
         End If
     End Sub
     Private Sub cbosectioname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosectioname.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
         Else
             e.Handled = True

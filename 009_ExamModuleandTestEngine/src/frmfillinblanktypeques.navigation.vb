@@ -189,7 +189,7 @@ Partial Public Class Frmfillinblanktypeques
 
         ' Both branches swallow the key, backspace included, so a level can only be picked from
         ' the list and never typed.
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
             Exit Sub
         End If
@@ -228,7 +228,7 @@ Partial Public Class Frmfillinblanktypeques
     End Sub
 
     Private Sub cboCategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboCategory.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
             Exit Sub
         End If
@@ -501,7 +501,7 @@ Partial Public Class Frmfillinblanktypeques
     End Sub
 
     Private Sub cbosubcategory_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cbosubcategory.KeyPress
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = Chr(Keys.Back) Then
             e.Handled = True
             Exit Sub
         End If

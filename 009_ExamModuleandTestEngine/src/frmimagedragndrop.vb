@@ -1327,7 +1327,7 @@ loop1:
     End Sub
 
     Private Sub cboLevel_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboLevel.KeyPress
-        If Asc(e.KeyChar) = 8 Then
+        If Asc(e.KeyChar) = Keys.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1341,7 +1341,7 @@ loop1:
     End Sub
 
     Private Sub cboCategory_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cboCategory.KeyPress
-        If Asc(e.KeyChar) = 8 Then
+        If Asc(e.KeyChar) = Keys.Back Then
             e.Handled = True
         Else
             e.Handled = True
@@ -1452,7 +1452,7 @@ loop1:
     End Sub
 
     Private Sub cbosubcategory_KeyPress(sender As Object, e As KeyPressEventArgs) Handles cbosubcategory.KeyPress
-        If Asc(e.KeyChar) = 8 Then
+        If Asc(e.KeyChar) = Keys.Back Then
             e.Handled = True
         Else
             e.Handled = True
