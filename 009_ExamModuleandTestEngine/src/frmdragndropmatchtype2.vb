@@ -658,7 +658,7 @@ Partial Public Class frmdragndropmatchtype2
         strexmessage = ""
         gstrevent = "I"
         Dim Msg1 As String
-        Msg1 = MsgBox("Do you want to perform insert operation for this question type or other question types?" + Chr(13) + Chr(10) + "Click yes for inserting this particular question type" + Chr(13) + Chr(10) + "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question)
+        Msg1 = MsgBox("Do you want to perform insert operation for this question type or other question types?" + vbCrLf + "Click yes for inserting this particular question type" + vbCrLf + "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question)
 
         If Msg1 = vbYes Then
 

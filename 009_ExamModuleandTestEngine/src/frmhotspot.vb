@@ -392,8 +392,8 @@ Public Class frmhotspot
         strexmessage = ""
         gstrevent = "I"
         Dim strdontinsert As String = ""
-        strdontinsert = MsgBox("Do you want to perform insert operation for this question type or other question types?" & Chr(13) & Chr(10) &
-       "Click yes for inserting this particular question type" & Chr(13) & Chr(10) & _
+        strdontinsert = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf &
+       "Click yes for inserting this particular question type" & vbCrLf & _
        "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
 
         If strdontinsert = MsgBoxResult.Yes Then

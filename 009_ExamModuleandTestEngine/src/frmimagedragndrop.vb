@@ -854,7 +854,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
         Dim intcho As String
         strexmessage = ""
         gstrevent = "I"
-        intcho = MsgBox("Do you want to perform insert operation for this question type or other question types?" & Chr(13) & "Click yes for inserting this particular question type" & Chr(13) & "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question)
+        intcho = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCr & "Click yes for inserting this particular question type" & vbCr & "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question)
         If intcho = DialogResult.Yes Then
             gintqid = CShort(lblqid.Text)
             proctosend_qidfor_insert()
