@@ -229,7 +229,6 @@ Public Class frmexpversnum
             End If
 
         Catch ex As Exception
-            Dim mystrerror = ex
 
         End Try
         Return blninsert
@@ -303,7 +302,6 @@ Public Class frmexpversnum
             End If
 
         Catch ex As Exception
-            Dim mystrerror = ex
 
         End Try
     End Sub
@@ -437,7 +435,6 @@ Public Class frmexpversnum
             End If
 
         Catch ex As Exception
-            Dim mystrerror = ex
 
         End Try
 
@@ -640,7 +637,6 @@ Public Class frmexpversnum
             End If
 
         Catch ex As Exception
-            Dim mystrerror = ex
 
         End Try
         Return blnassigntoexam
