@@ -174,7 +174,6 @@ Partial Public Class frmdragndropmatchtype1
     ''' and enforces the demo limit.
     ''' </summary>
     Private Sub InsertUpdatetables()
-        Dim strqlevel As String
         Dim strExhibitpath As String
         Dim strexpln As String
         Dim strques As String
@@ -191,8 +190,7 @@ Partial Public Class frmdragndropmatchtype1
         Select Case strop
             Case "a" 'add
 
-                strqlevel = fetchdifflevel() 'for difficulty level
-                strdifflvl = strqlevel
+                strdifflvl = fetchdifflevel() 'for difficulty level
 
                 ' A blank or whitespace-only exhibit path is sent as "NA".
                 strExhibitpath = IIf(Trim(txtExhibitPath.Text) = "", "NA", txtExhibitPath.Text)
@@ -254,7 +252,6 @@ Partial Public Class frmdragndropmatchtype1
     ''' Builds the same escaped fields as the add path and sends them as an update.
     ''' </summary>
     Private Sub procto_update_questions()
-        Dim strqlevel As String
         Dim strExhibitpath As String
         Dim strexpln As String
         Dim strques As String
@@ -264,8 +261,7 @@ Partial Public Class frmdragndropmatchtype1
         Dim strdifflvl As String
         Dim strsubqtype As String
         strexmessage = ""
-        strqlevel = fetchdifflevel() 'for difficulty level
-        strdifflvl = strqlevel
+        strdifflvl = fetchdifflevel() 'for difficulty level
         strExhibitpath = IIf(Trim(txtExhibitPath.Text) = "", "NA", txtExhibitPath.Text)
 
 

@@ -121,7 +121,6 @@ Partial Public Class Frmfillinblanktypeques
         Dim z As String
         Dim i As Integer
         Dim startpos, j As Short
-        Dim tmpstring As String
         Dim tmpqu, tmpans As String
         tmpqu = ""
         Dim tmp As Short
@@ -136,8 +135,7 @@ Partial Public Class Frmfillinblanktypeques
             End If
         Next
         intcountspecialchar = 0
-        tmpstring = rtxtquest.Text
-        z = tmpstring
+        z = rtxtquest.Text
         ' Each "**" pair marks one blank. The search restarts two characters after each match, so
         ' "****" counts as two blanks. Example: "The ** sat on the **" counts 2, so answer boxes 1
         ' and 2 are shown.

@@ -467,15 +467,13 @@ Public Class frmreview
     Private Sub dgreview_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgreview.CellDoubleClick
         Dim intqid As Integer
         Dim strqtype As String
-        Dim strevent As String
         If dgreview.CurrentRow Is Nothing Then
             Exit Sub
         End If
         intqid = dgreview.CurrentRow.Cells(0).Value
         strqtype = fetch_qtypefor_qid(CStr(intqid))
         gstrqtype = strqtype
-        strevent = "r"
-        gstrevent = strevent
+        gstrevent = "r"
         gintqid = intqid
         If strexamtype = "online" Then
             If strqtype = "S" Or strqtype = "M" Then

@@ -875,8 +875,7 @@ Public Class frmuserlogin
                 requestWriter = responsewriter.GetResponseStream()
                 Dim responsereader As New StreamReader(requestWriter)
                 Dim responseread As String = responsereader.ReadToEnd()
-                Dim strpassword As String = responseread
-                get_admin_password = strpassword
+                get_admin_password = responseread
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
@@ -909,8 +908,7 @@ Public Class frmuserlogin
                 requestWriter = responsewriter.GetResponseStream()
                 Dim responsereader As New StreamReader(requestWriter)
                 Dim responseread As String = responsereader.ReadToEnd()
-                Dim strpassword As String = responseread
-                get_author_password = strpassword
+                get_author_password = responseread
             Else
                 MsgBox("You need internet connection to use this feature", MsgBoxStyle.Information, "No internet connection")
                 Exit Function
