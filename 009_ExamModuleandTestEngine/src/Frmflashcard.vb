@@ -16,8 +16,8 @@ Public Class frmflashcard
         txtexpln.SelectionStart = 0
     End Sub
     Private Function replace_doublequotes(ByVal strtmpstring As String)
-        Dim strreplacechar As String = Chr(34) & Chr(34)
-        Dim strreplacewithchar As String = Chr(34)
+        Dim strreplacechar As String = ControlChars.Quote & ControlChars.Quote
+        Dim strreplacewithchar As String = ControlChars.Quote
         strtmpstring = Replace(strtmpstring, strreplacechar, strreplacewithchar)
         Return strtmpstring
     End Function

@@ -206,8 +206,8 @@ Partial Public Class frmdragndropmatchtype1
                     ' encoding, so the server receives the doubled forms. Example: it's "x"
                     ' becomes it''s ""x"".
                     strexpln = Replace(txtexpln.Text, "'", "''") 'for explanation
-                    Dim str1 As String = Chr(34) 'This places quotation mark into the value of str1
-                    Dim str2 As String = Chr(34) & Chr(34) 'This places two quotation marks in str2
+                    Dim str1 As String = ControlChars.Quote 'This places quotation mark into the value of str1
+                    Dim str2 As String = ControlChars.Quote & ControlChars.Quote 'This places two quotation marks in str2
 
                     strexpln = Replace(strexpln, str1, str2)
                 End If

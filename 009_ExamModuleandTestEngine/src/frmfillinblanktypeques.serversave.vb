@@ -128,8 +128,8 @@ Partial Public Class Frmfillinblanktypeques
                     ' Single quotes are doubled and double quotes are doubled inline here. The
                     ' update path uses replace_doublequotes for the same field.
                     strexpln = Replace(txtexpln.Text, "'", "''")
-                    Dim strvchar As String = Chr(34)
-                    Dim strdb As String = Chr(34) + Chr(34)
+                    Dim strvchar As String = ControlChars.Quote
+                    Dim strdb As String = ControlChars.Quote + ControlChars.Quote
                     strexpln = Replace(strexpln, strvchar, strdb)
                 End If
 

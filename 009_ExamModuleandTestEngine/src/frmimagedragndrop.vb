@@ -530,15 +530,15 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
     Private Function replace_doublequotes1(ByVal strtmpstring As String)
         Dim strfaultystring1 As String
 
-        strfaultystring1 = Chr(34) + Chr(34)
-        strtmpstring = Replace(strtmpstring, strfaultystring1, Chr(34))
+        strfaultystring1 = ControlChars.Quote + ControlChars.Quote
+        strtmpstring = Replace(strtmpstring, strfaultystring1, ControlChars.Quote)
         Return strtmpstring
     End Function
 
     Private Function replace_doublequotes(ByVal strtmpstring As String)
         Dim strfaultystring, strcorrectstring As String
-        strfaultystring = Chr(34)
-        strcorrectstring = Chr(34) + Chr(34)
+        strfaultystring = ControlChars.Quote
+        strcorrectstring = ControlChars.Quote + ControlChars.Quote
         strtmpstring = Replace(strtmpstring, strfaultystring, strcorrectstring)
 
         Return strtmpstring
@@ -1037,8 +1037,8 @@ loop1:
         Else
             strexplnfilepath = Replace(txtexpln.Text, "'", "''")
             Dim strfaultystring, strcorrectstring As String
-            strfaultystring = Chr(34)
-            strcorrectstring = Chr(34) + Chr(34)
+            strfaultystring = ControlChars.Quote
+            strcorrectstring = ControlChars.Quote + ControlChars.Quote
             strexplnfilepath = Replace(strexplnfilepath, strfaultystring, strcorrectstring)
         End If
 
