@@ -16,7 +16,7 @@ Partial Class frmaddexam
         Me.buteditgroup = New System.Windows.Forms.Button()
         Me.butlinkcandtogroup = New System.Windows.Forms.Button()
         Me.butaddgroup = New System.Windows.Forms.Button()
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.piclogo = New System.Windows.Forms.PictureBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.butaddauthor = New System.Windows.Forms.Button()
         Me.butassignexamtoauthor = New System.Windows.Forms.Button()
@@ -44,10 +44,10 @@ Partial Class frmaddexam
         Me.mnubackup = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnurestore = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuexit = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuexamqboptions = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuaddnewexam = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnueditdeleteexam = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuaddeditques = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuexportopdf = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnucorrectppe = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExamModuleOptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -84,7 +84,7 @@ Partial Class frmaddexam
         Me.mnucheckforupdate = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuabout = New System.Windows.Forms.ToolStripMenuItem()
         Me.Panel2 = New System.Windows.Forms.Panel()
-        Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
+        Me.prgbackup = New System.Windows.Forms.ProgressBar()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.lblcurserver = New System.Windows.Forms.Label()
@@ -96,7 +96,7 @@ Partial Class frmaddexam
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.TextBox1 = New System.Windows.Forms.TextBox()
+        Me.txtdescription = New System.Windows.Forms.TextBox()
         Me.GroupBox4 = New System.Windows.Forms.GroupBox()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.GroupBox6 = New System.Windows.Forms.GroupBox()
@@ -106,10 +106,10 @@ Partial Class frmaddexam
         Me.GroupBox9 = New System.Windows.Forms.GroupBox()
         Me.TableLayoutPanel4 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel3 = New System.Windows.Forms.Panel()
-        Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.webdescription = New System.Windows.Forms.WebBrowser()
         Me.Panel5 = New System.Windows.Forms.Panel()
         Me.Panel4 = New System.Windows.Forms.Panel()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.piclogo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MenuStrip1.SuspendLayout()
         Me.Panel2.SuspendLayout()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -231,17 +231,17 @@ Partial Class frmaddexam
         "n candidates at a" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "later stage.")
         Me.butaddgroup.UseVisualStyleBackColor = False
         '
-        'PictureBox1
+        'piclogo
         '
-        Me.PictureBox1.BackColor = System.Drawing.SystemColors.Window
-        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PictureBox1.Location = New System.Drawing.Point(3, 3)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(1150, 104)
-        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
-        Me.PictureBox1.TabIndex = 5
-        Me.PictureBox1.TabStop = False
+        Me.piclogo.BackColor = System.Drawing.SystemColors.Window
+        Me.piclogo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.piclogo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.piclogo.Location = New System.Drawing.Point(3, 3)
+        Me.piclogo.Name = "piclogo"
+        Me.piclogo.Size = New System.Drawing.Size(1150, 104)
+        Me.piclogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.piclogo.TabIndex = 5
+        Me.piclogo.TabStop = False
         '
         'ToolTip1
         '
@@ -518,7 +518,7 @@ Partial Class frmaddexam
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.ToolStripMenuItem5, Me.ExamModuleOptionsToolStripMenuItem, Me.GroupOptionsToolStripMenuItem, Me.SectionOptionsToolStripMenuItem, Me.GroupOptionsToolStripMenuItem1, Me.CandidateOptionsToolStripMenuItem, Me.AuthorOptionToolStripMenuItem, Me.mnucontentoptions, Me.HelpToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.mnuexamqboptions, Me.ExamModuleOptionsToolStripMenuItem, Me.GroupOptionsToolStripMenuItem, Me.SectionOptionsToolStripMenuItem, Me.GroupOptionsToolStripMenuItem1, Me.CandidateOptionsToolStripMenuItem, Me.AuthorOptionToolStripMenuItem, Me.mnucontentoptions, Me.HelpToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1156, 28)
@@ -551,31 +551,31 @@ Partial Class frmaddexam
         Me.mnuexit.Size = New System.Drawing.Size(128, 24)
         Me.mnuexit.Text = "Close"
         '
-        'ToolStripMenuItem5
+        'mnuexamqboptions
         '
-        Me.ToolStripMenuItem5.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.mnuexportopdf, Me.mnucorrectppe})
-        Me.ToolStripMenuItem5.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
-        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(139, 24)
-        Me.ToolStripMenuItem5.Text = "Exam-QB Options"
+        Me.mnuexamqboptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuaddnewexam, Me.mnueditdeleteexam, Me.mnuaddeditques, Me.mnuexportopdf, Me.mnucorrectppe})
+        Me.mnuexamqboptions.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.mnuexamqboptions.Name = "mnuexamqboptions"
+        Me.mnuexamqboptions.Size = New System.Drawing.Size(139, 24)
+        Me.mnuexamqboptions.Text = "Exam-QB Options"
         '
-        'ToolStripMenuItem6
+        'mnuaddnewexam
         '
-        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        Me.ToolStripMenuItem6.Size = New System.Drawing.Size(232, 24)
-        Me.ToolStripMenuItem6.Text = "Create New Exam - QB"
+        Me.mnuaddnewexam.Name = "mnuaddnewexam"
+        Me.mnuaddnewexam.Size = New System.Drawing.Size(232, 24)
+        Me.mnuaddnewexam.Text = "Create New Exam - QB"
         '
-        'ToolStripMenuItem7
+        'mnueditdeleteexam
         '
-        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
-        Me.ToolStripMenuItem7.Size = New System.Drawing.Size(232, 24)
-        Me.ToolStripMenuItem7.Text = "Edit/Delete Exam - QB "
+        Me.mnueditdeleteexam.Name = "mnueditdeleteexam"
+        Me.mnueditdeleteexam.Size = New System.Drawing.Size(232, 24)
+        Me.mnueditdeleteexam.Text = "Edit/Delete Exam - QB "
         '
-        'ToolStripMenuItem8
+        'mnuaddeditques
         '
-        Me.ToolStripMenuItem8.Name = "ToolStripMenuItem8"
-        Me.ToolStripMenuItem8.Size = New System.Drawing.Size(232, 24)
-        Me.ToolStripMenuItem8.Text = "Add/Edit Questions"
+        Me.mnuaddeditques.Name = "mnuaddeditques"
+        Me.mnuaddeditques.Size = New System.Drawing.Size(232, 24)
+        Me.mnuaddeditques.Text = "Add/Edit Questions"
         '
         'mnuexportopdf
         '
@@ -807,7 +807,7 @@ Partial Class frmaddexam
         '
         Me.Panel2.BackColor = System.Drawing.Color.GhostWhite
         Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel2.Controls.Add(Me.ProgressBar1)
+        Me.Panel2.Controls.Add(Me.prgbackup)
         Me.Panel2.Controls.Add(Me.Label1)
         Me.Panel2.Controls.Add(Me.Label3)
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
@@ -816,13 +816,13 @@ Partial Class frmaddexam
         Me.Panel2.Size = New System.Drawing.Size(1150, 23)
         Me.Panel2.TabIndex = 18
         '
-        'ProgressBar1
+        'prgbackup
         '
-        Me.ProgressBar1.Location = New System.Drawing.Point(138, 3)
-        Me.ProgressBar1.Name = "ProgressBar1"
-        Me.ProgressBar1.Size = New System.Drawing.Size(174, 17)
-        Me.ProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Continuous
-        Me.ProgressBar1.TabIndex = 17
+        Me.prgbackup.Location = New System.Drawing.Point(138, 3)
+        Me.prgbackup.Name = "prgbackup"
+        Me.prgbackup.Size = New System.Drawing.Size(174, 17)
+        Me.prgbackup.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+        Me.prgbackup.TabIndex = 17
         '
         'Label1
         '
@@ -861,7 +861,7 @@ Partial Class frmaddexam
         '
         Me.TableLayoutPanel1.ColumnCount = 1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.TableLayoutPanel1.Controls.Add(Me.PictureBox1, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.piclogo, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel2, 0, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.Panel4, 0, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.Panel2, 0, 3)
@@ -964,7 +964,7 @@ Partial Class frmaddexam
         '
         Me.GroupBox3.Controls.Add(Me.butexportpdf)
         Me.GroupBox3.Controls.Add(Me.butcorrectPPEExam)
-        Me.GroupBox3.Controls.Add(Me.TextBox1)
+        Me.GroupBox3.Controls.Add(Me.txtdescription)
         Me.GroupBox3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GroupBox3.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GroupBox3.Location = New System.Drawing.Point(391, 3)
@@ -974,16 +974,16 @@ Partial Class frmaddexam
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "Other Exam Options"
         '
-        'TextBox1
+        'txtdescription
         '
-        Me.TextBox1.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TextBox1.Location = New System.Drawing.Point(20, 92)
-        Me.TextBox1.Multiline = True
-        Me.TextBox1.Name = "TextBox1"
-        Me.TextBox1.Size = New System.Drawing.Size(168, 28)
-        Me.TextBox1.TabIndex = 36
-        Me.TextBox1.Text = resources.GetString("TextBox1.Text")
-        Me.TextBox1.Visible = False
+        Me.txtdescription.Font = New System.Drawing.Font("Segoe UI", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtdescription.Location = New System.Drawing.Point(20, 92)
+        Me.txtdescription.Multiline = True
+        Me.txtdescription.Name = "txtdescription"
+        Me.txtdescription.Size = New System.Drawing.Size(168, 28)
+        Me.txtdescription.TabIndex = 36
+        Me.txtdescription.Text = resources.GetString("txtdescription.Text")
+        Me.txtdescription.Visible = False
         '
         'GroupBox4
         '
@@ -1102,21 +1102,21 @@ Partial Class frmaddexam
         Me.Panel3.AutoScroll = True
         Me.Panel3.BackColor = System.Drawing.Color.GhostWhite
         Me.Panel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel3.Controls.Add(Me.WebBrowser1)
+        Me.Panel3.Controls.Add(Me.webdescription)
         Me.Panel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel3.Location = New System.Drawing.Point(3, 35)
         Me.Panel3.Name = "Panel3"
         Me.Panel3.Size = New System.Drawing.Size(513, 434)
         Me.Panel3.TabIndex = 0
         '
-        'WebBrowser1
+        'webdescription
         '
-        Me.WebBrowser1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.WebBrowser1.Location = New System.Drawing.Point(0, 0)
-        Me.WebBrowser1.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.WebBrowser1.Name = "WebBrowser1"
-        Me.WebBrowser1.Size = New System.Drawing.Size(511, 432)
-        Me.WebBrowser1.TabIndex = 0
+        Me.webdescription.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.webdescription.Location = New System.Drawing.Point(0, 0)
+        Me.webdescription.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.webdescription.Name = "webdescription"
+        Me.webdescription.Size = New System.Drawing.Size(511, 432)
+        Me.webdescription.TabIndex = 0
         '
         'Panel5
         '
@@ -1151,7 +1151,7 @@ Partial Class frmaddexam
         Me.Name = "frmaddexam"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "BRAVAVIO - Author"
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.piclogo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
         Me.Panel2.ResumeLayout(False)

@@ -3,7 +3,7 @@ Partial Class frmaddexam
 
     Friend WithEvents butaddexam As System.Windows.Forms.Button
     Friend WithEvents buteditexam As System.Windows.Forms.Button
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents piclogo As System.Windows.Forms.PictureBox
     Friend WithEvents buteditdeleteexam As System.Windows.Forms.Button
     Friend WithEvents butcanddetails As System.Windows.Forms.Button
     Friend WithEvents buteditcanddetails As System.Windows.Forms.Button

@@ -15,7 +15,7 @@ Partial Public Class frmaddexam
         If strbackupfile <> "" Then
             Me.Cursor = Cursors.Default
 
-            ProgressBar1.Visible = True
+            prgbackup.Visible = True
             strmsg = objclsrestore.proctorestore_examdata(strbackupfile)
 
         Else   'cancel or backupfile doesnt exist
@@ -32,13 +32,13 @@ Partial Public Class frmaddexam
             If objclsrestore.gblnrestore = True Then
                 ' Maximum is reset before Value is set to 100 because the progress handler may
                 ' have lowered it, and a Value above Maximum would throw.
-                ProgressBar1.Maximum = 100
-                ProgressBar1.Value = 100
+                prgbackup.Maximum = 100
+                prgbackup.Value = 100
                 MsgBox("Restored successfuly", MsgBoxStyle.Information, "Restore backups")
-                ProgressBar1.Visible = False
+                prgbackup.Visible = False
             Else
                 MsgBox("Unable to restore,Backup file is empty,please check", MsgBoxStyle.Information, "Restore backup failure")
-                ProgressBar1.Visible = False
+                prgbackup.Visible = False
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
@@ -56,9 +56,9 @@ Partial Public Class frmaddexam
 
         If intprgcnt > 100 Then
             intprgcnt = intprgcnt - 100
-            ProgressBar1.Maximum = intprgcnt
+            prgbackup.Maximum = intprgcnt
         End If
-        ProgressBar1.Value = intprgcnt
+        prgbackup.Value = intprgcnt
 
 
     End Sub
@@ -95,11 +95,11 @@ Partial Public Class frmaddexam
         Me.Cursor = Cursors.WaitCursor
         ' The bar starts at 20 so progress is visible while the exam check runs.
         progcnt = 20
-        ProgressBar1.Visible = True
-        ProgressBar1.Value = progcnt
+        prgbackup.Visible = True
+        prgbackup.Value = progcnt
         If checkfor_exams() = False Then
             MsgBox("Unable to take backup , No exams associated with this account", MsgBoxStyle.Information, "Exams not found")
-            ProgressBar1.Visible = False
+            prgbackup.Visible = False
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
@@ -116,7 +116,7 @@ Partial Public Class frmaddexam
 
         If strbackupfile <> "" Then
             Me.Cursor = Cursors.Default
-            ProgressBar1.Visible = True
+            prgbackup.Visible = True
             strmsg = objclsrestore.proctorestore_examdata(strbackupfile)
         Else   'cancel or backupfile doesnt exist
             MsgBox("Operation cancelled or backup file doesn't exist", MsgBoxStyle.Information, "backup file doesn't exist")
@@ -128,13 +128,13 @@ Partial Public Class frmaddexam
             MsgBox(strmsg)
         Else
             If objclsrestore.gblnrestore = True Then
-                ProgressBar1.Maximum = 100
-                ProgressBar1.Value = 100
+                prgbackup.Maximum = 100
+                prgbackup.Value = 100
                 MsgBox("Restored successfuly")
-                ProgressBar1.Visible = False
+                prgbackup.Visible = False
             Else
                 MsgBox("Unable to restore,Backup file is empty,please check", MsgBoxStyle.Information, "Backup file is empty")
-                ProgressBar1.Visible = False
+                prgbackup.Visible = False
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If

@@ -74,13 +74,13 @@ Partial Public Class frmaddexam
     Private Sub frmaddexam_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim strservername As String
-        ProgressBar1.Visible = False
+        prgbackup.Visible = False
         procto_addlogo()
 
         procto_display_decription()
         checkfor_netdesandguifileexists()
 
-        TextBox1.SelectionStart = 0
+        txtdescription.SelectionStart = 0
 
 
         Timer1.Enabled = True
@@ -107,7 +107,7 @@ Partial Public Class frmaddexam
 
         strfindstring = "<html>" & vbCrLf & "<body>" & " <expln></expln> " & "</body>" & vbCrLf & "</html>"
 
-        strreplacestring = TextBox1.Text
+        strreplacestring = txtdescription.Text
         strdata = strfindstring.Replace("<expln></expln>", strreplacestring)
 
         strfilename = My.Application.Info.DirectoryPath & "\testexpln.html"
@@ -116,8 +116,8 @@ Partial Public Class frmaddexam
             sw.Write(strdata)
             sw.Close()
         End If
-        WebBrowser1.Refresh()
-        WebBrowser1.Navigate(My.Application.Info.DirectoryPath & "\testexpln.html")
+        webdescription.Refresh()
+        webdescription.Navigate(My.Application.Info.DirectoryPath & "\testexpln.html")
 
     End Sub
     Private Sub checkfor_netdesandguifileexists()
@@ -270,7 +270,7 @@ Partial Public Class frmaddexam
         System.Diagnostics.Process.Start("xdg-open", "http://www.examsite.example")
     End Sub
 
-    Private Sub mnuaddnewexam_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub mnuaddnewexam_Click(sender As System.Object, e As System.EventArgs) Handles mnuaddnewexam.Click
         If gblnpreview = False Then
             If check_noofexams() = True Then
                 check_addnotestableexists()
@@ -333,7 +333,7 @@ Partial Public Class frmaddexam
         End If
     End Sub
 
-    Private Sub mnueditdeleteexam_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
+    Private Sub mnueditdeleteexam_Click(sender As Object, e As EventArgs) Handles mnueditdeleteexam.Click
         If gblnpreview = False Then
             If checkfor_exams() = False Then
                 MsgBox("No exams associated with this account", MsgBoxStyle.Information, "Exam not found")
@@ -405,7 +405,7 @@ Partial Public Class frmaddexam
         End If
     End Sub
 
-    Private Sub mnuaddeditques_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8.Click
+    Private Sub mnuaddeditques_Click(sender As Object, e As EventArgs) Handles mnuaddeditques.Click
         If gblnpreview = False Then
             If checkfor_exams() = False Then
                 MsgBox("No exams associated with this account", MsgBoxStyle.Information, "Exams not found")

@@ -193,11 +193,11 @@ Partial Public Class frmaddexam
         ' itself. Image.FromFile keeps the file locked while the image is in use and throws if
         ' banner.png is missing.
         If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
-            PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
+            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
+            piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         Else
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
-            PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
+            piclogo.SizeMode = PictureBoxSizeMode.AutoSize
         End If
     End Sub
 

@@ -474,11 +474,11 @@ Partial Public Class frmaddexam
         End If
         Me.Cursor = Cursors.WaitCursor
         progcnt = 20
-        ProgressBar1.Visible = True
-        ProgressBar1.Value = progcnt
+        prgbackup.Visible = True
+        prgbackup.Value = progcnt
         If checkfor_exams() = False Then
             MsgBox("Unable to take backup , No exams associated with this account", MsgBoxStyle.Information, "Backup failure")
-            ProgressBar1.Visible = False
+            prgbackup.Visible = False
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
@@ -499,7 +499,7 @@ Partial Public Class frmaddexam
         Dim strresp As String
         Dim strmsg As String
         progcnt = progcnt + 20
-        ProgressBar1.Value = progcnt
+        prgbackup.Value = progcnt
         strmsg = ""
         Try
             Dim networkuse As Boolean = Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable
@@ -522,7 +522,7 @@ Partial Public Class frmaddexam
                 strresp = objsr.ReadToEnd
                 strmsg = strresp
                 progcnt = progcnt + 20
-                ProgressBar1.Value = progcnt
+                prgbackup.Value = progcnt
                 proctodownload_userbackup(strmsg)
                 objsr.Close()
                 objreqstream.Close()
@@ -541,16 +541,16 @@ Partial Public Class frmaddexam
         Dim strlocaldestpath As String
         strpathaddress = functoretfinalftppath()
         progcnt = progcnt + 10
-        ProgressBar1.Value = progcnt
+        prgbackup.Value = progcnt
         strfinpath = strpathaddress & "/" & strtmpfilename
         strlocaldestpath = ""
         progcnt = progcnt + 10
-        ProgressBar1.Value = progcnt
+        prgbackup.Value = progcnt
         If strtmpfilename <> "" Then
             strlocaldestpath = App_path() & "\" & strtmpfilename
             If is_within_folder(App_path(), strlocaldestpath) = False Then
                 MsgBox("Unable to take backup , invalid backup file name", MsgBoxStyle.Information, "Backup failure")
-                ProgressBar1.Visible = False
+                prgbackup.Visible = False
                 Exit Sub
             End If
             If checkfor_fileexists(strlocaldestpath) = True Then
@@ -590,7 +590,7 @@ Partial Public Class frmaddexam
             End If
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
             progcnt = progcnt + 20
-            ProgressBar1.Value = Math.Min(progcnt, ProgressBar1.Maximum)
+            prgbackup.Value = Math.Min(progcnt, prgbackup.Maximum)
             Try
                 reqFTP = DirectCast(FtpWebRequest.Create(New Uri(ftpSourceFilePath)), FtpWebRequest)
                 reqFTP.Proxy = Nothing
@@ -611,14 +611,14 @@ Partial Public Class frmaddexam
                     fs.Write(bf, 0, Size)
                 Loop
                 fs.Close()
-                ProgressBar1.Value = 100
+                prgbackup.Value = 100
                 MsgBox("Backed up successfuly and backup file is stored in following path" & vbNewLine & localDestinationFilePath, MsgBoxStyle.Information, "Backup succes")
-                ProgressBar1.Visible = False
+                prgbackup.Visible = False
             Catch ex As WebException
                 Dim response As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
                 If response Is Nothing Then
                     MsgBox(ex.Message)
-                    ProgressBar1.Visible = False
+                    prgbackup.Visible = False
                     Exit Sub
                 End If
                 If FtpStatusCode.ActionNotTakenFileUnavailable = response.StatusCode Then

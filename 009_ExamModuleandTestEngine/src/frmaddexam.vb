@@ -13,20 +13,20 @@ Partial Public Class frmaddexam
     Friend WithEvents mnucontentoptions As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnucreatecontent As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuexportcontent As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents txtdescription As System.Windows.Forms.TextBox
+    Friend WithEvents webdescription As System.Windows.Forms.WebBrowser
     Friend WithEvents butexportpdf As System.Windows.Forms.Button
     Friend WithEvents lblcurserver As System.Windows.Forms.Label
     Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents prgbackup As System.Windows.Forms.ProgressBar
     Friend WithEvents butcorrectPPEExam As System.Windows.Forms.Button
     Friend WithEvents buteditdelauthor As System.Windows.Forms.Button
     Friend WithEvents mnueditdeleteauthor As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuexamqboptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuaddnewexam As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnueditdeleteexam As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuaddeditques As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents buteditsec As System.Windows.Forms.Button
     Friend WithEvents butaddsection As System.Windows.Forms.Button
     Friend WithEvents butaddsubgroup As System.Windows.Forms.Button
