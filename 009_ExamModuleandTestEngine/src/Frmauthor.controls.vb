@@ -21,7 +21,7 @@ Partial Class Frmauthor
     Friend WithEvents buteditdelete As System.Windows.Forms.Button
     Friend WithEvents butpreview As System.Windows.Forms.Button
     Friend WithEvents butcancel As System.Windows.Forms.Button
-    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents piclogo As System.Windows.Forms.PictureBox
     Friend WithEvents lblhelp As System.Windows.Forms.LinkLabel
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

@@ -54,11 +54,11 @@ Partial Public Class Frmauthor
 
     Private Sub procto_addlogo()
         If File.Exists(My.Application.Info.DirectoryPath & "\custombanner.png") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
-            PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
+            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/custombanner.png")
+            piclogo.SizeMode = PictureBoxSizeMode.StretchImage
         ElseIf File.Exists(My.Application.Info.DirectoryPath & "\banner.png") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
-            PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+            piclogo.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/banner.png")
+            piclogo.SizeMode = PictureBoxSizeMode.AutoSize
         End If
     End Sub
 End Class

@@ -10,7 +10,7 @@ Partial Class Frmauthor
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Frmauthor))
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.txtdescription = New System.Windows.Forms.TextBox()
-        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.piclogo = New System.Windows.Forms.PictureBox()
         Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.rdopdftype = New System.Windows.Forms.RadioButton()
@@ -50,7 +50,7 @@ Partial Class Frmauthor
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.TableLayoutPanel1.SuspendLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.piclogo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TableLayoutPanel3.SuspendLayout()
         Me.Panel1.SuspendLayout()
         CType(Me.dgaddcandgroup, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -63,7 +63,7 @@ Partial Class Frmauthor
         Me.TableLayoutPanel1.ColumnCount = 1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.txtdescription, 0, 2)
-        Me.TableLayoutPanel1.Controls.Add(Me.PictureBox1, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.piclogo, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.TableLayoutPanel3, 0, 1)
         Me.TableLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TableLayoutPanel1.Location = New System.Drawing.Point(0, 0)
@@ -87,17 +87,17 @@ Partial Class Frmauthor
         Me.txtdescription.TabIndex = 25
         Me.txtdescription.Text = resources.GetString("txtdescription.Text")
         '
-        'PictureBox1
+        'piclogo
         '
-        Me.PictureBox1.BackColor = System.Drawing.SystemColors.Window
-        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PictureBox1.Location = New System.Drawing.Point(3, 3)
-        Me.PictureBox1.Name = "PictureBox1"
-        Me.PictureBox1.Size = New System.Drawing.Size(897, 104)
-        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
-        Me.PictureBox1.TabIndex = 3
-        Me.PictureBox1.TabStop = False
+        Me.piclogo.BackColor = System.Drawing.SystemColors.Window
+        Me.piclogo.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.piclogo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.piclogo.Location = New System.Drawing.Point(3, 3)
+        Me.piclogo.Name = "piclogo"
+        Me.piclogo.Size = New System.Drawing.Size(897, 104)
+        Me.piclogo.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.piclogo.TabIndex = 3
+        Me.piclogo.TabStop = False
         '
         'TableLayoutPanel3
         '
@@ -578,7 +578,7 @@ Partial Class Frmauthor
         Me.Text = "Author/Question Type"
         Me.TableLayoutPanel1.ResumeLayout(False)
         Me.TableLayoutPanel1.PerformLayout()
-        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.piclogo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TableLayoutPanel3.ResumeLayout(False)
         Me.Panel1.ResumeLayout(False)
         Me.Panel1.PerformLayout()
