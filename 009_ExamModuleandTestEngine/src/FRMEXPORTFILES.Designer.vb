@@ -44,7 +44,7 @@ Partial Class frmexportfiles
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.lblcurserver = New System.Windows.Forms.Label()
-        Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
+        Me.prgexport = New System.Windows.Forms.ProgressBar()
         Me.Panel1.SuspendLayout()
         CType(Me.dgaddcandgroup, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -254,14 +254,14 @@ Partial Class frmexportfiles
         Me.lblcurserver.TabIndex = 59
         Me.lblcurserver.Text = "Currently using:"
         '
-        'ProgressBar1
+        'prgexport
         '
-        Me.ProgressBar1.Location = New System.Drawing.Point(84, 392)
-        Me.ProgressBar1.Name = "ProgressBar1"
-        Me.ProgressBar1.Size = New System.Drawing.Size(210, 21)
-        Me.ProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Continuous
-        Me.ProgressBar1.TabIndex = 60
-        Me.ProgressBar1.Visible = False
+        Me.prgexport.Location = New System.Drawing.Point(84, 392)
+        Me.prgexport.Name = "prgexport"
+        Me.prgexport.Size = New System.Drawing.Size(210, 21)
+        Me.prgexport.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+        Me.prgexport.TabIndex = 60
+        Me.prgexport.Visible = False
         '
         'frmexportfiles
         '
@@ -269,7 +269,7 @@ Partial Class frmexportfiles
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Window
         Me.ClientSize = New System.Drawing.Size(633, 419)
-        Me.Controls.Add(Me.ProgressBar1)
+        Me.Controls.Add(Me.prgexport)
         Me.Controls.Add(Me.lblcurserver)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
@@ -308,7 +308,7 @@ Partial Class frmexportfiles
     Friend WithEvents lblfilename As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents lblcurserver As System.Windows.Forms.Label
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents prgexport As System.Windows.Forms.ProgressBar
     Friend WithEvents lblexammode As System.Windows.Forms.Label
     Friend WithEvents rdooffline As System.Windows.Forms.RadioButton
     Friend WithEvents rdoonline As System.Windows.Forms.RadioButton

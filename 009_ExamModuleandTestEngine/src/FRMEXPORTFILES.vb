@@ -66,7 +66,7 @@ Public Class frmexportfiles
         Dim tmpserverpath As String
         lblsubtest.Visible = False
         cbosubtest.Visible = False
-        ProgressBar1.Visible = False
+        prgexport.Visible = False
         gblnexportcancel = False
         ' Setting Checked in code does not raise the Click event, so rdoonline_Click does not run
         ' here and the exam list is fetched explicitly below.
@@ -909,7 +909,7 @@ Public Class frmexportfiles
             MsgBox("The score assigned to quetions is greater than max score,please check", MsgBoxStyle.Information, "Export exam-QB")
             Call procto_delete_folder(strfoldername)
             Me.Cursor = Cursors.Default
-            Me.ProgressBar1.Visible = False
+            Me.prgexport.Visible = False
             Me.Close()
             Exit Sub
         End If
@@ -936,7 +936,7 @@ Public Class frmexportfiles
         ' has been made yet.
         If gblnexportcancel = True Then
             MsgBox("Exporting cancelled", MsgBoxStyle.Information, "Export exam-QB")
-            Me.ProgressBar1.Visible = False
+            Me.prgexport.Visible = False
             ' here delete the folder created
             Call procto_delete_folder(strfoldername)
             Me.Cursor = Cursors.Default
@@ -2139,7 +2139,7 @@ Public Class frmexportfiles
         Me.Cursor = Cursors.WaitCursor
         If gblnexportcancel = True Then
             MsgBox("Exporting cancelled", MsgBoxStyle.Information, "Export exam-QB")
-            Me.ProgressBar1.Visible = False
+            Me.prgexport.Visible = False
             Call procto_delete_folder(strfoldername)
             Me.Cursor = Cursors.Default
             Me.Close()
