@@ -19,7 +19,7 @@ Partial Class frmDownload
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.lblurl = New System.Windows.Forms.Label()
-        Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
+        Me.prgdownload = New System.Windows.Forms.ProgressBar()
         Me.butcancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -31,12 +31,12 @@ Partial Class frmDownload
         Me.lblurl.TabIndex = 0
         Me.lblurl.Text = ""
         '
-        'ProgressBar1
+        'prgdownload
         '
-        Me.ProgressBar1.Location = New System.Drawing.Point(20, 65)
-        Me.ProgressBar1.Name = "ProgressBar1"
-        Me.ProgressBar1.Size = New System.Drawing.Size(420, 20)
-        Me.ProgressBar1.TabIndex = 1
+        Me.prgdownload.Location = New System.Drawing.Point(20, 65)
+        Me.prgdownload.Name = "prgdownload"
+        Me.prgdownload.Size = New System.Drawing.Size(420, 20)
+        Me.prgdownload.TabIndex = 1
         '
         'butcancel
         '
@@ -53,7 +53,7 @@ Partial Class frmDownload
         Me.BackColor = System.Drawing.Color.GhostWhite
         Me.ClientSize = New System.Drawing.Size(460, 150)
         Me.Controls.Add(Me.lblurl)
-        Me.Controls.Add(Me.ProgressBar1)
+        Me.Controls.Add(Me.prgdownload)
         Me.Controls.Add(Me.butcancel)
         Me.Name = "frmDownload"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -63,6 +63,6 @@ Partial Class frmDownload
 
     End Sub
     Friend WithEvents lblurl As System.Windows.Forms.Label
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents prgdownload As System.Windows.Forms.ProgressBar
     Friend WithEvents butcancel As System.Windows.Forms.Button
 End Class

@@ -27,7 +27,7 @@ Public Class frmDownload
     End Sub
 
     Private Sub objclient_DownloadProgressChanged(sender As Object, e As DownloadProgressChangedEventArgs) Handles objclient.DownloadProgressChanged
-        ProgressBar1.Value = Math.Min(100, Math.Max(0, e.ProgressPercentage))
+        prgdownload.Value = Math.Min(100, Math.Max(0, e.ProgressPercentage))
     End Sub
 
     Private Sub objclient_DownloadFileCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles objclient.DownloadFileCompleted
