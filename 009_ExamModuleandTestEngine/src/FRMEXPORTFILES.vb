@@ -1875,7 +1875,7 @@ Public Class frmexportfiles
         Dim intval As Integer
 
         validate_export_exam = True
-        intval = CInt(cboexamname.SelectedIndex)
+        intval = cboexamname.SelectedIndex
         If intval = -1 Then
             MsgBox("Please select ExaName", MsgBoxStyle.Information, "Export exam-QB")
             validate_export_exam = False

@@ -684,7 +684,7 @@ Partial Public Class Frmauthor
             End If
             ' Dropping the first character means Left(…, 1) reads the next one on the following
             ' pass.
-            strorigvalue = Strings.Right(strorigvalue, CInt((Len(strorigvalue) - 1)))
+            strorigvalue = Strings.Right(strorigvalue, Len(strorigvalue) - 1)
         Next
         validate_catname = False
         If strstatus = True Then

@@ -119,12 +119,12 @@ Public Class frmcandidatedetails
                                                     txtuserid.Focus()
                                                     validate_useract = False
                                                 Else
-                                                    Dim intgrpindex As Integer = CInt(CStr(cboclassname.SelectedIndex))
+                                                    Dim intgrpindex As Integer = cboclassname.SelectedIndex
                                                     If intgrpindex = -1 Then
                                                         MsgBox("Please select class name, if not found create a class first", MsgBoxStyle.Information, "Select Class")
                                                         validate_useract = False
                                                     Else
-                                                        intgrpindex = CInt(CStr(cbosectioname.SelectedIndex))
+                                                        intgrpindex = cbosectioname.SelectedIndex
                                                         If intgrpindex = -1 Then
                                                             MsgBox("Please select section name for a class, if not found create a sections for class first", MsgBoxStyle.Information, "Select section")
                                                             validate_useract = False
