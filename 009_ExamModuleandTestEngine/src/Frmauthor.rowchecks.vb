@@ -267,7 +267,6 @@ Partial Public Class Frmauthor
     Private Sub fetch_qusanscsvfile()
         'This procedure wud read the Quesitons.csv and Answers.csv file
         'from the server URL & save it to the local folder
-        'defect 578
         Dim strcandid As String = ""
 
         ' Mode "1" sends the candidate id and mode "2" the admin id. Any other mode sends an
