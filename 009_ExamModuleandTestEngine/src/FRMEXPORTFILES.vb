@@ -1076,7 +1076,7 @@ Public Class frmexportfiles
         Dim strstrfread As String
         Dim strdestfile As String
         Dim strdestpath As String
-        Dim strrwfd() As String
+        Dim strfileparts() As String
         tmpmsg = ""
 
         strstrfread = proctoreadfromfile()
@@ -1093,9 +1093,9 @@ Public Class frmexportfiles
             System.IO.File.WriteAllText(strdestfile, "")
             ' This text is added only if the file exists.
             Dim tw As New IO.StreamWriter(strdestfile, True)
-            strrwfd = Microsoft.VisualBasic.Split(strstrfread, "_")
-            If UBound(strrwfd) >= 2 Then
-                tmpmsg = strrwfd(0) & "_" & strrwfd(1) & "_" & strrwfd(2) & "_v" & expversnum
+            strfileparts = Microsoft.VisualBasic.Split(strstrfread, "_")
+            If UBound(strfileparts) >= 2 Then
+                tmpmsg = strfileparts(0) & "_" & strfileparts(1) & "_" & strfileparts(2) & "_v" & expversnum
             Else
                 tmpmsg = gfoldername & "_v" & expversnum
             End If
@@ -1182,7 +1182,7 @@ Public Class frmexportfiles
         Dim strmname As String
         Dim strmemailid As String
         Dim strmpass As String
-        Dim intINTOAGRIID As Integer
+        Dim intmcandid As Integer
         Dim intvarintrowindex As Integer
         Dim tmpconstr As String
         ' the below variable is for connection construction strint
@@ -1207,13 +1207,13 @@ Public Class frmexportfiles
         resultsrdr = resultscmd.ExecuteReader()
         intvarintrowindex = 0
         While resultsrdr.Read
-            intINTOAGRIID = CInt(resultsrdr(0))
+            intmcandid = CInt(resultsrdr(0))
             strmname = CStr(resultsrdr(1))
             strmemailid = CStr(resultsrdr(2))
             strmpass = CStr(resultsrdr(3))
             Me.dgaddcandgroup.Rows.Add()
             Me.dgaddcandgroup.Rows(intvarintrowindex).Cells(0).Value = intvarintrowindex + 1
-            Me.dgaddcandgroup.Rows(intvarintrowindex).Cells(0).Tag = intINTOAGRIID
+            Me.dgaddcandgroup.Rows(intvarintrowindex).Cells(0).Tag = intmcandid
             Me.dgaddcandgroup.Rows(intvarintrowindex).Cells(1).Value = strmname
             Me.dgaddcandgroup.Rows(intvarintrowindex).Cells(1).Tag = strmpass
             Me.dgaddcandgroup.Rows(intvarintrowindex).Cells(2).Value = strmemailid

@@ -385,10 +385,10 @@ Partial Public Class Frmauthor
 
 
         Dim sqlstatement As String = "SELECT * FROM [" + fileName + "]"
-        Dim ODOleDDB As New OleDb.OleDbDataAdapter(sqlstatement, strconnstring)
+        Dim da As New OleDb.OleDbDataAdapter(sqlstatement, strconnstring)
 
-        ODOleDDB.Fill(dttmp)
-        ODOleDDB.Dispose()
+        da.Fill(dttmp)
+        da.Dispose()
         For Each drrow As DataRow In dttmp.Rows
             strquestype = IIf(IsDBNull(drrow("QType")), "", drrow("QType"))
             strpdfques = IIf(IsDBNull(drrow("Question")), "", drrow("Question"))

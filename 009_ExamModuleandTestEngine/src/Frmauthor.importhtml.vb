@@ -221,7 +221,7 @@ Partial Public Class Frmauthor
                         stransw6 = Replace(stransw6, "'", "''", 1, -1)
                         stransw6 = replace_doublequotes(stransw6)
 
-                        Dim strtanswm() As String
+                        Dim strcanswerarr() As String
                         Dim strcanswer As String
                         Dim p As Integer
                         strcanswer = System.Convert.ToString(IIf(IsDBNull((rtable.Item("correctanswer"))), "", rtable.Item("correctanswer")))
@@ -234,15 +234,15 @@ Partial Public Class Frmauthor
                         ' The correct answer is a list of comma-separated codes o1 to o6. For
                         ' example, o1,o3 sets flags 1 and 3 with type M, and o2 alone gives type
                         ' S. Codes must match exactly: " o3" or "O1" sets no flag.
-                        strtanswm = Split(strcanswer, ",")
+                        strcanswerarr = Split(strcanswer, ",")
 
 
                         ' A UBound above zero means there was at least one comma.
-                        If UBound(strtanswm) > 0 Then
+                        If UBound(strcanswerarr) > 0 Then
                             strsubqtype = "M"
-                            For p = 0 To UBound(strtanswm)
+                            For p = 0 To UBound(strcanswerarr)
 
-                                Select Case strtanswm(p)
+                                Select Case strcanswerarr(p)
                                     Case "o1"
                                         strans1tobedisp = "1"
                                     Case "o2"

@@ -306,9 +306,9 @@ Partial Public Class frmaddexam
 
         ' The file name is bracketed so that its dot and any spaces are accepted as a table name.
         sqlstr = "SELECT * FROM [" & filename & "]"
-        Dim xportmultiband As OleDbDataAdapter = New OleDbDataAdapter(sqlstr, strconn)
-        xportmultiband.Fill(ds)
-        xportmultiband.Dispose()
+        Dim da As OleDbDataAdapter = New OleDbDataAdapter(sqlstr, strconn)
+        da.Fill(ds)
+        da.Dispose()
 
         Return ds
     End Function

@@ -287,7 +287,7 @@ Partial Public Class frmaddexam
         Dim strclassname As String
         Dim strsectionname As String
         Dim strgroupname As String
-        Dim strevaluerfullpath As String
+        Dim strprofilepicpath As String
         Dim strerandname As String
         Dim strerrormsg As String
         Dim strUserid As String
@@ -371,10 +371,10 @@ Partial Public Class frmaddexam
                         strpassword1 = IIf(IsDBNull(dla.Item("Password")) = True, "", dla.Item("Password"))
                         strprofilepic = IIf(IsDBNull(dla.Item("ProfilePic")) = True, "NA", dla.Item("ProfilePic"))
                         If strprofilepic <> "NA" Then
-                            strevaluerfullpath = strprofilepic
-                            strprofilepicname = Path.GetFileName(strevaluerfullpath)
+                            strprofilepicpath = strprofilepic
+                            strprofilepicname = Path.GetFileName(strprofilepicpath)
                             strprofilepic = Path.GetFileName(strprofilepic)
-                            copy_thefiles_toapppath(strevaluerfullpath, strprofilepicname)
+                            copy_thefiles_toapppath(strprofilepicpath, strprofilepicname)
                             strprofilepic = proctorenameimage(strprofilepicname, strmailid)
                         End If
 

@@ -422,7 +422,7 @@ Public Class frmeditdeletegroupdetails
             gstradminid = "0"
         End If
 
-        Dim streid As String = "cg"
+        Dim strtypeid As String = "cg"
 
         Dim strop As String = "13"
 
@@ -464,7 +464,7 @@ Public Class frmeditdeletegroupdetails
 
                 sendstring = ""
 
-                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&typeid=" & streid & "&as=" & gstrmode & "&adminid=" & gstradminid
+                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid
 
                 'sending variable
 
@@ -550,7 +550,7 @@ Public Class frmeditdeletegroupdetails
             gstradminid = "0"
         End If
         Dim strresult As Boolean = False
-        Dim strstreid As String = "cg"
+        Dim strtypeid As String = "cg"
 
         Dim strop As String = "14"
 
@@ -592,7 +592,7 @@ Public Class frmeditdeletegroupdetails
 
                 sendstring = ""
 
-                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&typeid=" & strstreid & "&as=" & gstrmode & "&adminid=" & gstradminid
+                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid
 
                 'sending variable
 

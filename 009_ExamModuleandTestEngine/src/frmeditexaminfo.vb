@@ -213,7 +213,7 @@ Public Class frmeditexaminfo
 
         Dim streamm As Stream = Nothing
 
-        Dim uriiCngg As System.Uri
+        Dim objuri As System.Uri
 
         ' The stored old name is trimmed before it is sent, because it identifies the exam on the
         ' server.
@@ -229,9 +229,9 @@ Public Class frmeditexaminfo
 
                 ' This sets the protocol for the whole process, not just this request.
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-                uriiCngg = New Uri(Modcon.gserverurl & "/AuthorCreatedb.php")
+                objuri = New Uri(Modcon.gserverurl & "/AuthorCreatedb.php")
 
-                webReqq = System.Net.WebRequest.Create(uriiCngg)
+                webReqq = System.Net.WebRequest.Create(objuri)
 
                 Dim datastringnewquestion As String = ""
 
@@ -511,7 +511,7 @@ Public Class frmeditexaminfo
 
         Dim streamm As Stream = Nothing
 
-        Dim uriiCngg As System.Uri
+        Dim objuri As System.Uri
 
         Me.strexname = Trim(Me.strexname)
 
@@ -526,9 +526,9 @@ Public Class frmeditexaminfo
 
 
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-                uriiCngg = New Uri(Modcon.gserverurl & "/PaperExamScripts.php")
+                objuri = New Uri(Modcon.gserverurl & "/PaperExamScripts.php")
 
-                webReqq = System.Net.WebRequest.Create(uriiCngg)
+                webReqq = System.Net.WebRequest.Create(objuri)
 
                 Dim datastringnewquestion As String = ""
 
