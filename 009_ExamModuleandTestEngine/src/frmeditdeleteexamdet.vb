@@ -241,7 +241,6 @@ Public Class frmeditdeleteexamdet
         Dim strpath As String = ""
         Dim introw As Integer
         Dim intcnt As Integer
-        Dim stranaylatner As String
         Dim strexamname As String
         Dim strauthorname As String
         Dim strfolder As String = ""

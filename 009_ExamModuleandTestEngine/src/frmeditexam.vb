@@ -842,7 +842,6 @@ Public Class frmeditexam
         Dim blngeolocation As Boolean
         Dim blnimagecasting, blnvideocasting, blnbookmarkdef, blnpausetimerdef, blnreview, blnccandview As Boolean
         Dim blnfix_section_marks, blnshuffle_ques_answer_option As Boolean
-        Dim blnCommuFromUId As Boolean
         Dim stremailsep As String
         stremailsep = ","
         Dim strexamstatus As String = ""
