@@ -1775,8 +1775,6 @@ Public Class frmexportfiles
     Private Function CheckIfFtpFileExists(ByVal fileUri As String) As Boolean
         System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
 
-        Dim exists As Boolean
-
         Dim ftpRequest As FtpWebRequest = DirectCast(WebRequest.Create(fileUri), FtpWebRequest)
         ftpRequest.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
         ftpRequest.Method = "SIZE"
@@ -1786,13 +1784,11 @@ Public Class frmexportfiles
         Catch ex As WebException
             Dim ftpResponse As FtpWebResponse = DirectCast(ex.Response, FtpWebResponse)
             If ftpResponse IsNot Nothing AndAlso FtpStatusCode.ActionNotTakenFileUnavailable = ftpResponse.StatusCode Then
-                exists = False
-                Return exists
+                Return False
             End If
         End Try
 
-        exists = True
-        Return exists
+        Return True
 
     End Function
 

@@ -314,7 +314,6 @@ Partial Public Class Frmauthor
     ''' followed by the message. An empty array leaves the number list empty.
     ''' </summary>
     Private Function geterrordescription(ByVal inputvalue As String, ByVal errorrows() As DataRow) As String
-        Dim strretmsg As String = ""
         Dim tmpstrslno As String = ""
         For Each dr As DataRow In errorrows
             If tmpstrslno = "" Then
@@ -324,9 +323,7 @@ Partial Public Class Frmauthor
             End If
         Next
 
-        strretmsg = "Srl No.: " & tmpstrslno & " " & inputvalue
-
-        Return strretmsg
+        Return "Srl No.: " & tmpstrslno & " " & inputvalue
     End Function
 
 

@@ -372,8 +372,7 @@ Module Modcon
             'Loop through each character
             strRet += Mid(strVal, i, 1).Trim
         Next
-        RemoveXtraSpaces = strRet
-        Return RemoveXtraSpaces
+        Return strRet
     End Function
     ''' <summary>
     ''' Upgrades the database at exe folder\strfldname\author_db.mdb in place. It creates each
