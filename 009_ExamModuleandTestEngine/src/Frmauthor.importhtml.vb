@@ -309,7 +309,7 @@ Partial Public Class Frmauthor
     ''' </summary>
     Private Function save_editorcontent_inaddmode(ByVal strhtml As String) As String
         Dim strbodyval As String
-        strbodyval = SurroundingSub(strhtml)
+        strbodyval = functoret_htmlbody(strhtml)
 
         Dim musicfileloc As String
         Dim defaultfontname As String = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
@@ -346,7 +346,7 @@ Partial Public Class Frmauthor
     ''' </summary>
     Private Function save_editorcontent_inaddmode1(ByVal strhtml As String) As String
         Dim strbodyval As String
-        strbodyval = SurroundingSub(strhtml)
+        strbodyval = functoret_htmlbody(strhtml)
 
         Dim musicfileloc As String
         Dim defaultfontname As String = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
@@ -500,7 +500,7 @@ Partial Public Class Frmauthor
     ''' Returns the inner HTML of body. The greedy .* runs to the last &lt;/body&gt;, and input with
     ''' no body tag comes back unchanged.
     ''' </summary>
-    Private Function SurroundingSub(ByVal strhtml As String) As String
+    Private Function functoret_htmlbody(ByVal strhtml As String) As String
         Dim options As RegexOptions
         options = RegexOptions.IgnoreCase Or RegexOptions.Singleline
         Dim htmlbody As String = ""

@@ -204,10 +204,10 @@ Partial Public Class Frmauthor
         Dim strhtmliplandtext As String = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
         Dim strrqdesc, strqiplines As String
         Dim regexOptions As RegexOptions = RegexOptions.Singleline Or RegexOptions.IgnoreCase
-        strres = SurroundingSub(strques)
+        strres = functoret_htmlbody(strques)
         strrqdesc = ""
         strqiplines = ""
-        ' An empty SurroundingSub result fails validation.
+        ' An empty functoret_htmlbody result fails validation.
         If strres <> "" Then  'strInTextBefore DOES START WITH <IMG -YES then check if image file exists
             strrqdesc = strres
             ' &nbsp; is turned into a space before the image scan.

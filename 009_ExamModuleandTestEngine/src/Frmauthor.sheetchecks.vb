@@ -330,7 +330,7 @@ Partial Public Class Frmauthor
     Private Function validate_htmltypeques(ByVal strques As String) As Boolean
 
         Dim blnresult As Boolean = True
-        Dim strFilepath As String = SurroundingSub(strques)
+        Dim strFilepath As String = functoret_htmlbody(strques)
         Dim tmpcharstarthtmltag As String = "<P STYLE=""margin-bottom: 0in""><FONT FACE=""Microsoft Sans Serif, sans-serif"">"
         Dim TripleString As String = ""
         Dim tmpfilepath As String = ""
