@@ -358,6 +358,7 @@ Partial Public Class frmcontent
             Or System.Net.SecurityProtocolType.Tls12
             Dim request As FtpWebRequest = CType(FtpWebRequest.Create(strftppath & "/" & strserverfolder & "/status/" & strfname), FtpWebRequest)
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            request.EnableSsl = True
             request.Method = WebRequestMethods.Ftp.UploadFile
             Dim bFile() As Byte = System.IO.File.ReadAllBytes(strtargetfile)
             Using strmfileloc As Stream = request.GetRequestStream()

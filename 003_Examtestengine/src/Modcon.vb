@@ -1042,6 +1042,7 @@ Module modcon
 
             ''pass the server credentials username and password
             request.Credentials = New System.Net.NetworkCredential(gstrserusername, gstrserpasswd)
+            request.EnableSsl = True
 
 
             ''Set the FtpWebRequest.Method property to one of the 'Upload' FTP action strings.

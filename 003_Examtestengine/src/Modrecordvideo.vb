@@ -57,6 +57,7 @@ Module Modrecordvideo
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim request As FtpWebRequest = DirectCast(WebRequest.Create(FTPAddress), FtpWebRequest)
                 request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                request.EnableSsl = True
                 request.Method = WebRequestMethods.Ftp.UploadFile
 
                 Dim fileContents As Byte() = IO.File.ReadAllBytes(fileToUpload)
@@ -111,6 +112,7 @@ Module Modrecordvideo
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
                 Dim request As FtpWebRequest = DirectCast(WebRequest.Create(FTPAddress), FtpWebRequest)
                 request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                request.EnableSsl = True
                 request.Method = WebRequestMethods.Ftp.UploadFile
 
                 Dim fileContents As Byte() = IO.File.ReadAllBytes(fileToUpload)
@@ -399,6 +401,7 @@ Module Modrecordvideo
             ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
             Dim request As FtpWebRequest = DirectCast(WebRequest.Create(FTPAddress), FtpWebRequest)
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            request.EnableSsl = True
             request.Method = WebRequestMethods.Ftp.UploadFile
 
             Dim fileContents As Byte() = IO.File.ReadAllBytes(fileToUpload)
@@ -448,6 +451,7 @@ Module Modrecordvideo
             ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
             Dim request1 As FtpWebRequest = CType(WebRequest.Create(strftpmainurl & "/" & struserfolname & "/user_video/" & gstruservidfoldename & "/"), FtpWebRequest)
             request1.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            request1.EnableSsl = True
             request1.Method = WebRequestMethods.Ftp.ListDirectory
             Try
                 Using response As FtpWebResponse = CType(request1.GetResponse(), FtpWebResponse)

@@ -898,6 +898,7 @@ Public Class frmexamconf
         FtpFolderCreate1("ExamSim", "uploader@mail.example", "<FTP_PASSWORD>")
         Dim studentListFTP As FtpWebRequest = CType(FtpWebRequest.Create("ftp://ftp.example/Adminconf/ExamSim/" & strtmpfile), FtpWebRequest)
         studentListFTP.Credentials = New NetworkCredential("uploader@mail.example", "<FTP_PASSWORD>")
+        studentListFTP.EnableSsl = True
         studentListFTP.Method = WebRequestMethods.Ftp.UploadFile
         Dim byteBuffer As Byte() = System.IO.File.ReadAllBytes(destpath)
         Dim ftpStream As Stream = studentListFTP.GetRequestStream
@@ -938,6 +939,7 @@ Public Class frmexamconf
 
         Dim fileUploadRequest As FtpWebRequest = WebRequest.Create("ftp://ftp.example/Adminconf/" + folder_name)
         fileUploadRequest.Credentials = New NetworkCredential(username, password)
+        fileUploadRequest.EnableSsl = True
         fileUploadRequest.Method = WebRequestMethods.Ftp.MakeDirectory
         Try
             Using resp As FtpWebResponse = CType(fileUploadRequest.GetResponse(), FtpWebResponse)
@@ -960,6 +962,7 @@ Public Class frmexamconf
 
         Dim fileUploadRequest As FtpWebRequest = WebRequest.Create("ftp://ftp.example/" + folder_name)
         fileUploadRequest.Credentials = New NetworkCredential(username, password)
+        fileUploadRequest.EnableSsl = True
         fileUploadRequest.Method = WebRequestMethods.Ftp.MakeDirectory
         Try
             Using resp As FtpWebResponse = CType(fileUploadRequest.GetResponse(), FtpWebResponse)

@@ -362,6 +362,7 @@ Partial Public Class frmgrade
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
             Dim reqftp As FtpWebRequest = DirectCast(FtpWebRequest.Create(strdirpath & "/" & strftpfoldername & "/" & "results" & "/" & strfilename), FtpWebRequest)
             reqftp.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            reqftp.EnableSsl = True
             reqftp.Method = WebRequestMethods.Ftp.UploadFile
             Dim fileContents As Byte() = IO.File.ReadAllBytes(strreqfullfoldpath)
             Dim requestStream As IO.Stream = reqftp.GetRequestStream()

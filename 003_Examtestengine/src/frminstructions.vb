@@ -349,6 +349,7 @@ L1:
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         request1 = DirectCast(WebRequest.Create(strsharedfolder & "/" & strfinalparentfolname & "/" & "user_video" & "/" & gstruservidfoldename), FtpWebRequest)
         request1.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+        request1.EnableSsl = True
         request1.Method = WebRequestMethods.Ftp.MakeDirectory
         Try
             Using resp = DirectCast(request1.GetResponse(), FtpWebResponse)

@@ -197,6 +197,7 @@ Module moduploadresults
             ' must already exist on the server, or the upload fails silently in the Catch.
             ftpcf = WebRequest.Create(strfilepath & "/" & strtmpdirname & "/results/" & strfilename)
             ftpcf.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            ftpcf.EnableSsl = True
             ftpcf.Method = WebRequestMethods.Ftp.UploadFile
 
             Dim strLocalI As String

@@ -695,6 +695,7 @@ Module modcon
 			request = DirectCast(System.Net.WebRequest.Create(strremotePath & "/" & strfoldname & "/user_video/" & gstruservidfoldename & "/" & strlocfname), System.Net.FtpWebRequest)
 			' The default for KeepAlive is true.  
 			request.Credentials = New System.Net.NetworkCredential(gstrserusername, gstrserpasswd)
+			request.EnableSsl = True
 			request.Method = System.Net.WebRequestMethods.Ftp.UploadFile
 
 			' Copy the contents of the file to the request stream.  
@@ -862,6 +863,7 @@ Module modcon
 		request = DirectCast(WebRequest.Create(strremotePath & "/" & strfoldname & "/user_video/" & gstruservidfoldename & "/"), System.Net.FtpWebRequest)
 		' The default for KeepAlive is true.  
 		request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+		request.EnableSsl = True
 		request.Method = WebRequestMethods.Ftp.ListDirectory
 
 
@@ -937,6 +939,7 @@ Module modcon
 
                 ' The default for KeepAlive is true.  
                 request.Credentials = New System.Net.NetworkCredential(gstrserusername, gstrserpasswd)
+                request.EnableSsl = True
 				request.Method = System.Net.WebRequestMethods.Ftp.UploadFile
 
 				' Copy the contents of the file to the request stream.  
@@ -1061,6 +1064,7 @@ Module modcon
 
                 ' The default for KeepAlive is true.  
                 request.Credentials = New System.Net.NetworkCredential(gstrserusername, gstrserpasswd)
+                request.EnableSsl = True
 				request.Method = System.Net.WebRequestMethods.Ftp.UploadFile
 
 				' Copy the contents of the file to the request stream.  

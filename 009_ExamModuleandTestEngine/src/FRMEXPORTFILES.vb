@@ -1777,6 +1777,7 @@ Public Class frmexportfiles
 
         Dim ftpRequest As FtpWebRequest = DirectCast(WebRequest.Create(fileUri), FtpWebRequest)
         ftpRequest.Credentials = New NetworkCredential(Modcon.gstrserusername, Modcon.gstrserpasswd)
+        ftpRequest.EnableSsl = True
         ftpRequest.Method = "SIZE"
 
         Try
@@ -2240,6 +2241,7 @@ Public Class frmexportfiles
                 System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
                 Dim Requestx As FtpWebRequest = DirectCast(FtpWebRequest.Create(tmpexpserverpath & "/" & timestring & "/" & strdestname), FtpWebRequest)
                 Requestx.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                Requestx.EnableSsl = True
 
                 Requestx.Method = "STOR"
                 ' The whole file is read into memory and written in one call.

@@ -320,6 +320,7 @@ Partial Public Class Frmauthor
                 ftpreq.UseBinary = True
                 ftpreq.KeepAlive = False
                 ftpreq.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                ftpreq.EnableSsl = True
                 ftpreq.Method = WebRequestMethods.Ftp.DownloadFile
                 ftpresp = ftpreq.GetResponse()
                 ftpStream = ftpresp.GetResponseStream()

@@ -275,6 +275,7 @@ Partial Public Class Frmauthor
 
                 Dim request As FtpWebRequest = WebRequest.Create(strftpserpath & "/" + strdestfilename)
                 request.Credentials = New NetworkCredential(gstrserusername.Normalize, gstrserpasswd.Normalize())
+                request.EnableSsl = True
                 request.Method = WebRequestMethods.Ftp.UploadFile
                 ' The whole template is read into memory and written in a single call.
                 Dim fileContents As Byte() = File.ReadAllBytes(Readfilepath)

@@ -139,6 +139,7 @@ Partial Public Class Frmauthor
             ' login dialog.
             request = DirectCast(WebRequest.Create(fileUri), FtpWebRequest)
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            request.EnableSsl = True
             request.Method = WebRequestMethods.Ftp.GetFileSize
 
             Try

@@ -394,6 +394,7 @@ Partial Public Class Frmauthor
                 ' Credentials are read again on every pass, so any change the login dialog makes
                 ' is used on the retry.
                 frequest.Credentials = New NetworkCredential(gstrserusername.Normalize(), gstrserpasswd.Normalize())
+                frequest.EnableSsl = True
                 frequest.Method = WebRequestMethods.Ftp.UploadFile
                 'open file to upload
                 BinaryReader = System.IO.File.ReadAllBytes(str1path)

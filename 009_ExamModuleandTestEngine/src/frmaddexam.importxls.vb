@@ -225,6 +225,7 @@ Partial Public Class frmaddexam
                 ' Sends the file with FTP STOR to the path from functoretfinalftppath, under the
                 ' fixed name SampleCandExcelfile.xls.
                 reqFTP.Credentials = New NetworkCredential(gstrserusername.Normalize(), gstrserpasswd.Normalize())
+                reqFTP.EnableSsl = True
 
                 reqFTP.Method = WebRequestMethods.Ftp.UploadFile
 

@@ -266,6 +266,7 @@ Partial Public Class frmaddexam
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Ssl3 Or System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 request = WebRequest.Create((ftpfinpath & "/" + uploadfileName + "/" + strprofpic))
                 request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                request.EnableSsl = True
                 request.Method = WebRequestMethods.Ftp.UploadFile
                 Dim filedata As Byte() = IO.File.ReadAllBytes(strfilefullpath)
                 Dim requestStream As IO.Stream = request.GetRequestStream
@@ -598,6 +599,7 @@ Partial Public Class frmaddexam
                 reqFTP.UseBinary = True
                 reqFTP.KeepAlive = False
                 reqFTP.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                reqFTP.EnableSsl = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
 
                 ioStream = reqFTP.GetResponse.GetResponseStream

@@ -1319,6 +1319,7 @@ Public Class frmcandidatedetails
                 Dim ftp As FtpWebRequest
                 ftp = DirectCast(FtpWebRequest.Create(strftpbasepath & "/" & strmode + "/" + strprofpic), FtpWebRequest)
                 ftp.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                ftp.EnableSsl = True
                 ftp.Method = System.Net.WebRequestMethods.Ftp.UploadFile
                 Dim fileContents As Byte() = IO.File.ReadAllBytes(strloadfilename)
                 Dim requestStream As System.IO.Stream = ftp.GetRequestStream

@@ -64,6 +64,7 @@ Partial Public Class frmdragndropmatchtype1
             FTP = CType(FtpWebRequest.Create(strftppath & "/" & commonpath & "/" & FilePathName), FtpWebRequest)
             ' Normalize applies Unicode form C to both strings before they are sent.
             FTP.Credentials = New NetworkCredential(gstrserusername.Normalize(), gstrserpasswd.Normalize())
+            FTP.EnableSsl = True
             FTP.Method = "STOR"
             ' The whole file is read into memory and written in one call.
             Dim b() As Byte = File.ReadAllBytes(strexhibitpathonftp)

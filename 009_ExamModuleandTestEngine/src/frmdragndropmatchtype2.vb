@@ -1741,6 +1741,7 @@ TryUploadFtp:
             Dim ftpReq As System.Net.FtpWebRequest
             ftpReq = CType(Net.WebRequest.Create(ftpPath & "/" & direcpath & "/" & remotefile), Net.FtpWebRequest)
             ftpReq.Credentials = New System.Net.NetworkCredential(gstrserusername.Normalize(), gstrserpasswd.Normalize())
+            ftpReq.EnableSsl = True
             ftpReq.Method = Net.WebRequestMethods.Ftp.UploadFile
             Dim bFile() As Byte = System.IO.File.ReadAllBytes(strLocalfile)
             Dim serverStream As IO.Stream = ftpReq.GetRequestStream()

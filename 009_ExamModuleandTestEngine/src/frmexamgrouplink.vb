@@ -1078,6 +1078,7 @@ Public Class frmexamgrouplink
         Dim request As FtpWebRequest = WebRequest.Create(fileUri)
         checkfor_ftploginfile()
         request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+        request.EnableSsl = True
         request.Method = WebRequestMethods.Ftp.GetFileSize
         Try
             Dim response As FtpWebResponse = request.GetResponse

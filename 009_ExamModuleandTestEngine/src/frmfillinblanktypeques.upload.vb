@@ -167,6 +167,7 @@ Startupload: If blnlogin = True Then
             ftpRequest = DirectCast(WebRequest.Create(strdestinationpath & "/" & strfoldername & "/" & strfilename), FtpWebRequest)
 
             ftpRequest.Credentials = New NetworkCredential(gstrserusername.Normalize, gstrserpasswd.Normalize)
+            ftpRequest.EnableSsl = True
             ftpRequest.Method = WebRequestMethods.Ftp.UploadFile
 
             ' The whole file is read into memory before the request stream opens. A missing file

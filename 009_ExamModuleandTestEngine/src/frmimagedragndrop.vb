@@ -2489,6 +2489,7 @@ ext1:
             ' create request and upload to server
             ftprequest = WebRequest.Create(strserver & "/" & strimgpath & "/" & uploadFTPath)
             ftprequest.Credentials = New NetworkCredential(gstrserusername.Normalize(), gstrserpasswd.Normalize())
+            ftprequest.EnableSsl = True
 
             ftprequest.Method = WebRequestMethods.Ftp.UploadFile
 

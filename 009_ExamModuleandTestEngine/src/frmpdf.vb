@@ -647,6 +647,7 @@ Start:
             ' The credentials are read again on every pass, so values changed by the login dialog
             ' apply to the retry.
             request.Credentials = New NetworkCredential(Modcon.gstrserusername.Normalize, Modcon.gstrserpasswd.Normalize)
+            request.EnableSsl = True
             request.Method = WebRequestMethods.Ftp.UploadFile
             Dim bfile As Byte() = File.ReadAllBytes(exhpath)
             Dim strm As Stream = request.GetRequestStream()

@@ -1293,6 +1293,7 @@ Public Class frmuserlogin
                 reqFTP.UseBinary = True
                 reqFTP.KeepAlive = False
                 reqFTP.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                reqFTP.EnableSsl = True
                 reqFTP.Method = WebRequestMethods.Ftp.DownloadFile
                 Dim ftpStream As IO.Stream = reqFTP.GetResponse.GetResponseStream
                 Dim localFileStream As New IO.FileStream(localDestinationFilePath, IO.FileMode.Create)

@@ -68,6 +68,7 @@ Partial Module modexportexam
             Try
                 Dim request As FtpWebRequest = DirectCast(WebRequest.Create(functoretfinalftppath() & "/" & strfolder & "/" & Path.GetFileName(strfile)), FtpWebRequest)
                 request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+                request.EnableSsl = True
                 request.Method = WebRequestMethods.Ftp.UploadFile
                 Dim bfile As Byte() = File.ReadAllBytes(App_path() & "\" & strfile)
                 Using strm As Stream = request.GetRequestStream()

@@ -167,6 +167,7 @@ Partial Module modexportexam
             checkfor_ftploginfile()
             Dim request As FtpWebRequest = DirectCast(WebRequest.Create(functoretfinalftppath() & "/" & strfolder), FtpWebRequest)
             request.Credentials = New NetworkCredential(gstrserusername, gstrserpasswd)
+            request.EnableSsl = True
             request.Method = WebRequestMethods.Ftp.MakeDirectory
             request.GetResponse().Close()
         Catch ex As WebException

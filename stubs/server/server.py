@@ -2070,13 +2070,14 @@ def serve(http_port=80, https_port=443, ftp_port=21, tls_dir=None):
         threading.Thread(target=s.serve_forever, daemon=True).start()
     if ftp_port:
         from pyftpdlib.authorizers import DummyAuthorizer
-        from pyftpdlib.handlers import FTPHandler
+        from pyftpdlib.handlers import FTPHandler, TLS_FTPHandler
         from pyftpdlib.servers import FTPServer
+        tls = tls_dir and os.path.exists(os.path.join(tls_dir, "server.pem"))
         auth = DummyAuthorizer()
         auth.add_user(FTP_USER, FTP_PASS, FILES, perm="elradfmwMT")
         # 009's frmexamgrouplink checks files by FTP with the account named in its code: read-only here.
         auth.add_user("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER", FILES, perm="elr")
-        class SuiteFTPHandler(FTPHandler):
+        class SuiteFTPHandler(TLS_FTPHandler if tls else FTPHandler):
             """The real server keeps each account's folder tree (status/, results/, user_video/, ...) ready;
             here a folder is made on the first upload into it."""
             def ftp_STOR(self, file, mode="w"):
@@ -2093,6 +2094,9 @@ def serve(http_port=80, https_port=443, ftp_port=21, tls_dir=None):
                     self._current_type = kept
 
         SuiteFTPHandler.authorizer = auth
+        if tls:  # the programs ask for TLS (AUTH TLS) before they log in
+            SuiteFTPHandler.certfile = os.path.join(tls_dir, "server.pem")
+            SuiteFTPHandler.keyfile = os.path.join(tls_dir, "server.key")
         SuiteFTPHandler.passive_ports = range(30000, 30100)
         ftp = FTPServer(("127.0.0.1", ftp_port), SuiteFTPHandler)
         print("server stand-in: http %s https %s ftp %s, data %s" % (http_port, https_port, ftp_port, DATA),

@@ -5,7 +5,7 @@
 #    www.google.com connectivity probe) at this machine;
 #  - the settings files (settings/*.inc, *.enc: the default server) in CommonApplicationData (/usr/share under
 #    Mono), where the programs read them; no config.inc, a user's own-server configuration;
-#  - a local certificate authority, trusted by the system and Mono's store, for the https hosts.
+#  - a local certificate authority, trusted by the system and Mono's store, for the https hosts and FTP's TLS.
 # Data: $SUITE_SERVER_DATA (default stubs/server/data): server.db, outbox.txt (mail), files/ (HTTP and FTP root).
 set -e
 HERE=$(cd "$(dirname "$0")" && pwd)
@@ -31,14 +31,15 @@ if [ "$("$PY" -c "import urllib.request as u; print(u.urlopen('http://127.0.0.1:
   echo "server stand-in already running on 127.0.0.1:$HTTP"; exit 0
 fi
 
-set +e   # https is optional: without openssl the programs' https hosts stay unanswered
+set +e   # https and FTP's TLS are optional: without openssl the programs' https hosts stay unanswered
 T=$DATA/tls
 if [ ! -s "$T/server.pem" ] && command -v openssl >/dev/null; then
   openssl req -x509 -newkey rsa:2048 -nodes -keyout "$T/ca.key" -out "$T/ca.pem" -days 3650 \
     -subj "/CN=Suite server stand-in CA" -addext "basicConstraints=critical,CA:TRUE" \
     -addext "keyUsage=critical,keyCertSign,cRLSign" >/dev/null 2>&1
   openssl req -newkey rsa:2048 -nodes -keyout "$T/server.key" -out "$T/server.csr" -subj "/CN=suite-standin" >/dev/null 2>&1
-  { printf 'subjectAltName=IP:127.0.0.1,DNS:localhost'; for h in $HOSTS; do printf ',DNS:%s' "$h"; done
+  # Mono matches an address only against the DNS names, so 127.0.0.1 (gserverurl's host) is one too.
+  { printf 'subjectAltName=IP:127.0.0.1,DNS:127.0.0.1,DNS:localhost'; for h in $HOSTS; do printf ',DNS:%s' "$h"; done
     printf '\nbasicConstraints=CA:FALSE\nextendedKeyUsage=serverAuth\n'; } > "$T/ext.cnf"
   openssl x509 -req -in "$T/server.csr" -CA "$T/ca.pem" -CAkey "$T/ca.key" -CAcreateserial -out "$T/server.pem" \
     -days 3650 -extfile "$T/ext.cnf" >/dev/null 2>&1
