@@ -484,10 +484,6 @@ Partial Public Class frmcontent
 
                         childnode.Expand()
                         parentNode.Expand()
-                        ' Once one third-level note is bookmarked, the rest of that second-level
-                        ' node's children and all their grandchildren are skipped, because the
-                        ' branch is already open.
-                        Exit For
                     End If
 
 

@@ -274,6 +274,15 @@ Public Class ContentTests
         CloseAll()
     End Sub
 
+    <Fact>
+    Public Sub Bookmarked_view_opens_a_level_three_section_after_a_bookmarked_note()
+        Dim f As frmcontent = Seed.Content("TMarkDeep_Tester_01-01-24")
+        Seed.Exec("update Tbl_Notes set bookmarked=True where notes_title in ('Counting','Integer facts')")
+        f.mnuviewbookmerkednotes.PerformClick()
+        Assert.True(Find(f, "1. Integers").IsExpanded)
+        CloseAll()
+    End Sub
+
     Private Shared Function Find(ByVal f As frmcontent, ByVal strtext As String) As TreeNode
         Return Seed.Find(f.tvwnotes.Nodes, strtext)
     End Function
