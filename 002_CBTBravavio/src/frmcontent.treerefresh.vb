@@ -496,6 +496,7 @@ Partial Public Class frmcontent
 
                             schildnode.Expand()
                             childnode.Expand()
+                            parentNode.Expand()
 
                         End If
 

@@ -283,6 +283,15 @@ Public Class ContentTests
         CloseAll()
     End Sub
 
+    <Fact>
+    Public Sub Bookmarked_view_opens_the_section_of_a_lone_level_three_bookmark()
+        Dim f As frmcontent = Seed.Content("TMarkLone_Tester_01-01-24")
+        Seed.Exec("update Tbl_Notes set bookmarked=True where notes_title='Integer facts'")
+        f.mnuviewbookmerkednotes.PerformClick()
+        Assert.True(f.tvwnotes.Nodes(0).IsExpanded)
+        CloseAll()
+    End Sub
+
     Private Shared Function Find(ByVal f As frmcontent, ByVal strtext As String) As TreeNode
         Return Seed.Find(f.tvwnotes.Nodes, strtext)
     End Function
