@@ -1012,7 +1012,7 @@ Public Class frmuserlogin
             sr.Close()
             If UBound(strarrfilecontent) > 0 Then
                 strattusername = strarrfilecontent(0)
-                strattpass = strarrfilecontent(1)
+                If strattusername = txtemailid.Text Then strattpass = strarrfilecontent(1) ''only the password saved for the typed email id
             End If
         End If
         functo_ret_authpass = strattpass
@@ -1038,7 +1038,7 @@ Public Class frmuserlogin
             sr.Close()
             If UBound(strarrfilecontent) > 0 Then
                 strattusername = strarrfilecontent(0)
-                strattpass = strarrfilecontent(1)
+                If strattusername = txtemailid.Text Then strattpass = strarrfilecontent(1) ''only the password saved for the typed email id
             End If
         End If
         functo_ret_adminpass = strattpass

@@ -92,6 +92,26 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Password_remembered_for_another_account_is_not_filled_in()
+        Using mb As New MsgBoxes
+            Dim email As String = Admin("start-remember@example.org")
+            Login("Admin", email, "adm123", remember:=True)
+            CloseAll()
+            Dim other As String = "start-remember-other@example.org"
+            MainPost("desktop_login_standard.php", "op=4&uemail=" & other & "&pwd=oth456&fname=Bo&lname=Ray&type=demo&ptype=enterprise")
+            Login("Admin", other, "oth456", remember:=True)
+            CloseAll()
+            Dim frm As New frmuserlogin
+            frm.Show()
+            Ctl(Of ComboBox)(frm, "cbologin").Text = "Admin"
+            Run(frm, "cbologin_SelectedIndexChanged")
+            Ctl(Of TextBox)(frm, "txtemailid").Text = email
+            Run(frm, "txtpassword_GotFocus")
+            Assert.Equal("", Ctl(Of TextBox)(frm, "txtpassword").Text)
+        End Using
+    End Sub
+
     ''' <summary>The mail the server stand-in sends goes to its outbox.</summary>
     Private Function Outbox() As String
         Dim f As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../../stubs/server/data/outbox.txt"))
