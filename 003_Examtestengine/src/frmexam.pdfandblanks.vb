@@ -341,8 +341,6 @@ Partial Public Class frmexam
                         pos = InStr(strword, "********")
                         If pos <= 0 Then
                             Exit Do
-                        Else
-                            strword = Mid(strword, pos + 8)
                         End If
                     Loop
                 End If

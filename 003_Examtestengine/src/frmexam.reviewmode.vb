@@ -134,7 +134,6 @@ Partial Public Class frmexam
                     IntDragNo = IntDragNo + 1
                     intansenteredpos = InStr(subCaption, "********")
                     Do While intansenteredpos > 0
-                        subCaption = Mid(subCaption, intansenteredpos + 8)
 
                         'Create label to enter the answer.
                         ReDim Preserve modcon.lblfillans1(IntDragNo)

@@ -105,6 +105,25 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub BlanksSharingAWordAreAllShownWithTheTextAfterThem()
+        StartExam("SeedFBWord")
+        'FB1 (question 10): three blanks in one word, with text after the last
+        Exec("update Questions set QName='Name them: ********/********/********end' where QId=10")
+        Exec("insert into FillNBlankType1 values (2,'Milan',NULL,10,Yes)") : Exec("insert into FillNBlankType1 values (3,'Turin',NULL,10,Yes)")
+        Dim frm As New frmexam() With {.Text = "Exam1"}
+        frm.Show()
+        Application.DoEvents()
+        Invoke(frm, "numqusbut_click", modcon.numqusbut(9), EventArgs.Empty)
+        Assert.Equal(2, UBound(modcon.txtfillans))
+        Assert.Equal("end", modcon.lblfilltypeques(UBound(modcon.lblfilltypeques)).Text)
+        'the correct answer as review shows it: three answers, then the same text
+        Invoke(frm, "display_correctanswerfor_fillinblank")
+        Assert.Equal(2, UBound(modcon.lblfillans1))
+        Assert.Equal("end", modcon.lblfilltypeques1(UBound(modcon.lblfilltypeques1)).Text)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ExamIsTakenAnsweredAndGraded()
         StartExam("SeedTake")
         Dim frm As New frmexam() With {.Text = "Exam1"}
