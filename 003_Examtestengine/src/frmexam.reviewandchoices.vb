@@ -303,8 +303,8 @@ Partial Public Class frmexam
             '
             disabletest_simletctls()
         ElseIf strQuestType = "DT2" Or strQuestType = "DT3" Then
-            ' Only the first ten drag labels of each column are disabled.
-            For i As Integer = 0 To 9
+            ' All twelve drag labels of each column are disabled.
+            For i As Integer = 0 To 11
                 If lbldragtype2qus(i).Visible = True Then
                     lbldragtype2qus(i).Enabled = False
                 End If

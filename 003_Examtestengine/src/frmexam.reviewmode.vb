@@ -555,12 +555,12 @@ Partial Public Class frmexam
         ElseIf strQuestType = "SML" Then
             disabletest_simletctls()
         ElseIf strQuestType = "DT2" Or strQuestType = "DT3" Then
-            For intcnt = 0 To 9
+            For intcnt = 0 To 11
                 If modcon.lbldragtype2qus(intcnt).Visible = True Then
                     modcon.lbldragtype2qus(intcnt).Enabled = False
                 End If
             Next
-            For intcnt = 0 To 9
+            For intcnt = 0 To 11
                 If modcon.lbldragtype2ans(intcnt).Visible = True Then
                     modcon.lbldragtype2ans(intcnt).Enabled = False
                 End If

@@ -123,6 +123,32 @@ Public Class EngineTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>The DT3 question (8) with the twelve slots its editor allows, shown in the exam.</summary>
+    Private Shared Function ShowTwelveSlotDragQuestion(ByVal strfolder As String) As frmexam
+        StartExam(strfolder)
+        Exec("delete from DragNDrop1 where QId=8")
+        For i As Integer = 1 To 12
+            Exec("insert into DragNDrop1 values (" & i & ",'q" & i & "','a" & i & "',NULL,8)")
+        Next
+        Dim frm As New frmexam() With {.Text = "Exam1"}
+        frm.Show()
+        Application.DoEvents()
+        Invoke(frm, "numqusbut_click", modcon.numqusbut(7), EventArgs.Empty)
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub DragQuestionOfTwelveSlotsIsLockedWhole()
+        Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Locked")
+        'the result display, then the review, lock every slot
+        Invoke(frm, "procto_dispstatus")
+        Assert.False(modcon.lbldragtype2qus(11).Enabled Or modcon.lbldragtype2ans(11).Enabled)
+        modcon.lbldragtype2qus(11).Enabled = True : modcon.lbldragtype2ans(11).Enabled = True
+        Invoke(frm, "procto_dispbutstatus_inrevmode")
+        Assert.False(modcon.lbldragtype2qus(11).Enabled Or modcon.lbldragtype2ans(11).Enabled)
+        frm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub ExamIsTakenAnsweredAndGraded()
         StartExam("SeedTake")
