@@ -548,7 +548,7 @@ Partial Public Class frmexam
         Dim intcntrl As Integer = 0
         Dim intquesteliminatcount As Integer = 0
         Dim intcount As Integer = 0
-        For intcntrl = 0 To 9
+        For intcntrl = 0 To 11
             If lbldragtype2qus(intcntrl).Visible = True Then
                 checkfordragtype2quslen(intcntrl)
                 intquesteliminatcount = intquesteliminatcount + 1
@@ -559,7 +559,7 @@ Partial Public Class frmexam
         intcount = 0
         ' Answer labels are measured here only for DT2.
         If strQuestType = "DT2" Then
-            For intcntrl = 0 To 9
+            For intcntrl = 0 To 11
                 If lbldragtype2ans(intcntrl).Visible = True Then
                     checkfordragtype2anslen(intcntrl)
                     intcount = intcount + 1
@@ -585,7 +585,7 @@ Partial Public Class frmexam
             mxqusht = mxqusht
         End If
 
-        For intcntrl = 0 To 9
+        For intcntrl = 0 To 11
             If lbldragtype2qus(intcntrl).Visible = True Then
                 ' AutoSize is turned off so the assigned size is kept instead of being recomputed
                 ' from the text.
@@ -611,7 +611,7 @@ Partial Public Class frmexam
 
         Next
 
-        For intcntrl = 0 To 9
+        For intcntrl = 0 To 11
             If lbldragtype2ans(intcntrl).Visible = True Then
                 lbldragtype2ans(intcntrl).AutoSize = False
                 lbldragtype2ans(intcntrl).Size = New Drawing.Size(mxquswt, mxqusht)

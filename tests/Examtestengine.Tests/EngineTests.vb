@@ -138,6 +138,15 @@ Public Class EngineTests
     End Function
 
     <Fact>
+    Public Sub DragQuestionOfTwelveSlotsShowsEverySlot()
+        Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Shown")
+        'the last slot is as wide as the first and sits under the one before
+        Assert.Equal(modcon.lbldragtype2ans(0).Width, modcon.lbldragtype2ans(11).Width)
+        Assert.True(modcon.lbldragtype2ans(11).Top > modcon.lbldragtype2ans(10).Top)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub DragQuestionOfTwelveSlotsIsLockedWhole()
         Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Locked")
         'the result display, then the review, lock every slot
