@@ -159,6 +159,23 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub ExamConfigurationKeepsEnableLogin()
+        SeedExam.Open("SeedConf")
+        Exec("update AdminConfig set EnableLogin=Yes")
+        Dim frm As New frmexamconf("")
+        frm.Show()
+        Application.DoEvents()
+        'OK stores the form, then confirms with a message box, answered here
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(f) f.Close())
+        tmr.Start()
+        Invoke(frm, "save_adminconf")
+        tmr.Dispose()
+        frm.Dispose()
+        Assert.Equal(True, CBool(Scalar("select EnableLogin from AdminConfig")))
+    End Sub
+
+    <Fact>
     Public Sub ExamIsTakenAnsweredAndGraded()
         StartExam("SeedTake")
         Dim frm As New frmexam() With {.Text = "Exam1"}
