@@ -82,13 +82,7 @@ Public Class StartTests
             Login("Admin", email, "adm123", remember:=True)
             Assert.True(File.Exists(Path.Combine(UserDir, "adminpass.enc")))
             CloseAll()
-            Dim frm As New frmuserlogin
-            frm.Show()
-            Ctl(Of ComboBox)(frm, "cbologin").Text = "Admin"
-            Run(frm, "cbologin_SelectedIndexChanged")
-            Ctl(Of TextBox)(frm, "txtemailid").Text = email
-            Run(frm, "txtpassword_GotFocus")
-            Assert.Equal("adm123", Ctl(Of TextBox)(frm, "txtpassword").Text)
+            Assert.Equal("adm123", FilledPassword(email))
         End Using
     End Sub
 
@@ -102,15 +96,20 @@ Public Class StartTests
             MainPost("desktop_login_standard.php", "op=4&uemail=" & other & "&pwd=oth456&fname=Bo&lname=Ray&type=demo&ptype=enterprise")
             Login("Admin", other, "oth456", remember:=True)
             CloseAll()
-            Dim frm As New frmuserlogin
-            frm.Show()
-            Ctl(Of ComboBox)(frm, "cbologin").Text = "Admin"
-            Run(frm, "cbologin_SelectedIndexChanged")
-            Ctl(Of TextBox)(frm, "txtemailid").Text = email
-            Run(frm, "txtpassword_GotFocus")
-            Assert.Equal("", Ctl(Of TextBox)(frm, "txtpassword").Text)
+            Assert.Equal("", FilledPassword(email))
         End Using
     End Sub
+
+    ''' <summary>The password a new admin login form fills in for the typed email id.</summary>
+    Private Function FilledPassword(ByVal email As String) As String
+        Dim frm As New frmuserlogin
+        frm.Show()
+        Ctl(Of ComboBox)(frm, "cbologin").Text = "Admin"
+        Run(frm, "cbologin_SelectedIndexChanged")
+        Ctl(Of TextBox)(frm, "txtemailid").Text = email
+        Run(frm, "txtpassword_GotFocus")
+        Return Ctl(Of TextBox)(frm, "txtpassword").Text
+    End Function
 
     ''' <summary>The mail the server stand-in sends goes to its outbox.</summary>
     Private Function Outbox() As String
