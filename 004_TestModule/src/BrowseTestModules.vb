@@ -327,7 +327,7 @@ Public Class BrowseTestModules
                 ' Temp\<name>.auth.
                 _Downloader.DownloadFileWithProgress(DownURl, FileProgram & GetFileNameFromURL(DownURl))
 
-                If (usrresp = True) Then
+                If (_Downloader.usrresp = True) Then
                     Dim Downloadpath As String = ProgramData_Path() & "\Temp"
                     Dim ZipNamestring As String = DownURl.Split("/").Last()
 

@@ -183,6 +183,26 @@ Public Class LauncherTests
     End Sub
 
     <Fact>
+    Public Sub Library_download_that_fails_after_a_good_one_stops_before_the_install()
+        Dim strauth As String = Seed.Package("exam.enc", "TMLib_Tester_01-01-24", "1")
+        Using wc As New Net.WebClient With {.Credentials = New Net.NetworkCredential("laasdemo", "laasdemo-ftp")}
+            wc.UploadFile("ftp://exam-files.example/Laasdemo/TMLib.auth", strauth)
+        End Using
+        Dim f As New BrowseTestModules
+        Dialogs.Watch()
+        Seed.Invoke(f, "DownloadTest", "http://127.0.0.1/Laasdemo/TMLib.auth")
+        Assert.Contains("Test module added successfully.", Dialogs.All())
+        Assert.True(File.Exists(Path.Combine(Seed.PD, "TMLib_Tester_01-01-24", "exam.enc")))
+        ' A second download that fails stops there: nothing is unpacked from the file it did not get.
+        Dialogs.Watch()
+        Seed.Invoke(f, "DownloadTest", "http://127.0.0.1/Laasdemo/TMLibMissing.auth")
+        Assert.StartsWith("An error has occured during download", Dialogs.All())
+        Assert.DoesNotContain("Error:", Dialogs.All())
+        f.Dispose()
+        Directory.Delete(Path.Combine(Seed.PD, "TMLib_Tester_01-01-24"), True)
+    End Sub
+
+    <Fact>
     Public Sub Author_login_starts_the_demo_author_module()
         Dim f As frmTestModule = Seed.Launcher()
         Dim strcmd As String = Seed.Started("ExamModuleDemo.exe", Sub() f.cmdLogin.PerformClick())
