@@ -63,9 +63,10 @@ Partial Public Class Frmauthor
         End If
         Try
             If strdbpath <> "" Then
-                ' The workbook path is relative to App_path. Excel 8.0 means the .xls format
-                ' through the Jet 4.0 provider, which loads only in a 32-bit process.
-                oledbcon = New OleDb.OleDbConnection("provider=Microsoft.jet.OLEDB.4.0;Data Source=" & Modcon.App_path() & "\" & strdbpath & ";Extended Properties=Excel 8.0;")
+                ' The workbook path is relative to the import_questions folder that opendialog
+                ' copied it into. Excel 8.0 means the .xls format through the Jet 4.0 provider,
+                ' which loads only in a 32-bit process.
+                oledbcon = New OleDb.OleDbConnection("provider=Microsoft.jet.OLEDB.4.0;Data Source=" & Modcon.App_path() & "\import_questions\" & strdbpath & ";Extended Properties=Excel 8.0;")
                 oledbcon.Open()
                 ' Each worksheet or named range comes back as one TABLE_NAME, such as Sheet1$, and
                 ' each is imported as its own table.
@@ -158,7 +159,7 @@ Partial Public Class Frmauthor
                             strpath = strexplnkav
                             strexcelfile = Path.GetFileName(strpath)
                             strexplnkav = Path.GetFileName(strexplnkav)
-                            copy_thefiles(strpath, strexcelfile)
+                            copy_thefiles_toapppath(strpath, strexcelfile)
                             strdifftyp = strdiff & "#" & strexplnkav
                         Else
                             strdifftyp = strdiff
@@ -167,7 +168,7 @@ Partial Public Class Frmauthor
                             strpath = strquesav
                             strexcelfile = Path.GetFileName(strquesav)
                             strquesav = Path.GetFileName(strquesav)
-                            copy_thefiles(strpath, strexcelfile)
+                            copy_thefiles_toapppath(strpath, strexcelfile)
                             strPassportPath = strquesav
                         Else
                             strPassportPath = ""

@@ -64,8 +64,8 @@ Partial Public Class Frmauthor
             If strfilename <> "" Then
 
                 ' The Jet 4.0 provider with Excel 8.0 reads .xls workbooks, and the name is taken
-                ' relative to App_path.
-                dcon_importexcel = New OleDbConnection("provider=Microsoft.jet.OLEDB.4.0;Data Source=" & App_path() & "\" & strfilename & ";Extended Properties=Excel 8.0;")
+                ' relative to the import_questions folder that opendialog copied the file into.
+                dcon_importexcel = New OleDbConnection("provider=Microsoft.jet.OLEDB.4.0;Data Source=" & App_path() & "\import_questions\" & strfilename & ";Extended Properties=Excel 8.0;")
                 dcon_importexcel.Open()
 
                 schemadatat = dcon_importexcel.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
@@ -86,7 +86,7 @@ Partial Public Class Frmauthor
                     dcon_importexcel.Close()
                     ' One sheet with unexpected columns stops the whole import, even when earlier
                     ' sheets have already been processed.
-                    If validatecolumninfo(dtbl) = False Then
+                    If validatecolumninfo_forhtml(dtbl) = False Then
                         MsgBox("Unable import,invalid excel file format", MsgBoxStyle.Information, "import from excel")
                         Me.Cursor = Cursors.Default
                         Return False
@@ -134,7 +134,7 @@ Partial Public Class Frmauthor
                         strquesfile = Path.GetFileName(strquespath)
                         ' Copied before the explanation is checked, so a later rejection leaves
                         ' this file copied.
-                        copy_thefiles(strquespath, strquesfile)
+                        copy_thefiles_toapppath(strquespath, strquesfile)
                         strquestion = System.IO.Path.GetFileName(strquestion)
                         ' Apostrophes are doubled, e.g. "it's.pdf" becomes "it''s.pdf".
                         strquestion = Replace(strquestion, "'", "''")
@@ -158,7 +158,7 @@ Partial Public Class Frmauthor
                         Dim strexplnpath, strexplnfile As String
                         strexplnpath = strexpln
                         strexplnfile = Path.GetFileName(strexplnpath)
-                        copy_thefiles(strexplnpath, strexplnfile)
+                        copy_thefiles_toapppath(strexplnpath, strexplnfile)
                         strexpln = System.IO.Path.GetFileName(strexpln)
                         strexpln = Replace(strexpln, "'", "''")
                         strexpln = replace_doublequotes(strexpln)
@@ -166,7 +166,7 @@ Partial Public Class Frmauthor
 
                         If strquesaudavailablepath <> "" Then
 
-                            copy_thefiles(strquesaudavailablepath, Path.GetFileName(strquesaudavailablepath))
+                            copy_thefiles_toapppath(strquesaudavailablepath, Path.GetFileName(strquesaudavailablepath))
                             strquesaudavailablepath = Path.GetFileName(strquesaudavailablepath)
                             ' The difficulty code and audio file name are joined with "#", e.g.
                             ' "B" and "a.mp3" give "B#a.mp3".
@@ -180,7 +180,7 @@ Partial Public Class Frmauthor
                             strimpfil = Path.GetFileName(strimagepath)
                             strimportfilpath = strimagepath
                             strimagepath = Path.GetFileName(strimagepath)
-                            copy_thefiles(strimportfilpath, strimpfil)
+                            copy_thefiles_toapppath(strimportfilpath, strimpfil)
 
                         End If
                         'check qus audio file is available
@@ -189,7 +189,7 @@ Partial Public Class Frmauthor
                             strimpfil = Path.GetFileName(strexplnqusavailablepath)
                             strimpquesaudpath = strexplnqusavailablepath
                             strexplnqusavailablepath = Path.GetFileName(strexplnqusavailablepath)
-                            copy_thefiles(strimpquesaudpath, strimpfil)
+                            copy_thefiles_toapppath(strimpquesaudpath, strimpfil)
                             ' With no image the value stays "NA", so the result is e.g.
                             ' "NA#q.wav".
                             strimagepath = strimagepath & "#" & strexplnqusavailablepath
@@ -271,6 +271,9 @@ Partial Public Class Frmauthor
 
 
                         End If
+                        strquesttype = gstrqtype
+                        save_question_detailsto_server(strquestion, strdifflevel, strimagepath, "1", strexpln, strcategory, stroption1col, stroption2col, stroption3col, stroption4col, stroption5col, stroption6col,
+                                                       stroption1, stroption2, stroption3, stroption4, stroption5, stroption6, strsubcategory)
 
                     Next
                     Me.Cursor = Cursors.Default

@@ -51,11 +51,16 @@ Public Class SheetImportTests
             Next
         End Using
         File.Delete(desk)
-        Dim cells = Function(n As Integer, vals As IEnumerable(Of String)) "<row r=""" & n & """>" & String.Concat(vals.Select(Function(v, i) If(v = "", "",
-            "<c r=""" & Chr(65 + i) & n & """ t=""inlineStr""><is><t>" & Security.SecurityElement.Escape(v) & "</t></is></c>"))) & "</row>"
         Dim name As String = Path.GetFileNameWithoutExtension(sample) & ".xlsx"
         Directory.CreateDirectory(Path.Combine(AppDir(), folder))
-        Dim xlsx As String = Path.Combine(AppDir(), folder, name)
+        WriteSheet(Path.Combine(AppDir(), folder, name), header, row)
+        Return name
+    End Function
+
+    ''' <summary>Saves a one-sheet .xlsx: the header and one row under it (columns the row has no value for left empty).</summary>
+    Private Shared Sub WriteSheet(xlsx As String, header As IEnumerable(Of String), row As Dictionary(Of String, String))
+        Dim cells = Function(n As Integer, vals As IEnumerable(Of String)) "<row r=""" & n & """>" & String.Concat(vals.Select(Function(v, i) If(v = "", "",
+            "<c r=""" & Chr(65 + i) & n & """ t=""inlineStr""><is><t>" & Security.SecurityElement.Escape(v) & "</t></is></c>"))) & "</row>"
         File.Delete(xlsx)
         Using zip As ZipArchive = ZipFile.Open(xlsx, ZipArchiveMode.Create)
             For Each part As String() In {
@@ -68,8 +73,22 @@ Public Class SheetImportTests
                 End Using
             Next
         End Using
-        Return name
-    End Function
+    End Sub
+
+    ''' <summary>Picks the file in the next open-file dialog the program shows, as a user types its name and presses Open.</summary>
+    Private Shared Sub Pick(file As String)
+        Dim picker As New Timer With {.Interval = 200}
+        Dim field = Function(dlg As Object, n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(dlg)
+        AddHandler picker.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                        Dim dlg As Object = f.GetType().GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)
+                                        picker.Stop()
+                                        CType(field(dlg, "fileNameComboBox"), ComboBox).Text = file
+                                        CType(field(dlg, "openSaveButton"), Button).PerformClick()
+                                    Next
+                                End Sub
+        picker.Start()
+    End Sub
 
     <Fact>
     Public Sub Sample_question_sheet_downloads_and_imports_back()
@@ -136,6 +155,32 @@ Public Class SheetImportTests
         Using frm As New Frmauthor
             frm.GetType().GetField("strquesttype", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, "S")
             Assert.Equal(7, CInt(Run(frm, "check_question_alreadyexists", "Two plus two?", "4", "5", "6", "7", "NA", "NA", "1", "0", "0", "0", "NA", "NA")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Pdf_question_sheet_saves_each_row_with_its_files()
+        Using mb As New MsgBoxes
+            NewAdmin()
+            gfoldername = "Pdfs" & stamp
+            MainPost("AuthorCreatedb.php", "op=1&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&examnumber=1&authname=Ann")
+            MainPost("AuthorExamOperations.php", "op=1&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&category=General&categorymin=50&categorypass=20&categorymust=0&as=1")
+            Dim dir As String = Path.Combine(Path.GetTempPath(), "pdfs-" & stamp)
+            Directory.CreateDirectory(dir)
+            For Each pdf As String In {"q1.pdf", "why1.pdf"}
+                File.WriteAllText(Path.Combine(dir, pdf), "%PDF-1.4" & vbLf & "%%EOF" & vbLf)
+            Next
+            WriteSheet(Path.Combine(dir, "pdfs.xlsx"), {"Question", "Option1", "Option2", "Option3", "Option4", "Option5", "Option6", "correctanswer", "Difficulty Level",
+                "Category", "Sub Category", "Qusavpath", "Expln", "Explnavpath", "Image Path"}, New Dictionary(Of String, String) From {
+                {"Question", Path.Combine(dir, "q1.pdf")}, {"Option1", "x"}, {"Option2", "y"}, {"correctanswer", "o2"}, {"Difficulty Level", "B"},
+                {"Category", "General"}, {"Expln", Path.Combine(dir, "why1.pdf")}})
+            Dim frm As New Frmauthor
+            frm.Show()
+            frm.rdopdftype.Checked = True
+            Pick(Path.Combine(dir, "pdfs.xlsx"))
+            Assert.True(CBool(Run(frm, "importqus_database_pdf")), mb.ToString())
+            Assert.Equal("PDF", MainPost("AuthorExamOperations.php", "op=15&candidateid=" & gstrcandid & "&examname=" & gfoldername & "&startqid=1"))
+            Assert.Equal(File.ReadAllBytes(Path.Combine(dir, "q1.pdf")), New Net.WebClient().DownloadData(gserverurl & "/User" & gstrcandid & "_" & gfoldername & "/q1.pdf"))
         End Using
     End Sub
 
