@@ -536,7 +536,9 @@ Partial Public Class frmaddexam
                 Exit Sub
             End If
         Catch ex As Exception
-
+            ' The import's own Catch shows the message and stops before any row is saved, since
+            ' with no list every existing candidate would be saved again as new.
+            Throw
         End Try
 
     End Sub
@@ -599,6 +601,8 @@ Partial Public Class frmaddexam
                     intcount = intcount + 1
 
                 Next
+            Else
+                Throw New WebException("Could not download " & str_filename)
             End If
         End If
     End Sub

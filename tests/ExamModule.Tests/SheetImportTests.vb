@@ -184,6 +184,40 @@ Public Class SheetImportTests
         End Using
     End Sub
 
+    ''' <summary>An account that holds a candidate, on a server whose list of candidates can't be downloaded: the import
+    ''' stops rather than post the sheet's candidate as a new one.</summary>
+    <Fact>
+    Public Sub Candidate_import_stops_when_the_list_of_candidates_cannot_be_read()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim url As String = "http://127.0.0.1:" & CType(free.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        free.Stop()
+        Dim posts As New Concurrent.ConcurrentQueue(Of String)
+        Using http As New Net.HttpListener, mb As New MsgBoxes
+            http.Prefixes.Add(url)
+            http.Start()
+            Dim serve As New Threading.Thread(Sub()
+                                                  Do
+                                                      Dim c As Net.HttpListenerContext = http.GetContext()
+                                                      Dim body As String = New StreamReader(c.Request.InputStream).ReadToEnd()
+                                                      posts.Enqueue(body)
+                                                      ' op 6 says the account has candidates; the download of their list fails.
+                                                      c.Response.StatusCode = If(c.Request.HttpMethod = "GET", 404, 200)
+                                                      Dim reply() As Byte = Text.Encoding.UTF8.GetBytes(If(body.Contains("op=6&"), "2", "1"))
+                                                      c.Response.OutputStream.Write(reply, 0, reply.Length)
+                                                      c.Response.Close()
+                                                  Loop
+                                              End Sub) With {.IsBackground = True}
+            serve.Start()
+            gserverurl = url & "Laasdemo" : gstrmode = "1" : gstrcandid = "1"
+            Directory.CreateDirectory(Path.Combine(AppDir(), "import_candidates"))
+            File.WriteAllText(Path.Combine(AppDir(), "import_candidates", "known.csv"), "Slno,Name,UserId,EmailId,Password,ProfilePic,ClassName,SectionName,GroupName" & vbCrLf &
+                              "1,Kim Known,kimk,kim@example.org,secret1,,ClassK,SecK,GrpK" & vbCrLf)
+            Run(New frmaddexam, "procto_import_candidatedetails_fromcsv", "known.csv")
+            Assert.DoesNotContain(posts, Function(p) p.Contains("candemailid=kim@example.org"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Sample_candidate_sheet_imports_into_an_account_without_candidates_and_the_password_is_stored_encoded()
         Using mb As New MsgBoxes
