@@ -1155,6 +1155,7 @@ Public Class frmtestlet
         txtnosubqus.Text = ""
         txtexhibit.Text = ""
         txtexpln.Text = ""
+        strexpln = ""
         butsave.Enabled = False
         lblqid.Text = Getmaxno(True, 0)
         gintqid = CShort(lblqid.Text)

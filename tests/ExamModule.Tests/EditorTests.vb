@@ -213,6 +213,33 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Second_testlet_of_a_session_keeps_only_its_own_explanation()
+        IO.File.Delete(IO.Path.Combine(App_path(), Exam, "author_db.mdb"))
+        gstrqtype = "TL" : gstrevent = "a"
+        Use(New frmtestlet, Sub(f)
+                                For Each why As String In {"First why", "Second why"}
+                                    f.txtscqus.Text = "Scenario"
+                                    f.txtnosubqus.Text = "2"
+                                    GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtnosubqus, {EventArgs.Empty})
+                                    f.cboCategory.Text = "Algebra"
+                                    For Each expln As String In {why, ""}
+                                        f.txtscsubqus.Text = why & " part"
+                                        f.optsingans.Checked = True
+                                        For i As Integer = 1 To 4
+                                            Box(Of TextBox)(f, "txtans" & i).Text = "choice " & i
+                                        Next
+                                        Box(Of CheckBox)(f, "chkans1").Checked = True
+                                        f.txtexpln.Text = expln
+                                        f.butsave.PerformClick()
+                                    Next
+                                    f.butprevious.PerformClick()
+                                    f.butaddnew.PerformClick()
+                                Next
+                            End Sub)
+        Assert.True("Second why" = CStr(Scalar("select Expln from Questions where QId=2")), String.Join(" | ", Messages))
+    End Sub
+
+    <Fact>
     Public Sub Question_of_another_type_is_inserted_at_the_current_position()
         Post("AuthorExamOperations.php", "&op=5&candidateid=1&as=1&examname=" & Exam & "&qname=old&difflevel=B&qtype=S&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=S&ans1=a&ans2=b&c1=1&c2=0")
         gintqid = 1 : gstrevent = "I" : gstrqtype = "S"
