@@ -477,8 +477,8 @@ Public Class frmrevqusreport
         Return strtmpans
     End Function
     ''' <summary>
-    ''' "NA" in AnsSel marks a blank that was left empty. If every visible blank is "NA", or there
-    ''' are none, the result is "Not answered".
+    ''' "NA" in AnsSel marks a blank that was left empty, and a null one a blank never shown. If
+    ''' every visible blank is "NA" or null, or there are none, the result is "Not answered".
     ''' </summary>
     Private Function fetchansidanssel_forFB1(ByVal shqid As Integer) As String
         Dim ocomreader As OleDb.OleDbDataReader
@@ -488,7 +488,7 @@ Public Class frmrevqusreport
         ocom = New OleDb.OleDbCommand("select * from FillNBlankType1 where qid=" & shqid & " and AnsCtlVisible = true", con)
         ocomreader = ocom.ExecuteReader
         Do While ocomreader.Read
-            strtmpans = ocomreader("AnsSel")
+            strtmpans = IIf(IsDBNull(ocomreader("AnsSel")), "NA", ocomreader("AnsSel"))
             If strtmpans <> "NA" Then
                 strans = strans & strtmpans & ","
             End If
@@ -930,7 +930,7 @@ Public Class frmrevqusreport
                 'to fetch all the incorrectly answered questions
                 If shvalue = 2 Then
                     Try
-                        If strqtype = "S" Or strqtype = "M" Then
+                        If strqtype = "S" Or strqtype = "M" Or strqtype = "FB1" Then
                             procto_addtodocument(strquestext, "t", doc)
                             If strexhibitname <> "NA" Then
                                 strexhibitname = App_path() & "\" & strexhibitname
@@ -1137,7 +1137,7 @@ Public Class frmrevqusreport
                 'to fetch all the unanswered questions
                 If shvalue = 0 Then
                     Try
-                        If strqtype = "S" Or strqtype = "M" Then
+                        If strqtype = "S" Or strqtype = "M" Or strqtype = "FB1" Then
                             procto_addtodocument(strquestext, "t", doc)
                             If strexhibitname <> "NA" Then
                                 strexhibitname = App_path() & "\" & strexhibitname
@@ -1146,11 +1146,15 @@ Public Class frmrevqusreport
                             strtmpansind = "Answers:"
                             procto_addtodocument(strtmpansind, "t", doc)
 
-                            Dim frm As New frmcaptureimage(strtypeand_qid, strquestext, "a")
-                            frm.ShowDialog()
-                            strimgpath = App_path() & "\results\img_mcsa.jpg"
-                            procto_addtodocument(strimgpath, "i", doc)
-                            procto_addtodocument(strcoransweredtext, "t", doc)
+                            If strqtype = "S" Or strqtype = "M" Then
+                                Dim frm As New frmcaptureimage(strtypeand_qid, strquestext, "a")
+                                frm.ShowDialog()
+                                strimgpath = App_path() & "\results\img_mcsa.jpg"
+                                procto_addtodocument(strimgpath, "i", doc)
+                                procto_addtodocument(strcoransweredtext, "t", doc)
+                            ElseIf strqtype = "FB1" Then
+                                procto_addtodocument(strselanstexts, "t", doc)
+                            End If
                             procto_addtodocument(strans, "t", doc)
                             procto_addtodocument(strquestexpln, "t", doc)
                         ElseIf strqtype = "PDF" Then
