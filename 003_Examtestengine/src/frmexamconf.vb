@@ -499,9 +499,8 @@ Public Class frmexamconf
             If bst = CheckState.Checked Then
                 tmpexname = chknumexams.Items.Item(cntr)
                 If tmpexname <> "" Then
-                    ' Only the last character of the item text is taken as the exam number, so
-                    ' this mapping holds for Exam1 to Exam9.
-                    tmpexamnum = Microsoft.VisualBasic.Right(tmpexname, 1)
+                    ' The text after "Exam" is the exam number, so Exam10 gives 10.
+                    tmpexamnum = Microsoft.VisualBasic.Mid(tmpexname, 5)
                 End If
                 intexnum = CType(tmpexamnum, Integer)
                 tmpenexam = tmpenexam & intexnum & "#"
@@ -542,11 +541,13 @@ Public Class frmexamconf
         intques = functionto_rettotalques()
 
 
-        ' r stays open because ExamsDef is read from it at the exam-count check below.
+        ' ExamsDef is kept for the exam-count check below, so r is closed before any check can leave.
         cmd = New OleDbCommand("select ExamsDef,NofQuesDef from AdminDef", con)
         r = cmd.ExecuteReader
         r.Read()
         intnumexams = CShort(r.Item(1))
+        intexam = r.Item(0)
+        r.Close()
 
         validate_data = True
 
@@ -590,7 +591,7 @@ Public Class frmexamconf
             Exit Function
         End If
 
-        If Val(txtnoofexams.Text) < r.Item(0) And Val(txtnoofexams.Text) > 10 Then
+        If Val(txtnoofexams.Text) < intexam And Val(txtnoofexams.Text) > 10 Then
             MsgBox("Number of exams should be less than the default number of exams", MsgBoxStyle.Information, "Exams")
             validate_data = False
             txtnoofexams.Text = ""

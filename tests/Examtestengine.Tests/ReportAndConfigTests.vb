@@ -62,4 +62,15 @@ Public Class ReportAndConfigTests
         Assert.Contains("Answer Selected: Not answered", ReportOfBlank("SeedRepAll", "NULL", "All questions"))
     End Sub
 
+    <Fact>
+    Public Sub ExamConfigurationKeepsTheTenthExamChecked()
+        SeedExam.Open("SeedConfTen")
+        Exec("update AdminConfig set Exams=10, ExamsEnabled='2#10'")
+        Dim frm As New frmexamconf("")
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal("2#10", Invoke(frm, "fetch_examnum_enabled"))
+        frm.Dispose()
+    End Sub
+
 End Class
