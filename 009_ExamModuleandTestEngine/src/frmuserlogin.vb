@@ -288,9 +288,9 @@ Public Class frmuserlogin
                     Dim rdr_req As HttpWebRequest = WebRequest.Create(rdr_uri)
                     Dim strpostdata As String = ""
                     If strmode = "1" Then
-                        strpostdata = "&op=" + strmode1 + "&uemail=" + strtxtemail + "&pwd=" + strtxtpasswd + "&as=" + strmode + "&dlink=" + gserverurl
+                        strpostdata = "&op=" + strmode1 + "&uemail=" + WebUtility.UrlEncode(strtxtemail) + "&pwd=" + WebUtility.UrlEncode(strtxtpasswd) + "&as=" + strmode + "&dlink=" + gserverurl
                     ElseIf strmode = "2" Then
-                        strpostdata = "&op=" + strmode1 + "&uemail=" + strtxtemail + "&pwd=" + strtxtpasswd + "&as=" + strmode + "&dlink=" + gserverurl + "&type=" + strclass
+                        strpostdata = "&op=" + strmode1 + "&uemail=" + WebUtility.UrlEncode(strtxtemail) + "&pwd=" + WebUtility.UrlEncode(strtxtpasswd) + "&as=" + strmode + "&dlink=" + gserverurl + "&type=" + strclass
                     End If
                     Dim byte1 As Byte() = Encoding.UTF8.GetBytes(strpostdata)
                     rdr_req.Method = "POST"

@@ -60,6 +60,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub Password_with_ampersand_plus_percent_and_equals_logs_in()
+        Using mb As New MsgBoxes
+            Dim email As String = "start-signs-" & Now.Ticks & "@example.org"
+            MainPost("desktop_login_standard.php", "op=4&uemail=" & email & "&pwd=" & Uri.EscapeDataString("a&b+c%d=e") & "&fname=Ann&lname=Lee&type=demo&ptype=enterprise")
+            Login("Admin", email, "a&b+c%d=e")
+            Assert.NotNull(OpenForm(Of frmaddexam)())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Author_login_opens_the_author_screen_of_its_admin()
         Using mb As New MsgBoxes
             Dim adminemail As String = Admin("start-authadmin@example.org")
