@@ -568,9 +568,9 @@ Public Class frmexamgrouplink
                 Else
                     MsgBox(gfoldername & " is assigned to the Group", MsgBoxStyle.Information, "assign groups")
                 End If
+            Else
+                MsgBox(cboexamname.Text & " is assigned to the Group", MsgBoxStyle.Information, "Assign exam to class")
             End If
-        Else
-            MsgBox(cboexamname.Text & " is assigned to the Group", MsgBoxStyle.Information, "Assign exam to class")
         End If
     End Sub
     Private Function save_examgroupto_server(ByVal strgrpname As String) As Boolean

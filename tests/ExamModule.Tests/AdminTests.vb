@@ -201,4 +201,27 @@ Public Class AdminTests
                      End Sub)
         Next
     End Sub
+
+    <Fact>
+    Public Sub Saving_the_exam_groups_says_assigned_only_when_a_group_is_ticked()
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=ClassT")
+        Post("AuthorOpScript.php", "&op=1&candidateid=1&as=1&adminid=0&groupname=ClassT&sectionname=SecT")
+        Post("AuthorOpScript.php", "&op=2&candidateid=1&as=1&adminid=0&groupname=ClassT&sectionname=SecT&subsectionname=GrpT")
+        Post("AuthorCandOperations.php", "&op=1&candidateid=1&as=1&adminid=0&candname=Tom&candemailid=tom@test.example&candpasswd=" & base64Encode("secret1") & "&userid=tom&candprofpic=NA&class=ClassT&section=SecT&group=GrpT")
+        Dim candid As String = Post("AuthorCandOperations.php", "&op=3&candidateid=1&as=1&adminid=0&candidatemailid=tom@test.example")
+        Post("AuthorCandOperations.php", "&op=2&candidateid=1&as=1&adminid=0&candid=" & candid & "&groupname=ClassT&sectionname=SecT&subsectionname=GrpT&typeid=cg")
+        Use(New frmexamgrouplink, Sub(f)
+                                      f.cboexamname.Text = Exam
+                                      f.cboclassname.Text = "ClassT"
+                                      f.cbosectioname.Text = "SecT"
+                                      Dim row As DataGridViewRow = f.dggroupdetails.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "GrpT")
+                                      row.Cells(2).Value = True
+                                      f.butok.PerformClick()
+                                      Assert.Contains(Messages, Function(m) m.Contains("is assigned to the Group"))
+                                      Messages.Clear()
+                                      row.Cells(2).Value = False
+                                      f.butok.PerformClick()
+                                      Assert.DoesNotContain(Messages, Function(m) m.Contains("is assigned to the Group"))
+                                  End Sub)
+    End Sub
 End Class
