@@ -311,8 +311,11 @@ Partial Public Class Frmauthor
         Dim startPath As String = "c:\example\start"
         Dim zipPath As String = "c:\example\result.zip"
         Dim extractPath As String = "c:\example\extract"
-        ZipFile.CreateFromDirectory(startPath, zipPath)
-        ZipFile.ExtractToDirectory(zipPath, extractPath)
+        ' c:\example is a fixed sample folder: most machines lack it, and an archive left by an earlier run stops a new one.
+        If Directory.Exists(startPath) And Not System.IO.File.Exists(zipPath) Then
+            ZipFile.CreateFromDirectory(startPath, zipPath)
+            ZipFile.ExtractToDirectory(zipPath, extractPath)
+        End If
 
     End Sub
 

@@ -361,8 +361,11 @@ Partial Public Class frmaddexam
         Dim startPath As String = "c:\example\start"
         Dim zipPath As String = "c:\example\result.zip"
         Dim extractPath As String = "c:\example\extract"
-        System.IO.Compression.ZipFile.CreateFromDirectory(startPath, zipPath)
-        System.IO.Compression.ZipFile.ExtractToDirectory(zipPath, extractPath)
+        ' c:\example is a fixed sample folder: most machines lack it, and an archive left by an earlier run stops a new one.
+        If Directory.Exists(startPath) And Not File.Exists(zipPath) Then
+            System.IO.Compression.ZipFile.CreateFromDirectory(startPath, zipPath)
+            System.IO.Compression.ZipFile.ExtractToDirectory(zipPath, extractPath)
+        End If
     End Sub
 
     Private Sub lblhelp_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)

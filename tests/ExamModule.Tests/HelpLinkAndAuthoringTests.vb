@@ -98,4 +98,20 @@ Public Class HelpLinkAndAuthoringTests
         Assert.True(File.Exists(Path.Combine(dest, "picture.png")))
         Directory.Delete(dir, True)
     End Sub
+
+    <Fact>
+    Public Sub Picture_folder_is_zipped_where_the_fixed_sample_folder_is_missing()
+        Dim pictures As String = Path.Combine(App_path(), "imagefiles")
+        Directory.CreateDirectory(pictures)
+        File.WriteAllText(Path.Combine(pictures, "picture.png"), "picture")
+        For Each frm As Form In {New Frmauthor, New frmaddexam}
+            File.Delete(pictures & ".zip")
+            Run(frm, If(TypeOf frm Is Frmauthor, "proctozipfilesandfolders1", "tempcode"))
+            Using archive = IO.Compression.ZipFile.OpenRead(pictures & ".zip")
+                Assert.Contains(archive.Entries, Function(en) en.Name = "picture.png")
+            End Using
+        Next
+        File.Delete(pictures & ".zip")
+        Directory.Delete(pictures, True)
+    End Sub
 End Class
