@@ -479,7 +479,7 @@ def eo_editsubcat(f):
         return "2"
     if new != old and subcat(own, exam, c, new):
         return "1"
-    must = f.get("subcaegorymust", f.get("subcategorymust", "0"))
+    must = f.get("subcategorymust", "0")
     q("update subcategory set name=?, min=?, pass=?, must=? where owner=? and exam=? and category=? and name=?",
       new, f.get("subcategorymin", "0"), f.get("subcategorypass", "0"), must, own, exam, c, old)
     for qid, d in questions(own, exam):
