@@ -30,8 +30,7 @@ Partial Public Class frmdragndropmatchtype1
             blnflg = False
             nmcount += 1
         End If
-        ' Only success and the final login failure restore the cursor in this method, so other
-        ' failures leave WaitCursor set.
+        ' Success and each WebException that ends the upload restore the cursor in this method.
         Me.Cursor = Cursors.WaitCursor
         strftppath = functoretfinalftppath()
 
@@ -77,8 +76,8 @@ Partial Public Class frmdragndropmatchtype1
         Catch wex As WebException
             strexmessage = wex.Message
             ' The match is on the (530) status in the message, whatever its wording. Only this reply leads to a login
-            ' retry, and any other WebException just leaves its message in strexmessage and
-            ' returns.
+            ' retry, and any other WebException just leaves its message in strexmessage, restores
+            ' the cursor and returns.
             If strexmessage.Contains("(530)") Then
                 ' gblnftplogincancel also ends the retries. It is reset to False in the branch
                 ' below, so the next upload starts with it clear.
@@ -93,6 +92,8 @@ Partial Public Class frmdragndropmatchtype1
                     gblnftplogincancel = False
                     Me.Cursor = Cursors.Default
                 End If
+            Else
+                Me.Cursor = Cursors.Default
             End If
 
         End Try

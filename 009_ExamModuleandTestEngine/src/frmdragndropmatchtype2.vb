@@ -1764,6 +1764,8 @@ TryUploadFtp:
                     Me.Cursor = Cursors.Default
                 End If
 
+            Else
+                Me.Cursor = Cursors.Default
             End If
         End Try
 

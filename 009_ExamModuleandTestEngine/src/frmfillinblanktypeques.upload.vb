@@ -190,7 +190,8 @@ Startupload: If blnlogin = True Then
 
             strexmessage = wex.Message
             ' A 530 reply is matched by its code in the message, whatever its wording. Any other
-            ' WebException only leaves its text in strexmessage, with no retry, dialog or cursor reset.
+            ' WebException leaves its text in strexmessage for the caller's message, with no retry
+            ' or dialog, and gives the cursor back.
             If strexmessage.Contains("(530)") Then
                 ' Once gblnftplogincancel is True, no further dialog is shown.
                 If intcounter < 3 And gblnftplogincancel = False Then
@@ -204,6 +205,8 @@ Startupload: If blnlogin = True Then
 
                     Me.Cursor = Cursors.Default
                 End If
+            Else
+                Me.Cursor = Cursors.Default
             End If
 
         End Try

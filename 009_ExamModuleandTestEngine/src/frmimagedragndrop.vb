@@ -2517,6 +2517,8 @@ ext1:
                     gblnftplogincancel = False
                     Cursor = Cursors.Default
                 End If
+            Else
+                Cursor = Cursors.Default
             End If
 
         End Try

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports ExamModuleandTestEngine
 Imports Xunit
 
@@ -53,5 +54,29 @@ Public Class ServerReplyTests
             closer.Stop()
             Assert.Contains(mb.Shown, Function(s) s.Contains("maximum 5 supervisor"))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Fill_in_blank_update_whose_picture_is_refused_gives_the_cursor_back()
+        EditorSeed.Start()
+        gfoldername = "Pic" & Now.ToString("HHmmssfff")
+        Post("AuthorCreatedb.php", "&op=1&candidateid=1&examname=" & gfoldername & "&examnumber=1&authname=Ann")
+        Post("AuthorExamOperations.php", "&op=1&candidateid=1&as=1&examname=" & gfoldername & "&category=Algebra&categorymin=50&categorypass=20&categorymust=0")
+        Post("AuthorExamOperations.php", "&op=29&candidateid=1&as=1&examname=" & gfoldername & "&qname=Ice melts at  ******** degrees&difflevel=B&qtype=FB1&exhibit=fbpic.png&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ans1=0&c1=1")
+        ' The upload goes to the FTP of the server's host, the main stand-in's; there a folder stands where the
+        ' picture would go, so the upload is refused with a reply that is not a login reply.
+        Dim folder As String = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../../stubs/server/data/files/Laasdemo/User1_" & gfoldername))
+        Directory.CreateDirectory(Path.Combine(folder, "fbpic.png"))
+        Try
+            gstrqtype = "FB1" : gstrevent = "e"
+            Use(New Frmfillinblanktypeques, Sub(f)
+                                                File.WriteAllText(Path.Combine(App_path(), "fbpic.png"), "picture") ' as the exhibit button copies it
+                                                f.butsave.PerformClick()
+                                                Assert.Equal(Cursors.Default, f.Cursor)
+                                            End Sub)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+        Assert.Contains(Messages, Function(m) m.StartsWith("Quesstion updated could not upload"))
     End Sub
 End Class
