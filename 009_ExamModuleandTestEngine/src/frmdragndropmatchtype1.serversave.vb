@@ -224,8 +224,9 @@ Partial Public Class frmdragndropmatchtype1
                 save_question_detailsto_server(strques, strdifflvl, strExhibitpath, strexpln, strcategory, strSubCategory)
 
 
-                ' This reset runs whether or not the save succeeded, because
-                ' save_question_detailsto_server reports its outcome only by message box.
+                ' This reset runs only once the server has stored the question, so a question it did
+                ' not store stays on the form for another try.
+                If blnquessaved = False Then Exit Sub
                 Call clearcontrols()
                 cboLevel.Items.Clear()
                 cboCategory.Items.Clear()
@@ -450,6 +451,7 @@ Partial Public Class frmdragndropmatchtype1
         Dim strsubqtype As String
         strsubqtype = "NA"
         strop = "31" '31 for add a question
+        blnquessaved = False
         strgrade = txtScore.Text
         strques1 = functoret_ques(0)
         strques2 = functoret_ques(1)
@@ -531,6 +533,7 @@ Partial Public Class frmdragndropmatchtype1
                 ElseIf strResp = "3" Then
                     ' Same rule as the update path: the upload runs only after reply "3", and its
                     ' failure leaves the question saved.
+                    blnquessaved = True
                     proctoupload_exhibit(strexhibitpath)
                     If strexmessage = "" Then
                         MsgBox("Question added successfully", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "add questions")

@@ -58,6 +58,8 @@ Partial Public Class frmdragndropmatchtype1
     Private strtmpques() As String
     Private strenteredby, streditedby, strauthname, stradminname As String
     Private strexmessage As String = ""
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Private blnquessaved As Boolean
 
     Private dtques As DataTable
 

@@ -15,6 +15,8 @@ Partial Public Class frmdragndropmatchtype2
     Dim strtmpimgfiles() As String, strtmpquesids As String
     Dim strquesdet As String, strtmpques() As String, strenteredby As String, streditedby As String
     Dim strauthname As String, stradminname As String, strexmessage As String = ""
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Dim blnquessaved As Boolean
     Private Sub butenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butenter.Click
         Dim strentry As String = "", intqa As Short, intans As Short, inti As Short, intj As Short
         Dim intcqa As Short = 0, intcans As Short = 0
@@ -1798,6 +1800,8 @@ TryUploadFtp:
                 strsubcat = IIf(cbosubcategory.Text = "", "NA", cbosubcategory.Text)
                 strfsubcat = strsubcat
                 save_question_detailsto_server(strques, strdifflvl, strexhibitpath, strexpln, strcat, strfsubcat)
+                ' A question the server did not store stays on the form for another try.
+                If blnquessaved = False Then Exit Sub
                 clearcontrols()
                 cboLevel.Items.Clear()
                 cboCategory.Items.Clear()
@@ -1919,6 +1923,7 @@ TryUploadFtp:
         Dim strop As String = "5"
         Dim strsubqtype As String = "NA"
         Dim strgrade As String = txtScore.Text
+        blnquessaved = False
 
         Try
             Dim strposts As String
@@ -1956,6 +1961,7 @@ TryUploadFtp:
                     MsgBox("Could not enter one of the answer option")
                     Exit Sub
                 ElseIf strresponse = "3" Then
+                    blnquessaved = True
                     proctoupload_exhibit(strexhibitpath)
                     If strexmessage = "" Then
                         MsgBox("Question added successfully")

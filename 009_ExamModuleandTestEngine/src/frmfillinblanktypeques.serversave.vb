@@ -148,6 +148,8 @@ Partial Public Class Frmfillinblanktypeques
                 save_question_detailsto_server(rtfcontent,
                                                strdifflvl, strexhibitpath, strexpln,
                                                strcat, strsubcat)
+                ' A question the server did not store stays on the form for another try.
+                If blnquessaved = False Then Exit Sub
                 ' The form is reset and the level and category lists are emptied before they are
                 ' refilled. This happens before the next id is fetched, so the form is ready for
                 ' the next question.
@@ -323,6 +325,7 @@ Partial Public Class Frmfillinblanktypeques
         Dim strqtype As String
         strqtype = "NA"
         strop = "29" 'operation code for inserting question details
+        blnquessaved = False
         strscore = txtScore.Text
         Dim strans1 As String = functoret_answer(0)
         Dim strans2 As String = functoret_answer(1)
@@ -385,6 +388,7 @@ Partial Public Class Frmfillinblanktypeques
                 ElseIf strdata = "2" Then
                     MsgBox("Could not enter one of the answer option", MsgBoxStyle.Information, "Insert question")
                 ElseIf strdata = "3" Then
+                    blnquessaved = True
                     proctoupload_exhibit(strexhibitpath)
                     If strexmessage = "" Then
 

@@ -66,6 +66,8 @@ Partial Public Class Frmfillinblanktypeques
     ''' assigned.
     ''' </summary>
     Dim strexmessage As String = ""
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Dim blnquessaved As Boolean
 
     ''' <summary>
     ''' InitializeComponent must run first, because every WithEvents control field below is Nothing

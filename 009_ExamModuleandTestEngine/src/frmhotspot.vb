@@ -30,6 +30,8 @@ Public Class frmhotspot
     Dim strauthname As String
     Dim stradminname As String
     Dim strexmessage As String = ""
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Dim blnquessaved As Boolean
     Private Sub frmhotspot_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim boolcanceled As Boolean = e.Cancel
         Select Case e.CloseReason
@@ -592,6 +594,8 @@ Public Class frmhotspot
         strsubcategory = IIf(cbosubcategory.Text = "", "NA", cbosubcategory.Text)
 
         save_question_detailsto_server(strQuestion, strdifflevel, strexhibitpath, strexpln, strcategory, strsubcategory)
+        ' A question the server did not store stays on the form for another try.
+        If blnquessaved = False Then Exit Sub
         procto_insert_hstable(Val(lblqid.Text))
         If strmainimgpath <> "" Then strexmessage = functo_uploadfile(strmainimgpath, functoret_examfolder())
 
@@ -1944,6 +1948,7 @@ Public Class frmhotspot
         strqtype = "NA"
         strop = "5" ' THIS IS FOR ADDING A QUESTION TO SERVER
         strgrade = txtScore.Text
+        blnquessaved = False
 
         Try
             If NetworkInterface.GetIsNetworkAvailable = True Then
@@ -1999,6 +2004,7 @@ Public Class frmhotspot
                     MsgBox("Could not enter one of the answer option")
                     Exit Sub
                 ElseIf _responseStr = "3" Then
+                    blnquessaved = True
                     If strexmessage = "" Then
                         MsgBox("Question added successfully")
                         Me.Cursor = Cursors.Default

@@ -24,6 +24,8 @@ Public Class frmimagedragndrop
     Dim strauthname As String
     Dim stradminname As String
     Dim strexmessage As String = ""
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Dim blnquessaved As Boolean
 
     Private Sub butbrowsepic_Click(sender As Object, e As EventArgs) Handles butbrowsepic.Click
         Dim openFile As New OpenFileDialog()
@@ -1051,6 +1053,8 @@ loop1:
 
         gintqid = Val(lblqid.Text)
         save_question_detailsto_server(strques, difflvl, strexhibitpath, strexplnfilepath, cat, subcat)
+        ' A question the server did not store stays on the form for another try.
+        If blnquessaved = False Then Exit Sub
         procto_insertanstable()
         procto_insertcoordtable()
 
@@ -2263,6 +2267,7 @@ loop1:
         strsubqtype = "NA"
         strop = "5"
         strgrade = txtScore.Text
+        blnquessaved = False
         Try
 
             If NetworkInterface.GetIsNetworkAvailable() Then
@@ -2308,6 +2313,7 @@ loop1:
                         Return
                     Else
                         If strmessage = "3" Then
+                            blnquessaved = True
                             proctoupload_exhibit(strexhibitpath)
                             If strexmessage = "" Then
                                 MsgBox("Question added successfully")

@@ -300,6 +300,7 @@ Partial Public Class frmmcsahtmleditor
         Next
         strbody &= "&subcatid=" & WebUtility.UrlEncode(strsubcat) & "&subqtype=" & Trim(cboquesttype.Text)
         Dim strreply As String = functo_posttoserver(strexamscript, strbody)
+        blnquessaved = (strreply = "3")
         If strreply = "3" Then
             strexmessage = ""
             If strexhibitpath <> "" And strexhibitpath <> "NA" Then strexmessage = functo_uploadfile(strexhibitpath, functoret_examfolder())

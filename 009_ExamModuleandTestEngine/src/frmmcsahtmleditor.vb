@@ -22,6 +22,8 @@ Partial Public Class frmmcsahtmleditor
     Dim txtans() As TextBox
     Dim chkans() As CheckBox
     Dim strexmessage As String
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Dim blnquessaved As Boolean
 
     ''' <summary>
     ''' Checks the form in a fixed order and stops at the first problem. It shows one message,
@@ -339,6 +341,8 @@ Partial Public Class frmmcsahtmleditor
                 ' category, the six choice texts, the six ticks, then subcategory.
                 save_question_detailsto_server(strquestion, strdiff, stractive, strcomexpl, strcategory, strans1, strans2, strans3, strans4, strans5, strans6, stropt1, stropt2, stropt3, stropt4, stropt5, stropt6, strsub_cat)
 
+                ' A question the server did not store stays on the form for another try.
+                If blnquessaved = False Then Exit Sub
                 clearcontrols()
                 ' The lists are emptied before refilling, so they hold only what the refill adds.
                 Me.cbolevel.Items.Clear()

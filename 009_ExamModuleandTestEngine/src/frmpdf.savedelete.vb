@@ -144,8 +144,9 @@ Partial Public Class frmpdf
 
                 save_question_detailsto_server(strques, varval, strexhibitpath, strexpln, strcat, strans1, strans2, strans3, strans4, strans5, strans6, strcor1, strcor2, strcor3, _
                                               strcor4, strcor5, strcor6, strsubcategory)
-                ' The form is reset only after the save call returns, whatever the server
-                ' answered.
+                ' The form is reset only once the server has stored the question; a question it
+                ' did not store stays on the form for another try.
+                If blnquessaved = False Then Exit Sub
                 clearcontrols()
                 ' The lists are cleared before the refill so the reloaded entries start from an
                 ' empty list.
@@ -323,6 +324,7 @@ Partial Public Class frmpdf
         strop = "5"
         strgrade = txtscore.Text
         strexmessage = ""
+        blnquessaved = False
         Try
             ' When no network interface is up, nothing is sent and only a message is shown.
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then
@@ -367,6 +369,7 @@ Partial Public Class frmpdf
                 ElseIf strresponse = "3" Then
                     ' Media uploads run only after the server reports "3". A failed upload
                     ' therefore never undoes a stored question.
+                    blnquessaved = True
                     If Not ((strexhibitpath = "") Or (strexhibitpath = "NA")) Then
                         upload_exhibit_toftpserver(strexhibitpath)
                     End If

@@ -12,6 +12,8 @@ Partial Public Class frmpdf
 
     Private chkans() As CheckBox
     Private strexmessage As String
+    ''' <summary>True once the server has stored the question being added (reply "3").</summary>
+    Private blnquessaved As Boolean
 
     Friend WithEvents butins As System.Windows.Forms.Button
     Friend WithEvents butinsert As System.Windows.Forms.Button

@@ -57,6 +57,41 @@ Public Class ServerReplyTests
     End Sub
 
     <Fact>
+    Public Sub Fill_in_blank_question_the_server_refuses_stays_on_the_form()
+        EditorSeed.Start()
+        gstrqtype = "FB1" : gstrevent = "a"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            f.rtxtquest.Text = "Sky is ** today"
+                                            Ctl(Of Button)(f, "cmdAnswer").PerformClick()
+                                            Ctl(Of TextBox)(f, "txtans1").Text = "blue"
+                                            f.cboLevel.SelectedIndex = 0
+                                            f.cboCategory.Text = "Algebra"
+                                            gfoldername = "Gone" & Now.ToString("HHmmssfff") ' the exam is no longer on the server
+                                            f.butsave.PerformClick()
+                                            Assert.Equal("Sky is ** today", f.rtxtquest.Text)
+                                            Assert.Equal("blue", Ctl(Of TextBox)(f, "txtans1").Text)
+                                        End Sub)
+        Assert.Contains("Could not enter question", Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Choice_question_the_server_refuses_stays_on_the_form()
+        EditorSeed.Start()
+        gstrqtype = "S" : gstrevent = "a"
+        Use(New frmmcsa, Sub(f)
+                             f.txtquestion.Text = "Two and two?"
+                             Ctl(Of TextBox)(f, "txtans1").Text = "4"
+                             Ctl(Of TextBox)(f, "txtans2").Text = "5"
+                             Ctl(Of CheckBox)(f, "chkans1").Checked = True
+                             f.cbocategory.Text = "Algebra"
+                             gfoldername = "Gone" & Now.ToString("HHmmssfff") ' the exam is no longer on the server
+                             f.butsave.PerformClick()
+                             Assert.Equal("Two and two?", f.txtquestion.Text)
+                         End Sub)
+        Assert.Contains("Could not save the question", Messages)
+    End Sub
+
+    <Fact>
     Public Sub Fill_in_blank_update_whose_picture_is_refused_gives_the_cursor_back()
         EditorSeed.Start()
         gfoldername = "Pic" & Now.ToString("HHmmssfff")
