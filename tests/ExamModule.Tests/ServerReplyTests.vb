@@ -111,6 +111,7 @@ Public Class ServerReplyTests
                                             End Sub)
         Finally
             Directory.Delete(folder, True)
+            File.Delete(Path.Combine(App_path(), "fbpic.png"))
         End Try
         Assert.Contains(Messages, Function(m) m.StartsWith("Quesstion updated could not upload"))
     End Sub
