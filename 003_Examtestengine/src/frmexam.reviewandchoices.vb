@@ -193,13 +193,13 @@ Partial Public Class frmexam
         Dim i, noofqusvis, noofans As Integer
         noofqusvis = 0
         noofans = 0
-        For i = 0 To 9
+        For i = 0 To 11
             If lbldragtype2qus(i).Visible = True Then
                 noofqusvis = noofqusvis + 1
             End If
         Next i
 
-        For i = 0 To 9
+        For i = 0 To 11
             If lbldragtype2ans(i).Visible = True Then
                 noofans = noofans + 1
             End If

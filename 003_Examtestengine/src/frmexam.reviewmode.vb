@@ -454,10 +454,10 @@ Partial Public Class frmexam
         intctrlquescnt = 0
         intctrlanscnt = 0
         '********************************************************
-        For ctrlcnt = 0 To 9
+        For ctrlcnt = 0 To 11
             If lbldragtype2qus(ctrlcnt).Visible = True Then intctrlquescnt = intctrlquescnt + 1
         Next
-        For ctrlcnt = 0 To 9
+        For ctrlcnt = 0 To 11
             If lbldragtype2ans(ctrlcnt).Visible = True Then intctrlanscnt = intctrlanscnt + 1
         Next
 

@@ -159,6 +159,21 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub DragQuestionOfTwelveSlotsShowsItsCorrectPairsUnderTheLastSlot()
+        Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Caption")
+        'the result display, then the review, put the caption and the correct pairs under the twelfth row
+        modcon.gblnResOpen = True
+        Invoke(frm, "show_dragtype3ansinresmode")
+        modcon.gblnResOpen = False
+        Assert.True(modcon.lblcoransrev.Top > modcon.lbldragtype2qus(11).Top + modcon.lbldragtype2qus(11).Height)
+        modcon.gblnrevbutclk = True
+        Invoke(frm, "show_dragtype3ansinrevmode")
+        modcon.gblnrevbutclk = False
+        Assert.True(modcon.lblcoransrev.Top > modcon.lbldragtype2qus(11).Top + modcon.lbldragtype2qus(11).Height)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ExamConfigurationKeepsEnableLogin()
         SeedExam.Open("SeedConf")
         Exec("update AdminConfig set EnableLogin=Yes")
