@@ -38,6 +38,7 @@ Partial Public Class frmexam
 
         dr1.Read()
         strlinescont = dr1.Item(0)
+        dr1.Close()
 
         strTextLine = strlinescont
         While strTextLine <> ""
@@ -232,6 +233,7 @@ Partial Public Class frmexam
         dr1.Read()
 
         str2 = dr1.Item(0)
+        dr1.Close()
         strstringtodisp1 = str2
 
         ' A question that opens with a blank gets answer label 0 at the start of the row, before
