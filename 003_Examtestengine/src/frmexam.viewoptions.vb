@@ -106,12 +106,12 @@ Partial Public Class frmexam
             Next
         ElseIf strQuestType = "DT2" Or strQuestType = "DT3" Then
             panelques.Controls.Remove(lblmcsaques)
-            ' The drag-drop types always remove ten label pairs, indexes 0 to 9, so these arrays
-            ' must hold at least ten entries.
-            For intCounter = 0 To 9
+            ' The drag-drop types always remove twelve label pairs, indexes 0 to 11, so these arrays
+            ' must hold at least twelve entries.
+            For intCounter = 0 To 11
                 panelques.Controls.Remove(lbldragtype2qus(intCounter))
             Next
-            For intCounter = 0 To 9
+            For intCounter = 0 To 11
                 panelques.Controls.Remove(lbldragtype2ans(intCounter))
             Next
         ElseIf strQuestType = "TL" Then
@@ -173,7 +173,7 @@ Partial Public Class frmexam
                 panelques.Controls.Remove(lblexplnrev)
             ElseIf strqtype = "DT2" Or strqtype = "DT3" Then
                 panelques.Controls.Remove(lblcoransrev)
-                For intCounter = 0 To 9
+                For intCounter = 0 To UBound(lbldragtype2qusrev)
                     panelques.Controls.Remove(lbldragtype2qusrev(intCounter))
                     panelques.Controls.Remove(lbldragtype2ansrev(intCounter))
                 Next
@@ -207,7 +207,7 @@ Partial Public Class frmexam
             ElseIf strqtype = "DT3" Then
                 If checkansfor_dragdroptype3ques() = False Then
                     panelques.Controls.Remove(lblcoransrev)
-                    For intCounter = 0 To 9
+                    For intCounter = 0 To 11
                         panelques.Controls.Remove(lbldragtype2qusrev(intCounter))
                         panelques.Controls.Remove(lbldragtype2ansrev(intCounter))
                     Next

@@ -174,6 +174,21 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub DragQuestionOfTwelveSlotsLeavesNoSlotOnTheNextQuestion()
+        Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Leave")
+        'as the results show it, with its correct pairs
+        modcon.gblnResOpen = True
+        Invoke(frm, "show_dragtype3ansinresmode")
+        Dim lblqus As Label = modcon.lbldragtype2qus(11), lblans As Label = modcon.lbldragtype2ans(11), lblrev As Label = modcon.lbldragtype2qusrev(11)
+        Invoke(frm, "numqusbut_click", modcon.numqusbut(0), EventArgs.Empty)
+        modcon.gblnResOpen = False
+        Assert.Null(lblqus.Parent)
+        Assert.Null(lblans.Parent)
+        Assert.Null(lblrev.Parent)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ExamConfigurationKeepsEnableLogin()
         SeedExam.Open("SeedConf")
         Exec("update AdminConfig set EnableLogin=Yes")
