@@ -237,7 +237,7 @@ Partial Public Class frmexam
         mxanswt = 0
         mxquswt = 0
         mxqusht = 0
-        For i = 0 To 9
+        For i = 0 To 11
             If lbldragtype2qus(i).Visible = True Then
                 lbldragtype2qus(i).Font = New Font("Segoe UI", strsize, FontStyle.Regular)
                 lbldragtype2qus(i).AutoSize = True
@@ -245,7 +245,7 @@ Partial Public Class frmexam
             End If
         Next i
 
-        For i = 0 To 9
+        For i = 0 To 11
             If lbldragtype2ans(i).Visible = True Then
                 lbldragtype2ans(i).Font = New Font("Segoe UI", strsize, FontStyle.Regular)
                 lbldragtype2ans(i).AutoSize = True
@@ -268,7 +268,7 @@ Partial Public Class frmexam
                 lblcoransrev.Top = lbldragtype2qus(visctrlblqus - 1).Top + lbldragtype2qus(visctrlblqus - 1).Height + 10
             End If
 
-            For i = 0 To 9
+            For i = 0 To UBound(lbldragtype2qusrev) - 1
                 If lbldragtype2qusrev(i).Visible = True Then
                     lbldragtype2qusrev(i).Font = New Font("Segoe UI", strsize, FontStyle.Regular)
                     lbldragtype2qusrev(i).Size = New System.Drawing.Size(mxquswt, mxqusht)
@@ -283,7 +283,7 @@ Partial Public Class frmexam
                 End If
             Next i
 
-            For i = 0 To 9
+            For i = 0 To UBound(lbldragtype2ansrev) - 1
                 If lbldragtype2ansrev(i).Visible = True Then
                     lbldragtype2ansrev(i).Font = New Font("Segoe UI", strsize, FontStyle.Regular)
                     lbldragtype2ansrev(i).Size = New System.Drawing.Size(mxquswt, mxqusht)
@@ -343,7 +343,7 @@ Partial Public Class frmexam
         Dim visctrlblqus As Integer
         Dim visctrlblans As Integer
 
-        For i = 0 To 9
+        For i = 0 To UBound(lbldragtype2qusrev) - 1
             If lbldragtype2qusrev(i).Visible = True Then
                 lbldragtype2qusrev(i).Font = New Font("Segoe UI", strsize, FontStyle.Regular)
                 lbldragtype2qusrev(i).Size = New System.Drawing.Size(mxquswt, mxqusht)
@@ -358,7 +358,7 @@ Partial Public Class frmexam
             End If
         Next i
 
-        For i = 0 To 9
+        For i = 0 To UBound(lbldragtype2ansrev) - 1
             If lbldragtype2ansrev(i).Visible = True Then
                 lbldragtype2ansrev(i).Font = New Font("Segoe UI", strsize, FontStyle.Regular)
                 lbldragtype2ansrev(i).Size = New System.Drawing.Size(mxquswt, mxqusht)

@@ -432,10 +432,10 @@ Partial Public Class frmexam
         panelques.VerticalScroll.Value = 0
         assignwidthandheight_todragtype2ctls()
         lblmcsaques.MaximumSize = New Drawing.Size(panelques.Width - 50, 0)
-        ' Rows 0 to 9 are fixed, so each drag-type label array needs at least ten elements. Each
+        ' Rows 0 to 11 are fixed, so each drag-type label array needs at least twelve elements. Each
         ' visible label is stacked under the label at the previous index, so visible labels are
         ' expected to form a run starting at 0.
-        For intcntrl As Integer = 0 To 9
+        For intcntrl As Integer = 0 To 11
             If lbldragtype2qus(intcntrl).Visible = True Then
                 If intcntrl = 0 Then
                     If pictestletques.Visible = True Then
@@ -453,7 +453,7 @@ Partial Public Class frmexam
             End If
         Next
 
-        For intcntrl As Integer = 0 To 9
+        For intcntrl As Integer = 0 To 11
             If lbldragtype2ans(intcntrl).Visible = True Then
                 If intcntrl = 0 Then
                     lbldragtype2ans(intcntrl).Top = lbldragtype2qus(0).Top
@@ -478,7 +478,7 @@ Partial Public Class frmexam
                 lblcoransrev.Top = lbldragtype2qus(intquesteliminatcount - 1).Top + lbldragtype2qus(intquesteliminatcount - 1).Height + 10
             End If
 
-            For intcntrl As Integer = 0 To 9
+            For intcntrl As Integer = 0 To UBound(lbldragtype2qusrev) - 1
                 If lbldragtype2qusrev(intcntrl).Visible = True Then
 
                     If intcntrl = 0 Then
@@ -492,7 +492,7 @@ Partial Public Class frmexam
                 End If
             Next
 
-            For intcntrl As Integer = 0 To 9
+            For intcntrl As Integer = 0 To UBound(lbldragtype2ansrev) - 1
 
                 If lbldragtype2ansrev(intcntrl).Visible = True Then
                     If intcntrl = 0 Then

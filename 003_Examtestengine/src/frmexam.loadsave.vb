@@ -401,7 +401,7 @@ Partial Public Class frmexam
 
     ''' <summary>Results mode: the correct pairs go under the caption, as in review mode.</summary>
     Private Sub arrange_dragtypectlsinresmode()
-        For intcntrl As Integer = 0 To 9
+        For intcntrl As Integer = 0 To 11
             If lbldragtype2qusrev(intcntrl) Is Nothing Then Exit For
             If lbldragtype2qusrev(intcntrl).Visible Then
                 If intcntrl = 0 Then
@@ -411,7 +411,7 @@ Partial Public Class frmexam
                 End If
             End If
         Next
-        For intcntrl As Integer = 0 To 9
+        For intcntrl As Integer = 0 To 11
             If lbldragtype2ansrev(intcntrl) Is Nothing Then Exit For
             If lbldragtype2ansrev(intcntrl).Visible Then
                 If intcntrl = 0 Then

@@ -174,6 +174,34 @@ Public Class EngineTests
     End Sub
 
     <Fact>
+    Public Sub DragQuestionOfTwelveSlotsIsLaidOutWholeAgainOnAFontOrSizeChange()
+        Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Relayout")
+        modcon.gblnrevbutclk = True
+        Invoke(frm, "show_dragtype3ansinrevmode")
+        'a new font, then a new window size: every row takes the font, the pairs stay under the twelfth row and apart
+        Dim placed As Action = Sub()
+                                   Assert.True(modcon.lblcoransrev.Top > modcon.lbldragtype2qus(11).Top + modcon.lbldragtype2qus(11).Height)
+                                   Assert.True(modcon.lbldragtype2qusrev(10).Top > modcon.lbldragtype2qusrev(9).Top + modcon.lbldragtype2qusrev(9).Height)
+                               End Sub
+        Invoke(frm, "butfont14_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(14.0!, modcon.lbldragtype2qus(11).Font.Size)
+        Assert.Equal(14.0!, modcon.lbldragtype2qusrev(11).Font.Size)
+        placed()
+        Invoke(frm, "setscreenfor_dragtype2questions")
+        placed()
+        'the same in the results
+        modcon.gblnrevbutclk = False : modcon.gblnResOpen = True
+        Invoke(frm, "show_dragtype3ansinresmode")
+        Invoke(frm, "butfont12_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(12.0!, modcon.lbldragtype2qusrev(11).Font.Size)
+        placed()
+        Invoke(frm, "setscreenfor_dragtype2questions")
+        placed()
+        modcon.gblnResOpen = False
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub DragQuestionOfTwelveSlotsLeavesNoSlotOnTheNextQuestion()
         Dim frm As frmexam = ShowTwelveSlotDragQuestion("SeedDT3Leave")
         'as the results show it, with its correct pairs
