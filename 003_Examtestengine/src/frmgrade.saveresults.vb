@@ -24,7 +24,7 @@ Partial Public Class frmgrade
         objdr.Close()
         strtdate = gstrExamDate
         strttime = gstrExamTime
-        objcmd = New OleDb.OleDbCommand("INSERT INTO ResultsBrief ([Index],CandidateName,UserName,ExamName,ExDate,ExTime,Score,PassScore,MaxScore,Percentage,Result,FileName,ExamNum,Exammode) VALUES (" & shtmaxindex & ",?,?,?,?,?," & mintScoreObt & ", " & mintPassScore & "," & mintMaxScore & "," & mintPerObt & ",?,?,?,? )", con)
+        objcmd = New OleDb.OleDbCommand("INSERT INTO " & IIf(gblnmuser, "Muser_ResultsBrief", "ResultsBrief") & " ([Index],CandidateName,UserName,ExamName,ExDate,ExTime,Score,PassScore,MaxScore,Percentage,Result,FileName,ExamNum,Exammode) VALUES (" & shtmaxindex & ",?,?,?,?,?," & mintScoreObt & ", " & mintPassScore & "," & mintMaxScore & "," & mintPerObt & ",?,?,?,? )", con)
         objcmd.Parameters.AddWithValue("?", If(gstrcname, ""))
         objcmd.Parameters.AddWithValue("?", If(gstrsuser, ""))
         objcmd.Parameters.AddWithValue("?", If(gstrExamName, ""))

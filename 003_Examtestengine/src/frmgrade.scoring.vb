@@ -501,11 +501,11 @@ Partial Public Class frmgrade
         ' The file name is candidate_yyyyMMdd_HHmmss.txt, on the 24-hour clock.
         strfilename = gstrcname & "_" & shttmpdate & "_" & shtmptime & ".txt"
         'Checks For The Existence Of Same File Name
-        rstcmd = New OleDbCommand("SELECT count(*) FROM ResultsBrief where FileName = ? ", con)
+        rstcmd = New OleDbCommand("SELECT count(*) FROM " & IIf(gblnmuser, "Muser_ResultsBrief", "ResultsBrief") & " where FileName = ? ", con)
         rstcmd.Parameters.AddWithValue("?", strfilename)
         rstscdr = rstcmd.ExecuteReader
         rstscdr.Read()
-        ' If this file name is already recorded in ResultsBrief, nothing is written.
+        ' If this file name is already recorded in the brief table, nothing is written.
         If rstscdr.Item(0) <> 0 Then
             rstscdr.Close()
         Else
