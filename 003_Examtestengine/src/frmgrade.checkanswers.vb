@@ -104,7 +104,7 @@ Partial Public Class frmgrade
                 'if the exam is a mock exam opened from mode screen, display the mode screen.If the exam is a mock exam that opened from sudo screen then close the application
                 Dim frmpt As New frmmode
                 frmpt.Show()
-                Dispose(False)
+                Dispose()
             ElseIf gblnsch = True Then
                 Application.Exit()
             End If

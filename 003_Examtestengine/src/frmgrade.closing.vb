@@ -39,7 +39,7 @@ Partial Public Class frmgrade
                     If gblnsch = False Then
                         Dim frm As New frmmode
                         frm.Show()
-                        Me.Dispose(False)
+                        Me.Dispose()
                     ElseIf gblnsch = True Then
                         ' Scheduled candidates are logged out before the application exits.
                         Call update_candidate_loggedout()
@@ -47,7 +47,7 @@ Partial Public Class frmgrade
                         e.Cancel = cancel
                     End If
                 End If
-                Me.Dispose(False)
+                Me.Dispose()
         End Select
         e.Cancel = cancel
     End Sub

@@ -31,4 +31,17 @@ Partial Public Class EngineTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ClosingTheGradeScreenTakesItsWindowAway()
+        StartExam("SeedGradeClose")
+        Dim frmg As New frmgrade
+        frmg.Show()
+        Application.DoEvents()
+        CType(frmg.Controls.Find("butclose", True)(0), Button).PerformClick()
+        Application.DoEvents()
+        Dim blnshown As Boolean = frmg.Visible
+        Application.OpenForms.OfType(Of frmmode)().ToList().ForEach(Sub(f) f.Dispose())
+        Assert.False(blnshown)
+    End Sub
+
 End Class
