@@ -661,15 +661,18 @@ Public Class frmsavedres
                     chkcr = dgsavedres.CurrentRow.Index
                     selected_rowind = chkr
                     If gblnmuser Then
-                        ' The file name is looked up by the current candidate and index, and the
-                        ' first match is taken.
+                        ' The file name is looked up by the current candidate and index.
                         chkcmd = New OleDbCommand("select FileName FROM Muser_ResultsBrief where CandidateName=? and [Index]=" & gintcid, con)
                     Else
                         chkcmd = New OleDbCommand("select FileName FROM ResultsBrief where CandidateName=? and [Index]=" & gintcid, con)
                     End If
                     chkcmd.Parameters.AddWithValue("?", If(gstrcname, ""))
                     chkread = chkcmd.ExecuteReader
-                    chkread.Read()
+                    ' The grid lists the same rows in the same order, so the current row's file is
+                    ' the one read at its index.
+                    For chkr2 As Integer = 0 To chkcr
+                        chkread.Read()
+                    Next
                     strfname = chkread.Item("FileName")
 
                     'Delete the file from the hdd

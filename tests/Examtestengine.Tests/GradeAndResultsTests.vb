@@ -44,4 +44,40 @@ Partial Public Class EngineTests
         Assert.False(blnshown)
     End Sub
 
+    <Fact>
+    Public Sub DeletingTheSecondOfTwoResultsDeletesThatOne()
+        Dim strfirst As String = SaveUnansweredResult("SeedDelete")
+        Threading.Thread.Sleep(1100)
+        Dim frmg As New frmgrade
+        frmg.Show()
+        Application.DoEvents()
+        Invoke(frmg, "saveres_tofile")
+        frmg.Dispose()
+        'both under one index, as results synced from another machine can be
+        Dim strsecond As String = CStr(Scalar("select FileName from ResultsBrief where [Index]=2"))
+        Exec("update ResultsBrief set [Index]=1")
+        modcon.gintcid = 1
+        Dim frms As New frmsavedres
+        frms.Show()
+        Application.DoEvents()
+        Dim dg As DataGridView = frms.Controls.Find("dgsavedres", True)(0)
+        dg.CurrentCell = dg.Rows(1).Cells(0)
+        dg.ClearSelection()
+        dg.Rows(1).Selected = True
+        'Delete asks first (a message box, answered Yes here)
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(f)
+                                                                                                                                           f.DialogResult = DialogResult.Yes
+                                                                                                                                           f.Close()
+                                                                                                                                       End Sub)
+        tmr.Start()
+        CType(frms.Controls.Find("butdelete", True)(0), Button).PerformClick()
+        tmr.Dispose()
+        frms.Dispose()
+        Dim strresults As String = IO.Path.Combine(CStr(modcon.App_path()), "results")
+        Assert.Equal(strfirst, CStr(Scalar("select FileName from ResultsBrief")))
+        Assert.True(IO.File.Exists(IO.Path.Combine(strresults, strfirst)))
+        Assert.False(IO.File.Exists(IO.Path.Combine(strresults, strsecond)))
+    End Sub
+
 End Class
