@@ -131,7 +131,7 @@ Partial Public Class frmgrade
                     mintScoreObt = objresda.Item("Score")
                     mintPerObt = objresda.Item("Percentage")
                     Dim intper As Integer = objresda.Item("Percentage")
-                    lblresult.Text = (objresda.Item("Result"))
+                    mstres = objresda.Item("Result")
                 End If
                 objresda.Close()
                 lblscoreobt.Text = lblscoreobt.Text & mintScoreObt
@@ -141,16 +141,14 @@ Partial Public Class frmgrade
         End If
 
         ' The category rules come first. A failed must-pass category fails the exam whatever the
-        ' percentage.
-        sres = functoretcatgrade()
+        ' percentage. A reopened result keeps the verdict it was saved with.
+        sres = If(gblnResOpen, mstres, functoretcatgrade())
         If sres = "Fail" Then
             lblresult.Text = "Fail"
             mstres = "Fail"
             lblresult.ForeColor = Color.FromArgb(255, 106, 106)
         Else
-            ' For a reopened result this compares the saved percentage with the current
-            ' PassPercentage.
-            If mintPerObt < sdr("PassPercentage") Then
+            If mintPerObt < sdr("PassPercentage") And gblnResOpen = False Then
                 lblresult.Text = "Fail"
                 mstres = "Fail"
                 lblresult.ForeColor = Color.FromArgb(255, 106, 106)

@@ -80,4 +80,23 @@ Partial Public Class EngineTests
         Assert.False(IO.File.Exists(IO.Path.Combine(strresults, strsecond)))
     End Sub
 
+    <Fact>
+    Public Sub ReopenedResultKeepsTheVerdictItWasSavedWith()
+        SaveUnansweredResult("SeedReopen")
+        Assert.Equal("Fail", CStr(Scalar("select Result from ResultsBrief")))
+        'the pass percentage is lowered afterwards: 0 % would pass now
+        Exec("update AdminConfig set PassPercentage=0")
+        modcon.gintcid = CInt(Scalar("select [Index] from ResultsBrief"))
+        Dim frms As New frmsavedres
+        frms.Show()
+        Application.DoEvents()
+        Invoke(frms, "view_suserdet")
+        Application.DoEvents()
+        Dim frmg As frmgrade = Application.OpenForms.OfType(Of frmgrade)().Last()
+        Dim strshown As String = frmg.Controls.Find("lblresult", True)(0).Text
+        frmg.Dispose()
+        modcon.gblnResOpen = False
+        Assert.Equal("Fail", strshown)
+    End Sub
+
 End Class
