@@ -1237,18 +1237,17 @@ Public Class frmsavedres
     End Sub
     Private Sub datagridresanalysis_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles datagridresanalysis.Paint
         Dim cntr As Integer = 0
-        ' i takes 2, 5 and 8, one caption per group, taken from names in order.
-        For i As Integer = 2 To 10 Step 3
+        ' i takes 1, 4 and 7, one caption per group, taken from names in order.
+        For i As Integer = 1 To 9 Step 3
 
             Dim r1 As Rectangle = datagridresanalysis.GetCellDisplayRectangle(i, -1, True)
 
             r1.X += 1
             r1.Y += 1
 
-            ' The caption box spans three times the first column's width, less 3 px for grid
-            ' lines. Its height is the top third of the header less 3 px, so a 48 px header gives
-            ' 13 px.
-            r1.Width = r1.Width * 3 - 3
+            ' The caption box spans the group's three columns, less 3 px for grid lines. Its
+            ' height is the top third of the header less 3 px, so a 48 px header gives 13 px.
+            r1.Width = datagridresanalysis.Columns(i).Width + datagridresanalysis.Columns(i + 1).Width + datagridresanalysis.Columns(i + 2).Width - 3
             r1.Height = r1.Height / 3 - 3
 
             e.Graphics.FillRectangle(New SolidBrush(datagridresanalysis.ColumnHeadersDefaultCellStyle.BackColor), r1)

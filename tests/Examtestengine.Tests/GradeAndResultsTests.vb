@@ -99,4 +99,27 @@ Partial Public Class EngineTests
         Assert.Equal("Fail", strshown)
     End Sub
 
+    <Fact>
+    Public Sub ResultAnalysisCaptionStandsOverItsFirstGroup()
+        SaveUnansweredResult("SeedCaptions")
+        modcon.gintcid = CInt(Scalar("select [Index] from ResultsBrief"))
+        Dim frms As New frmsavedres
+        frms.Show()
+        Application.DoEvents()
+        Dim dg As DataGridView = frms.Controls.Find("datagridresanalysis", True)(0)
+        'the caption band (top third of the header) over "# Qs", the first column of "Correctly answered Qs"
+        Dim r As Rectangle = dg.GetCellDisplayRectangle(1, -1, True)
+        Dim intink As Integer = 0
+        Using bmp As New Bitmap(dg.Width, dg.Height)
+            dg.DrawToBitmap(bmp, New Rectangle(0, 0, dg.Width, dg.Height))
+            For x As Integer = r.Left + 3 To r.Right - 3
+                For y As Integer = r.Top + 2 To r.Top + r.Height \ 3 - 2
+                    If bmp.GetPixel(x, y).R < 100 Then intink += 1
+                Next
+            Next
+        End Using
+        frms.Dispose()
+        Assert.True(intink > 0)
+    End Sub
+
 End Class
