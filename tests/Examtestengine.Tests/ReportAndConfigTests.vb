@@ -1,20 +1,8 @@
-Imports System.Reflection
 Imports Examtestengine
 Imports Xunit
 
-''' <summary>The review report and the exam configuration, on the seed exam.</summary>
-<Collection("engine")>
-Public Class ReportAndConfigTests
-
-    Private Shared Function Invoke(ByVal obj As Object, ByVal strname As String, ParamArray args() As Object) As Object
-        Return obj.GetType().GetMethod(strname, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(obj, args)
-    End Function
-
-    Private Shared Sub Exec(ByVal strsql As String)
-        Dim cmd = modcon.con.CreateCommand()
-        cmd.CommandText = strsql
-        cmd.ExecuteNonQuery()
-    End Sub
+''' <summary>The review report and the exam configuration, on the seed exam (same collection and helpers as EngineTests).</summary>
+Partial Public Class EngineTests
 
     ''' <summary>Only the fill-in-the-blank question (10) is in the exam, with the given answer; Create on the chosen
     ''' report (its message box answered here); the text of the PDF's first page.</summary>
