@@ -610,6 +610,9 @@ Partial Public Class frmTestModule
         ' This is a substring match, so any path containing that folder name is also protected.
         If FilePath.Contains("Demo_Ellerix_06-04-21") Then
             MsgBox("Demo Test cannot be removed.", MsgBoxStyle.Information, "Remove Test Module")
+        ElseIf FilePath = "" Then
+            ' No row at the selection (the list is empty): there is no folder to delete.
+            MsgBox("No test module is selected.", MsgBoxStyle.Information, "Remove Test Module")
         Else
             Dim Result As MsgBoxResult
             Result = Nothing
@@ -663,6 +666,9 @@ Partial Public Class frmTestModule
         ' The demo lesson is matched by its own fixed path substring and cannot be removed.
         If FilePath.Contains("Demo_Ellerix_27-09-21") Then
             MsgBox("Demo Lesson cannot be removed.", MsgBoxStyle.Information, "Remove Lesson")
+        ElseIf FilePath = "" Then
+            ' No row at the selection (the list is empty): there is no folder to delete.
+            MsgBox("No lesson is selected.", MsgBoxStyle.Information, "Remove Lesson")
         Else
             Dim Result As MsgBoxResult
             Result = Nothing

@@ -63,6 +63,18 @@ Public Class LauncherTests
     End Sub
 
     <Fact>
+    Public Sub Remove_from_the_menu_with_no_lesson_or_test_listed_says_so()
+        Dim f As frmTestModule = Seed.Launcher()
+        Assert.Empty(f.dynamicTableLesson.Controls.OfType(Of Button)())
+        Assert.Empty(f.dynamicTable.Controls.OfType(Of Button)())
+        Dialogs.Watch(DialogResult.OK)
+        f.RemoveLessonToolStripMenuItem.PerformClick()
+        f.RemoveTestModuleToolStripMenuItem.PerformClick()
+        Assert.Equal("No lesson is selected.|No test module is selected.", Dialogs.All())
+        Seed.CloseAll()
+    End Sub
+
+    <Fact>
     Public Sub Test_module_is_taken_and_its_tools_start_the_exam_engine_with_their_keyword()
         Dim strauth As String = Seed.Package("exam.enc", "TMExam_Tester_01-01-24", "2")
         Dim f As frmTestModule = Seed.Launcher()
