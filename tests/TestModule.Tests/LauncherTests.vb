@@ -52,6 +52,12 @@ Public Class LauncherTests
         Assert.Contains("Lesson added successfully", Dialogs.All())
         Dim strfolder As String = Path.Combine(Seed.PD, "TMLesson_Tester_01-01-24")
         Assert.True(File.Exists(Path.Combine(strfolder, "readme.txt")))
+        ' Installed again where the installed lesson lost its notes file: the import says it failed.
+        File.Delete(Path.Combine(strfolder, "notes.enc"))
+        Dialogs.Watch(DialogResult.OK, strauth)
+        f.cmdAddLessonLocal.PerformClick()
+        Assert.StartsWith("Add lesson failed", Dialogs.All())
+        Assert.False(Directory.Exists(Path.Combine(Seed.PD, "Temp")))
         Dim row As Integer = f.dynamicTableLesson.Controls.OfType(Of Label)().First(Function(l) l.Text = "TMLesson").Name.Split("."c)(1)
         Dim strcmd As String = Seed.Started("CBTBravavio.exe", Sub() Seed.RowButton(f.dynamicTableLesson, "In." & row).PerformClick())
         Assert.EndsWith("CBTBravavio.exe TMLesson_Tester_01-01-24", strcmd)
