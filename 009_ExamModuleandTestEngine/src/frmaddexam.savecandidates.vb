@@ -182,6 +182,7 @@ Partial Public Class frmaddexam
         Dim strprofpic As String
         strusrid = strcanduserid
         strprofpic = strcandprofpic
+        strexmessage = ""
         If strcandprofpic <> "NA" Then
             proctoupload_candprofpic(strprofpic)
         End If
@@ -312,6 +313,7 @@ Partial Public Class frmaddexam
         End If
         strusrid = strcanduserid
         strprofpic = strcandprofpic
+        strexmessage = ""
         If strprofpic <> "NA" Then
             proctoupload_candprofpic(strprofpic)
         End If

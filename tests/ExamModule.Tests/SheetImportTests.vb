@@ -234,4 +234,17 @@ Public Class SheetImportTests
             Assert.Equal(base64Encode("secret9"), cand(3))
         End Using
     End Sub
+
+    ''' <summary>A candidate whose picture could not be uploaded, then one without a picture: the second is still added.</summary>
+    <Fact>
+    Public Sub Candidate_without_a_picture_is_added_after_another_candidates_picture_failed()
+        Using mb As New MsgBoxes
+            NewAdmin()
+            Dim frm As New frmaddexam
+            Run(frm, "save_candidatedetailsto_server", "Pia Pic", "pia" & stamp & "@example.org", "secret1", "pia" & stamp, "nosuch" & stamp & ".jpg")
+            Dim email As String = "noa" & stamp & "@example.org"
+            Run(frm, "save_candidatedetailsto_server", "Noa Plain", email, "secret2", "noa" & stamp, "NA")
+            Assert.True(Split(MainPost("AuthorCandOperations.php", "op=4&candidateid=" & gstrcandid & "&candidatemailid=" & email), "#").Length > 3, mb.ToString())
+        End Using
+    End Sub
 End Class
