@@ -549,9 +549,6 @@ Partial Public Class frmaddexam
         Try
             con = New OleDbConnection("provider=microsoft.jet.oledb.4.0;Data Source=" & strfldname & "\author_db.mdb" & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD")
             con.Open()
-        Catch ex As Exception
-            MsgBox("Connection failed")
-        End Try
 
         restrict(2) = "User_login"
         nor = con.GetSchema("Tables", restrict)
@@ -573,6 +570,9 @@ Partial Public Class frmaddexam
         con.Dispose()
 
         con.Close()
+        Catch ex As Exception
+            MsgBox("Connection failed")
+        End Try
 
     End Sub
 
@@ -659,9 +659,6 @@ Partial Public Class frmaddexam
         Try
             con = New OleDbConnection(strconnstring)
             con.Open()
-        Catch ex As Exception
-            MsgBox("Connection failed")
-        End Try
 
         ''''''''''''''''''''checking table whether it exists or not
         restrict(2) = "FillNBlankType1"
@@ -688,6 +685,9 @@ Partial Public Class frmaddexam
         con.Dispose()
 
         con.Close()
+        Catch ex As Exception
+            MsgBox("Connection failed")
+        End Try
         ''''''''''''''''''''''''''''''''''''''''''''''''
     End Sub
 

@@ -111,4 +111,24 @@ Public Class ExamTests
             Assert.Contains("Geometry", functoret_categories("AuthorExamOperations.php"))
         End Using
     End Sub
+
+    ''' <summary>An exam package (.auth) that holds no database: the check says the connection failed, answers that the
+    ''' package has no password, and leaves the package under its own name.</summary>
+    <Fact>
+    Public Sub Exam_package_without_a_database_is_reported_and_keeps_its_name()
+        Using mb As New MsgBoxes
+            Dim auth As String = IO.Path.Combine(IO.Path.GetTempPath(), "Pkg" & Now.ToString("HHmmssfff") & ".auth")
+            Using zip As IO.Compression.ZipArchive = IO.Compression.ZipFile.Open(auth, IO.Compression.ZipArchiveMode.Create)
+                zip.CreateEntry("Questions.csv")
+            End Using
+            Dim email As String = gstremailid
+            gstremailid = "" : exportpass = ""      ' as the import clears them before the check
+            Dim haspass As Boolean = CBool(Run(New frmaddexam, "check_passfileexists", auth))
+            gstremailid = email
+            Assert.False(haspass)
+            Assert.True(IO.File.Exists(auth))
+            IO.File.Delete(auth)
+            Assert.Contains(mb.Shown, Function(t) t.Contains("Connection failed"))
+        End Using
+    End Sub
 End Class
