@@ -506,6 +506,9 @@ Public Class frmtestlet
                         Exit Sub
                     Else
                         InsertUpdatetables()
+                        If txtscqus.Text <> "" Then     'sub questions were left to enter: the main question is saved as on No
+                            SaveScmainqusdet1()
+                        End If
                         Me.Close()
                     End If
                 End If
