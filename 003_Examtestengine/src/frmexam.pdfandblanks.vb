@@ -455,7 +455,11 @@ Partial Public Class frmexam
         savePath = App_path() & "\" & strimgpath
         Dim myFile As Image
         Using imgstream As Stream = File.OpenRead(savePath)
-            myFile = Image.FromStream(imgstream)
+            ' An image from a stream keeps reading it while it is drawn: the box gets a copy, so the
+            ' file's stream can close here.
+            Using srcimg As Image = Image.FromStream(imgstream)
+                myFile = New Bitmap(srcimg)
+            End Using
         End Using
         Dim oldexhibitimg As Image = pictestletques.Image
         pictestletques.Image = myFile
