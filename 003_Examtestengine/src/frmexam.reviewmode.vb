@@ -297,34 +297,37 @@ Partial Public Class frmexam
                 ctrlleft = ctrlleft + modcon.lblfilltypeques1(count1).Width
                 lheight = modcon.lblfilltypeques1(count1).Height
 
-                ' Every non-empty piece is followed by an answer label, so ctl1 runs one ahead of
-                ' count1 when the text starts with a blank marker.
-                ReDim Preserve modcon.lblfillans1(ctl1)
-                modcon.lblfillans1(ctl1) = New Label()
-                Me.panelques.Controls.Add(modcon.lblfillans1(ctl1))
-                modcon.lblfillans1(ctl1).AutoSize = True
-                modcon.lblfillans1(ctl1).Visible = True
-                showans_inrevmode(ctl1)
-                modcon.lblfillans1(ctl1).Font = New Font("Segoe UI", 11, FontStyle.Regular)
-                modcon.lblfillans1(ctl1).BackColor = System.Drawing.Color.LightGreen
-                If modcon.lblfillans1(ctl1).Width + ctrlleft < panelques.Width - 50 Then
+                ' A non-empty piece is followed by an answer label while blank markers remain (the
+                ' text has UBound(words) of them), so ctl1 runs one ahead of count1 when the text
+                ' starts with a blank marker, and the text after the last blank gets none.
+                If ctl1 < UBound(words) Then
+                    ReDim Preserve modcon.lblfillans1(ctl1)
+                    modcon.lblfillans1(ctl1) = New Label()
+                    Me.panelques.Controls.Add(modcon.lblfillans1(ctl1))
+                    modcon.lblfillans1(ctl1).AutoSize = True
+                    modcon.lblfillans1(ctl1).Visible = True
+                    showans_inrevmode(ctl1)
+                    modcon.lblfillans1(ctl1).Font = New Font("Segoe UI", 11, FontStyle.Regular)
+                    modcon.lblfillans1(ctl1).BackColor = System.Drawing.Color.LightGreen
+                    If modcon.lblfillans1(ctl1).Width + ctrlleft < panelques.Width - 50 Then
 
-                Else
-                    ctrlleft = lblcaption.Left
-                    ctrltop = ctrltop + lheight
+                    Else
+                        ctrlleft = lblcaption.Left
+                        ctrltop = ctrltop + lheight
+                    End If
+                    modcon.lblfillans1(ctl1).Left = ctrlleft
+                    ' A piece containing CrLf drops its answer 15px below the row top. Otherwise the
+                    ' answer is aligned with its text label.
+                    If str.Contains(vbCrLf) Then
+                        modcon.lblfillans1(ctl1).Top = ctrltop + 15
+                    Else
+                        modcon.lblfillans1(ctl1).Top = modcon.lblfilltypeques1(count1).Top
+                    End If
+                    ctrlleft = ctrlleft + modcon.lblfillans1(ctl1).Width
+                    lheight = modcon.lblfillans1(ctl1).Height
+                    ctl1 = ctl1 + 1
                 End If
-                modcon.lblfillans1(ctl1).Left = ctrlleft
-                ' A piece containing CrLf drops its answer 15px below the row top. Otherwise the
-                ' answer is aligned with its text label.
-                If str.Contains(vbCrLf) Then
-                    modcon.lblfillans1(ctl1).Top = ctrltop + 15
-                Else
-                    modcon.lblfillans1(ctl1).Top = modcon.lblfilltypeques1(count1).Top
-                End If
-                ctrlleft = ctrlleft + modcon.lblfillans1(ctl1).Width
-                lheight = modcon.lblfillans1(ctl1).Height
                 count1 = count1 + 1
-                ctl1 = ctl1 + 1
             End If
         Next
 

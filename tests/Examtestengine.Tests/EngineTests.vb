@@ -120,6 +120,10 @@ Public Class EngineTests
         Invoke(frm, "display_correctanswerfor_fillinblank")
         Assert.Equal(2, UBound(modcon.lblfillans1))
         Assert.Equal("end", modcon.lblfilltypeques1(UBound(modcon.lblfilltypeques1)).Text)
+        'its other layout (pieces between markers): no answer after the text that follows the last blank
+        Invoke(frm, "procto_display_fillinblanktypeansin_reviewmode1")
+        Assert.Equal(2, UBound(modcon.lblfillans1))
+        Assert.Equal("Turin", modcon.lblfillans1(2).Text)
         frm.Dispose()
     End Sub
 
