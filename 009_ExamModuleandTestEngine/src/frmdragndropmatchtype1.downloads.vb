@@ -316,7 +316,7 @@ Partial Public Class frmdragndropmatchtype1
             strauthname = "No Record Found"
         End Try
     End Sub
-    Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
+    Private Sub proto_sendqid_toserver(ByVal shcurqid As Integer)
         'this procedure will fetch the question details for a given id from the server 
         'restriction- none
         Dim strop As String = "8" 'to fetch quesdetails(there would be multiple column values returned with a seperator)
@@ -458,7 +458,7 @@ Partial Public Class frmdragndropmatchtype1
         If validatedata() = False Then
             Exit Sub
         End If
-        gintqid = CShort(lblqid.Text)
+        gintqid = CInt(lblqid.Text)
         strdifflvl = fetchdifflevel()
 
         strbackupdifflvl = strdifflvl

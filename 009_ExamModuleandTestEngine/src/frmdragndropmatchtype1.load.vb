@@ -259,14 +259,13 @@ Partial Public Class frmdragndropmatchtype1
         End If
     End Sub
     Private Sub fetchqidandindex()
-        Dim tmpqid As Short
+        Dim tmpqid As Integer
         Dim tmparr() As String
         Dim tmpstr As String
         ' With no entries, gintqid and curqind keep their earlier values.
         If UBound(gstrqids) > 0 Then
             tmpstr = gstrqids(0)
             tmparr = Split(tmpstr, "#")
-            ' The id is converted to Short, so a value above 32767 fails here.
             tmpqid = tmparr(1)
             curqind = tmparr(0)
             gintqid = tmpqid

@@ -568,7 +568,7 @@ Partial Public Class frmdragndropmatchtype1
         Dim intlastindex As Integer
         Dim strval As String
         Dim arrstring() As String
-        Dim intqid As Int16
+        Dim intqid As Integer
 
         intlastindex = 0
         ' A UBound of 0 means only the unused slot exists, so curqind and gintqid stay as they

@@ -237,7 +237,7 @@ Partial Public Class frmdragndropmatchtype2
     End Sub
 
     Private Sub fetchqidandindex()
-        Dim intqid As Short, shtindex As Short
+        Dim intqid As Integer, shtindex As Short
         Dim strqidind() As String
         Dim strtmp As String
         If UBound(gstrqids) > 0 Then
@@ -664,7 +664,7 @@ Partial Public Class frmdragndropmatchtype2
 
         If Msg1 = vbYes Then
 
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
 
             proctosend_qidfor_insert()
 
@@ -680,7 +680,7 @@ Partial Public Class frmdragndropmatchtype2
             txtquestion.Focus()
         ElseIf Msg1 = vbNo Then
 
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
             Dim frminsertdragntype2 As New frminsert
 
             frminsertdragntype2.Show()
@@ -980,7 +980,7 @@ TryPreviousQuestion:
         End If
     End Sub
     Private Sub fetchqidandindex_foraddandinsert()
-        Dim intqid As Short, shtindex As Short
+        Dim intqid As Integer, shtindex As Short
         Dim strqidind() As String
         Dim strtmp As String
         Dim intcnt As Integer = 0
@@ -1309,7 +1309,7 @@ TryPreviousQuestion:
         End Try
     End Sub
 
-    Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
+    Private Sub proto_sendqid_toserver(ByVal shcurqid As Integer)
         Dim strop As String = "8"
 
         Try
@@ -1601,7 +1601,7 @@ TryPreviousQuestion:
         Dim strexpln As String, strsubcategory As String
         strexmessage = ""
         If validatedata() = False Then Exit Sub
-        gintqid = CShort(lblqid.Text)
+        gintqid = CInt(lblqid.Text)
         strdifflvl = fetchdifflevel()
         strsubcategory = strdifflvl
         strexhibitpath = IIf(Trim(txtExhibitPath.Text) = "", "NA", txtExhibitPath.Text)

@@ -162,7 +162,7 @@ Partial Public Class Frmfillinblanktypeques
         Dim res As String
         res = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & "Click no for inserting for other question type", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question + MsgBoxStyle.OkCancel)
         If res = vbYes Then
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
             proctosend_qidfor_insert()
             clearcontrol()
             cboLevel.Items.Clear()
@@ -175,7 +175,7 @@ Partial Public Class Frmfillinblanktypeques
             fetch_category_details_fromserver()
             rtxtquest.Focus()
         ElseIf res = vbNo Then
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
             Dim t As New frminsert
             t.Show()
             Me.Dispose()

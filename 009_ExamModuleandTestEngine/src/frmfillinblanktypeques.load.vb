@@ -219,13 +219,13 @@ Partial Public Class Frmfillinblanktypeques
     Private Sub fetchqidandindex()
         Dim curqids As String
         Dim tmpstr() As String
-        Dim qid As Int16
+        Dim qid As Integer
         ' Because of the trailing empty slot, a UBound above 0 means at least one real entry
         ' exists.
         If UBound(gstrqids) > 0 Then
             curqids = gstrqids(0)
             tmpstr = Split(curqids, "#")
-            ' "1#12" gives curqind 1 and gintqid 12. An id above 32767 overflows the Int16.
+            ' "1#12" gives curqind 1 and gintqid 12.
             qid = tmpstr(1)
 
             curqind = tmpstr(0)

@@ -611,7 +611,7 @@ Partial Public Class Frmfillinblanktypeques
         Dim aryqid() As String
         Dim intindex As Short
         Dim intqid As Integer = 0
-        Dim tmpqidind As Short
+        Dim tmpqidind As Integer
         Dim tmpqidindex As String
         ' Makes the element at UBound - 1 current. aryqid(1) is the qid and aryqid(0) the index.
         ' With only one element, nothing changes.
@@ -639,8 +639,6 @@ Partial Public Class Frmfillinblanktypeques
         Dim strsubcategory As String = ""
         Dim strdiffandans As String = ""
         qid = gintqid
-        ' qid narrows to Short for this call, so a question id above 32767 throws
-        ' OverflowException.
         proto_sendqid_toserver(qid)
 
         Call clearcontrol()
@@ -693,7 +691,7 @@ Partial Public Class Frmfillinblanktypeques
         displayques_enterandeditedby()
 
     End Sub
-    Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
+    Private Sub proto_sendqid_toserver(ByVal shcurqid As Integer)
         Dim strop As String = "8"
         Try
             If System.Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable() Then

@@ -205,7 +205,7 @@ Public Class frmhotspot
             Dim strtmpqid As String
             Dim strtmpindex As String
             Dim b() As String
-            Dim TmpQId As Short
+            Dim TmpQId As Integer
             strtmpqid = gstrqids(0)
 
             b = Split(strtmpqid, "#")
@@ -399,7 +399,7 @@ Public Class frmhotspot
        "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
 
         If strdontinsert = MsgBoxResult.Yes Then
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
             proctosend_qidfor_insert()
             clearcontrols()
             cboLevel.Items.Clear()
@@ -415,7 +415,7 @@ Public Class frmhotspot
 
             txtquestion.Focus()
         ElseIf strdontinsert = MsgBoxResult.No Then
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
             Dim fnew As frminsert = New frminsert()
             fnew.Show()
             Me.Dispose()
@@ -1142,7 +1142,7 @@ Public Class frmhotspot
     Private Sub fetchqidandindex_foraddandinsert()
         Dim i As Integer = 0
         Dim arrstr() As String
-        Dim shintqid As Short
+        Dim shintqid As Integer
         Dim strtmpqid As String
         Dim strtmpindex As String
         If UBound(gstrqids) > 0 Then
@@ -1150,7 +1150,7 @@ Public Class frmhotspot
             strtmpqid = gstrqids(i)
 
             arrstr = Split(strtmpqid, "#")
-            shintqid = CShort(arrstr(1))
+            shintqid = CInt(arrstr(1))
             curqind = arrstr(0)
             gintqid = shintqid
         End If
@@ -1299,7 +1299,7 @@ Public Class frmhotspot
         fetch_newqidfromserver = strqid
 
     End Function
-    Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
+    Private Sub proto_sendqid_toserver(ByVal shcurqid As Integer)
         Dim strcmd As String
         strcmd = "8"
 
@@ -1816,7 +1816,7 @@ Public Class frmhotspot
         If bhasvalid = False Then
             Exit Sub
         End If
-        gintqid = CShort(lblqid.Text)
+        gintqid = CInt(lblqid.Text)
         strdifflevel = fetchdifflevel()
         Dim strtmplevel As String
         strtmplevel = strdifflevel

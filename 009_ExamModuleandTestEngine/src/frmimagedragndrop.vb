@@ -438,7 +438,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
 
     End Sub
     Private Sub fetchqidandindex()
-        Dim t As Short
+        Dim t As Integer
         Dim strqidarr() As String
         Dim strq As String
         Dim intpos As Short
@@ -858,7 +858,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
         gstrevent = "I"
         intcho = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCr & "Click yes for inserting this particular question type" & vbCr & "Click no for inserting for other question type", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question)
         If intcho = DialogResult.Yes Then
-            gintqid = CShort(lblqid.Text)
+            gintqid = CInt(lblqid.Text)
             proctosend_qidfor_insert()
             clearcontrols()
             cboLevel.Items.Clear()
@@ -874,7 +874,7 @@ loop2: valans = InputBox(str1, strtitle1, " ", 150, 150)
             txtquestion.Focus()
         Else
             If intcho = DialogResult.No Then
-                gintqid = CShort(lblqid.Text)
+                gintqid = CInt(lblqid.Text)
                 Dim objins As New frminsert()
                 objins.Show()
                 Me.Dispose()
@@ -1559,7 +1559,7 @@ loop1:
     End Sub
 
     Private Sub fetchqidandindex_foraddandinsert()
-        Dim t As Short
+        Dim t As Integer
         Dim strqidarr() As String
         Dim strq As String
         Dim intpos As Short
@@ -1687,7 +1687,7 @@ loop1:
         Return (strqid)
     End Function
 
-    Private Sub proto_sendqid_toserver(ByVal shcurqid As Short)
+    Private Sub proto_sendqid_toserver(ByVal shcurqid As Integer)
         Dim strop, strmessage As String
         strop = "8"
         Try
@@ -2149,7 +2149,7 @@ loop1:
         If validatedata() = False Then
             Return
         End If
-        gintqid = CShort(lblqid.Text)
+        gintqid = CInt(lblqid.Text)
 
         difflvl = fetchdifflevel()
         cat = difflvl

@@ -82,8 +82,7 @@ Partial Public Class frmpdf
         res = MsgBox("Do you want to perform insert operation for this question type or other question types?" & vbCrLf & "Click yes for inserting this particular question type" & vbCrLf & "Click no for inserting for other question type", vbOKCancel + vbAbortRetryIgnore + vbQuestion)
 
         If res = CStr(vbYes) Then
-            ' The label must hold a number within Short range, or CShort throws.
-            Modcon.gintqid = CShort(lblqid.Text)
+            Modcon.gintqid = CInt(lblqid.Text)
             proctosend_qidfor_insert()
             clearcontrols()
             cbolevel.Items.Clear()
@@ -98,7 +97,7 @@ Partial Public Class frmpdf
             fetch_category_details_fromserver()
             txtquestion.Focus()
         ElseIf res = CStr(vbNo) Then ''insert of other question type
-            Modcon.gintqid = CShort(lblqid.Text)
+            Modcon.gintqid = CInt(lblqid.Text)
             Dim fi As New frminsert()
             fi.Show()
             ' The new form takes over the insert, and this form is disposed.
@@ -203,7 +202,7 @@ Partial Public Class frmpdf
         End If
 
         'question
-        Modcon.gintqid = CShort(lblqid.Text)
+        Modcon.gintqid = CInt(lblqid.Text)
         ''from exe version to server the level and audio and video expln is sent
         strdifflevel = fetchdifflevel()
         ' The audio/video explanation file travels inside the difflevel field after a '#'. For

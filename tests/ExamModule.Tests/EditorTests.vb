@@ -114,6 +114,23 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Questions_with_an_id_above_32767_are_opened_and_reached_with_next()
+        For Each q As String In {"1|FB1|Ice melts at  ******** degrees", "40000|FB1|Water boils at  ******** degrees", "40001|HS|Find the spot"}
+            Dim p() As String = q.Split("|"c)
+            Post("AuthorExamOperations.php", "&op=14&candidateid=1&as=1&examname=" & Exam & "&startqid=" & p(0) & "&qtype=" & p(1) & "&qname=" & p(2) & "&difflevel=B&exhibit=NA&grade=1&catid=Algebra&expln=NA&subcatid=NA&subqtype=NA&ans1=0&c1=1")
+        Next
+        gstrqtype = "FB1" : gstrevent = "e"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            f.butnext.PerformClick()
+                                            Assert.Equal("Water boils at ** degrees", f.rtxtquest.Text)
+                                        End Sub)
+        gstrevent = "a"
+        Use(New Frmfillinblanktypeques, Sub(f) Assert.Equal("40002", f.lblqid.Text))
+        gstrqtype = "HS" : gstrevent = "e"
+        Use(New frmhotspot, Sub(f) Assert.Equal("Find the spot", f.txtquestion.Text))
+    End Sub
+
+    <Fact>
     Public Sub Fill_in_blank_keeps_the_typed_answer_when_the_question_gets_more_blanks()
         gstrqtype = "FB1" : gstrevent = "a"
         Use(New Frmfillinblanktypeques, Sub(f)
