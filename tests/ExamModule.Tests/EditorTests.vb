@@ -114,6 +114,22 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub Fill_in_blank_question_inserted_from_the_insert_form_keeps_its_blanks()
+        gintqid = 1 : gstrqtype = "FB1" : gstrevent = "I"
+        Use(New Frmfillinblanktypeques, Sub(f)
+                                            f.rtxtquest.Text = "Sky is ** and grass is **"
+                                            Box(Of Button)(f, "cmdAnswer").PerformClick()
+                                            Box(Of TextBox)(f, "txtans1").Text = "blue"
+                                            Box(Of TextBox)(f, "txtans2").Text = "green"
+                                            f.cboLevel.SelectedIndex = 0
+                                            f.cboCategory.Text = "Algebra"
+                                            f.butins.PerformClick()
+                                        End Sub)
+        Post("AuthorExamOperations.php", "&op=12&candidateid=1&as=1&examname=" & Exam)
+        Use(New frmreview("online"), Sub(f) Assert.Equal("Sky is  ******** and grass is  ********", CStr(f.dgreview.Rows(0).Cells(1).Value)))
+    End Sub
+
+    <Fact>
     Public Sub Questions_with_an_id_above_32767_are_opened_and_reached_with_next()
         For Each q As String In {"1|FB1|Ice melts at  ******** degrees", "40000|FB1|Water boils at  ******** degrees", "40001|HS|Find the spot"}
             Dim p() As String = q.Split("|"c)
