@@ -365,9 +365,9 @@ Public Class frmeditdeletegroupdetails
 
                 sendstring = ""
 
-                ' The class name goes out exactly as it appears in the grid cell, so it must match
-                ' the server's stored name.
-                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&as=" & gstrmode & "&adminid=" & gstradminid
+                ' The class name goes out URL-encoded, so the server reads exactly the name in the grid
+                ' cell, which must match its stored name.
+                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & WebUtility.UrlEncode(strgrpname) & "&as=" & gstrmode & "&adminid=" & gstradminid
 
                 'sending variable
 
@@ -399,9 +399,13 @@ Public Class frmeditdeletegroupdetails
 
                 If str = "1" Then
                     MsgBox("Could not delete", MsgBoxStyle.Information, "Delete class")
+                    sr.Close()
+                    oResponse.Close()
                     Exit Sub
                 ElseIf str = "2" Then
                     MsgBox("Class name Deleted sucessfully", MsgBoxStyle.Information, "Delete class")
+                    sr.Close()
+                    oResponse.Close()
                     Exit Sub
                 End If
                 sr.Close()
@@ -464,7 +468,7 @@ Public Class frmeditdeletegroupdetails
 
                 sendstring = ""
 
-                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid
+                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & WebUtility.UrlEncode(strgrpname) & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid
 
                 'sending variable
 
@@ -496,17 +500,25 @@ Public Class frmeditdeletegroupdetails
                 If str = "1" Then
                     MsgBox("Candidate with this name already exists,give different name", MsgBoxStyle.Information, "Edit/Delete class")
 
+                    sr.Close()
+                    oResponse.Close()
                     Exit Sub
                 ElseIf str = "2" Then
                     MsgBox("Class Name added sucessfully", MsgBoxStyle.Information, "Edit/Delete class")
                 ElseIf str = "3" Then
                     MsgBox("Error in fetching email id", MsgBoxStyle.Information, "Edit/Delete class")
+                    sr.Close()
+                    oResponse.Close()
                     Exit Sub
                 ElseIf str = "4" Then
                     MsgBox("Could not create one of the tables", MsgBoxStyle.Information, "Edit/Delete class")
+                    sr.Close()
+                    oResponse.Close()
                     Exit Sub
                 ElseIf str = "5" Then
                     MsgBox("Could not insert in weblink table", MsgBoxStyle.Information, "Edit/Delete class")
+                    sr.Close()
+                    oResponse.Close()
                     Exit Sub
                 End If
                 sr.Close()
@@ -592,7 +604,7 @@ Public Class frmeditdeletegroupdetails
 
                 sendstring = ""
 
-                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strgrpname & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid
+                sendstring = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & WebUtility.UrlEncode(strgrpname) & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid
 
                 'sending variable
 
@@ -624,9 +636,13 @@ Public Class frmeditdeletegroupdetails
                 If str = "1" Then
 
                     strresult = True
+                    sr.Close()
+                    oResponse.Close()
                     Return strresult
                 ElseIf str = "2" Then
                     MsgBox("Error in fetching email-id", MsgBoxStyle.Information, "Edit/Delete class")
+                    sr.Close()
+                    oResponse.Close()
                     Return strresult
                 End If
                 sr.Close()

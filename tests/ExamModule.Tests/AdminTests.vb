@@ -224,4 +224,43 @@ Public Class AdminTests
                                       Assert.DoesNotContain(Messages, Function(m) m.Contains("is assigned to the Group"))
                                   End Sub)
     End Sub
+
+    ''' <summary>Class, section and group (each name URL-encoded here) with one candidate in the group.</summary>
+    Private Sub SeedGroup(cls As String, sec As String, grp As String, email As String)
+        Dim c As String = Net.WebUtility.UrlEncode(cls), s As String = Net.WebUtility.UrlEncode(sec), g As String = Net.WebUtility.UrlEncode(grp)
+        Post("AuthorCandOperations.php", "&op=9&candidateid=1&as=1&adminid=0&groupname=" & c)
+        Post("AuthorOpScript.php", "&op=1&candidateid=1&as=1&adminid=0&groupname=" & c & "&sectionname=" & s)
+        Post("AuthorOpScript.php", "&op=2&candidateid=1&as=1&adminid=0&groupname=" & c & "&sectionname=" & s & "&subsectionname=" & g)
+        Post("AuthorCandOperations.php", "&op=1&candidateid=1&as=1&adminid=0&candname=Cy&candemailid=" & email & "&candpasswd=" & base64Encode("secret1") & "&userid=" & email & "&candprofpic=NA&class=" & c & "&section=" & s & "&group=" & g)
+        Dim candid As String = Post("AuthorCandOperations.php", "&op=3&candidateid=1&as=1&adminid=0&candidatemailid=" & email)
+        Post("AuthorCandOperations.php", "&op=2&candidateid=1&as=1&adminid=0&candid=" & candid & "&groupname=" & c & "&sectionname=" & s & "&subsectionname=" & g & "&typeid=cg")
+    End Sub
+
+    ''' <summary>Runs act against the server under a host name of its own, whose pool holds one connection, then
+    ''' asks once more: a response that act left open stalls that request until it times out.</summary>
+    Private Sub OnOneConnection(act As Action)
+        Dim url As String = gserverurl
+        gserverurl = "http://localhost:" & Port & "/Laasdemo"
+        Net.ServicePointManager.FindServicePoint(New Uri(gserverurl)).ConnectionLimit = 1
+        Try
+            act()
+            Dim probe As Net.WebRequest = Net.WebRequest.Create(gserverurl & "/AuthorCandOperations.php?op=10&candidateid=1&as=1&adminid=0")
+            probe.Timeout = 5000
+            probe.GetResponse().Close()
+        Finally
+            gserverurl = url
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Class_named_with_signs_is_deleted_after_the_candidates_prompt_and_frees_its_connections()
+        Const cls As String = "R&D+50%"
+        SeedGroup(cls, "SecR", "GrpR", "rae@test.example")
+        OnOneConnection(Sub() Use(New frmeditdeletegroupdetails, Sub(f)
+                                                                  f.dgeditreuseract.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = cls).Selected = True
+                                                                  f.butdelete.PerformClick()
+                                                              End Sub))
+        Assert.Contains(Messages, Function(m) m.Contains("candidates are there in this class"))
+        Assert.DoesNotContain(cls, Split(Post("AuthorCandOperations.php", "&op=10&candidateid=1&as=1&adminid=0"), "#"))
+    End Sub
 End Class
