@@ -633,6 +633,7 @@ Public Class frmexamgrouplink
                     Exit Function
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Return bassigned
     End Function
@@ -687,6 +688,7 @@ Public Class frmexamgrouplink
                 Exit Sub
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub proctosave_candidate_grouptoserver(ByVal strgrpname As String, ByVal intcandid As Integer)

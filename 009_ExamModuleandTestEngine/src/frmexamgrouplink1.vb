@@ -631,7 +631,7 @@ Public Class frmexamgrouplink1
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub

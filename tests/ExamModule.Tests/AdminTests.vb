@@ -263,4 +263,28 @@ Public Class AdminTests
         Assert.Contains(Messages, Function(m) m.Contains("candidates are there in this class"))
         Assert.DoesNotContain(cls, Split(Post("AuthorCandOperations.php", "&op=10&candidateid=1&as=1&adminid=0"), "#"))
     End Sub
+
+    <Fact>
+    Public Sub Exam_group_forms_report_a_server_they_cannot_reach()
+        SeedGroup("ClassU", "SecU", "GrpU", "uma@test.example")
+        For Each frm As Form In New Form() {New frmexamgrouplink, New frmexamgrouplink1("eg")}
+            Use(frm, Sub(f)
+                         f.Controls.Find("cboclassname", True)(0).Text = "ClassU"
+                         Dim row As DataGridViewRow = CType(f.Controls.Find("dggroupdetails", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "GrpU")
+                         Dim url As String = gserverurl
+                         gserverurl = "http://127.0.0.1:1/Laasdemo"   ' nothing listens there
+                         Try
+                             For Each tick As Boolean In {True, False}
+                                 row.Cells(2).Value = tick
+                                 Messages.Clear()
+                                 CType(f.Controls.Find("butok", True)(0), Button).PerformClick()
+                                 Assert.NotEmpty(Messages)
+                                 Assert.DoesNotContain(Messages, Function(m) m.Contains("assigned"))
+                             Next
+                         Finally
+                             gserverurl = url
+                         End Try
+                     End Sub)
+        Next
+    End Sub
 End Class
