@@ -475,7 +475,7 @@ Public Class frmexamgrouplink
                 Dim mystream As IO.Stream = Nothing
                 myreq = System.Net.WebRequest.Create(myuri)
                 Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strclassname & "&examname=" & strexamname & "&typeid=" & strexamtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname & "&subtest=" & strsubtestname
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&examname=" & strexamname & "&typeid=" & strexamtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname & "&subtest=" & strsubtestname
                 Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                 myreq.Method = "POST"
                 myreq.ContentType = "application/x-www-form-urlencoded"
@@ -962,7 +962,7 @@ Public Class frmexamgrouplink
                 Dim mystream As IO.Stream = Nothing
                 myreq = System.Net.WebRequest.Create(myuri)
                 Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&candid=" & intcandid & "&groupname=" & strclassname & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&candid=" & intcandid & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&typeid=" & strtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
                 Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                 myreq.Method = "POST"
                 myreq.ContentType = "application/x-www-form-urlencoded"
@@ -1146,7 +1146,7 @@ Public Class frmexamgrouplink
                 Dim mystream As IO.Stream = Nothing
                 myreq = System.Net.WebRequest.Create(myuri)
                 Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & strclassname & "&examname=" & strexamname & "&typeid=" & strexamtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid & "&subtest=" & strsubtestname & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&examname=" & strexamname & "&typeid=" & strexamtypeid & "&as=" & gstrmode & "&adminid=" & gstradminid & "&subtest=" & strsubtestname & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
                 Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                 myreq.Method = "POST"
                 myreq.ContentType = "application/x-www-form-urlencoded"
@@ -1238,10 +1238,14 @@ Public Class frmexamgrouplink
                 If ostrmsg = "1" Then
                     MsgBox("No classes found", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""
+                    sr.Close()
+                    myresp.Close()
                     Exit Sub
                 ElseIf ostrmsg = "2" Then
                     MsgBox("No class associated with this account", MsgBoxStyle.Information, "Edit/Delete class")
                     strgrpsname = ""
+                    sr.Close()
+                    myresp.Close()
                     Exit Sub
                 End If
                 sr.Close()
@@ -1294,7 +1298,7 @@ Public Class frmexamgrouplink
                 Dim mystream As IO.Stream = Nothing
                 myreq = System.Net.WebRequest.Create(myuri)
                 Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&adminid=" & gstradminid
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&adminid=" & gstradminid
                 Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                 myreq.Method = "POST"
                 myreq.ContentType = "application/x-www-form-urlencoded"
@@ -1378,7 +1382,7 @@ Public Class frmexamgrouplink
                 Dim mystream As IO.Stream = Nothing
                 myreq = System.Net.WebRequest.Create(myuri)
                 Dim postdataandroid = ""
-                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&sectionname=" & strsecname & "&adminid=" & gstradminid
+                postdataandroid = "&op=" & strop & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&sectionname=" & strsecname & "&adminid=" & gstradminid
                 Dim byte1 As Byte() = System.Text.Encoding.UTF8.GetBytes(postdataandroid)
                 myreq.Method = "POST"
                 myreq.ContentType = "application/x-www-form-urlencoded"

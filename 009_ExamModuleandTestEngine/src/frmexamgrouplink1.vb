@@ -402,7 +402,7 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&candid=" & intcandid & "&groupname=" & strclassname & "&typeid=" & stridGrp & "&as=" & gstrmode & "&adminid=" & gstradminid _
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&candid=" & intcandid & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&typeid=" & stridGrp & "&as=" & gstrmode & "&adminid=" & gstradminid _
                     & "&sectionname=" & strsectionname & "&subsectionname=" & strgrpname
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
@@ -765,7 +765,7 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&adminid=" & gstradminid
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&adminid=" & gstradminid
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
 
@@ -866,7 +866,7 @@ Public Class frmexamgrouplink1
 
                 Dim str As String = ""
 
-                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & strclassname & "&sectionname=" & strsecname & "&adminid=" & gstradminid
+                str = "&op=" & stropcode & "&candidateid=" & gstrcandid & "&as=" & gstrmode & "&groupname=" & WebUtility.UrlEncode(strclassname) & "&sectionname=" & strsecname & "&adminid=" & gstradminid
 
                 Dim jsonbytes As Byte() = Encoding.UTF8.GetBytes(str)
 

@@ -265,6 +265,26 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub Exam_is_assigned_to_a_group_of_a_class_named_with_signs()
+        Const cls As String = "Q&A+1%"
+        SeedGroup(cls, "SecQ", "GrpQ", "quin@test.example")
+        Dim ticked As Boolean
+        For Each frm As Form In New Form() {New frmexamgrouplink1("eg"), New frmexamgrouplink, New frmexamgrouplink}
+            Use(frm, Sub(f)
+                         f.Controls.Find("cboclassname", True)(0).Text = cls
+                         Dim row As DataGridViewRow = CType(f.Controls.Find("dggroupdetails", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "GrpQ")
+                         If TypeOf f Is frmexamgrouplink Then
+                             ' The second frmexamgrouplink shows ticked what the first one saved.
+                             ticked = Convert.ToBoolean(row.Cells(2).Value)
+                             row.Cells(2).Value = True
+                             CType(f, frmexamgrouplink).butok.PerformClick()
+                         End If
+                     End Sub)
+        Next
+        Assert.True(ticked)
+    End Sub
+
+    <Fact>
     Public Sub Exam_group_forms_report_a_server_they_cannot_reach()
         SeedGroup("ClassU", "SecU", "GrpU", "uma@test.example")
         For Each frm As Form In New Form() {New frmexamgrouplink, New frmexamgrouplink1("eg")}
@@ -286,5 +306,17 @@ Public Class AdminTests
                          End Try
                      End Sub)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub Exam_group_form_of_an_account_without_classes_frees_its_connection()
+        Dim email As String = "n" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@test.example"
+        Post("desktop_login_standard.php", "&op=4&uemail=" & email & "&pwd=adm123&fname=No&lname=Class&type=demo&ptype=enterprise")
+        gstrcandid = Post("AuthorCreatedb.php", "&op=5&uemail=" & email)
+        Try
+            OnOneConnection(Sub() Use(New frmexamgrouplink, Sub(f) Assert.Equal(0, f.cboclassname.Items.Count)))
+        Finally
+            gstrcandid = "1"
+        End Try
     End Sub
 End Class
