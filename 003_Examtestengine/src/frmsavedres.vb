@@ -674,6 +674,7 @@ Public Class frmsavedres
                         chkread.Read()
                     Next
                     strfname = chkread.Item("FileName")
+                    chkread.Close()
 
                     'Delete the file from the hdd
                     Dim filepath As String = App_path() & "\results\" & strfname
