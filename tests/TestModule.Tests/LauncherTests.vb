@@ -71,8 +71,9 @@ Public Class LauncherTests
     <Fact>
     Public Sub Remove_from_the_menu_with_no_lesson_or_test_listed_says_so()
         Dim f As frmTestModule = Seed.Launcher()
-        Assert.Empty(f.dynamicTableLesson.Controls.OfType(Of Button)())
-        Assert.Empty(f.dynamicTable.Controls.OfType(Of Button)())
+        ' No row stands at the selection, as in an empty list (other test projects may list theirs meanwhile).
+        f.radioSelectLesson = 9999
+        f.radioSelectExam = 9999
         Dialogs.Watch(DialogResult.OK)
         f.RemoveLessonToolStripMenuItem.PerformClick()
         f.RemoveTestModuleToolStripMenuItem.PerformClick()
