@@ -245,6 +245,28 @@ Public Class EditorTests
         Assert.Equal(0, CInt(Scalar("select count(*) from Testlet_ScAns where AnsId=0")))
     End Sub
 
+    ''' <summary>A testlet closed (Yes, save) after the first of its three sub questions is stored as a question with that
+    ''' sub question, so that the next testlet takes the next id.</summary>
+    <Fact>
+    Public Sub Testlet_closed_before_its_last_sub_question_is_saved_as_a_question()
+        IO.File.Delete(IO.Path.Combine(App_path(), Exam, "author_db.mdb"))
+        gstrqtype = "TL" : gstrevent = "a"
+        Use(New frmtestlet, Sub(f)
+                                f.txtscqus.Text = "Scenario"
+                                f.txtnosubqus.Text = "3"
+                                GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtnosubqus, {EventArgs.Empty})
+                                f.cboCategory.Text = "Algebra"
+                                f.txtscsubqus.Text = "first"
+                                f.optsingans.Checked = True
+                                For i As Integer = 1 To 4
+                                    Box(Of TextBox)(f, "txtans" & i).Text = "choice " & i
+                                Next
+                                Box(Of CheckBox)(f, "chkans1").Checked = True
+                                f.butclose.PerformClick()
+                            End Sub)
+        Assert.True(1 = CInt(If(Scalar("select Grade from Questions where QId=1 and QType='TL'"), 0)), String.Join(" | ", Messages))
+    End Sub
+
     <Fact>
     Public Sub Second_testlet_of_a_session_keeps_only_its_own_explanation()
         IO.File.Delete(IO.Path.Combine(App_path(), Exam, "author_db.mdb"))

@@ -131,29 +131,4 @@ Public Class ExamTests
             Assert.Contains(mb.Shown, Function(t) t.Contains("Connection failed"))
         End Using
     End Sub
-
-    ''' <summary>A testlet closed (Yes, save) after the first of its three sub questions is stored as a question with that
-    ''' sub question, so that the next testlet takes the next id.</summary>
-    <Fact>
-    Public Sub Testlet_closed_before_its_last_sub_question_is_saved_as_a_question()
-        EditorSeed.Start()
-        IO.File.Delete(IO.Path.Combine(App_path(), Exam, "author_db.mdb"))
-        gstrqtype = "TL" : gstrevent = "a"
-        Use(New frmtestlet, Sub(f)
-                                f.txtscqus.Text = "Scenario"
-                                f.txtnosubqus.Text = "3"
-                                GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.txtnosubqus, {EventArgs.Empty})
-                                f.cboCategory.Text = "Algebra"
-                                f.txtscsubqus.Text = "first"
-                                f.optsingans.Checked = True
-                                For i As Integer = 1 To 4
-                                    Ctl(Of TextBox)(f, "txtans" & i).Text = "choice " & i
-                                Next
-                                Ctl(Of CheckBox)(f, "chkans1").Checked = True
-                                f.butclose.PerformClick()
-                            End Sub)
-        Dim cmd As Object = CObj(con).CreateCommand()
-        cmd.CommandText = "select Grade from Questions where QId=1 and QType='TL'"
-        Assert.True(1 = CInt(If(cmd.ExecuteScalar(), 0)), String.Join(" | ", Messages))
-    End Sub
 End Class
